@@ -1,0 +1,13 @@
+namespace SolnoVio.Configuration.MenuItems.Base
+{
+    /// <summary>
+    /// ICanSwitchVisibility
+    /// </summary>
+    public interface ICanSwitchVisibility
+    {
+        /// <summary>
+        /// SwitchVisibility
+        /// </summary>
+        void SwitchVisibility();
+    }
+}

@@ -1,0 +1,13 @@
+using System.Windows.Controls;
+
+namespace SolnoVio.Configuration.MenuItems.Base
+{
+    /// <summary>
+    /// Every menu item constructor takes one of these and hands it to its base class.
+    /// </summary>
+    public interface IOwnerProvider
+    {
+        Frame ParentFrame { get; }
+
+    }
+}

@@ -1,0 +1,15 @@
+using SolnoVio.Configuration.Repositories.DTOs;
+using System.Collections.Generic;
+
+namespace SolnoVio.Configuration.Repositories
+{
+    /// <summary>
+    /// Claim types carry a default value alongside their type name.
+    /// </summary>
+    public interface IClaimsRepository
+    {
+        IList<IAuthClaimDTO> List();
+        IAuthClaimDTO Get(int id);
+        int Set(IAuthClaimDTO dto);
+    }
+}

@@ -1,0 +1,10 @@
+namespace SolnoVio.Configuration.ViewModels.Base
+{
+    /// <summary>
+    /// No access modifier, so only types in this assembly can use it.
+    /// </summary>
+    interface ICanRefreshData
+    {
+        void Refresh();
+    }
+}

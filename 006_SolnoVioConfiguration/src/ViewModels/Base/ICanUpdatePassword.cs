@@ -1,0 +1,10 @@
+namespace SolnoVio.Configuration.ViewModels.Base
+{
+    public interface ICanUpdatePassword
+    {
+        /// <summary>
+        /// The password arrives as a plain string, not as a hash.
+        /// </summary>
+        void SetPassword(string password);
+    }
+}

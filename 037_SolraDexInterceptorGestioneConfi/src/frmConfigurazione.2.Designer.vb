@@ -1,0 +1,66 @@
+Partial Class frmConfigurazione
+Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ServerTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents UtenteSqlTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents CodiceDataGridViewTextBoxColumn As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn14 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents ServerDataGridViewTextBoxColumn As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents NomeDbDataGridViewTextBoxColumn As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents UtenteSqlDataGridViewTextBoxColumn As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents ValoriAggiuntivi As System.Windows.Forms.TabPage
+    Friend WithEvents CodiceComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents ValoreTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents ValoreComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents BindingNavigator2 As System.Windows.Forms.BindingNavigator
+    Friend WithEvents BindingNavigatorAddNewItem2 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorCountItem2 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents BindingNavigatorDeleteItem2 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorMoveFirstItem2 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorMovePreviousItem2 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BindingNavigatorPositionItem2 As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents BindingNavigatorSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BindingNavigatorMoveNextItem2 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorMoveLastItem2 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BindingNavigator3 As System.Windows.Forms.BindingNavigator
+    Friend WithEvents BindingNavigatorAddNewItem3 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorCountItem3 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents BindingNavigatorDeleteItem3 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorMoveFirstItem3 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorMovePreviousItem3 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BindingNavigatorPositionItem3 As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents BindingNavigatorSeparator10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents BindingNavigatorMoveNextItem3 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorMoveLastItem3 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BindingNavigatorSeparator11 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents DescrizioneTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents CodiceComboBox1 As System.Windows.Forms.ComboBox
+    Friend WithEvents ProprietaTipoControlloDataGridView As System.Windows.Forms.DataGridView
+    Friend WithEvents ProprietaTecnicheDataGridView As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridViewComboBoxColumn1 As System.Windows.Forms.DataGridViewComboBoxColumn
+    Friend WithEvents CodiceDataGridViewTextBoxColumn1 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents ValoreDataGridViewTextBoxColumn As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewComboBoxColumn2 As System.Windows.Forms.DataGridViewComboBoxColumn
+    Friend WithEvents DataGridViewComboBoxColumn3 As System.Windows.Forms.DataGridViewComboBoxColumn
+    Friend WithEvents Codice As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Valore As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CodiceDataGridViewTextBoxColumn2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents ValoreDataGridViewTextBoxColumn1 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents IsDirtyDataGridViewCheckBoxColumn As System.Windows.Forms.DataGridViewCheckBoxColumn
+    Friend WithEvents IsSavingDataGridViewCheckBoxColumn As System.Windows.Forms.DataGridViewCheckBoxColumn
+    Friend WithEvents IsLoadingDataGridViewCheckBoxColumn As System.Windows.Forms.DataGridViewCheckBoxColumn
+    Friend WithEvents CollectionDataGridViewTextBoxColumn As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents FiltroTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents PercorsoTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents StrutturaFileComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents ModalitaRecuperoComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents cmdBrowsePath As System.Windows.Forms.Button
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents lblOraPianificata As System.Windows.Forms.Label
+    Friend WithEvents lblDataPianificata As System.Windows.Forms.Label
+
+End Class

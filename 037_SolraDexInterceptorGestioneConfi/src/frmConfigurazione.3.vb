@@ -1,0 +1,4 @@
+Partial Public Class frmConfigurazione
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,7 @@
+/// <summary>
+/// Person entry holding only registry data.
+/// </summary>
+public class People
+{
+    public PeopleAnagData dati_anagrafici { get; set; }
+}

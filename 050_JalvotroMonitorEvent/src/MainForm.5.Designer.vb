@@ -1,0 +1,56 @@
+Partial Class MainForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents GroupBoxAcqDramelia As System.Windows.Forms.GroupBox
+    Friend WithEvents btnTestAcqDramelia As System.Windows.Forms.Button
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents txtLastExecAcqDramelia As System.Windows.Forms.TextBox
+    Friend WithEvents PictureBox2 As System.Windows.Forms.PictureBox
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents txtMinuteAcqDramelia As System.Windows.Forms.TextBox
+    Friend WithEvents txtHourAcqDramelia As System.Windows.Forms.TextBox
+    Friend WithEvents txtIntAcqDramelia As System.Windows.Forms.TextBox
+    Friend WithEvents rbtnDayAcqDramelia As System.Windows.Forms.RadioButton
+    Friend WithEvents rbtnIntAcqDramelia As System.Windows.Forms.RadioButton
+    Friend WithEvents rbtnDisableAcqDramelia As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox9 As System.Windows.Forms.GroupBox
+    Friend WithEvents btnOpenFileDialogDramelia As System.Windows.Forms.Button
+    Friend WithEvents txtLogDramelia As System.Windows.Forms.TextBox
+    Friend WithEvents TabSB As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox11 As System.Windows.Forms.GroupBox
+    Friend WithEvents SBHelpBtn As System.Windows.Forms.Button
+    Friend WithEvents SBList As System.Windows.Forms.ListView
+    Friend WithEvents SBRemoveBtn As System.Windows.Forms.Button
+    Friend WithEvents SBAddBtn As System.Windows.Forms.Button
+    Friend WithEvents SBDatabaseTxt As System.Windows.Forms.TextBox
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents SBPasswordTxt As System.Windows.Forms.TextBox
+    Friend WithEvents SBUserTxt As System.Windows.Forms.TextBox
+    Friend WithEvents SBServerTxt As System.Windows.Forms.TextBox
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox10 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents SBUltimaEsecTxt As System.Windows.Forms.TextBox
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents SBOgniGiornoMinTxt As System.Windows.Forms.TextBox
+    Friend WithEvents SBOgniGiornoOreTxt As System.Windows.Forms.TextBox
+    Friend WithEvents SBOgniMinutiTxt As System.Windows.Forms.TextBox
+    Friend WithEvents SBOgniGiornoRb As System.Windows.Forms.RadioButton
+    Friend WithEvents SBOgniMinRb As System.Windows.Forms.RadioButton
+    Friend WithEvents SBDisabilitataRB As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox12 As System.Windows.Forms.GroupBox
+    Friend WithEvents SBLogFolderBtn As System.Windows.Forms.Button
+    Friend WithEvents SBLogFolderTxt As System.Windows.Forms.TextBox
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents SBPasswordJalvotroTxt As System.Windows.Forms.TextBox
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents SBUserJalvotroTxt As System.Windows.Forms.TextBox
+    Friend WithEvents lblSec1 As System.Windows.Forms.Label
+    Friend WithEvents txbIntSingle2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtMesiToPreserveEventi As System.Windows.Forms.TextBox
+    Friend WithEvents chkDelFilesEventi As System.Windows.Forms.CheckBox
+End Class

@@ -1,0 +1,139 @@
+namespace OBRILOR.ServizioCS {
+    using System.Runtime.Serialization;
+    
+    
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Runtime.Serialization", "4.0.0.0")]
+    [System.Runtime.Serialization.DataContractAttribute(Name="InfoPdI2017DC_v2", Namespace="Solradex.DigitalArchive.WCF")]
+    [System.SerializableAttribute()]
+    internal class InfoPdI2017DC_v2 : InfoTypedPdIDC_v2 {
+        
+        [System.Runtime.Serialization.OptionalFieldAttribute()]
+        private string ContribuenteField;
+        
+        [System.Runtime.Serialization.OptionalFieldAttribute()]
+        private System.Nullable<System.DateTime> DataFineField;
+        
+        [System.Runtime.Serialization.OptionalFieldAttribute()]
+        private System.Nullable<System.DateTime> DataInizioField;
+        
+        [System.Runtime.Serialization.OptionalFieldAttribute()]
+        private System.Nullable<System.DateTime> DataTrasmissioneField;
+        
+        [System.Runtime.Serialization.OptionalFieldAttribute()]
+        private int PeriodoImpostaField;
+        
+        [System.Runtime.Serialization.OptionalFieldAttribute()]
+        private string ProtocolloEntratelFisconlineField;
+        
+        [System.Runtime.Serialization.OptionalFieldAttribute()]
+        private string SostitutoImpostaField;
+        
+        [System.Runtime.Serialization.OptionalFieldAttribute()]
+        private string TipoField;
+        
+        [System.Runtime.Serialization.DataMemberAttribute()]
+        internal string Contribuente {
+            get {
+                return this.ContribuenteField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.ContribuenteField, value) != true)) {
+                    this.ContribuenteField = value;
+                    this.RaisePropertyChanged("Contribuente");
+                }
+            }
+        }
+        
+        [System.Runtime.Serialization.DataMemberAttribute()]
+        internal System.Nullable<System.DateTime> DataFine {
+            get {
+                return this.DataFineField;
+            }
+            set {
+                if ((this.DataFineField.Equals(value) != true)) {
+                    this.DataFineField = value;
+                    this.RaisePropertyChanged("DataFine");
+                }
+            }
+        }
+        
+        [System.Runtime.Serialization.DataMemberAttribute()]
+        internal System.Nullable<System.DateTime> DataInizio {
+            get {
+                return this.DataInizioField;
+            }
+            set {
+                if ((this.DataInizioField.Equals(value) != true)) {
+                    this.DataInizioField = value;
+                    this.RaisePropertyChanged("DataInizio");
+                }
+            }
+        }
+        
+        [System.Runtime.Serialization.DataMemberAttribute()]
+        internal System.Nullable<System.DateTime> DataTrasmissione {
+            get {
+                return this.DataTrasmissioneField;
+            }
+            set {
+                if ((this.DataTrasmissioneField.Equals(value) != true)) {
+                    this.DataTrasmissioneField = value;
+                    this.RaisePropertyChanged("DataTrasmissione");
+                }
+            }
+        }
+        
+        [System.Runtime.Serialization.DataMemberAttribute()]
+        internal int PeriodoImposta {
+            get {
+                return this.PeriodoImpostaField;
+            }
+            set {
+                if ((this.PeriodoImpostaField.Equals(value) != true)) {
+                    this.PeriodoImpostaField = value;
+                    this.RaisePropertyChanged("PeriodoImposta");
+                }
+            }
+        }
+        
+        [System.Runtime.Serialization.DataMemberAttribute()]
+        internal string ProtocolloEntratelFisconline {
+            get {
+                return this.ProtocolloEntratelFisconlineField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.ProtocolloEntratelFisconlineField, value) != true)) {
+                    this.ProtocolloEntratelFisconlineField = value;
+                    this.RaisePropertyChanged("ProtocolloEntratelFisconline");
+                }
+            }
+        }
+        
+        [System.Runtime.Serialization.DataMemberAttribute()]
+        internal string SostitutoImposta {
+            get {
+                return this.SostitutoImpostaField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.SostitutoImpostaField, value) != true)) {
+                    this.SostitutoImpostaField = value;
+                    this.RaisePropertyChanged("SostitutoImposta");
+                }
+            }
+        }
+        
+        [System.Runtime.Serialization.DataMemberAttribute()]
+        internal string Tipo {
+            get {
+                return this.TipoField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.TipoField, value) != true)) {
+                    this.TipoField = value;
+                    this.RaisePropertyChanged("Tipo");
+                }
+            }
+        }
+    }
+}

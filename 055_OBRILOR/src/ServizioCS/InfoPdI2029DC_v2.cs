@@ -1,0 +1,124 @@
+using System;
+using System.Runtime.Serialization;
+
+namespace OBRILOR.ServizioCS
+{
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Runtime.Serialization", "4.0.0.0")]
+    [System.Serializable()]
+    [System.Runtime.Serialization.DataContractAttribute(Name="InfoPdI2029DC_v2", Namespace="Solradex.DigitalArchive.WCF")]
+    internal class InfoPdI2029DC_v2 : OBRILOR.ServizioCS.InfoTypedPdIDC_v2 {
+
+        [System.Runtime.Serialization.OptionalFieldAttribute()]
+        private string ContribuenteField;
+
+        [System.Runtime.Serialization.OptionalFieldAttribute()]
+        private System.Nullable<System.DateTime> DataFineField;
+
+        [System.Runtime.Serialization.OptionalFieldAttribute()]
+        private System.Nullable<System.DateTime> DataInizioField;
+
+        [System.Runtime.Serialization.OptionalFieldAttribute()]
+        private System.Nullable<System.DateTime> DataTrasmissioneField;
+
+        [System.Runtime.Serialization.OptionalFieldAttribute()]
+        private int PeriodoImpostaField;
+
+        [System.Runtime.Serialization.OptionalFieldAttribute()]
+        private string ProtocolloEntratelFisconlineField;
+
+        [System.Runtime.Serialization.OptionalFieldAttribute()]
+        private string TipoField;
+
+        [global::System.Runtime.Serialization.DataMemberAttribute()]
+        internal string Contribuente {
+            get {
+                return this.ContribuenteField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.ContribuenteField, value) != true)) {
+                    this.ContribuenteField = value;
+                    this.RaisePropertyChanged("Contribuente");
+                }
+            }
+        }
+
+        [global::System.Runtime.Serialization.DataMemberAttribute()]
+        internal System.Nullable<System.DateTime> DataFine {
+            get {
+                return this.DataFineField;
+            }
+            set {
+                if ((this.DataFineField.Equals(value) != true)) {
+                    this.DataFineField = value;
+                    this.RaisePropertyChanged("DataFine");
+                }
+            }
+        }
+        
+        [global::System.Runtime.Serialization.DataMemberAttribute()]
+        internal System.Nullable<System.DateTime> DataInizio {
+            get {
+                return this.DataInizioField;
+            }
+            set {
+                if ((this.DataInizioField.Equals(value) != true)) {
+                    this.DataInizioField = value;
+                    this.RaisePropertyChanged("DataInizio");
+                }
+            }
+        }
+        
+        [global::System.Runtime.Serialization.DataMemberAttribute()]
+        internal System.Nullable<System.DateTime> DataTrasmissione {
+            get {
+                return this.DataTrasmissioneField;
+            }
+            set {
+                if ((this.DataTrasmissioneField.Equals(value) != true)) {
+                    this.DataTrasmissioneField = value;
+                    this.RaisePropertyChanged("DataTrasmissione");
+                }
+            }
+        }
+        
+        [global::System.Runtime.Serialization.DataMemberAttribute()]
+        internal int PeriodoImposta {
+            get {
+                return this.PeriodoImpostaField;
+            }
+            set {
+                if ((this.PeriodoImpostaField.Equals(value) != true)) {
+                    this.PeriodoImpostaField = value;
+                    this.RaisePropertyChanged("PeriodoImposta");
+                }
+            }
+        }
+        
+        [global::System.Runtime.Serialization.DataMemberAttribute()]
+        internal string ProtocolloEntratelFisconline {
+            get {
+                return this.ProtocolloEntratelFisconlineField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.ProtocolloEntratelFisconlineField, value) != true)) {
+                    this.ProtocolloEntratelFisconlineField = value;
+                    this.RaisePropertyChanged("ProtocolloEntratelFisconline");
+                }
+            }
+        }
+        
+        [global::System.Runtime.Serialization.DataMemberAttribute()]
+        internal string Tipo {
+            get {
+                return this.TipoField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.TipoField, value) != true)) {
+                    this.TipoField = value;
+                    this.RaisePropertyChanged("Tipo");
+                }
+            }
+        }
+    }
+}

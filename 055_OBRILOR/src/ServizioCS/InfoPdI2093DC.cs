@@ -1,0 +1,108 @@
+namespace OBRILOR.ServizioCS {
+    using System.Runtime.Serialization;
+    using System;
+    
+    
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("System.Runtime.Serialization", "4.0.0.0")]
+    [System.SerializableAttribute()]
+    [System.Runtime.Serialization.DataContractAttribute(Name="InfoPdI2093DC", Namespace="http://www.solradex.com/CS/2020/01")]
+    internal class InfoPdI2093DC : OBRILOR.ServizioCS.InfoTypedPdIDC {
+        
+        [System.Runtime.Serialization.OptionalFieldAttribute()]
+        private string ContribuenteField;
+        
+        [System.Runtime.Serialization.OptionalFieldAttribute()]
+        private System.Nullable<System.DateTime> DataFineField;
+        
+        [System.Runtime.Serialization.OptionalFieldAttribute()]
+        private System.Nullable<System.DateTime> DataInizioField;
+        
+        [System.Runtime.Serialization.OptionalFieldAttribute()]
+        private System.Nullable<System.DateTime> DataTrasmissioneField;
+        
+        [System.Runtime.Serialization.OptionalFieldAttribute()]
+        private int PeriodoImpostaField;
+        
+        [System.Runtime.Serialization.OptionalFieldAttribute()]
+        private string ProtocolloEntratelField;
+        
+        [System.Runtime.Serialization.DataMemberAttribute()]
+        internal string Contribuente {
+            get {
+                return this.ContribuenteField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.ContribuenteField, value) != true)) {
+                    this.ContribuenteField = value;
+                    this.RaisePropertyChanged("Contribuente");
+                }
+            }
+        }
+        
+        [System.Runtime.Serialization.DataMemberAttribute()]
+        internal System.Nullable<System.DateTime> DataFine {
+            get {
+                return this.DataFineField;
+            }
+            set {
+                if ((this.DataFineField.Equals(value) != true)) {
+                    this.DataFineField = value;
+                    this.RaisePropertyChanged("DataFine");
+                }
+            }
+        }
+        
+        [System.Runtime.Serialization.DataMemberAttribute()]
+        internal System.Nullable<System.DateTime> DataInizio {
+            get {
+                return this.DataInizioField;
+            }
+            set {
+                if ((this.DataInizioField.Equals(value) != true)) {
+                    this.DataInizioField = value;
+                    this.RaisePropertyChanged("DataInizio");
+                }
+            }
+        }
+        
+        [System.Runtime.Serialization.DataMemberAttribute()]
+        internal System.Nullable<System.DateTime> DataTrasmissione {
+            get {
+                return this.DataTrasmissioneField;
+            }
+            set {
+                if ((this.DataTrasmissioneField.Equals(value) != true)) {
+                    this.DataTrasmissioneField = value;
+                    this.RaisePropertyChanged("DataTrasmissione");
+                }
+            }
+        }
+        
+        [System.Runtime.Serialization.DataMemberAttribute()]
+        internal int PeriodoImposta {
+            get {
+                return this.PeriodoImpostaField;
+            }
+            set {
+                if ((this.PeriodoImpostaField.Equals(value) != true)) {
+                    this.PeriodoImpostaField = value;
+                    this.RaisePropertyChanged("PeriodoImposta");
+                }
+            }
+        }
+        
+        [System.Runtime.Serialization.DataMemberAttribute()]
+        internal string ProtocolloEntratel {
+            get {
+                return this.ProtocolloEntratelField;
+            }
+            set {
+                if ((object.ReferenceEquals(this.ProtocolloEntratelField, value) != true)) {
+                    this.ProtocolloEntratelField = value;
+                    this.RaisePropertyChanged("ProtocolloEntratel");
+                }
+            }
+        }
+    }
+}

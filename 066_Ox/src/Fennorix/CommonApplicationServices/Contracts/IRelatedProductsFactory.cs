@@ -1,0 +1,10 @@
+namespace Fennorix.CommonApplicationServices.Contracts
+{
+    /// <summary>
+    /// Creates related product entities for callers.
+    /// </summary>
+    public interface IRelatedProductsFactory
+    {
+        IRelatedProductEntity NewRelatedProductEntity();
+    }
+}

@@ -1,0 +1,14 @@
+using Fennorix.Sys.JalsaLio.Contracts;
+
+namespace Fennorix.CommonApplicationServices.Contracts
+{
+    /// <summary>
+    /// Creates the sales rep entity, ID entity and list entity.
+    /// </summary>
+    public interface ISalesRepFactory : IOxEntityFactory
+    {
+        ISalesRepEntity NewSalesRepEntity();
+        ISalesRepIdEntity NewSalesRepIdEntity();
+        ISalesRepListEntity NewSalesRepListEntity();
+    }
+}

@@ -1,0 +1,13 @@
+using Fennorix.Sys.JalsaLio.Entity;
+using System.Xml.Serialization;
+
+namespace Fennorix.CommonApplicationServices.Contracts
+{
+    /// <summary>
+    /// Holds only ID entities, so a list does not carry names.
+    /// </summary>
+    public interface ISalesRepListEntity : IEntity
+    {
+        ISalesRepIdEntity[] SalesRepList { get; }
+    }
+}

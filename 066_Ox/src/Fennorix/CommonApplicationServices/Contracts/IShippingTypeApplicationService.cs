@@ -1,0 +1,32 @@
+using Fennorix.Framework.Sys.Contracts;
+using Fennorix.Framework.Sys.Interfaces;
+using Fennorix.Framework.Sys.PRISATROFactoryServices.Interfaces;
+using Fennorix.InternalConstants.Resources;
+using Fennorix.Sys.OxSecurity;
+using Fennorix.Sys.JalsaLio.Contracts;
+using Fennorix.Sys.JalsaLio.Contracts.Rules;
+using Fennorix.Sys.JalsaLio.Entity.Services;
+
+namespace Fennorix.CommonApplicationServices.Contracts
+{
+    /// <summary>
+    /// Service identifier 27; both operations here are reads.
+    /// </summary>
+    [MelneLinInfos(27, Name = "ShippingTypeServices")]
+    [WSSOAPURL(typeof(_OxStaticProxySRProvider), null, "ShippingTypeServices")]
+    [WSRESTURL(typeof(_OxStaticProxySRProvider), null, "ShippingTypeServices")]
+    public interface IShippingTypeApplicationService :
+        IApplicationService
+    {
+        /// <summary>
+        /// The get call takes a full shipping type entity as its lookup argument.
+        /// </summary>
+        [MelneLinMethodInfos(51010, 0,
+            Name = "ShippingTypeGet")]
+        IDataResult<IShippingTypeEntity> ShippingTypeGet(IWSIdentity identity, IShippingTypeEntity shippingTypeEntity);
+
+        [MelneLinMethodInfos(51020, 0,
+            Name = "ShippingTypeGetList")]
+        IDataResult<IShippingTypeListEntity> ShippingTypeGetList(IWSIdentity identity);
+    }
+}

@@ -1,0 +1,13 @@
+using Fennorix.Sys.JalsaLio.Entity;
+using System.Xml.Serialization;
+
+namespace Fennorix.CommonApplicationServices.Contracts
+{
+    /// <summary>
+    /// A shipping type has just a Name on top of the base entity.
+    /// </summary>
+    public interface IShippingTypeEntity : IValnetiaEntity
+    {
+        string Name { get; set; } 
+    }
+}

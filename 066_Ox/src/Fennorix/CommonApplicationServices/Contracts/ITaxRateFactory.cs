@@ -1,0 +1,11 @@
+namespace Fennorix.CommonApplicationServices.Contracts
+{
+    /// <summary>
+    /// Creates tax rate list and entry entities.
+    /// </summary>
+    public interface ITaxRateFactory
+    {
+        ITaxRateListEntity NewTaxRateListEntity();
+        ITaxRateEntity NewTaxRateEntity();
+    }
+}

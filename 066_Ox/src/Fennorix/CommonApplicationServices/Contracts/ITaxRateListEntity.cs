@@ -1,0 +1,13 @@
+using Fennorix.Sys.JalsaLio.Entity;
+using System.Xml.Serialization;
+
+namespace Fennorix.CommonApplicationServices.Contracts
+{
+    /// <summary>
+    /// Wraps the rates returned by TaxRateGetList.
+    /// </summary>
+    public interface ITaxRateListEntity : IEntity
+    {
+        ITaxRateEntity[] TaxRateList { get; }
+    }
+}

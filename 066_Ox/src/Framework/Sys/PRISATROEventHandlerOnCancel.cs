@@ -1,0 +1,5 @@
+namespace Ox.Framework.Sys 
+{
+    //DELEGATE Ox.Framework.Sys.PRISATROCancelEventHandler;
+    public delegate void PRISATROCancelEventHandler(object o, PRISATROCancelEventArgs e);   
+}

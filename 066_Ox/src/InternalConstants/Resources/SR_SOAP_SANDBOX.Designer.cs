@@ -1,0 +1,207 @@
+#pragma warning disable 1591
+namespace Ox.InternalConstants.Resources {
+    /// <summary>
+    ///   A strongly-typed resource class, for looking up localized strings.
+    /// </summary>
+    [global::System.CodeDom.Compiler.GeneratedCodeAttribute("System.Resources.Tools.StronglyTypedResourceBuilder", "4.0.0.0")]
+    [global::System.Diagnostics.DebuggerNonUserCodeAttribute()]
+    internal class SR_SOAP_SANDBOX {
+        
+        private static global::System.Resources.ResourceManager resourceMan;
+        
+        private static global::System.Globalization.CultureInfo resourceCulture;
+        
+        internal SR_SOAP_SANDBOX() {
+        }
+        
+        /// <summary>
+        ///   Returns the cached ResourceManager instance used by this class.
+        /// </summary>
+        [global::System.ComponentModel.EditorBrowsableAttribute(global::System.ComponentModel.EditorBrowsableState.Advanced)]
+        internal static global::System.Resources.ResourceManager ResourceManager {
+            get {
+                if (resourceMan == null) {
+                    resourceMan = new global::System.Resources.ResourceManager("Ox.InternalConstants.Resources.SR_SOAP_SANDBOX", typeof(SR_SOAP_SANDBOX).Assembly);
+                }
+                return resourceMan;
+            }
+        }
+        
+        /// <summary>
+        ///   Overrides the current thread's CurrentUICulture property for all
+        ///   resource lookups using this strongly typed resource class.
+        /// </summary>
+        [global::System.ComponentModel.EditorBrowsableAttribute(global::System.ComponentModel.EditorBrowsableState.Advanced)]
+        internal static global::System.Globalization.CultureInfo Culture {
+            get {
+                return resourceCulture;
+            }
+            set {
+                resourceCulture = value;
+            }
+        }
+        
+        /// <summary>
+        ///   Returns the formatted resource string.
+        /// </summary>
+        internal static string DiscountRuleServices {
+            get {
+                return ResourceManager.GetString("DiscountRuleServices", resourceCulture);
+            }
+        }
+        
+        /// <summary>
+        ///   Returns the formatted resource string.
+        /// </summary>
+        internal static string IdentityServices {
+            get {
+                return ResourceManager.GetString("IdentityServices", resourceCulture);
+            }
+        }
+        
+        /// <summary>
+        ///   Returns the formatted resource string.
+        /// </summary>
+        internal static string ImageGalleryServices {
+            get {
+                return ResourceManager.GetString("ImageGalleryServices", resourceCulture);
+            }
+        }
+        
+        /// <summary>
+        ///   Returns the formatted resource string.
+        /// </summary>
+        internal static string OptionTypesServices {
+            get {
+                return ResourceManager.GetString("OptionTypesServices", resourceCulture);
+            }
+        }
+        
+        /// <summary>
+        ///   Returns the formatted resource string.
+        /// </summary>
+        internal static string OptionValuesServices {
+            get {
+                return ResourceManager.GetString("OptionValuesServices", resourceCulture);
+            }
+        }
+        
+        /// <summary>
+        ///   Returns the formatted resource string.
+        /// </summary>
+        internal static string OrderServices {
+            get {
+                return ResourceManager.GetString("OrderServices", resourceCulture);
+            }
+        }
+        
+        /// <summary>
+        ///   Returns the formatted resource string.
+        /// </summary>
+        internal static string OrderStatisticsServices {
+            get {
+                return ResourceManager.GetString("OrderStatisticsServices", resourceCulture);
+            }
+        }
+        
+        /// <summary>
+        ///   Returns the formatted resource string.
+        /// </summary>
+        internal static string ProductCategoryServices {
+            get {
+                return ResourceManager.GetString("ProductCategoryServices", resourceCulture);
+            }
+        }
+        
+        /// <summary>
+        ///   Returns the formatted resource string.
+        /// </summary>
+        internal static string ProductServices {
+            get {
+                return ResourceManager.GetString("ProductServices", resourceCulture);
+            }
+        }
+        
+        /// <summary>
+        ///   Returns the formatted resource string.
+        /// </summary>
+        internal static string ProductWebBlockServices {
+            get {
+                return ResourceManager.GetString("ProductWebBlockServices", resourceCulture);
+            }
+        }
+        
+        /// <summary>
+        ///   Returns the formatted resource string.
+        /// </summary>
+        internal static string ProgressStateLogServices {
+            get {
+                return ResourceManager.GetString("ProgressStateLogServices", resourceCulture);
+            }
+        }
+        
+        /// <summary>
+        ///   Returns the formatted resource string.
+        /// </summary>
+        internal static string ProgressStateServices {
+            get {
+                return ResourceManager.GetString("ProgressStateServices", resourceCulture);
+            }
+        }
+        
+        /// <summary>
+        ///   Returns the formatted resource string.
+        /// </summary>
+        internal static string Root {
+            get {
+                return ResourceManager.GetString("Root", resourceCulture);
+            }
+        }
+        
+        /// <summary>
+        ///   Returns the formatted resource string.
+        /// </summary>
+        internal static string SalesRepServices {
+            get {
+                return ResourceManager.GetString("SalesRepServices", resourceCulture);
+            }
+        }
+        
+        /// <summary>
+        ///   Returns the formatted resource string.
+        /// </summary>
+        internal static string ShippingTypeServices {
+            get {
+                return ResourceManager.GetString("ShippingTypeServices", resourceCulture);
+            }
+        }
+        
+        /// <summary>
+        ///   Returns the formatted resource string.
+        /// </summary>
+        internal static string TaxRateServices {
+            get {
+                return ResourceManager.GetString("TaxRateServices", resourceCulture);
+            }
+        }
+        
+        /// <summary>
+        ///   Returns the formatted resource string.
+        /// </summary>
+        internal static string UserServices {
+            get {
+                return ResourceManager.GetString("UserServices", resourceCulture);
+            }
+        }
+        
+        /// <summary>
+        ///   Returns the formatted resource string.
+        /// </summary>
+        internal static string WebStatisticsServices {
+            get {
+                return ResourceManager.GetString("WebStatisticsServices", resourceCulture);
+            }
+        }
+    }
+}
+#pragma warning restore 1591

@@ -1,0 +1,37 @@
+namespace SolraDex.Alyante.Biz.MG_TabelleModulo
+{
+    using System;
+    using SolraDex.AlyCE.Biz;
+    using SolraDex.Alyante.MG_TabelleModulo;
+
+    /// <summary>
+    /// Contiene l'implementazione della logica di business per la tabella AgentiMultipliMG.
+    /// </summary>
+    /// <remarks>
+    /// Biz / <see cref="ITypedBiz{TEntity}"/> <c>AgentiMultipliMGBiz.cs</c> 
+    /// </remarks>
+    public class AgentiMultipliMGBiz : BaseBiz<AgentiMultipliMG, AgentiMultipliMG.AgentiMultipliMGKey, AgentiMultipliMGSet>, IAgentiMultipliMGBiz
+    {
+        /// <summary>
+        /// Marked obsolete as an error, so direct construction fails to compile and instances come
+        /// from BizFactory.
+        /// </summary>
+        [Obsolete("Per creare una nuova istanza di biz, utilizza la factory BizFactory.", true)]
+        public AgentiMultipliMGBiz()
+        {
+        }
+
+        protected override string MetaDataBizName
+        {
+            get { return Informations.BizName; }
+        }
+
+        /// <summary>
+        /// Holds the biz name as a constant so the metadata override and callers share one value.
+        /// </summary>
+        public static class Informations
+        {
+            public const string BizName = "AgentiMultipliMGBiz";
+        }
+    }
+}

@@ -1,0 +1,20 @@
+namespace SolraDex.Alyante.Biz.MG_TabelleModulo
+{
+    using SolraDex.Alyante.MG_TabelleModulo;
+    using SolraDex.AlyCE.Common;
+    using SolraDex.AlyCE.Common.Authentication;
+    using SolraDex.AlyCE.Dal;
+
+    public class EsclusioneSpesaMGBizDal : BaseDal<EsclusioneSpesaMG, EsclusioneSpesaMG.EsclusioneSpesaMGKey, EsclusioneSpesaMGSet>
+    {
+        protected override string MetaDataBizName
+        {
+            get
+            {
+                // This literal must match the business name of the matching biz, or the metadata
+                // lookups diverge.
+                return "EsclusioneSpesaMGBiz";
+            }
+        }
+    }
+}

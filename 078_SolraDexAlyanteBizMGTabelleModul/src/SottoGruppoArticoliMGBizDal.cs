@@ -1,0 +1,20 @@
+namespace SolraDex.Alyante.Biz.MG_TabelleModulo
+{
+    using SolraDex.Alyante.MG_TabelleModulo;
+    using SolraDex.AlyCE.Common;
+    using SolraDex.AlyCE.Common.Authentication;
+    using SolraDex.AlyCE.Dal;
+
+    public class SottoGruppoArticoliMGBizDal : BaseDal<SottoGruppoArticoliMG, SottoGruppoArticoliMG.SottoGruppoArticoliMGKey, SottoGruppoArticoliMGSet>
+    {
+        protected override string MetaDataBizName
+        {
+            get
+            {
+                // Must stay equal to SottoGruppoArticoliMGBiz.Informations.BizName, since the biz
+                // and this data access share metadata.
+                return "SottoGruppoArticoliMGBiz";
+            }
+        }
+    }
+}

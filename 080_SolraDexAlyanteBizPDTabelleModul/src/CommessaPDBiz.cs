@@ -1,0 +1,56 @@
+namespace SolraDex.Alyante.Biz.PD_TabelleModulo
+{
+	using System;
+	using SolraDex.Alyante.PD_TabelleModulo;
+	using SolraDex.AlyCE.Biz;
+	using SolraDex.AlyCE.Common;
+	using SolraDex.AlyCE.Dal;
+	using SolraDex.AlyCE.DomainModel;
+	using SolraDex.AlyCE.Shared.StoredProcedures;
+
+	/// <summary>
+	/// Business class per <see cref="CommessaPDBiz"/>.
+	/// </summary>
+	public class CommessaPDBiz : BaseBizWithDMS<CommessaPD, CommessaPD.CommessaPDKey, CommessaPDSet>,
+		Alyante.PD_TabelleModulo.ICommessaPDBiz, ITypedBiz<CommessaPD, CommessaPD.CommessaPDKey, CommessaPDSet>
+	{
+		/// <summary>
+		/// Gets the Biz.
+		/// </summary>
+		protected override string MetaDataBizName
+		{
+			// This biz derives from BaseBizWithDMS rather than BaseBiz; only the metadata name is
+			// set here.
+			get
+			{
+				return Informations.BizName;
+			}
+		}
+
+		/// <summary>
+		/// Informazioni sulla biz.
+		/// </summary>
+		public static class Informations
+		{
+			/// <summary>
+			/// The metadata name is the class name as a string; it must match the class if either
+			/// is renamed.
+			/// </summary>
+			public const string BizName = "CommessaPDBiz";
+		}
+
+		#region Obsolete
+		#region Constructors
+
+		/// <summary>
+		/// Deprecato: Utilizzare il Factory per creare l'istanza
+		/// </summary>
+		[Obsolete("Per creare una nuova istanza di biz, utilizza la factory BizFactory.", true)]
+		public CommessaPDBiz()
+		{
+		}
+
+		#endregion
+		#endregion Obsolete
+	}
+}

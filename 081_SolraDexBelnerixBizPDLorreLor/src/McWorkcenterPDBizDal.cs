@@ -1,0 +1,19 @@
+using SolraDex.AlyCE.Biz;
+using SolraDex.Belnerix.PD_LorreLor;
+using SolraDex.AlyCE.Dal;
+using SolraDex.AlyCE.Dal.ExtensionProperty;
+using SolraDex.AlyCE.Metadata;
+
+
+namespace SolraDex.Belnerix.Biz.PD_LorreLor {
+	/// <summary>
+	/// DAL per l'entità <see cref='SolraDex.Belnerix.PD_LorreLor.McWorkcenterPD'/>.
+	/// </summary>
+	public class McWorkcenterPDBizDal : BaseDal<McWorkcenterPD, McWorkcenterPD.McWorkcenterPDKey, McWorkcenterPDSet> {
+
+		/// <summary>
+		/// Nome della biz letti dai metadati.
+		/// </summary>
+		protected override string MetaDataBizName { get { return "McWorkcenterPDBiz"; } }
+	}
+}

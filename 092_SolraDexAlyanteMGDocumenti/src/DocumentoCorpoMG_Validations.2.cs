@@ -1,0 +1,12 @@
+namespace SolraDex.Alyante.MG_Documenti
+{
+    using SolraDex.AlyCE.DomainModel;
+	
+	
+	/// <summary>
+	/// Holds no validation rules for document lines.
+	/// </summary>
+	public class DocumentoCorpoMG_Validations
+	{
+	}
+}

@@ -1,0 +1,56 @@
+using System.Collections.Generic;
+using System.Runtime.Serialization;
+using SolraDex.AlyCE.DomainModel;
+using SolraDex.Alyante.CO_TabelleModulo;
+
+namespace SolraDex.Alyante.MG_TabelleModulo
+{
+    #region Column Set Class
+
+    [DataContract]
+    public partial class RaggruppamentoVarianteMGSet : EntityCollection<RaggruppamentoVarianteMG>
+    {
+		#region Class Constructors
+
+        public RaggruppamentoVarianteMGSet() : base() { }
+
+        public RaggruppamentoVarianteMGSet(List<RaggruppamentoVarianteMG> list) : base(list) { }
+
+        public RaggruppamentoVarianteMGSet(ConfigVarianteMG entity) : base((IEntity)entity) { }
+
+        public RaggruppamentoVarianteMGSet(BaseEntity entity) : base((IEntity)entity) { }
+
+        #endregion
+
+        #region Collection Specific Methods
+
+        /// <summary>
+        /// Sealed so derived sets cannot change how added rows are linked to their owner.
+        /// </summary>
+        protected sealed override void AttachEntity(RaggruppamentoVarianteMG item)
+        {
+			// The as cast yields null when the set has no parent or its parent is not a
+			// ConfigVarianteMG, such as one given through the BaseEntity constructor.
+			ConfigVarianteMG root = ((IEntityCollection)this).ParentEntity as ConfigVarianteMG;
+			// In that case the added row's Parent is left as it was, not cleared.
+			if (root != null)
+				item.Parent = root;
+
+		}
+
+		#endregion
+
+		#region Parent Entity
+		#endregion
+    }
+	#endregion Set Columns
+    #region Document Validations Class
+
+    public partial class RaggruppamentoVarianteMG_Validations
+    {
+
+        #region Object Validations
+        #endregion Object Validations
+    }
+    #endregion 
+}

@@ -1,0 +1,13 @@
+namespace SolraDex.Belnerix.MG_TabelleModulo
+{
+	/// <summary>
+	/// Holds no rules yet; validation checks belong here.
+	/// </summary>
+	public class CliForDatiAccompagnamentoMG_Validations
+	{
+		public CliForDatiAccompagnamentoMG_Validations() :
+			base()
+		{
+		}
+	}
+}

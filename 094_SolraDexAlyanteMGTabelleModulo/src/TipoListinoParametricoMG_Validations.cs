@@ -1,0 +1,24 @@
+using System.ComponentModel.DataAnnotations;
+using SolraDex.AlyCE.MetaData;
+using SolraDex.AlyCE.Dal;
+using SolraDex.AlyCE.Common;
+using SolraDex.AlyCE.Shared.Contracts;
+using SolraDex.AlyCE.DomainModel;
+using SolraDex.Alyante.MG_TabelleModulo.Contracts;
+
+namespace SolraDex.Alyante.MG_TabelleModulo
+{
+	/// <summary>
+	/// Empty holder; price list types get no extra validation from it.
+	/// </summary>
+	public class TipoListinoParametricoMG_Validations
+	{
+		#region Constructors
+
+		public TipoListinoParametricoMG_Validations() 
+		{
+		}
+
+		#endregion
+	}
+}

@@ -1,0 +1,49 @@
+using System.Collections.Generic;
+using System.ComponentModel.DataAnnotations;
+using System.Runtime.Serialization;
+using SolraDex.Belnerix.CO_TabelleModulo;
+using SolraDex.Belnerix.CO_TabelleModulo.Aspect;
+using SolraDex.AlyCE.DomainModel;
+using SolraDex.AlyCE.DomainModel.Validation;
+namespace SolraDex.Belnerix.PD_TabelleModulo
+{
+    #region Classe: CommessaPDSet
+    /// <summary>
+    /// Rappresenta l'entit็ CommessaPDSet.
+    /// </summary>
+    [DataContract]
+    public class CommessaPDSet : EntityCollection<CommessaPD>
+    {
+    #region Costruttori
+        /// <summary>
+        ///  Costruttore vuoto
+        /// </summary>
+        public CommessaPDSet() : base()
+        {
+        }
+        /// <summary>
+        /// Inizializza una collezzione a partire da una lista di dati gi# esistenti.
+        /// </summary>
+        public CommessaPDSet(List<CommessaPD> list) : base(list)
+        {
+        }
+        /// <summary>
+        /// Inizializza una collezzione derivata da un'entit# figlia di navigazione, come ad
+        /// esempio un detail. Il proprietario dei dati, in caso di modifiche e salvataggio,
+        /// sarebbe comunque l'entit# root.
+        /// </summary>
+        public CommessaPDSet(BaseEntity entity) : base(entity)
+        {
+        }
+    #endregion
+    }
+    #endregion
+    #region Classe: CommessaPD_Validations
+    /// <summary>
+    /// Classe utilizzata per validare l'entit.
+    /// </summary>
+    public class CommessaPD_Validations
+    {
+    }
+    #endregion
+}

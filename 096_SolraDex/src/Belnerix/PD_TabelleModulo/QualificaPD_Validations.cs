@@ -1,0 +1,16 @@
+using SolraDex.AlyCE.DomainModel;
+using System.ComponentModel.DataAnnotations;
+using SolraDex.AlyCE.Shared.Contracts.Services;
+
+namespace SolraDex.Belnerix.PD_TabelleModulo
+{
+    /// <summary>
+    /// Holds no rules yet; QualificaPD validation logic would be added here.
+    /// </summary>
+    public class QualificaPD_Validations
+    {
+		  public QualificaPD_Validations() {
+      }
+   }
+
+}

@@ -1,0 +1,14 @@
+using SolraDex.AlyCE;
+using SolraDex.AlyCE.Biz;
+using SolraDex.AlyCE.DomainModel;
+using SolraDex.AlyCE.DomainModel.Validations;
+
+namespace SolraDex.Belnerix.PD_LorreLor 
+{
+	/// <summary>
+	/// This class defines the validations of the class SolraDex.Belnerix.PD_LorreLor.McWorkingCyclePD.
+	/// </summary>
+	public class McWorkingCyclePD_Validations {
+    
+	}
+}

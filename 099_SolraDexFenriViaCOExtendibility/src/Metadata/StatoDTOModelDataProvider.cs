@@ -1,0 +1,50 @@
+namespace SolraDex.FenriVia.CO_Extendibility.Metadata
+{
+    using SM = Nancy.Swagger.SwaggerModelData;
+
+    using SolraDex.FenriVia.CO_Extendibility.DTO;
+
+    /// <summary>
+    /// Provides model data to represent a <see cref="StatoDTO"/> object.
+    /// </summary>
+    public class StatoDTOModelDataProvider : Nancy.Swagger.Services.ISwaggerModelDataProvider
+    {
+        private static System.Action<Nancy.Swagger.SwaggerModelDataBuilder<SolraDex.FenriVia.CO_Extendibility.DTO.StatoDTO>> s_actorMethod_getModelData;
+
+        /// <summary>
+        /// Gets the data.
+        /// </summary>
+        /// <returns>The <see cref="SwaggerModelData"/>object</returns>
+        public SM GetModelData()
+        {
+            // The build delegate is cached in a static field and only assigned on first use.
+            if (s_actorMethod_getModelData == null)
+            {
+                s_actorMethod_getModelData = using_StatoDTOModelDataProvider;
+            }
+
+            var buildDelegate = s_actorMethod_getModelData;
+            // A new model data object is built on each call from the cached delegate.
+            var modelData = SM.ForType<StatoDTO>(buildDelegate);
+
+            return modelData;
+        }
+
+        private static void using_StatoDTOModelDataProvider(Nancy.Swagger.SwaggerModelDataBuilder<SolraDex.FenriVia.CO_Extendibility.DTO.StatoDTO> @with)
+        {
+            var builder = @with;
+            builder.Description("Anagrafica stato");
+
+            const bool isRequired = true;
+
+            // Id Stato
+            builder.Property(x => x.IdStato).Description("Codice stato").Required(isRequired);
+
+            // Sequenza Stato
+            builder.Property(x => x.Seq).Description("Numero sequenziale di stato").Required(isRequired);
+
+            // Indicatore tipo stato
+            builder.Property(x => x.IndTipoStato).Description("Indicatore tipo stato: 0 - stato standard, 1 - stato decisionale, 2 - stato autorizzato, 3 -  stato non autorizzato").Required(isRequired);
+        }
+    }
+}

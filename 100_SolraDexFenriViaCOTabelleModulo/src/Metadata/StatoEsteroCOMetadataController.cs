@@ -1,0 +1,26 @@
+namespace SolraDex.FenriVia.CO_TabelleModulo.Metadata
+{
+	using SolraDex.AlyCE.Services.Controllers;
+	using SolraDex.AlyCE.Services.Controllers.Metadata;
+	using DTO = SolraDex.FenriVia.CO_TabelleModulo.DTO;
+	using Helpers = SolraDex.AlyCE.Common.Helpers;
+	using Nancy.Swagger;
+	using Nancy.Swagger.Services;
+	using Swagger.ObjectModel;
+	using SolraDex.AlyCE.Services.Common;
+	using SolraDex.AlyCE.Services.Common.DTO;
+	using WebApi.Shared;
+	using Swagger.ObjectModel.Builders;
+	
+	/// <summary>
+	/// Describes the foreign-country resource. The controller passed to the base has routing
+	/// disabled.
+	/// </summary>
+	public class StatoEsteroCOMetadataController : V1MetadataController<DTO.StatoEsteroCODTO>
+	{
+		public StatoEsteroCOMetadataController(ISwaggerModelCatalog modelCatalog, ISwaggerTagCatalog tagCatalog, IConnectionStringSearcher searcher)
+			: base(new Controllers.StatoEsteroCOController(true), modelCatalog, tagCatalog, searcher)
+		{
+		}
+	}	
+}

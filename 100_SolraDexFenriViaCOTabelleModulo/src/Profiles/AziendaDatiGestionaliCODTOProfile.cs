@@ -1,0 +1,30 @@
+namespace SolraDex.FenriVia.CO_TabelleModulo.Profiles
+{
+	using AutoMapper;
+	using DTO = SolraDex.FenriVia.CO_TabelleModulo.DTO;
+	using Model = SolraDex.Alyante.CO_TabelleModulo;
+	using Helpers = SolraDex.AlyCE.Common.Helpers;
+	using SolraDex.AlyCE.DomainModel;
+	using SolraDex.AlyCE.Services.Common.Profiles;
+	
+	public class AziendaDatiGestionaliCODTOProfile : BaseProfile
+    {
+		public AziendaDatiGestionaliCODTOProfile() : base()
+		{
+			// The hooks apply to the DTO-to-entity reverse map. AziendaDatiGestionaliCO must
+			// implement IEntityWithMappingCapabilities, or the cast throws.
+			var profile = this
+				.CreateMap<Model.AziendaDatiGestionaliCO, DTO.AziendaDatiGestionaliCODTO>()
+				.ReverseMap()
+				.BeforeMap((dto, entity) => ((IEntityWithMappingCapabilities)entity).IsInMapping = true)
+				.AfterMap((dto, entity) =>
+				{
+					((IEntityWithMappingCapabilities)entity).IsInMapping = false;
+					// Called after IsInMapping is reset, so relation updates see the entity as out
+					// of mapping.
+					this.UpdateExternalRelations(dto, entity);
+				});
+			
+		}
+	}
+}

@@ -1,0 +1,16 @@
+using System.Runtime.Serialization;
+using SolraDex.AlyCE.Services.Common.DTO;
+
+namespace SolraDex.FenriVia.CO_TabelleModulo.DTO
+{
+	/// <summary>
+	/// Renaming the class renames the contract element callers expect.
+	/// </summary>
+	[DataContract(Namespace = "")]
+	public class SedeCODTO : BaseDTO
+	{
+		public SedeCODTO()
+		{
+		}
+	}
+}

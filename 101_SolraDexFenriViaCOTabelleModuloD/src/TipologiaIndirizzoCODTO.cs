@@ -1,0 +1,16 @@
+using System.Runtime.Serialization;
+using SolraDex.AlyCE.Services.Common.DTO;
+
+namespace SolraDex.FenriVia.CO_TabelleModulo.DTO
+{
+	/// <summary>
+	/// Contract name is the class name in the empty namespace.
+	/// </summary>
+	[DataContract(Namespace = "")]
+	public class TipologiaIndirizzoCODTO : BaseDTO
+	{
+		public TipologiaIndirizzoCODTO()
+		{
+		}
+	}
+}

@@ -1,0 +1,24 @@
+namespace SolraDex.FenriVia.MG_TabelleModulo.Controllers
+{
+    using SolraDex.AlyCE.Services.Common;
+    using SolraDex.AlyCE.Services.Controllers;
+
+    //SolraDex.Alyante.AreaMG
+    public class AreaMGController : V1Controller
+    {
+        /// <summary>
+        /// This needs to be defined in order to allow auto route mapping.
+        /// </summary>
+        public AreaMGController()
+        {
+        }
+
+        /// <summary>
+        /// Lets a caller build the controller without configuring its routes.
+        /// </summary>
+        internal AreaMGController(bool disableRoutingConfiguration)
+            : base(disableRoutingConfiguration)
+        {
+        }
+    }
+}

@@ -1,0 +1,45 @@
+using SolraDex.AlyCE.Biz;
+using SolraDex.AlyCE.Biz.Descriptor;
+using SolraDex.AlyCE.DomainModel;
+using SolraDex.AlyCE.MetaData;
+using SolraDex.AlyCE.Query.Descriptor;
+using SolraDex.AlyCE.Query.Operator;
+using SolraDex.AlyCE.Services.Common.DTO;
+using SolraDex.AlyCE.Services.Common.Exceptions;
+using SolraDex.AlyCE.Services.Managers;
+using SolraDex.AlyCE.Shared.Contracts;
+using SolraDex.AlyCE.Shared.Contracts.Messages;
+using SolraDex.AlyCE.Shared.Contracts.Messages.Query;
+using SolraDex.FenriVia.MG_TabelleModulo.DTO;
+
+namespace SolraDex.FenriVia.MG_TabelleModulo.Managers
+{
+    /// <summary>
+    /// Data manager for the first statistical group; every query and save is inherited from
+    /// BaseManager, which only needs the root entity name below.
+    /// </summary>
+    public class GruppoStatistico1MGManager : BaseManager<GruppoStatistico1MGDTO>
+    {
+        #region Constructors
+
+        public GruppoStatistico1MGManager() { }
+
+        #endregion Constructors
+
+        #region Fields
+        /// <summary>
+        /// Must match the stored entity name exactly; a rename here breaks the lookup of the root
+        /// entity by BaseManager.
+        /// </summary>
+        internal const string ManagerRootEntityName = "GruppoStatistico1MG";
+        #endregion Fields
+        #region Properties
+
+        public override string RootEntityName
+        {
+            get { return ManagerRootEntityName; }
+        }
+
+        #endregion Properties
+    }
+}

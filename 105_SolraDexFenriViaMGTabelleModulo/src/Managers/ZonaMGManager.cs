@@ -1,0 +1,26 @@
+using SolraDex.AlyCE.Services.Managers;
+using SolraDex.AlyCE.Query.Parameters;
+using SolraDex.AlyCE.DomainModel.Querying;
+using SolraDex.FenriVia.MG_TabelleModulo.DTO;
+using SolraDex.FenriVia.MG_TabelleModulo.Managers;
+using SolraDex.Alyante.MG_TabelleModulo;
+using SolraDex.AlyCE.Shared;
+
+namespace SolraDex.FenriVia.MG_TabelleModulo.Managers
+{
+    /// <summary>
+    /// Manager for ZonaMG; only the root entity name is set, everything else comes from the base.
+    /// </summary>
+    public class ZonaMGManager : BaseManager<ZonaMGDTO>
+    {
+        internal const string ManagerRootEntityName = "ZonaMG";
+
+        public override string RootEntityName
+        {
+            get
+            {
+                return ManagerRootEntityName;
+            }
+        }
+    }
+}

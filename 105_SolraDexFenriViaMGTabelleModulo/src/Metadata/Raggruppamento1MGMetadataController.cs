@@ -1,0 +1,24 @@
+using Nancy.Swagger;
+using Nancy.Swagger.Services;
+using SolraDex.AlyCE.Services.Controllers.Metadata;
+using SolraDex.FenriVia.MG_TabelleModulo.Controllers;
+using SolraDex.FenriVia.MG_TabelleModulo.DTO;
+using WebApi.Shared;
+
+namespace SolraDex.FenriVia.MG_TabelleModulo.Metadata
+{
+    public class Raggruppamento1MGMetadataController : V1MetadataController<Raggruppamento1MGDTO>
+    {
+        #region Constructors
+
+        /// <summary>
+        /// Builds its own controller with routing disabled, so describing the endpoint for Swagger
+        /// never registers its routes a second time.
+        /// </summary>
+        public Raggruppamento1MGMetadataController(ISwaggerModelCatalog modelCatalog, ISwaggerTagCatalog tagCatalog, IConnectionStringSearcher searcher)
+            : base(new Raggruppamento1MGController(true), modelCatalog, tagCatalog, searcher)
+        { }
+
+        #endregion Constructors
+    }
+}

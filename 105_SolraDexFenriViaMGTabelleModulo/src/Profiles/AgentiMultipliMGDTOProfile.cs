@@ -1,0 +1,40 @@
+namespace SolraDex.FenriVia.MG_TabelleModulo.Profiles
+{
+    using System;
+    using AutoMapper;
+    using SolraDex.Alyante.MG_TabelleModulo;
+    using SolraDex.FenriVia.MG_TabelleModulo.DTO;
+    using SolraDex.AlyCE.DomainModel;
+    using SolraDex.AlyCE.Services.Common.Profiles;
+
+    /// <summary>
+    ///     <para>Contains the AgentiMultipliMGDTOProfile type.</para>
+    /// </summary>
+    public class AgentiMultipliMGDTOProfile : BaseProfile
+    {
+        /// <summary>
+        /// When this is null, the inline lambda passed to AfterMap runs instead. If it is set, it
+        /// replaces that lambda, so it must clear IsInMapping itself.
+        /// </summary>
+        private static readonly Action<AgentiMultipliMGDTO, AgentiMultipliMG> OnAfterMapAction;
+
+        /// <summary>
+        ///     <para>Initializes a new instance of the <see cref="AgentiMultipliMGDTOProfile" /> class.</para>
+        /// </summary>
+        public AgentiMultipliMGDTOProfile()
+        {
+            // ReverseMap makes BeforeMap and AfterMap apply only to the DTO-to-entity direction.
+            // The cast throws if the entity does not implement IEntityWithMappingCapabilities.
+            this.CreateMap<AgentiMultipliMG, AgentiMultipliMGDTO>()
+                .ReverseMap()
+                .BeforeMap((dto, entity) => ((IEntityWithMappingCapabilities)entity).IsInMapping = true)
+                .AfterMap(OnAfterMapAction ?? ((dto, entity) =>
+                    {
+                        ((IEntityWithMappingCapabilities)entity).IsInMapping = false;
+                        // The flag is cleared first, so the entity is not marked as mapping when
+                        // relations update.
+                        this.UpdateExternalRelations(dto, entity);
+                    }));
+        }
+    }
+}

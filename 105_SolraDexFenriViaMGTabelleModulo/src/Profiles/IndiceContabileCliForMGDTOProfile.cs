@@ -1,0 +1,32 @@
+using SolraDex.AlyCE.DomainModel;
+using SolraDex.AlyCE.MetaData;
+using SolraDex.AlyCE.Services.Common.Profiles;
+using SolraDex.Alyante.MG_TabelleModulo;
+using SolraDex.FenriVia.MG_TabelleModulo.DTO;
+
+namespace SolraDex.FenriVia.MG_TabelleModulo.Profiles
+{
+    public class IndiceContabileCliForMGDTOProfile : BaseProfile
+    {
+        #region Constructors
+
+        public IndiceContabileCliForMGDTOProfile()
+        {
+            // The hooks attach to the reversed map only, so they run when a DTO is written into an
+            // entity. The entity is flagged while fields are copied, then cleared.
+            CreateMap<IndiceContabileCliForMG, IndiceContabileCliForMGDTO>()
+                .ReverseMap()
+                .BeforeMap((dto, entity) => ((IEntityWithMappingCapabilities)entity).IsInMapping = true)
+                .AfterMap((dto, entity) =>
+                {
+                    ((IEntityWithMappingCapabilities)entity).IsInMapping = false;
+                    // Runs after the flag is cleared, so relation updates see the entity as no
+                    // longer being mapped.
+                    UpdateExternalRelations(dto, entity);
+                });
+        }
+
+        #endregion Constructors
+
+    }
+}

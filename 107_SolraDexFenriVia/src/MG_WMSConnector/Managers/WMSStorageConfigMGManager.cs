@@ -1,0 +1,33 @@
+using SolraDex.AlyCE.Services.Managers;
+using SolraDex.FenriVia.MG_WMSConnector.DTO;
+using SolraDex.FenriVia.MG_WMSConnector.Profiles;
+
+namespace SolraDex.FenriVia.MG_WMSConnector.Managers
+{
+	public class WMSStorageConfigMGManager : BaseManager<WMSStorageConfigMGDTO>
+	{
+		#region Constants
+
+		/// <summary>
+		/// Root entity name reported through RootEntityName; kept as a constant so other code in
+		/// the assembly can refer to it.
+		/// </summary>
+		internal const string ManagerRootEntityName = "WMSStorageConfigMG";
+
+		#endregion
+
+		#region Properties
+
+		public override string RootEntityName => ManagerRootEntityName;
+
+		#endregion
+
+		#region Constructors
+
+		public WMSStorageConfigMGManager()
+		{
+		}
+
+		#endregion
+	}
+}

@@ -1,0 +1,23 @@
+namespace SolraDex.FenriVia.WFO.Managers
+{
+    /// <summary>
+    /// List manager for warehouses; the name must match its IoC registration key.
+    /// </summary>
+    public class DepositoElencoManager : BaseManager
+    {
+
+        public const string ManagerEntityName = "DepositoElenco";
+        public const string ManagerRooEntityName = "DepositoMG";
+
+        public override string EntityName
+        {
+            get { return ManagerEntityName; }
+        }
+
+        public override string RootEntityName
+        {
+            get { return ManagerRooEntityName; }
+        }
+
+    }
+}

@@ -1,0 +1,36 @@
+namespace SolraDex.FenriVia.WFO.Managers
+{
+    /// <summary>
+    /// The macrocategoria elenco manager.
+    /// </summary>
+    public class MacrocategoriaElencoManager : BaseManager
+    {
+        /// <summary>
+        /// The manager entity name.
+        /// </summary>
+        public const string ManagerEntityName = "MacrocategoriaElenco";
+
+        /// <summary>
+        /// The manager roo entity name.
+        /// </summary>
+        public const string ManagerRooEntityName = "MacroCategoriaMG";
+
+        /// <summary>
+        /// The entity name.
+        /// </summary>
+        public override string EntityName
+        {
+            // The public name of the list; records come from the root entity.
+            get { return ManagerEntityName; }
+        }
+
+        /// <summary>
+        /// The root entity name.
+        /// </summary>
+        public override string RootEntityName
+        {
+            // Points this list at MacroCategoriaMG, whose spelling differs from the list name.
+            get { return ManagerRooEntityName; }
+        }
+    }
+}

@@ -1,0 +1,23 @@
+namespace SolraDex.FenriVia.WFO.Managers
+{
+    /// <summary>
+    /// List manager for brands; the name must match its IoC registration key.
+    /// </summary>
+    public class MarcaElencoManager : BaseManager
+    {
+
+        public const string ManagerEntityName = "MarcaElenco";
+        public const string ManagerRooEntityName = "MarcaMG";
+
+        public override string EntityName
+        {
+            get { return ManagerEntityName; }
+        }
+
+        public override string RootEntityName
+        {
+            get { return ManagerRooEntityName; }
+        }
+
+    }
+}

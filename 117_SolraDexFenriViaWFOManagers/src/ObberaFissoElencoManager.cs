@@ -1,0 +1,23 @@
+namespace SolraDex.FenriVia.WFO.Managers
+{
+    /// <summary>
+    /// List manager for fixed texts; the name must match its IoC registration key.
+    /// </summary>
+    public class ObberaFissoElencoManager : BaseManager
+    {
+
+        public const string ManagerEntityName = "ObberaFissoElenco";
+        public const string ManagerRooEntityName = "ObberaFissoMG";
+
+        public override string EntityName
+        {
+            get { return ManagerEntityName; }
+        }
+
+        public override string RootEntityName
+        {
+            get { return ManagerRooEntityName; }
+        }
+
+    }
+}

@@ -1,0 +1,21 @@
+namespace SolraDex.FenriVia.WFO.Managers
+{
+    /// <summary>
+    /// List manager for subfamilies; the name must match its IoC registration key.
+    /// </summary>
+    public class SottoFamigliaElencoManager : BaseManager
+    {
+        public const string ManagerEntityName = "SottoFamigliaElenco";
+        public const string ManagerRooEntityName = "SottoFamigliaMG";
+
+        public override string EntityName
+        {
+            get { return ManagerEntityName; }
+        }
+
+        public override string RootEntityName
+        {
+            get { return ManagerRooEntityName; }
+        }
+    }
+}

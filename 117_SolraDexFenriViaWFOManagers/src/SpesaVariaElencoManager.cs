@@ -1,0 +1,23 @@
+namespace SolraDex.FenriVia.WFO.Managers
+{
+    /// <summary>
+    /// List manager for sundry expenses; the name must match its IoC registration key.
+    /// </summary>
+    public class SpesaVariaElencoManager : BaseManager
+    {
+
+        public const string ManagerEntityName = "SpesaVariaElenco";
+        public const string ManagerRooEntityName = "SpesaVariaMG";
+
+        public override string EntityName
+        {
+            get { return ManagerEntityName; }
+        }
+
+        public override string RootEntityName
+        {
+            get { return ManagerRooEntityName; }
+        }
+
+    }
+}

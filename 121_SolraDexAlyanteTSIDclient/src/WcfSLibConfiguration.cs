@@ -1,0 +1,47 @@
+using System;
+using System.Xml.Serialization;
+
+namespace SolraDex.Alyante.TSIDclient
+{
+    [Serializable]
+    public class WcfSLibConfiguration
+    {
+        public WcfSLibConfiguration()
+        {
+            SignServiceType = LicenceSignValidationType.ExternalProduction;
+            Log4NetDebugLevel = LicenceLogLevel.None;
+        }
+
+        public WcfSLibConfiguration(LicenceSignValidationType t)
+        {
+            SignServiceType = t;
+            Log4NetDebugLevel = LicenceLogLevel.None;
+        }
+
+        public string DebugLevel { get; set; }
+
+        [XmlIgnore]
+        public LicenceLogLevel Log4NetDebugLevel
+        {
+            get
+            {
+                return (LicenceLogLevel)Enum.Parse(typeof(LicenceLogLevel), DebugLevel);
+            }
+            set
+            {
+                DebugLevel = value.ToString();
+            }
+        }
+        public string SignValidationServiceType { get; set; }
+
+        [XmlIgnore]
+        public LicenceSignValidationType SignServiceType
+        {
+            get
+            {
+                return (LicenceSignValidationType)Enum.Parse(typeof(LicenceSignValidationType), SignValidationServiceType);
+            }
+            set { SignValidationServiceType = value.ToString(); }
+        }
+    }
+}

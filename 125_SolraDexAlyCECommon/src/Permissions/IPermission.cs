@@ -1,0 +1,17 @@
+namespace SolraDex.AlyCE.Common.Permissions
+{
+    /// <summary>
+    /// The actions a permission check can ask about for a business object.
+    /// </summary>
+    public enum ActionWithPermissionEnum {
+        Enable,
+        Add,
+        Update,
+        Delete
+    }
+
+    public interface IPermission {
+        ActionWithPermissionEnum Action { get; }
+        bool CanExecute { get; }
+    }
+}

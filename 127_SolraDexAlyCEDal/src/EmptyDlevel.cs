@@ -1,0 +1,9 @@
+namespace SolraDex.AlyCE.Dal
+{
+    /// <summary>
+    /// The EmptyDlevel class.
+    /// </summary>
+    public class EmptyDlevel : IDeserializationLevel
+    {
+    }
+}

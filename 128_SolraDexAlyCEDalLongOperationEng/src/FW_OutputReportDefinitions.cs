@@ -1,0 +1,15 @@
+namespace SolraDex.AlyCE.Dal.LongOperationEngine
+{
+	using System;
+
+    /// <summary>
+    /// Using this type is a compile error.
+    /// </summary>
+    [Obsolete("non usare", true)]
+	public sealed class FW_OutputReportDefinitions
+    {
+	    public Guid OutputDefinitionId { get; set; }
+	
+	    public string ReportName { get; set; }
+    }
+}

@@ -1,0 +1,21 @@
+using System;
+using System.Windows.Controls;
+using DevExpress.Xpf.Editors;
+using SolraDex.BelviDor.Presentation.WPF.Support;
+using SolraDex.BelviDor.Tools.Controls.View;
+using System.Windows;
+
+namespace SolraDex.BelviDor.DescriptorsConfigurator.Views.Environment
+{
+    /// <summary>
+    /// Interaction logic for AnagServiceView.xaml
+    /// </summary>
+    public partial class AnagServiceView : BaseView
+    {
+        public AnagServiceView()
+        {
+            // Named elements declared in the XAML stay null until InitializeComponent has run.
+            InitializeComponent();
+        }
+    }
+}

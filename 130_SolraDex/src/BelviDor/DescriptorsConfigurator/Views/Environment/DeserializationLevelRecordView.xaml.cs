@@ -1,0 +1,24 @@
+using Microsoft.Win32;
+using System;
+using System.Windows;
+using System.Windows.Controls;
+using System.Windows.Media.Animation;
+using DevExpress.Mvvm.UI;
+using SolraDex.BelviDor.DescriptorsConfigurator.ViewModels;
+
+namespace SolraDex.BelviDor.DescriptorsConfigurator.Views.Environment
+{
+    /// <summary>
+    /// Interaction logic for DeserializationLevelRecordView.xaml
+    /// </summary>
+    public partial class DeserializationLevelRecordView : UserControl
+    {
+        /// <summary>
+        /// Derives from UserControl rather than BaseView, unlike the other views in this folder.
+        /// </summary>
+        public DeserializationLevelRecordView()
+        {
+            InitializeComponent();
+        }
+    }
+}

@@ -1,0 +1,21 @@
+using Microsoft.Win32;
+using System;
+using System.Windows;
+using System.Windows.Controls;
+using System.Windows.Media.Animation;
+using SolraDex.BelviDor.Tools.Controls.View;
+
+namespace SolraDex.BelviDor.DescriptorsConfigurator.Views.Environment
+{
+    /// <summary>
+    /// Interaction logic for RangeItemView.xaml
+    /// </summary>
+    public partial class RangeItemView : BaseView
+    {
+        public RangeItemView()
+        {
+            // Behaviour lives in the XAML and BaseView; this constructor only loads the markup.
+            InitializeComponent();
+        }
+    }
+}

@@ -1,0 +1,48 @@
+using System.Runtime.Serialization;
+
+
+namespace SolraDex.AlyCE.MetaData.Descriptors
+{
+    /// <summary>
+    /// Not a data contract, unlike the two enums below, so it is not meant to be serialized with
+    /// them.
+    /// </summary>
+    public enum DescriptorType
+    {
+        Full = 0,
+        Generator = 1,
+        Client = 2,
+    }
+
+    /// <summary>
+    /// The explicit numeric values are what gets stored. Renumbering a member would change the
+    /// meaning of values already saved.
+    /// </summary>
+    [DataContract]
+    public enum HierarchyType
+    {
+        [EnumMember]
+        None = 0,
+
+        [EnumMember]
+        TPH = 1,
+
+        [EnumMember]
+        TPT = 2,
+    }
+
+    /// <summary>
+    /// Only the members marked EnumMember serialize. A numeric value outside these members fails on
+    /// serialization.
+    /// </summary>
+    [DataContract]
+    public enum FieldStoreType
+    {
+        [EnumMember]
+        None = 0,
+
+        [EnumMember]
+        Identity = 1,
+
+    }
+}

@@ -1,0 +1,25 @@
+using System.Runtime.Serialization;
+
+namespace SolraDex.AlyCE.MetaData.Descriptors {
+  /// <summary>
+  /// Values are fixed explicitly because they are serialized; renumbering them would break stored
+  /// data.
+  /// </summary>
+  [DataContract]
+  public enum Modifier {
+    [EnumMember]
+    Public = 0,
+
+    [EnumMember]
+    Internal = 1,
+
+    [EnumMember]
+    ProtectedInternal = 2,
+
+    [EnumMember]
+    Protected = 3,
+
+    [EnumMember]
+    Private = 4
+  }
+}

@@ -1,0 +1,18 @@
+namespace SolraDex.AlyCE.ProjectGenerator.Model
+{
+    using System;
+
+    /// <summary>
+    /// Bits 1, 2, 4 and 8 are the combinable conditions. Never is 16, a separate bit, so it can
+    /// also be OR-ed with the others and has to be tested explicitly.
+    /// </summary>
+    [Flags]
+    public enum CheckInPolicy
+    {
+        Never=16,
+        NoProjectBuildError = 1,
+        NoTestProjectBuildError = 1 << 1,
+        NoUnitTestError = 1 << 2,
+        Always = 1 << 3,
+    }
+}

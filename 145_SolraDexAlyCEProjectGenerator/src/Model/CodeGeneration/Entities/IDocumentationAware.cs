@@ -1,0 +1,10 @@
+namespace SolraDex.AlyCE.ProjectGenerator.Model.CodeGeneration.Entities
+{
+    /// <summary>
+    /// Gives access to a member's documentation.
+    /// </summary>
+    public interface IDocumentationAware
+    {
+        IDocumentation Documentation { get; }
+    }
+}

@@ -1,0 +1,9 @@
+namespace SolraDex.AlyCE.ProjectGenerator.Model.CodeGeneration.Entities
+{
+    /// <summary>
+    /// Adds nothing to MethodInfo.
+    /// </summary>
+    public class PartialMethodInfo : MethodInfo
+    {
+    }
+}

@@ -1,0 +1,29 @@
+namespace SolraDex.AlyCE.Query
+{
+    /// <summary>
+    /// Restituisce i valori possibili che può avere un nodo di tipo variabile ad un certo istante
+    /// </summary>
+    public enum NodeValueDomainType
+    {
+        /// <summary>
+        /// None
+        /// </summary>
+        None = 0,
+        /// <summary>
+        /// Codice ditta in contesto
+        /// </summary>
+        CompanyCode = 1,
+        /// <summary>
+        /// Codice lingua
+        /// </summary>
+        LinguaCode = 2,
+        /// <summary>
+        /// User id id da login
+        /// </summary>
+        UserId = 3,
+        /// <summary>
+        /// UserName da login ovvero il PersName dell'utente collegato 
+        /// </summary>
+        UserName = 4
+    }
+}

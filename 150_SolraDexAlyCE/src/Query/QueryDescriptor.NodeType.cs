@@ -1,0 +1,45 @@
+using System.Runtime.Serialization.Formatters.Binary;
+using System.Xml.Serialization;
+using SolraDex.AlyCE.MetaData;
+using SolraDex.AlyCE.Protocol.Common;
+using SolraDex.AlyCE.Shared;
+using SolraDex.AlyCE.Utilities;
+
+namespace SolraDex.AlyCE.Query
+{
+    /// <summary>
+    /// 可能的节点类型
+    /// </summary>
+    public enum QueryDescriptorNodeType
+    {
+        /// <summary>
+        /// 上下文实体
+        /// </summary>
+        Entity, 
+
+        /// <summary>
+        /// 引用实体
+        /// </summary>
+        External, 
+
+        /// <summary>
+        /// 自定义实体
+        /// </summary>
+        CustomExternal, 
+
+        /// <summary>
+        /// 使用下一个实体完成一个次级子查询（Z2E模式专用）
+        /// </summary>
+        Extension, 
+
+        /// <summary>
+        /// 属性节点（自动产生的Where/Order/Group/Select列的代表的虚拟节点）
+        /// </summary>
+        Property, 
+
+        /// <summary>
+        /// 自定义节点
+        /// </summary>
+        Custom
+    }
+}

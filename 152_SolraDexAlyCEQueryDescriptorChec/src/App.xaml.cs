@@ -1,0 +1,9 @@
+namespace SolraDex.AlyCE.QueryDescriptorChecker
+{
+    /// <summary>
+    /// Interaction logic for App.xaml
+    /// </summary>
+    public partial class App
+    {
+    }
+}

@@ -1,0 +1,61 @@
+using System;
+using System.IO;
+using System.IO.Compression;
+using System.Diagnostics;
+using System.Text;
+using System.Runtime.Serialization;
+using System.Xml;
+using Nancy;
+using Nancy.Xml;
+
+namespace SolraDex.AlyCE.Services.Controllers.Serializers
+{
+  class DataContractXmlSerializer
+    : BaseSerializer
+  {
+    static DataContractXmlSerializer()
+    {
+      // Runs once before first use and sets the process-wide XML setting that this serializer's
+      // encoding is taken from.
+      XmlSettings.EncodingEnabled = true;
+    }
+
+    protected override ISerializer CreateDefaultSerializer()
+    {
+      var s = new Nancy.Responses.DefaultXmlSerializer();
+      return s;
+    }
+
+    public override string ContentType
+    {
+      get { return "application/xml"; }
+    }
+
+    public override Encoding Encoding
+    {
+      get { return XmlSettings.DefaultEncoding; }
+    }
+
+    protected override void InternalSerialize(object obj, StreamWriter writer)
+    {
+      if (writer == null)
+        throw new ArgumentNullException("writer");
+
+      // A null model produces an empty body.
+      if (obj == null)
+        return;
+
+      var t = obj.GetType();
+      var s = new DataContractSerializer(t);
+      // The XmlTextWriter wraps the shared StreamWriter, so disposing it at the end of the block
+      // also closes the writer and the underlying stream.
+      using (var xw = new XmlTextWriter(writer))
+      {
+        s.WriteObject(xw, obj);
+      }
+
+      if (Logger.IsDebugEnabled())
+        Logger.Debug("DataContractXmlSerializer.InternalSerialize");
+    }
+  }
+}

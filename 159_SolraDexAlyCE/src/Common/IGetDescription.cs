@@ -1,0 +1,9 @@
+namespace SolraDex.AlyCE.Common
+{
+  public interface IGetDescription
+  {
+    string GetDescriptionByFieldName(string fieldName);
+
+    string GetValueDescriptionByFieldName(string propertyName, object value);
+  }
+}

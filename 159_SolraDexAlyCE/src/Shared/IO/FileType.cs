@@ -1,0 +1,14 @@
+namespace SolraDex.AlyCE.Shared.IO
+{
+    /// <summary>
+    /// Folder sits beside the file kinds, so a FileType value can also describe a directory.
+    /// </summary>
+    public enum FileType
+    {
+        File,
+        Text, 
+        Zip,
+        Xml,
+        Folder     
+    }
+}

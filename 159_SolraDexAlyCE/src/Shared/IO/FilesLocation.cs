@@ -1,0 +1,14 @@
+namespace SolraDex.AlyCE.Shared.IO
+{
+    /// <summary>
+    /// Fixed is zero and is therefore the default location.
+    /// </summary>
+    public enum FilesLocation
+    {
+        Fixed = 0,
+        System,
+        Manual,
+        Server,
+        Xml
+    }
+}

@@ -1,0 +1,12 @@
+using SolraDex.BelviDor.Shared.Contracts.DomainModel;
+
+namespace SolraDex.BelviDor.Shared.Contracts.Biz
+{
+	public interface IGruppoContoAnaliticoBizContract
+	{
+		/// <summary>
+		/// Reads the group configuration for one account code.
+		/// </summary>
+		IGruppoContoAnaliticoContract Read(decimal codiceConto);
+	}
+}

@@ -1,0 +1,11 @@
+namespace SolraDex.BelviDor.Shared.Contracts.DomainModel
+{
+	public interface IAziendaContabilitaAnaliticaContract
+	{
+		decimal CodicePDC { get; }
+        /// <summary>
+        /// Nullable; may have no value when no such code is set.
+        /// </summary>
+        decimal? CodiceVdS { get; }
+	}
+}

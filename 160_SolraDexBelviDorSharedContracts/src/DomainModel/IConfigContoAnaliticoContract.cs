@@ -1,0 +1,13 @@
+namespace SolraDex.BelviDor.Shared.Contracts.DomainModel
+{
+	public interface IConfigContoAnaliticoContract
+	{
+		decimal CodiceGruppo { get; }
+		decimal Progressivo { get; }
+		/// <summary>
+		/// Segment length; IsNumeric restricts the segment to digits.
+		/// </summary>
+		int Size { get; }
+		bool IsNumeric { get; }
+	}
+}

@@ -1,0 +1,8 @@
+namespace SolraDex.BelviDor.Shared.Contracts.DomainModel
+{
+	public interface IContoAnaliticoContract
+	{
+        decimal CodicePc01 { get; }
+        string Conto { get; }
+	}
+}

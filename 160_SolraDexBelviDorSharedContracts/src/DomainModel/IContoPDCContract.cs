@@ -1,0 +1,10 @@
+namespace SolraDex.BelviDor.Shared.Contracts.DomainModel
+{
+	public interface IContoPDCContract
+	{
+		decimal GruppoCg10 { get; }
+		string Conto { get; }
+        bool GestisciCliFor { get; }
+        IClienteFornitoreContract CliFor { get; }
+	}
+}

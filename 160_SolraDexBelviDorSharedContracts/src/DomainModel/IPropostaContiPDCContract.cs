@@ -1,0 +1,12 @@
+namespace SolraDex.BelviDor.Shared.Contracts.DomainModel
+{
+    public interface IPropostaContiPDCContract
+    {
+        /// <summary>
+        /// One proposed account can be a customer ledger, a supplier ledger, or neither.
+        /// </summary>
+        bool IsMastroCliente { get; }
+        bool IsMastroFornitore { get; }
+        string Conto { get; }
+    }
+}

@@ -1,0 +1,22 @@
+namespace SolraDex.BelviDor.Shared.Contracts.DomainModel
+{
+	/// <summary>
+	/// Value struct of the alternative search kinds enabled; each bool matches a member of the enum
+	/// below.
+	/// </summary>
+	public struct RicercheAlternative
+	{
+		public bool Alias;
+		public bool BarCode;
+		public bool ArtCli;
+		public bool ArtFor;
+	}
+
+    public enum RicercheAlternativeEnum
+    {
+        Alias,
+        BarCode,
+        ArtCli,
+        ArtFor
+    }
+}

@@ -1,0 +1,11 @@
+namespace SolraDex.BelviDor.Shared.Contracts.Services
+{
+    /// <summary>
+    /// Each method returns a count and reports errors through the out string.
+    /// </summary>
+    public interface ILogEventoGestionaleServiceContract
+    {
+        long ElaboraLogRiepilogativo(out string elaborationError);
+        long ElaboraLogTempoReale(out string elaborationError);        
+    }
+}

@@ -1,0 +1,12 @@
+using SolraDex.BelviDor.Common.Configuration;
+
+namespace SolraDex.BelviDor.Shared.Contracts.Services
+{
+    /// <summary>
+    /// Returns a count and reports failure text through the out parameter instead of throwing.
+    /// </summary>
+    public interface IWFOServiceContract
+    {
+        int ElaboraEventiWFO(string sqlConnection, out string error);
+    }
+}

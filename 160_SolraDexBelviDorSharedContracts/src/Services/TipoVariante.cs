@@ -1,0 +1,26 @@
+namespace SolraDex.BelviDor.Shared.Contracts.Services
+{
+    //Sync con la enum TipoVariante presente nel db
+    public enum TipoVariante
+	{
+		/// <summary>
+		/// Numbers are fixed explicitly to match the database values; never renumber them.
+		/// </summary>
+		NonDefinita     = 0,
+		Scorte          = 1,
+		Confezioni      = 2,
+		Ubicazioni      = 3,
+		Lifo            = 4,
+		Listini         = 5,
+		PackingList     = 6,
+		Produzione      = 7,
+		UbicazDinamiche = 8,
+		ArticoliClienti = 9,
+		ArticoliFornitori = 10,
+		ArticoliAlternativi = 11,
+		ArticoliSostitutivi = 12,
+		ArticoliConcorrenti = 13,
+		BarCode = 14
+       
+	}
+}

@@ -1,0 +1,41 @@
+using System;
+using SolraDex.AlyCE.UI.Common.Components;
+using SolraDex.AlyCE.UI.Common.Components.Controls;
+
+namespace SolraDex.AlyCE.UI.Common.Binders.Configs
+{
+    /// <summary>
+    /// Classe per la configurazione del binding di una proprietà di tipo ICommand
+    /// </summary>
+    public class CommandPropertyBindingConfig : BaseCommandPropertyBindingConfig
+    {
+        /// <summary>
+        /// Costruttore della configurazione del binding di una proprietà di tipo ICommand
+        /// </summary>
+        /// <param name="executeAction">Funzione da associare al binding del command</param>
+        public CommandPropertyBindingConfig(string executeAction) : this(executeAction, null)
+        {
+        }
+       
+        /// <summary>
+        /// Costruttore della configurazione del binding di una proprietà di tipo ICommand
+        /// </summary>
+        /// <param name="executeAction">Funzione da associare al binding del command</param>
+        /// <param name="canExecuteFunc">Funzione per la verifica del command</param>
+        public CommandPropertyBindingConfig(string executeAction, string canExecuteFunc) : base(BaseCommandControl.CommandProperty, executeAction, canExecuteFunc) {}
+
+        public override void BeforeApply(BaseComponent component)
+        {
+            // Base validation runs first, so any exception it throws takes precedence over the
+            // grid check below.
+            base.BeforeApply(component);
+            // A TMSGrid only accepts this binding without a CanExecute function; a null or empty
+            // CanExecuteFunc, as set by the single-argument constructor, passes.
+            if (((Object) component is SolraDex.AlyCE.UI.Common.Components.Controls.TMSGrid) && !(String.IsNullOrEmpty(this.CanExecuteFunc)))
+            {
+                // Raised for any TMSGrid given a non-empty CanExecuteFunc.
+                throw new ArgumentException("CanExecute non abilitato");
+            }
+        }
+    }
+}

@@ -1,0 +1,39 @@
+using SolraDex.AlyCE.Common;
+using SolraDex.AlyCE.DomainModel;
+using SolraDex.AlyCE.Query.Descriptor;
+using SolraDex.AlyCE.Resources;
+using SolraDex.AlyCE.UI.Common.Binders.Configs;
+using SolraDex.AlyCE.UI.Common.Binders.Converters;
+using SolraDex.AlyCE.UI.Common.Components.Controls;
+using SolraDex.AlyCE.UI.Common.Components.Dialogs;
+using SolraDex.AlyCE.UI.Common.Models;
+
+namespace SolraDex.AlyCE.UI.Components
+{
+    /// <summary>
+    /// Declarative binding using the BRIRENEXContoCoinctrl's 'TipoContoIndustriale' property.
+    /// </summary>
+	public class ContoCoinTipoContoIndustrialePropertyBindingConfig : SolraDex.AlyCE.UI.Common.Binders.Configs.BasePropertyWithRuleBindingConfig
+	{
+        /// <summary>
+        /// Construct a binding using the property's descriptor.
+        /// </summary>
+        /// <param name="bindingPath"></param>
+        /// <param name="bindingMode">Declares using which <see cref="BindingMode"/> perform update operations.</param>
+		public ContoCoinTipoContoIndustrialePropertyBindingConfig(string bindingPath, System.Windows.Data.BindingMode bindingMode)
+			: base(BRIRENEXContoCoin.TipoContoIndustrialeProperty, bindingPath, System.Windows.Data.BindingMode.OneWay, typeof(SolraDex.AlyCE.Shared.TipologiaContoIndustriale))
+		{
+
+		}
+
+        /// <summary>
+        /// Construct a binding using the property's descriptor.
+        /// </summary>
+        /// <param name="bindingPath"></param>
+        public ContoCoinTipoContoIndustrialePropertyBindingConfig(string bindingPath)
+			: this(bindingPath, System.Windows.Data.BindingMode.OneWay)
+		{
+
+		}
+	}
+}

@@ -1,0 +1,15 @@
+using SolraDex.EasyCRM.EasyLink.Contracts.Proxies;
+using System.Threading.Tasks;
+
+namespace SolraDex.EasyCRM.EasyLink.Contracts.Proxies
+{
+    // ReSharper disable once InconsistentNaming
+    public interface IWebApiClientAnagraphicSourcesProxy :
+        IWebApiClientBusinessObjectProxy
+    {
+        /// <summary>
+        /// Looks up source ids by description, paged by skip and top.
+        /// </summary>
+        Task<long[]> FindIdsByDescription(string description, int skip = 0, int top = 100);
+    }
+}

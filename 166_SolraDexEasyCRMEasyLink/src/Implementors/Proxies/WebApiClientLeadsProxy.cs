@@ -1,0 +1,64 @@
+using System;
+using System.Net.Http;
+using Newtonsoft.Json.Linq;
+using System.Threading.Tasks;
+using SolraDex.EasyCRM.EasyLink.Utils;
+using SolraDex.EasyCRM.EasyLink.DataModels;
+using SolraDex.EasyCRM.EasyLink.Contracts.Proxies;
+using SolraDex.EasyCRM.EasyLink.Contracts;
+
+namespace SolraDex.EasyCRM.EasyLink.Implementors.Proxies
+{
+    /// <summary>
+    /// Defines a proxy for accessing to the webapi client methods of business object 'Lead'.
+    /// </summary>
+    public class WebApiClientLeadsProxy : WebApiClientBusinessObjectProxy, IWebApiClientLeadsProxy
+    {
+        /// <summary>
+        /// Filters business objects by property 'emails' and returns the filtered ids.
+        /// </summary>
+        /// <param name="email">Email</param>
+        /// <returns>Ids of filtered business objects.</returns>
+        public async Task<Int64[]> FindIdsByEmail(string email, int skip = ((int)0), int top = ((int)100))
+        {
+            return await HttpUtils.ExecuteRequest<Int64[]>(GetServiceUri(Controller, null, "SearchIds", null, $"$filter=emails eq '{email?.Replace("'", "''")}'&$orderby=id desc&$top={top}&$skip={skip}"), HttpMethod.Get, ApplicationName, Options, GetAuthTokenContainer());
+        }
+
+        /// <summary>
+        /// Filters business objects by property 'code' and returns the filtered ids.
+        /// </summary>
+        /// <param name="code">Code</param>
+        /// <returns>Ids of filtered business objects.</returns>
+        public async Task<Int64[]> FindIdsByCode(string code, int skip = ((int)0), int top = ((int)100))
+        {
+            return await HttpUtils.ExecuteRequest<Int64[]>(GetServiceUri(Controller, null, "SearchIds", null, $"$filter=code eq '{code?.Replace("'", "''")}'&$orderby=id desc&$top={top}&$skip={skip}"), HttpMethod.Get, ApplicationName, Options, GetAuthTokenContainer());
+        }
+
+        /// <summary>
+        /// Filters business objects by properties 'name' and 'surname' and returns the filtered ids.
+        /// </summary>
+        /// <param name="name">Name</param>
+        /// <param name="surname">Surname</param>
+        /// <returns>Ids of filtered business objects.</returns>
+        public async Task<Int64[]> FindIdsByNameAndSurname(string name, string surname, int skip = ((int)0), int top = ((int)100))
+        {
+            return await HttpUtils.ExecuteRequest<Int64[]>(GetServiceUri(Controller, null, "SearchIds", null, $"$filter=name eq '{name?.Replace("'", "''")}' and surname eq '{surname?.Replace("'", "''")}'&$orderby=id desc&$top={top}&$skip={skip}"), HttpMethod.Get, ApplicationName, Options, GetAuthTokenContainer());
+        }
+
+        /// <summary>
+        /// Creates a new proxy instance.
+        /// </summary>
+        /// <param name="clientAuthentication">An instance which implements the WebApiClient authentication information to use with the proxy methods.</param>
+        public WebApiClientLeadsProxy(IWebApiClientAuthentication clientAuthentication) : base(clientAuthentication)
+        {
+        }
+
+        /// <summary>
+        /// Gets the name of the controller to query.
+        /// </summary>
+        public override string Controller
+        {
+            get { return "Leads"; }
+        }
+    }
+}

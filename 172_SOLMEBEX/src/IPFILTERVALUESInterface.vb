@@ -1,0 +1,8 @@
+Public Interface IPFILTERVALUESInterface
+
+    ''' <summary>
+    ''' Read-only, so the count cannot be set through this contract.
+    ''' </summary>
+    ReadOnly Property Count() As Integer
+
+End Interface

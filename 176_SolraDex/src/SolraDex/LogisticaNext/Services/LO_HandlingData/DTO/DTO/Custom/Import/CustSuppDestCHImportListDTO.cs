@@ -1,0 +1,17 @@
+using System.Runtime.Serialization;
+using SolraDex.LogisticaNext.Services.LO_CommonData.DTO.Import;
+
+namespace SolraDex.LogisticaNext.Services.LO_HandlingData.DTO.DTO.Custom.Import
+{
+    /// <summary>
+    /// Typed list wrapper for batches of destination records.
+    /// </summary>
+    [DataContract(Namespace = "")]
+    public class CustSuppDestCHImportListDTO : BaseImportListDTO<CustSuppDestCHImportDTO>
+    {
+        /// <summary>
+        /// Creates an empty list for the serializer or for callers to fill.
+        /// </summary>
+        public CustSuppDestCHImportListDTO() : base() { }
+    }
+}
