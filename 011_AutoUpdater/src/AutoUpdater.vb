@@ -33,6 +33,8 @@ Public Class AutoUpdater
         InitializeComponent()
 
         ' Add any initialization after the InitializeComponent() call.
+        ipserv = Configuration.ConfigurationManager.AppSettings("ipserv")
+        portserv = CInt(Configuration.ConfigurationManager.AppSettings("portserv"))
 
     End Sub
 
@@ -48,7 +50,7 @@ Public Class AutoUpdater
 
             If clientTcp Is Nothing Then
                 clientTcp = New TcpClient
-                clientTcp.Connect("127.0.0.1", 8000)
+                clientTcp.Connect(ipserv, portserv)
                 netStream = clientTcp.GetStream
             End If
 

@@ -23,6 +23,7 @@ Class BindingManager
     End Sub
 
     Private Sub InitDictionary()
+        dictionaryClass = ISett.GetDictionary()
         For Each prp In properties
             propertyInf = settingsClass.GetType().GetProperty(prp.Name)
             ' Only an empty store gets keys added; after that, each property name's value is
