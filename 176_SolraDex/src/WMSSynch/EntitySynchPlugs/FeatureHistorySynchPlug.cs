@@ -106,13 +106,13 @@ namespace WMSSynch.EntitySynchPlugs
         {
             var dto = new SolraDex.LogisticaNext.Services.LO_CommonData.DTO.Import.FeatureHistoryCOImportDTO(
                 operationType: SolraDex.LogisticaNext.Services.LO_CommonData.DTO.Import.ImportOperationType.Write,
-                company: _companyCode,
+                companyCg18: _companyCode,
                 feature: dataReader.NullableGetString("MG4I_DESCR"),
                 lot: dataReader.NullableGetString("MG4P_CODLOTTO_MG4G"),
                 part: dataReader.NullableGetString("MG4P_CODART_MG66"),
-                partOption: dataReader.NullableGetString("MG4P_OPZIONE_MG5E"),
-                valore: dataReader.NullableGetString("VALORE"),
-                stato: (short)1
+                partConfig: dataReader.NullableGetString("MG4P_OPZIONE_MG5E"),
+                value: dataReader.NullableGetString("VALORE"),
+                indEntity: (short)1
                 );
 
             return dto;

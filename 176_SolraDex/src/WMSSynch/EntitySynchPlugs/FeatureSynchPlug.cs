@@ -96,11 +96,11 @@ namespace WMSSynch.EntitySynchPlugs
 
             var dto = new SolraDex.LogisticaNext.Services.LO_CommonData.DTO.Import.FeatureCOImportDTO(
                 operationType: (SolraDex.LogisticaNext.Services.LO_CommonData.DTO.Import.ImportOperationType)operationType,
-                company: company,
-                descr: description,
-                opzioni: options,
-                mode: dataReader.NullableGetShortFromDecimal("MG4I_INDMODACC"),
-                stato: (short)1
+                companyCg18: company,
+                description: description,
+                options: options,
+                indType: dataReader.NullableGetShortFromDecimal("MG4I_INDMODACC"),
+                indEntity: (short)1
                 );
 
             return dto;

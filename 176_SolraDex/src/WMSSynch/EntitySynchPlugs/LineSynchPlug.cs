@@ -44,10 +44,10 @@ namespace WMSSynch.EntitySynchPlugs
         public SolraDex.LogisticaNext.Services.LO_CommonData.DTO.Import.BaseImportDTO GetDTO(string code, System.Data.SqlClient.SqlDataReader dataReader)
         {
             var dto = new SolraDex.LogisticaNext.Services.LO_CommonData.DTO.Import.TagDetailCOImportDTO(
-                company: _companyCode,
-                tag: "LINEA",
-                tagValue: code,
-                tagValueLocal: dataReader.NullableGetString("FA05_DESCRIZIONE"),
+                companyCg18: _companyCode,
+                typeCode: "LINEA",
+                code: code,
+                description: dataReader.NullableGetString("FA05_DESCRIZIONE"),
                 operationType: SolraDex.LogisticaNext.Services.LO_CommonData.DTO.Import.ImportOperationType.Write
                 );
 

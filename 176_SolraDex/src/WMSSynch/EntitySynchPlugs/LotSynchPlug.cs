@@ -97,17 +97,17 @@ namespace WMSSynch.EntitySynchPlugs
             var lot = primaryKeyParts[2];
 
             var dto = new SolraDex.LogisticaNext.Services.LO_CommonData.DTO.Import.LotCOImportDTO(
-                company: _companyCode, 
-                masterPart: masterpart, 
-                partOption: part, 
-                codeLot: lot, 
+                companyCg18: _companyCode, 
+                partLo66: masterpart, 
+                configLo87: part, 
+                lot: lot, suppLot: null, 
                 description: dataReader.NullableGetString("MG4G_DESCLOTTO"), 
-                creationDate: dataReader.NullableGetDateTime("MG4G_DATACRE"), 
-                expirationDate: dataReader.NullableGetDateTime("MG4G_DATASCAD"), 
+                credate: dataReader.NullableGetDateTime("MG4G_DATACRE"), 
+                expdate: dataReader.NullableGetDateTime("MG4G_DATASCAD"), 
                 note: dataReader.NullableGetString("MG4G_NOTE"), 
                 guid: dataReader.NullableGetGuid("MG4G_GUID"), 
-                retestDate: dataReader.NullableGetDateTime("MG4G_DATARETEST"), 
-                productionDate: dataReader.NullableGetDateTime("MG4G_DATAPROD"), 
+                retestdate: dataReader.NullableGetDateTime("MG4G_DATARETEST"), 
+                madedate: dataReader.NullableGetDateTime("MG4G_DATAPROD"), 
                 operationType: SolraDex.LogisticaNext.Services.LO_CommonData.DTO.Import.ImportOperationType.Write
                 );
 

@@ -84,12 +84,12 @@ namespace WMSSynch.EntitySynchPlugs
             var node = primaryKeyParts[1];
 
             var dto = new SolraDex.LogisticaNext.Services.LO_CommonData.DTO.Import.TagDetailCOImportDTO(
-                company: _companyCode,
-                tag: "NODO",
-                tagValue: node,
-                tagValueLocal: dataReader.NullableGetString("PD0C_DESCR"),
+                companyCg18: _companyCode,
+                typeCode: "NODO",
+                code: node,
+                description: dataReader.NullableGetString("PD0C_DESCR"),
                 operationType: SolraDex.LogisticaNext.Services.LO_CommonData.DTO.Import.ImportOperationType.Write,
-                tag2: project
+                refCode: project
                 );
 
             return dto;

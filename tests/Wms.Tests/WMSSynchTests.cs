@@ -1,0 +1,50 @@
+using System.Collections.Generic;
+using Newtonsoft.Json.Linq;
+using SolraDex.LogisticaNext.Services.LO_CommonData.DTO.Import;
+using WMSSynch;
+using Xunit;
+
+namespace Wms.Tests
+{
+    public class WMSSynchTests
+    {
+        private static SynchSettings Settings(string url) => new SynchSettings
+        {
+            ConnectionString = "Data Source=127.0.0.1,1;Initial Catalog=ERP;User ID=u;Password=p;Connect Timeout=2",
+            CompanyCode = 1, WmsBaseUrl = url, WmsEnvironment = "ENV1", WmsUser = "user", WmsPassword = "pwd", WmsApplicationUser = "admin",
+        };
+
+        [Fact]
+        public void RoundLoadsEveryPlugAndGoesOnWhenTheErpIsUnreachable()
+        {
+            using (var wms = new FakeWms())
+            {
+                var engine = new SynchEngine(Settings(wms.BaseUrl));
+                var plugs = engine.LoadPlugs();
+                Assert.Equal(19, plugs.Count);
+                Assert.Equal("/api/v1/ENV1/LO/PartCO/import?user=admin", plugs[12].GetSendQueryString("ENV1", "admin"));
+                Assert.Equal(19, engine.RunRound());
+                Assert.Equal(0, wms.Requests.Count);
+            }
+        }
+
+        [Fact]
+        public void ImportListIsPostedAndRefusedRowsAreReturned()
+        {
+            using (var wms = new FakeWms())
+            {
+                var engine = new SynchEngine(Settings(wms.BaseUrl));
+                wms.Reply = "{\"ResultList\":[{\"ObjectKey\":\"ART|RED\",\"OperationResult\":20,\"Message\":\"unknown\"}]}";
+                var dto = new PartCOImportDTO(ImportOperationType.Write, 1, "ART", "RED", "Red", null, null, null);
+                var results = engine.Send("/api/v1/ENV1/LO/PartCO/import?user=admin", new List<BaseImportDTO> { dto });
+                var r = wms.Next();
+                Assert.Equal("Basic dXNlcjpwd2Q=", r.Headers["Authorization"]);
+                Assert.Equal("RED", (string)JObject.Parse(r.Body)["ImportList"][0]["Config"]);
+                Assert.Equal("unknown", results.ResultList[0].Message);
+
+                wms.Status = 500;
+                Assert.ThrowsAny<System.Exception>(() => engine.Send("/api/v1/ENV1/LO/PartCO/import?user=admin", new List<BaseImportDTO> { dto }));
+            }
+        }
+    }
+}
