@@ -814,6 +814,70 @@ ERR_SUB:
 
 
     End Sub
+
+    ''' <summary>
+    ''' Extracts SourceZipFilePath into DestinationDirectoryPath entry by entry through UpgradeFileZip,
+    ''' with the same rules as UpgradeDirectory for the folder of the module SubModule.
+    ''' </summary>
+    Friend Sub UpgradeDirectoryZip(ByRef SourceZipFilePath As String, ByRef DestinationDirectoryPath As String, ByVal SubModule As String)
+        Dim DirectoryInfoDest As IO.DirectoryInfo
+        Dim FileInfoDest As IO.FileInfo
+        Dim isNet As Boolean = (SubModule = "NET")
+
+        On Error GoTo ERR_SETUP
+
+        If Not File.Exists(SourceZipFilePath) Then
+            mMainForm.Txt_ErroriInst.Text = mMainForm.Txt_ErroriInst.Text & "File " & SourceZipFilePath & " non trovato o non raggiungibile." & vbCrLf
+            ErroriInstallazione = True
+            Exit Sub
+        End If
+
+        DirectoryInfoDest = CreatePath(DestinationDirectoryPath)
+        If DirectoryInfoDest Is Nothing Then
+            mMainForm.Txt_ErroriInst.Text = mMainForm.Txt_ErroriInst.Text & "Directory " & DestinationDirectoryPath & " non creata." & vbCrLf
+            ErroriInstallazione = True
+            Exit Sub
+        End If
+
+        ZipManager = ZipFile.Read(SourceZipFilePath)
+        DirNumFiles = DirNumFiles + ZipManager.Count
+        If ZipManager.Count = 0 Then
+            ErroriInstallazione = True
+            mMainForm.Txt_ErroriInst.Text = mMainForm.Txt_ErroriInst.Text & "File " & SourceZipFilePath & " danneggiato(estratti 0 files)." & vbCrLf
+        End If
+
+        If isNet Then
+            For Each FileInfoDest In DirectoryInfoDest.GetFiles
+                If FileInfoDest.Extension.ToUpper = ".TLB" Then
+                    DllUnregisterServer(DestinationDirectoryPath & "\" & Path.GetFileNameWithoutExtension(FileInfoDest.FullName) & ".dll")
+                End If
+            Next
+        End If
+
+        For Each CurFileEntry As ZipEntry In ZipManager
+            If CurFileEntry.FileName <> "" Then UpgradeFileZip(CurFileEntry, DestinationDirectoryPath, isNet)
+            If StopExecution Then
+                Exit Sub
+            End If
+            On Error Resume Next
+            DirCurNumFiles = DirCurNumFiles + 1
+            mMainForm.Bar_Progress.Value = (DirCurNumFiles / DirNumFiles) * 100
+            Err.Clear()
+            On Error GoTo ERR_SETUP
+        Next
+
+        If isNet Then
+            For Each FileInfoDest In DirectoryInfoDest.GetFiles
+                If FileInfoDest.Extension.ToUpper = ".TLB" Then
+                    DllRegisterServer(DestinationDirectoryPath & "\" & Path.GetFileNameWithoutExtension(FileInfoDest.FullName) & ".dll")
+                End If
+            Next
+        End If
+        Exit Sub
+
+ERR_SETUP:
+        ShowError(Err, "UpgradeDirectoryZip")
+    End Sub
     ''' <summary>
     ''' Copies only files missing at the destination, never overwrites, registers nothing and does
     ''' not go into subfolders. The progress update is not shielded here, so a bar value out of

@@ -164,7 +164,7 @@ Private m_iHotKey As Short
 Public Sub New()
     Dim t As Type
 
-    t = Type.GetTypeFromCLSID(New Guid("00021401-0000-0000-C000-000000000046"))
+    t = Type.GetTypeFromCLSID(New System.Guid("00021401-0000-0000-C000-000000000046"))
     link = CType(Activator.CreateInstance(t), IShellLinkA)
 End Sub
 

@@ -13,7 +13,6 @@ Imports System.Data.SqlClient
 
 Partial Friend Class FRM_SETUP
     Inherits System.Windows.Forms.Form
-    Private Const BLOCK_KEY_OLD As String = "<BLOCK_KEY_OLD>"
 
     Private Sub Install(ByRef Moduli() As MDL_APIDEC.Modulo)
 

@@ -677,4 +677,15 @@ bye:
 End Sub
 
 
+    ''' <summary>
+    ''' The backup and restore tabs stay locked while a restore runs.
+    ''' </summary>
+    Friend Sub Disable_Tab_Backup()
+        Tab_Backup.Enabled = False
+    End Sub
+
+    Friend Sub Enable_Tab_Backup()
+        Tab_Backup.Enabled = True
+    End Sub
+
 End Class

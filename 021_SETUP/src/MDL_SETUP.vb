@@ -1098,6 +1098,13 @@ ErrorCopiaModuli:
     End Sub
 
 
+    ''' <summary>
+    ''' MSDE (SQL Server 2000 Desktop Engine) installs only on Windows NT 5.x (2000, XP, 2003).
+    ''' </summary>
+    Public Function MSDEisSupported() As Boolean
+        Return Environment.OSVersion.Platform = PlatformID.Win32NT AndAlso Environment.OSVersion.Version.Major <= 5
+    End Function
+
     Public Sub RegisterApplication()
 
         On Error GoTo ErrorHandler

@@ -422,6 +422,10 @@ ErrorHandler:
         tsFine = 6
         tsPrerequisiti = 7
         tsRequisitiMinimiInstallazione = 8
+        tsPercorsoConfigurazione = tsScegliLocale
+        tsInstallaDatabase = 9
+        tsCopiaSystem32 = 10
+        tsAssociaDB = 11
 
     End Enum
 

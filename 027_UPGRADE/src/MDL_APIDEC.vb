@@ -37,6 +37,9 @@ Module MDL_APIDEC
         tsBothApp   ' 0 
         tsEnterp    '1
         tsSprint    '2
+        Jalvotro = tsBothApp
+        Enterprise = tsEnterp
+        Sprint = tsSprint
     End Enum
 
     Public Structure Modulo

@@ -82,7 +82,7 @@ Module MDL_REGUTILITY
 #End If
 
     Declare Function RegOpenKeyEx Lib "advapi32.dll" Alias "RegOpenKeyExA" (ByVal hKey As Int32, ByVal lpSubKey As String, ByVal ulOptions As Int32, ByVal samDesired As Int32, ByRef phkResult As Int32) As Int32
-    Declare Function RegCloseKey Lib "advapi32.dll" (ByVal hKey As Int32) As Int32
+    Private Declare Function RegCloseKey Lib "advapi32.dll" (ByVal hKey As Int32) As Int32
     Declare Function RegCreateKey Lib "advapi32.dll" Alias "RegCreateKeyA" (ByVal hKey As Int32, ByVal lpSubKey As String, ByRef phkResult As Int32) As Int32
     Declare Function RegDeleteKey Lib "advapi32.dll" Alias "RegDeleteKeyA" (ByVal hKey As Int32, ByVal lpSubKey As String) As Int32
     Declare Function RegQueryValueEx Lib "advapi32.dll" Alias "RegQueryValueExA" (ByVal hKey As Int32, ByVal lpValueName As String, ByVal lpReserved As Int32, ByRef lpType As Int32, ByVal lpData As String, ByRef lpcbData As Int32) As Int32
@@ -550,6 +550,21 @@ Module MDL_REGUTILITY
         End Try
 
         Return objValue
+    End Function
+
+    ''' <summary>
+    ''' Writes a string value, creating Key under Hive when it is missing. Returns False when the
+    ''' registry refuses the write.
+    ''' </summary>
+    Function WriteToRegistry(ByVal Hive As RegistryHive, ByVal Key As String, ByVal ValueName As String, ByVal Value As String) As Boolean
+        Try
+            Using objSubKey As RegistryKey = RegistryKey.OpenBaseKey(Hive, RegistryView.Default).CreateSubKey(Key)
+                objSubKey.SetValue(ValueName, Value)
+            End Using
+            Return True
+        Catch ex As Exception
+            Return False
+        End Try
     End Function
 
 

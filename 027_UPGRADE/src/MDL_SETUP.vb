@@ -1064,14 +1064,14 @@ ChiudiPRoc:
         'enumero le sotto chiavi
         Do While (RegEnumKey(NewKeyHandle, HandlerRegIndex, sSubKeyName, 255) = 0)
 
-            sSubKeyName = Left(sSubKeyName, InStr(sSubKeyName, Chr$(0)) - 1)
+            sSubKeyName = Left(sSubKeyName, InStr(sSubKeyName, Chr(0)) - 1)
 
             'se la sottochiave ha un valore senza keyname
             If RegOpenKey(NewKeyHandle, sSubKeyName, hKey) = 0 Then
                 sValue = Space(255)
                 RegQueryValueEx(hKey, "", 0, REG_SZ, sValue, 255)
-                If (InStr(sValue, Chr$(0)) <> 0) Then
-                    sValue = Left(sValue, InStr(sValue, Chr$(0)) - 1)
+                If (InStr(sValue, Chr(0)) <> 0) Then
+                    sValue = Left(sValue, InStr(sValue, Chr(0)) - 1)
                 End If
                 lResult = CreateKeyPath("HKEY_LOCAL_MACHINE", DestinationRegistryPath & "\" & sSubKeyName)
                 SetKeyValue(lResult, "", sValue)

@@ -164,7 +164,7 @@ Public Class cShellLink
   ''' </summary>
   Sub New()
     Dim t_type As System.Type
-    Dim linkClsid As New Guid("00021401-0000-0000-C000-000000000046")
+    Dim linkClsid As New System.Guid("00021401-0000-0000-C000-000000000046")
     t_type = Type.GetTypeFromCLSID(linkClsid)
     link = CType(Activator.CreateInstance(t_type), IShellLinkA)
   End Sub

@@ -484,7 +484,7 @@ Public Class CheckUpdate
 
     End Sub
 #End Region
-    Private MySett As JalvotroUpdater.MySettigns
+    Private MySett As Global.JalvotroUpdater.MySettigns
 
     Private disposedValue As Boolean = False        ' Per rilevare chiamate ridondanti
 

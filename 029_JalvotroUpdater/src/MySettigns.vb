@@ -3,7 +3,7 @@
 ''' property changes its stored key.
 ''' </summary>
 Public Class MySettigns
-    Inherits JalvotroUpdater.Settings
+    Inherits Global.JalvotroUpdater.Settings
     Private logFile As String
     Private serverPath As String
     Private clientPath As String

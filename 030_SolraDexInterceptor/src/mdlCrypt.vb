@@ -7,7 +7,7 @@ Imports System
 Imports System.Security.Cryptography
 
 
-Friend Module mdlCrypt
+Public Module mdlCrypt
 
 #Region " Variabili publiche "
     Friend Const MY_PASSWORD As String = "ChiavePerCrypting"

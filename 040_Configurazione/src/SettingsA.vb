@@ -78,7 +78,7 @@ Public Class SettingsA
         RaiseEvent ev(parameter)
         Me.Close()
     End Sub
-    Private Sub CheckIfLastCharIsSlash(g As GroupBox)
+    Friend Shared Sub CheckIfLastCharIsSlash(g As GroupBox)
         For Each c As Control In g.Controls
             If c.[GetType]() Is GetType(TextBox) Then
                 If Not String.IsNullOrEmpty(c.Text) AndAlso (c.Text(c.Text.Length - 1) <> "\") Then

@@ -4,7 +4,7 @@ using System.Threading.Tasks;
 using Newtonsoft.Json;
 using Newtonsoft.Json.Linq;
 using SolraDex.EasyCRM.EasyLink.Contracts;
-using SolraDex.EasyCRM.EasyLink.Implementors.WebApi;
+using static SolraDex.EasyCRM.EasyLink.Implementors.WebApi;
 using SolraDex.EasyCRM.EasyLink.Utils;
 using System.Collections.Generic;
 using System.Linq;
@@ -117,9 +117,8 @@ namespace DorviTia
         {
             var foundCompanyByExternalReferenceJArray = WebApiGetCompanyByExternalReference(authToken, externalReference).GetAwaiter().GetResult();
 
-            // Converts to the interface type, which Json.NET can only do if a converter or type
-            // handling for it is configured.
-            return foundCompanyByExternalReferenceJArray.ToObject<IWebApiCompanyWrap>();
+            // Json.NET can't create an interface, so the JSON becomes the wrapper class.
+            return foundCompanyByExternalReferenceJArray.ToObject<WebApiCompanyWrap>();
         }
         private async Task<JObject> WebApiGetCompanyByExternalReference(string authToken, string externalReference)
         {

@@ -3,7 +3,7 @@ using System.Runtime.InteropServices;
 using Newtonsoft.Json;
 using Newtonsoft.Json.Linq;
 using SolraDex.EasyCRM.EasyLink.Contracts;
-using SolraDex.EasyCRM.EasyLink.Implementors.WebApi;
+using static SolraDex.EasyCRM.EasyLink.Implementors.WebApi;
 using SolraDex.EasyCRM.EasyLink.Utils;
 using System.Collections.Generic;
 using System.Linq;

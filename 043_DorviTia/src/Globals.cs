@@ -15,7 +15,18 @@ namespace DorviTia
         /// Base address, application name and version are passed together to every connect call
         /// below.
         /// </summary>
-        public static readonly Uri WebServiceAddress = new Uri("https://easylink.crmincloud.it");
+        public static readonly Uri WebServiceAddress = new Uri(Setting("WebServiceAddress") ?? "https://easylink.crmincloud.it");
+
+        /// <summary>
+        /// Reads appSettings from this library's own DorviTia.dll.config, not the COM host's config;
+        /// null when the file or the key is missing.
+        /// </summary>
+        private static string Setting(string key)
+        {
+            var config = System.Configuration.ConfigurationManager.OpenExeConfiguration(typeof(Globals).Assembly.Location);
+            var value = config.AppSettings.Settings[key]?.Value;
+            return string.IsNullOrWhiteSpace(value) ? null : value;
+        }
 
         public static readonly string ApplicationName = "TSEnterprise";
 

@@ -4,7 +4,7 @@ using System.Threading.Tasks;
 using System.Net.Http;
 using SolraDex.EasyCRM.EasyLink.Utils;
 using SolraDex.EasyCRM.EasyLink.Contracts;
-using SolraDex.EasyCRM.EasyLink.Implementors.WebApi;
+using static SolraDex.EasyCRM.EasyLink.Implementors.WebApi;
 
 namespace DorviTia
 {

@@ -7,6 +7,8 @@ using System.Xml.Serialization;
 using ArchiviaWS.V1;
 using ValroVex.EDM;
 
+namespace ValroVex.EDM;
+
 [DebuggerStepThroughAttribute()]
 [GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0")]
 [EditorBrowsableAttribute(EditorBrowsableState.Advanced)]

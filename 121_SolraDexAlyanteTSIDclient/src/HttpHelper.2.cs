@@ -48,8 +48,8 @@ namespace SolraDex.Alyante.TSIDclient
                 {
                     Singleton<Log4netAdapter>.Instance.Debug($"Sending requesto to LicenceSignValidationType.InternalOnStage.");
 
-                    EndpointAddress endpoint = HttpHelper.CreateHttpEndpoint("https://con-stage.bus.example/TsInterface.svc");
-                    var client = new TSSOnStageEnterpriseBusRef.TsInterfaceClient(HttpHelper.CreateHttpsBinding(), endpoint);
+                    EndpointAddress endpoint = HttpHelper.CreateHttpEndpoint(Singleton<Env>.Instance.Configuration.StageBusAddress);
+                    var client = new TSSOnStageEnterpriseBusRef.TsInterfaceClient(HttpHelper.CreateBinding(endpoint), endpoint);
 
                     encryptedResponse = client.SendMessage(gryptedHead, gryptedBody, MACHeader);
                 }
@@ -57,8 +57,8 @@ namespace SolraDex.Alyante.TSIDclient
                 {
                     Singleton<Log4netAdapter>.Instance.Debug($"Sending requesto to LicenceSignValidationType.ExternalProduction.");
 
-                    EndpointAddress endpoint = HttpHelper.CreateHttpEndpoint("https://connector.bus.example/TsInterface.svc");
-                    var client = new TSSProdEnterpriseBusRef.TsInterfaceClient(HttpHelper.CreateHttpsBinding(), endpoint);
+                    EndpointAddress endpoint = HttpHelper.CreateHttpEndpoint(Singleton<Env>.Instance.Configuration.ProductionBusAddress);
+                    var client = new TSSProdEnterpriseBusRef.TsInterfaceClient(HttpHelper.CreateBinding(endpoint), endpoint);
 
                     encryptedResponse = client.SendMessage(gryptedHead, gryptedBody, MACHeader);
                 }

@@ -1,4 +1,5 @@
 using System.Xml.Serialization;
+using static SolraDex.Alyante.TSIDclient.TSIDclient;
 
 namespace SolraDex.Alyante.TSIDclient
 {

@@ -11,6 +11,8 @@ namespace SolraDex.Alyante.TSIDclient
 
    public class Env
    {
+      public static Env Instance => Singleton<Env>.Instance;
+
       public WcfSLibConfiguration Configuration { get; private set; }
       public string InstallationDirectory { get; private set; }
       public string ServiceLogFullName { get; private set; }

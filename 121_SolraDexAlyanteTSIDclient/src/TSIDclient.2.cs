@@ -39,7 +39,13 @@ namespace SolraDex.Alyante.TSIDclient
         /// Imposta la validazione come esterna nell'ambiente di produzione.
         /// </summary>
         [EnumMember]
-        ExternalProduction
+        ExternalProduction,
+
+        /// <summary>
+        /// Imposta la validazione come esterna (come ExternalProduction).
+        /// </summary>
+        [EnumMember]
+        External
     }
 
     /// <summary>

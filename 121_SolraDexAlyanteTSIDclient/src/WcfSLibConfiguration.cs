@@ -34,6 +34,12 @@ namespace SolraDex.Alyante.TSIDclient
         }
         public string SignValidationServiceType { get; set; }
 
+        /// <summary>Address of the enterprise bus TsInterface service for stage signing.</summary>
+        public string StageBusAddress { get; set; } = "https://con-stage.bus.example/TsInterface.svc";
+
+        /// <summary>Address of the enterprise bus TsInterface service for production signing.</summary>
+        public string ProductionBusAddress { get; set; } = "https://connector.bus.example/TsInterface.svc";
+
         [XmlIgnore]
         public LicenceSignValidationType SignServiceType
         {

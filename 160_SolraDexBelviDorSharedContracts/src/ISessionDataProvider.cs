@@ -1,9 +1,9 @@
-using SolraDex.BelviDor.Common.Authentication;
-using SolraDex.BelviDor.Shared.Contracts.Configurations;
-using SolraDex.BelviDor.Shared.Contracts.Services;
-using SolraDex.BelviDor.Shared.Contracts.DomainModel;
+using SolraDex.AlyCE.Common.Authentication;
+using SolraDex.AlyCE.Shared.Contracts.Configurations;
+using SolraDex.AlyCE.Shared.Contracts.Services;
+using SolraDex.AlyCE.Shared.Contracts.DomainModel;
 using System.Collections.Generic;
-namespace SolraDex.BelviDor.Shared.Contracts
+namespace SolraDex.AlyCE.Shared.Contracts
 {
     /// <summary>
 	/// Fornisce l'accesso alle informazioni comuni a tutti

@@ -40,6 +40,7 @@ namespace Foundation.Tests
                 }
                 finally
                 {
+                    server.StopServer();
                     client.Close();
                 }
             }
@@ -63,6 +64,7 @@ namespace Foundation.Tests
                     raw.GetStream().Write(buf, 0, buf.Length);
                     Assert.True(got.TryTake(out var second, 10000));
                     Assert.Equal("{\"b\":2}\n", second);
+                    server.StopServer();
                 }
             }
         }

@@ -955,7 +955,7 @@ Public Class DrameliaWS
 
 #End Region
 
-    Private mclsXmlParser As XmlParser
+    Private mclsXmlParser As CLSFW_DrameliaXmlParser
 
 
 End Class

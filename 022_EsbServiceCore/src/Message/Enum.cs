@@ -17,7 +17,8 @@ namespace EsbServiceCore.Message
         SUSPEND,
         RESUME,
         GETSTATUS,
-        CUSTOM
+        CUSTOM,
+        Custom = CUSTOM
     }
 
     public enum EGenericCustomCommand
@@ -28,13 +29,16 @@ namespace EsbServiceCore.Message
         Query,
         Close,
         CompanyChange,
+        CanEndWorkarea,
+        CanChangeCompanyCode
     }
 	
     public enum EMessageType
     {
         Identity,
         Request,
-        Response
+        Response,
+        Command
     }
 
     public enum EParameters
@@ -51,7 +55,10 @@ namespace EsbServiceCore.Message
         Source,
         Target,
         ReplayTo,
-        Status
+        Status,
+        CommandCode = CustomCmd,
+        OriginalMessageId = Status + 1,
+        Result
     }
 
     public enum EResponse
@@ -64,7 +71,9 @@ namespace EsbServiceCore.Message
         OK,
         ERROR,
         WARNING,
-        STATUS
+        STATUS,
+        Yes,
+        No
     }
 
     public enum ServiceEnumControllerType

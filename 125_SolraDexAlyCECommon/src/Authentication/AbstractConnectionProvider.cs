@@ -14,7 +14,7 @@ using IsolationLevel = System.Transactions.IsolationLevel;
 
 namespace SolraDex.AlyCE.Common.Authentication
 {
-    public abstract class AbstractConnectionProvider : IConnectionProvider
+    public abstract class AbstractConnectionProvider : IConnectionProvider, IWithConnectionString
     {
         #region Constructor
 
@@ -279,7 +279,7 @@ namespace SolraDex.AlyCE.Common.Authentication
         /// configuration. Otherwise it builds the connection from that configuration's connection
         /// string.
         /// </summary>
-        public virtual void InitializeProvider(Common.Cache.ISession session)
+        public virtual void InitializeProvider(ISession session)
         {
             var userConfiguration = session.UserConfiguration;
             if (null == userConfiguration)

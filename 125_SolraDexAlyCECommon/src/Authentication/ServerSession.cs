@@ -16,7 +16,7 @@ namespace SolraDex.AlyCE.Common.Authentication
     /// Abstract server-side session. Derived types supply the connection provider. This class holds
     /// the message bag, the per-object permissions and the application configuration.
     /// </summary>
-    public abstract class ServerSession : Session, IMessageHost, ICanRefreshPermissions
+    public abstract class ServerSession : Session, ISession, IMessageHost, ICanRefreshPermissions
     {
         private SessionID _idSession;
 

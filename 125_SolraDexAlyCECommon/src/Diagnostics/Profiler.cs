@@ -1,5 +1,6 @@
 using System.Collections.Generic;
 using System.Linq;
+using SolraDex.AlyCE.Common.Authentication;
 
 namespace SolraDex.AlyCE.Common.Diagnostics
 {

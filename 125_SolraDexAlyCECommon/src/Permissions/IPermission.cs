@@ -7,7 +7,11 @@ namespace SolraDex.AlyCE.Common.Permissions
         Enable,
         Add,
         Update,
-        Delete
+        Delete,
+        Create = Add,
+        Modify = Update,
+        Remove = Delete,
+        Read = Enable
     }
 
     public interface IPermission {

@@ -20,7 +20,32 @@ namespace SolraDex.AlyCE.Common
     [EnumMember]Contains = 20,
     [EnumMember]NotContains = 21,
     [EnumMember]StartsWith = 30,
-    [EnumMember]EndsWith = 40
+    [EnumMember]EndsWith = 40,
+    [EnumMember]GreaterThanOrEqual = GreaterOrEqualThan,
+    [EnumMember]LessThanOrEqual = LessOrEqualThan,
+    [EnumMember]BeginsWith = StartsWith,
+    [EnumMember]Eq = Equal,
+    [EnumMember]Equals = Equal,
+    [EnumMember]EqualsComparer = Equal,
+    [EnumMember]IsEqual = Equal,
+    [EnumMember]NotIsEqual = NotEqual,
+    [EnumMember]Different = NotEqual,
+    [EnumMember]NotEquals = NotEqual,
+    [EnumMember]GreaterThanEquals = GreaterOrEqualThan,
+    [EnumMember]LessThanEquals = LessOrEqualThan,
+    [EnumMember]Ge = GreaterOrEqualThan,
+    [EnumMember]Lt = LessThan,
+    [EnumMember]LtEq = LessOrEqualThan,
+    [EnumMember]SmallerThan = LessThan,
+    [EnumMember]SmallerOrEqualThan = LessOrEqualThan,
+    [EnumMember]Begins = StartsWith,
+    [EnumMember]StartWith = StartsWith,
+    [EnumMember]EndWith = EndsWith,
+    [EnumMember]Like = Contains,
+    [EnumMember]NotLike = NotContains,
+    [EnumMember]IContains = 41,
+    [EnumMember]Exists = 42,
+    [EnumMember]NotNull = 43
   }
 
   /// <summary>
@@ -32,7 +57,16 @@ namespace SolraDex.AlyCE.Common
     [EnumMember]None=0,
     [EnumMember]And=1,
     [EnumMember]Or=2,
-    [EnumMember]Not=3
+    [EnumMember]Not=3,
+    [EnumMember]AND = And,
+    [EnumMember]OR = Or,
+    [EnumMember]AndLogical = And,
+    [EnumMember]AndLogicalOperator = And,
+    [EnumMember]AndOperator = And,
+    [EnumMember]OrLogical = Or,
+    [EnumMember]OrOperator = Or,
+    [EnumMember]Undefined = None,
+    [EnumMember]Equal = None
   }
 
   /// <summary>
@@ -42,6 +76,9 @@ namespace SolraDex.AlyCE.Common
   public enum SearchResultOrderMode
   {
     [EnumMember]ASC,
-    [EnumMember]DESC
+    [EnumMember]DESC,
+    [EnumMember]Asc = ASC,
+    [EnumMember]Ascending = ASC,
+    [EnumMember]Descending = DESC
   }
 }

@@ -15,7 +15,21 @@ namespace SolraDex.AlyCE.Shared
     [EnumMember] OriginalValuesTrackingEntity,
     [EnumMember] BaseEntityLongOp,
     [EnumMember] LinkedEntity,
-    [EnumMember] NotGenerated
+    [EnumMember] NotGenerated,
+    [EnumMember] Tracking = OriginalValuesTrackingEntity,
+    [EnumMember] LongOperation = BaseEntityLongOp,
+    [EnumMember] Linked = LinkedEntity,
+    [EnumMember] Automated = 6,
+    [EnumMember] Collection = 7,
+    [EnumMember] ComplextType = 8,
+    [EnumMember] ComplextTypeChild = 9,
+    [EnumMember] ComplextTypeParent = 10,
+    [EnumMember] Fake = 11,
+    [EnumMember] Generic = 12,
+    [EnumMember] Soft = 13,
+    [EnumMember] StaticData = 14,
+    [EnumMember] Transaction = 15,
+    [EnumMember] User = 16
   }
 
   /// <summary>
@@ -26,7 +40,8 @@ namespace SolraDex.AlyCE.Shared
   {
     [EnumMember] None,
     [EnumMember] StandardManager,
-    [EnumMember] SearchManager
+    [EnumMember] SearchManager,
+    [EnumMember] EditManager = 3
   }
 
   /// <summary>
@@ -36,7 +51,11 @@ namespace SolraDex.AlyCE.Shared
   public enum EmbeddedDTOTypeEnum
   {
     [EnumMember] None,
-    [EnumMember] StandardDTO
+    [EnumMember] StandardDTO,
+    [EnumMember] Complex = 2,
+    [EnumMember] Lookup = 3,
+    [EnumMember] NonGeneratedDTO = 4,
+    [EnumMember] ValueObject = 5
   }
 
   /// <summary>
@@ -47,7 +66,10 @@ namespace SolraDex.AlyCE.Shared
   {
     [EnumMember] None,
     [EnumMember] StandardController,
-    [EnumMember] SearchController
+    [EnumMember] SearchController,
+    [EnumMember] Search = SearchController,
+    [EnumMember] Metadata = 3,
+    [EnumMember] NotAdjunct = 4
   }
 
   /// <summary>
@@ -60,7 +82,15 @@ namespace SolraDex.AlyCE.Shared
     [EnumMember] BizCRUDQ,
     [EnumMember] LongOperationBiz,
     [EnumMember] NotGenerated,
-    [EnumMember] ReadOnly
+    [EnumMember] ReadOnly,
+    [EnumMember] Standard = BizCRUDQ,
+    [EnumMember] LongOperation = LongOperationBiz,
+    [EnumMember] ReadOnlyBiz = ReadOnly,
+    [EnumMember] Custom = 5,
+    [EnumMember] MultiSet = 6,
+    [EnumMember] NotDBMapped = 7,
+    [EnumMember] ShardingEnabled = 8,
+    [EnumMember] ShardingEnabledNotDBMapped = 9
   }
   
 	/// <summary>
@@ -71,7 +101,13 @@ namespace SolraDex.AlyCE.Shared
   {
     [EnumMember] None,
     [EnumMember] DataLayer,
-    [EnumMember] LOPImplementation
+    [EnumMember] LOPImplementation,
+    [EnumMember] Standard = DataLayer,
+    [EnumMember] LongOperation = LOPImplementation,
+    [EnumMember] Default = 3,
+    [EnumMember] ReadOnly = 4,
+    [EnumMember] MultiSet = 5,
+    [EnumMember] NotDBMapped = 6
   }
 
   /// <summary>

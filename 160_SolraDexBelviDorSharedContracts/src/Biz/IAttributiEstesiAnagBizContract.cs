@@ -1,8 +1,8 @@
 using System.Collections.Generic;
-using SolraDex.BelviDor.Shared.Contracts.DomainModel;
+using SolraDex.AlyCE.Shared.Contracts.DomainModel;
 
 
-namespace SolraDex.BelviDor.Shared.Contracts.Biz
+namespace SolraDex.AlyCE.Shared.Contracts.Biz
 {
     public interface IAttributiEstesiAnagBizContract
     {

@@ -1,7 +1,7 @@
-using SolraDex.BelviDor.Common;
-using SolraDex.BelviDor.Shared.Contracts.DomainModel;
+using SolraDex.AlyCE.Common;
+using SolraDex.AlyCE.Shared.Contracts.DomainModel;
 
-namespace SolraDex.BelviDor.Shared.Contracts.Biz
+namespace SolraDex.AlyCE.Shared.Contracts.Biz
 {
 	public interface IContoAnaliticoBizContract
 	{

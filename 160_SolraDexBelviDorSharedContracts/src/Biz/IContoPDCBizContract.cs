@@ -1,6 +1,6 @@
-using SolraDex.BelviDor.Shared.Contracts.DomainModel;
+using SolraDex.AlyCE.Shared.Contracts.DomainModel;
 
-namespace SolraDex.BelviDor.Shared.Contracts.Biz
+namespace SolraDex.AlyCE.Shared.Contracts.Biz
 {
 	public interface IContoPDCBizContract
 	{

@@ -1,4 +1,4 @@
-namespace SolraDex.BelviDor.Shared.Contracts.Configurations
+namespace SolraDex.AlyCE.Shared.Contracts.Configurations
 {
     /// <summary>
     /// Keys for the configuration providers; renaming a value breaks lookups that use the old

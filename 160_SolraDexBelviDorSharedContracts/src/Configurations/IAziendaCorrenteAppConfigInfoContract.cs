@@ -1,9 +1,9 @@
-using SolraDex.BelviDor.Common.Configuration;
-using SolraDex.BelviDor.Shared.Contracts.DomainModel;
-using SolraDex.BelviDor.Extension;
+using SolraDex.AlyCE.Common.Configuration;
+using SolraDex.AlyCE.Shared.Contracts.DomainModel;
+using SolraDex.AlyCE.Extension;
 using System;
 
-namespace SolraDex.BelviDor.Shared.Contracts.Configurations
+namespace SolraDex.AlyCE.Shared.Contracts.Configurations
 {
     /// <summary>
     /// The obsolete member is marked as an error, so any code that uses it fails to compile.

@@ -1,10 +1,10 @@
 using System;
-using SolraDex.BelviDor.Common.Configuration;
-using SolraDex.BelviDor.Extension;
-using SolraDex.BelviDor.Shared.Contracts.DomainModel;
-using SolraDex.BelviDor.Shared.Contracts.Services;
+using SolraDex.AlyCE.Common.Configuration;
+using SolraDex.AlyCE.Extension;
+using SolraDex.AlyCE.Shared.Contracts.DomainModel;
+using SolraDex.AlyCE.Shared.Contracts.Services;
 
-namespace SolraDex.BelviDor.Shared.Contracts.Configurations
+namespace SolraDex.AlyCE.Shared.Contracts.Configurations
 {
     /// <summary>
     /// Supplies the chart-of-accounts group exposed through the session data provider.

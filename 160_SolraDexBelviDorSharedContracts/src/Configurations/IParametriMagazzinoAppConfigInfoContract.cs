@@ -1,10 +1,10 @@
 using System;
 using System.Collections.Generic;
-using SolraDex.BelviDor.Common.Configuration;
-using SolraDex.BelviDor.Extension;
-using SolraDex.BelviDor.Shared.Contracts.DomainModel;
+using SolraDex.AlyCE.Common.Configuration;
+using SolraDex.AlyCE.Extension;
+using SolraDex.AlyCE.Shared.Contracts.DomainModel;
 
-namespace SolraDex.BelviDor.Shared.Contracts.Configurations
+namespace SolraDex.AlyCE.Shared.Contracts.Configurations
 {
     /// <summary>
     /// One provider supplies warehouse parameters together with article and variant coding

@@ -1,8 +1,8 @@
 using System;
-using SolraDex.BelviDor.Common.Configuration;
-using SolraDex.BelviDor.Extension;
+using SolraDex.AlyCE.Common.Configuration;
+using SolraDex.AlyCE.Extension;
 
-namespace SolraDex.BelviDor.Shared.Contracts.Configurations
+namespace SolraDex.AlyCE.Shared.Contracts.Configurations
 {
     /// <summary>
     /// Disposable plugin that exposes the session storage.

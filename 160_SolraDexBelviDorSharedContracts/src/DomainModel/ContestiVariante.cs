@@ -1,4 +1,4 @@
-namespace SolraDex.BelviDor.Shared.Contracts.DomainModel
+namespace SolraDex.AlyCE.Shared.Contracts.DomainModel
 {
 	/// <summary>
 	/// A value type: copies are independent, so changing a copy leaves the warehouse parameters
@@ -30,21 +30,26 @@ namespace SolraDex.BelviDor.Shared.Contracts.DomainModel
 	{
 		NoGestione,
 		SiDuplicazioneAutomatica,
-		SiDuplicazioneManuale
+		SiDuplicazioneManuale,
+		PerVariante = 3,
+		PerConfigurazione = 4
 	}
 
 	public enum UbicFisseTipo
 	{
 		NoGestione,
 		SiDuplicazioneAutomatica,
-		SiDuplicazioneManuale
+		SiDuplicazioneManuale,
+		PerVariante = 3,
+		PerConfigurazione = 4
 	}
 
 	public enum DiBaTipo
 	{
 		TramiteDiBa,
 		TramiteConfig,
-		NonGestita
+		NonGestita,
+		Nessuna = NonGestita
 	}
 
 }

@@ -1,7 +1,7 @@
 using System;
 using System.Collections.Generic;
 
-namespace SolraDex.BelviDor.Shared.Contracts.DomainModel
+namespace SolraDex.AlyCE.Shared.Contracts.DomainModel
 {
     public interface IAttributiEstesiAnagContract
     {

@@ -1,6 +1,6 @@
 using System;
 
-namespace SolraDex.BelviDor.Shared.Contracts.DomainModel
+namespace SolraDex.AlyCE.Shared.Contracts.DomainModel
 {
     public interface IAttributiEstesiSottoTipoContract
     {

@@ -1,6 +1,6 @@
 using System;
 
-namespace SolraDex.BelviDor.Shared.Contracts.DomainModel
+namespace SolraDex.AlyCE.Shared.Contracts.DomainModel
 {
     /// <summary>
     /// Cloneable so each caller can fill Value and Evaluated on its own copy.
@@ -42,7 +42,14 @@ namespace SolraDex.BelviDor.Shared.Contracts.DomainModel
         Nessuno                ,
         CodificaDescrizioneVoci          ,
         ContatoreAutAssoluto   ,
-        ContatoreAutRelativo      
+        ContatoreAutRelativo,
+        Contatore = 4,
+        ContatoreAutomatico = 5,
+        Voce = 6,
+        LibraryAuto = 7,
+        LibraryEsterno = 8,
+        LibraryOnly = 9,
+        SimpleAuto = 10      
     }
 
 }

@@ -1,4 +1,4 @@
-namespace SolraDex.BelviDor.Shared.Contracts.DomainModel
+namespace SolraDex.AlyCE.Shared.Contracts.DomainModel
 {
 	public interface IConfigContoAnaliticoContract
 	{

@@ -1,6 +1,6 @@
 using System;
 
-namespace SolraDex.BelviDor.Shared.Contracts.DomainModel
+namespace SolraDex.AlyCE.Shared.Contracts.DomainModel
 {
     /// <summary>
     /// Cloneable, because the settable flags are changed per article.

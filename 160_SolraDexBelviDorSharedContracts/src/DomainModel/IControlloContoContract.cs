@@ -1,4 +1,4 @@
-namespace SolraDex.BelviDor.Shared.Contracts.DomainModel
+namespace SolraDex.AlyCE.Shared.Contracts.DomainModel
 {
 	/// <summary>
 	/// Account check flags a cause applies to its chart-of-accounts rows.

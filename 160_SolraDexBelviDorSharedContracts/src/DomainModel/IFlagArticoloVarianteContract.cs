@@ -1,4 +1,4 @@
-namespace SolraDex.BelviDor.Shared.Contracts.DomainModel
+namespace SolraDex.AlyCE.Shared.Contracts.DomainModel
 {
     /// <summary>
     /// Decimal fields pairing a management indicator with a sequence number.

@@ -1,6 +1,6 @@
 using System.Collections.Generic;
 
-namespace SolraDex.BelviDor.Shared.Contracts.DomainModel
+namespace SolraDex.AlyCE.Shared.Contracts.DomainModel
 {
     /// <summary>
     /// Group data together with the proposed ledger accounts for customers and suppliers.

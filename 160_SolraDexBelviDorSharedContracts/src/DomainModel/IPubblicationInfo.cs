@@ -1,6 +1,6 @@
 using System;
 
-namespace SolraDex.BelviDor.Shared.Contracts.DomainModel
+namespace SolraDex.AlyCE.Shared.Contracts.DomainModel
 {
     /// <summary>
     /// An entity that can be published or archived; the event fires when its current publication

@@ -1,6 +1,6 @@
 using System;
 
-namespace SolraDex.BelviDor.Shared.Contracts.DomainModel
+namespace SolraDex.AlyCE.Shared.Contracts.DomainModel
 {
     /// <summary>
     /// implementa interfaccia mediante la quale l'interfaccia verificadocumento offre la comunicazione di cambiamento

@@ -1,4 +1,4 @@
-namespace SolraDex.BelviDor.Shared.Contracts.DomainModel
+namespace SolraDex.AlyCE.Shared.Contracts.DomainModel
 {
 	/// <summary>
 	/// Value struct of the alternative search kinds enabled; each bool matches a member of the enum
@@ -17,6 +17,9 @@ namespace SolraDex.BelviDor.Shared.Contracts.DomainModel
         Alias,
         BarCode,
         ArtCli,
-        ArtFor
+        ArtFor,
+        ArticoloCliente = ArtCli,
+        ArticoloFornitore = ArtFor,
+        CodiceInterno = 4
     }
 }

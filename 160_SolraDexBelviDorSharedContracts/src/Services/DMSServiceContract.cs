@@ -1,6 +1,6 @@
-using SolraDex.BelviDor.Shared.Contracts.DomainModel;
+using SolraDex.AlyCE.Shared.Contracts.DomainModel;
 
-namespace SolraDex.BelviDor.Shared.Contracts.Services
+namespace SolraDex.AlyCE.Shared.Contracts.Services
 {
     /// <summary>
     /// Methods taking the entity by ref may replace the caller's reference, so pass a variable, not

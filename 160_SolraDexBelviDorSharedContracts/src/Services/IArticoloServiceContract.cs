@@ -1,8 +1,8 @@
 using System.Collections.Generic;
-using SolraDex.BelviDor.Common.Configuration;
-using SolraDex.BelviDor.Shared.Contracts.DomainModel;
+using SolraDex.AlyCE.Common.Configuration;
+using SolraDex.AlyCE.Shared.Contracts.DomainModel;
 
-namespace SolraDex.BelviDor.Shared.Contracts.Services
+namespace SolraDex.AlyCE.Shared.Contracts.Services
 {
     public interface IArticoloServiceContract
     {

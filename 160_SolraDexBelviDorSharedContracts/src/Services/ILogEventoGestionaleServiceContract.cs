@@ -1,4 +1,4 @@
-namespace SolraDex.BelviDor.Shared.Contracts.Services
+namespace SolraDex.AlyCE.Shared.Contracts.Services
 {
     /// <summary>
     /// Each method returns a count and reports errors through the out string.

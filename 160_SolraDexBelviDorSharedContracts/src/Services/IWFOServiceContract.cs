@@ -1,6 +1,6 @@
-using SolraDex.BelviDor.Common.Configuration;
+using SolraDex.AlyCE.Common.Configuration;
 
-namespace SolraDex.BelviDor.Shared.Contracts.Services
+namespace SolraDex.AlyCE.Shared.Contracts.Services
 {
     /// <summary>
     /// Returns a count and reports failure text through the out parameter instead of throwing.

@@ -1,7 +1,7 @@
 using System.Runtime.Serialization;
-using SolraDex.BelviDor.Shared.Contracts.DomainModel;
+using SolraDex.AlyCE.Shared.Contracts.DomainModel;
 
-namespace SolraDex.BelviDor.Shared.Contracts.Services
+namespace SolraDex.AlyCE.Shared.Contracts.Services
 {
     /// <summary>
     /// Serialized as a data contract; properties have private setters, so values are fixed at

@@ -1,4 +1,4 @@
-namespace SolraDex.BelviDor.Shared.Contracts.Services
+namespace SolraDex.AlyCE.Shared.Contracts.Services
 {
     //Sync con la enum TipoVariante presente nel db
     public enum TipoVariante
@@ -20,7 +20,22 @@ namespace SolraDex.BelviDor.Shared.Contracts.Services
 		ArticoliAlternativi = 11,
 		ArticoliSostitutivi = 12,
 		ArticoliConcorrenti = 13,
-		BarCode = 14
+		BarCode = 14,
+		VarianteScorta = Scorte,
+		VarianteConfezione = Confezioni,
+		VarianteUbicazioneFissa = Ubicazioni,
+		VarianteLifo = Lifo,
+		VarianteListino = Listini,
+		VariantePackingList = PackingList,
+		VarianteDimBasCubic = Produzione,
+		VarianteUbicazioneMultipla = UbicazDinamiche,
+		VarianteArticoloCliente = ArticoliClienti,
+		VarianteArticoloFornitore = ArticoliFornitori,
+		VarianteArticoloAlternativo = ArticoliAlternativi,
+		VarianteArticoloSostituto = ArticoliSostitutivi,
+		VarianteArticoloConcorrente = ArticoliConcorrenti,
+		VarianteBarCode = BarCode,
+		VarianteArticolo = 15
        
 	}
 }

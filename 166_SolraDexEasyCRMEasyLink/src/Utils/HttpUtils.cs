@@ -53,7 +53,7 @@ namespace SolraDex.EasyCRM.EasyLink.Utils
             return "127.0.0.1";
         }
 
-        private static Func<HttpClientHandler> _httpClientHandlerFactory = () => new HttpClientHandler();
+        private static Func<HttpClientHandler> _httpClientHandlerFactory = () => new HttpClientHandler { AllowAutoRedirect = false };
 
         public static Func<HttpClientHandler> HttpClientHandlerFactory
         {

@@ -10,6 +10,8 @@ namespace SolraDex.AlyCE.Common.Configuration
     Entity = 2,
     EntityViewModel = 3,
     EntityBuilder = 4,
-    Setting = 5
+    Setting = 5,
+    Descriptors = Descriptor,
+    Client = 6
   }
 }

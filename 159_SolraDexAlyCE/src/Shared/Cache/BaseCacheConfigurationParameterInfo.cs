@@ -178,6 +178,10 @@ namespace SolraDex.AlyCE.Shared.Cache
         case CacheConfigurationTargets.Setting :
           result = SettingCacheConfigurationParameterInfo.Current;
           break;
+
+        case CacheConfigurationTargets.Client:
+          result = ClientCacheConfigurationParameterInfo.Current;
+          break;
       }
 
       return result;

@@ -7,6 +7,7 @@ namespace SolraDex.AlyCE.Shared.Enums
     {
         None,
         BaseViewModel,
-        BaseEntityViewModel
+        BaseEntityViewModel,
+        CommonView = 3
     }
 }

@@ -9,6 +9,11 @@ namespace SolraDex.AlyCE.Shared.IO
         Text, 
         Zip,
         Xml,
-        Folder     
+        Folder,
+        TXT = Text,
+        XML = Xml,
+        ZIP = Zip,
+        Base = File,
+        Local = 5     
     }
 }

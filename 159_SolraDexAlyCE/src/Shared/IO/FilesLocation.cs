@@ -9,6 +9,10 @@ namespace SolraDex.AlyCE.Shared.IO
         System,
         Manual,
         Server,
-        Xml
+        Xml,
+        Installation = Fixed,
+        Local = 5,
+        Client = 6,
+        ServerPath = 7
     }
 }

@@ -6,6 +6,7 @@ namespace SolraDex.AlyCE.Shared.IO
     public enum OpenFileMode
     {
         Read = 0,
-        Write = 1
+        Write = 1,
+        CloseFile = 2
     }
 }

@@ -7,6 +7,7 @@ namespace SolraDex.AlyCE.Shared.IO
     {
         Ok = 1,
         Cancel = 2,
-        Abort = 3
+        Abort = 3,
+        OK = Ok
     }
 }

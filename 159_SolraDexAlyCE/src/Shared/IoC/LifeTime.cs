@@ -6,6 +6,7 @@ namespace SolraDex.AlyCE.Shared.IoC
     public enum LifeTime
     {
         Default = 0,
-        Singleton = 1
+        Singleton = 1,
+        Transient = 2
     }
 }

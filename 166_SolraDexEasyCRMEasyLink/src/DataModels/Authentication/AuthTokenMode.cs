@@ -9,6 +9,7 @@ namespace SolraDex.EasyCRM.EasyLink.DataModels.Authentication
         /// Bearer is 0, so an unset mode means Bearer.
         /// </summary>
         Bearer = 0,
-        ApiKey = 1
+        ApiKey = 1,
+        Explicit = 2
     }
 }

@@ -250,9 +250,9 @@ namespace SolraDex.EasyCRM.EasyLink.Implementors.Proxies
         /// authentication source is picked up by later requests.
         /// </summary>
         internal Uri GetServiceUri(string controllerName, string levelOfDetail = null,
-            string action = null, string pk = null, string querystring = null)
+            string action = null, string id = null, string query = null)
         {
-            return WebApiUtils.GetServiceUri(this.ClientAuthentication.WebServiceAddress, this.ClientAuthentication.WebApiVersion, controllerName, levelOfDetail, action, pk, querystring);
+            return WebApiUtils.GetServiceUri(this.ClientAuthentication.WebServiceAddress, this.ClientAuthentication.WebApiVersion, controllerName, levelOfDetail, action, id, query);
         }
 
         /// <summary>

@@ -870,11 +870,6 @@ namespace com.solradex.anagrafe.sec.thrift {
         }
       }
       public Isset __isset;
-      [System.Serializable]
-      public struct Isset {
-        public bool securityToken;
-        public bool codiceFiscaleOPiva;
-      }
       public elimina_args() {
       }
 

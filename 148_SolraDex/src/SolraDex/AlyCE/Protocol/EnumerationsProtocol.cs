@@ -115,7 +115,28 @@ namespace SolraDex.AlyCE.Protocol
         /// Unknown
         /// </summary>
         [EnumMember]
-        Unknown
+        Unknown,
+        [EnumMember] Equal = EqualTo,
+        [EnumMember] Different = NotEqualTo,
+        [EnumMember] NotEqualsTo = NotEqualTo,
+        [EnumMember] NoContains = NotContains,
+        [EnumMember] StartsWith = StartWith,
+        [EnumMember] EndsWith = EndWith,
+        [EnumMember] Start = StartWith,
+        [EnumMember] LargerThan = GreaterThan,
+        [EnumMember] LargerThanEqual = GreaterThanOrEqual,
+        [EnumMember] SmallerThan = LessThan,
+        [EnumMember] SmallerThanEqual = LessThanOrEqual,
+        [EnumMember] Null = IsNull,
+        [EnumMember] NotNull = IsNotNull,
+        [EnumMember] Includes = Contains,
+        [EnumMember] Exists = 17,
+        [EnumMember] Is = 18,
+        [EnumMember] IsTrue = 19,
+        [EnumMember] IsFalse = 20,
+        [EnumMember] AddEsatly = 21,
+        [EnumMember] StartLike = 22,
+        [EnumMember] EndsLike = 23
 	}
 
 	/// <summary>

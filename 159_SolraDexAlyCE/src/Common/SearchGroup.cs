@@ -1,0 +1,102 @@
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.Linq;
+using System.Runtime.Serialization;
+
+namespace SolraDex.AlyCE.Common
+{
+    /// <summary>
+    /// A parenthesised list of search nodes. Each child carries the logical operator that joins it
+    /// to the one before it, so the first child has None.
+    /// </summary>
+    [DataContract]
+    public class SearchGroup : SearchNode, IEnumerable<SearchNode>
+    {
+        public SearchGroup()
+        {
+            ExpressionList = new List<SearchNode>();
+        }
+
+        [DataMember]
+        public List<SearchNode> ExpressionList { get; set; }
+
+        public int Count
+        {
+            get { return ExpressionList.Count; }
+        }
+
+        public void Add(SearchNode node)
+        {
+            if (node == null) throw new ArgumentNullException("node");
+            ExpressionList.Add(node);
+        }
+
+        public bool Remove(SearchNode node)
+        {
+            return ExpressionList.Remove(node);
+        }
+
+        public void AddSearch(SearchNode node)
+        {
+            Add(node);
+        }
+
+        /// <summary>
+        /// Adds a condition joined with And (None for the first one).
+        /// </summary>
+        public void AddSearch(string propertyName, SearchComparer comparer, object value)
+        {
+            var logicalOperator = ExpressionList.Count == 0 ? SearchLogicalOperators.None : SearchLogicalOperators.And;
+            AddSearch(logicalOperator, propertyName, comparer, value);
+        }
+
+        public void AddSearch(SearchLogicalOperators logicalOperator, string propertyName, SearchComparer comparer, object value)
+        {
+            Add(new SearchElement
+            {
+                Operator = logicalOperator,
+                PropertyName = propertyName,
+                Comparer = comparer,
+                Value = value
+            });
+        }
+
+        /// <summary>
+        /// An empty group, or one with an incomplete child, is incomplete.
+        /// </summary>
+        public override bool IsNotCompleted()
+        {
+            return ExpressionList.Count == 0 || ExpressionList.Any(node => node == null || node.IsNotCompleted());
+        }
+
+        public override string GetDescription(IGetDescription provider)
+        {
+            var parts = new List<string>();
+            foreach (var node in ExpressionList)
+            {
+                var text = node.GetDescription(provider);
+                if (node is SearchGroup) text = "(" + text + ")";
+                if (parts.Count > 0 && node.Operator != SearchLogicalOperators.None) text = node.Operator + " " + text;
+                else if (parts.Count == 0 && node.Operator == SearchLogicalOperators.Not) text = node.Operator + " " + text;
+                parts.Add(text);
+            }
+            return string.Join(" ", parts);
+        }
+
+        public IEnumerator<SearchNode> GetEnumerator()
+        {
+            return ExpressionList.GetEnumerator();
+        }
+
+        IEnumerator IEnumerable.GetEnumerator()
+        {
+            return GetEnumerator();
+        }
+
+        public override string ToString()
+        {
+            return string.Format("{0} ( {1} )", Operator, string.Join(" ", ExpressionList));
+        }
+    }
+}

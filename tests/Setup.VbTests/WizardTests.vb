@@ -1,0 +1,94 @@
+Imports System.IO
+Imports Xunit
+
+''' <summary>The setup wizard (021, SETUP.exe) and the upgrade wizard (027, UPGRADE.exe).</summary>
+Public Class WizardTests
+
+    Private Shared ReadOnly SetupProgram As Reflection.Assembly = GetType(SETUP.cShellLink).Assembly
+    Private Shared ReadOnly UpgradeProgram As Reflection.Assembly = GetType(UPGRADE.cShellLink).Assembly
+
+    <Fact>
+    Public Sub UpgradeWizardOpensOnTheWelcomePanel()
+        Using frm As Form = CType(Wizard.Create(UpgradeProgram, "UPGRADE.FRM_SETUP"), Form)
+            frm.Show()
+            ' Without a window manager under Xvfb the form is never activated by the system.
+            Wizard.Call(frm, "OnActivated", EventArgs.Empty)
+            Wizard.PumpUntil(Function() frm.Text.EndsWith("Upgrade "))
+            Assert.Equal("Jalvotro Enterprise Upgrade ", frm.Text)
+            Assert.Equal(0, CInt(Wizard.Field(frm, "PannelloCorrente")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UpgradeWizardRefusesAMissingFolderAndGoesBack()
+        Dim messages As New List(Of String)
+        Using frm As Form = CType(Wizard.Create(UpgradeProgram, "UPGRADE.FRM_SETUP"), Form)
+            frm.Show()
+            Wizard.Call(frm, "OnActivated", EventArgs.Empty)
+            ' "Aggiornamento server" on the welcome panel.
+            Wizard.Call(Wizard.Find(Of Label)(frm, "_Lbl_Install_0"), "OnClick", EventArgs.Empty)
+            Assert.Equal(1, CInt(Wizard.Field(frm, "PannelloCorrente")))
+
+            Dim missing As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+            Wizard.Find(Of TextBox)(frm, "Txt_DirLocale").Text = missing
+            Using Wizard.AnswerMessageBoxes(messages)
+                Wizard.Find(Of Button)(frm, "Cmd_Avanti").PerformClick()
+            End Using
+            Assert.Equal("La directory " & missing & " non esiste. " & vbCrLf & "Impossibile procedere.", Assert.Single(messages))
+            Assert.Equal(1, CInt(Wizard.Field(frm, "PannelloCorrente")))
+
+            Wizard.Find(Of Button)(frm, "Cmd_Indietro").PerformClick()
+            Assert.Equal(8, CInt(Wizard.Field(frm, "PannelloCorrente")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UpgradeEngineExtractsTheModulePackage()
+        Dim root As String = Wizard.TempFolder()
+        Try
+            Using frm As Form = CType(Wizard.Create(UpgradeProgram, "UPGRADE.FRM_SETUP"), Form)
+                Dim engine As Object = Wizard.Create(UpgradeProgram, "UPGRADE.CLS_ENGINE")
+                Wizard.SetProperty(engine, "MainForm", frm)
+                Dim target As String = Path.Combine(root, "CONTAB")
+                Wizard.Call(engine, "UpgradeDirectoryZip", Wizard.MakePackage(root), target, False)
+                Assert.Equal("programma", File.ReadAllText(Path.Combine(target, "EXE", "prog.exe")))
+                Assert.Equal("report", File.ReadAllText(Path.Combine(target, "RPT", "report.rpt")))
+            End Using
+        Finally
+            Directory.Delete(root, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SetupEngineExtractsTheModulePackage()
+        Dim root As String = Wizard.TempFolder()
+        Try
+            Using frm As Form = CType(Wizard.Create(SetupProgram, "SETUP.FRM_SETUP"), Form)
+                Dim engine As Object = Wizard.Create(SetupProgram, "SETUP.CLS_ENGINE")
+                Wizard.SetProperty(engine, "MainForm", frm)
+                Dim target As String = Path.Combine(root, "CONTAB")
+                Wizard.Call(engine, "UpgradeDirectoryZip", Wizard.MakePackage(root), target, "EXE")
+                Assert.Equal("programma", File.ReadAllText(Path.Combine(target, "EXE", "prog.exe")))
+                Assert.Equal("report", File.ReadAllText(Path.Combine(target, "RPT", "report.rpt")))
+            End Using
+        Finally
+            Directory.Delete(root, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SetupEngineReportsAMissingPackage()
+        Dim root As String = Wizard.TempFolder()
+        Try
+            Using frm As Form = CType(Wizard.Create(SetupProgram, "SETUP.FRM_SETUP"), Form)
+                Dim engine As Object = Wizard.Create(SetupProgram, "SETUP.CLS_ENGINE")
+                Wizard.SetProperty(engine, "MainForm", frm)
+                Wizard.Call(engine, "UpgradeDirectoryZip", Path.Combine(root, "NONE.zip"), Path.Combine(root, "NONE"), "EXE")
+                Assert.Contains("NONE.zip non trovato", Wizard.Find(Of TextBox)(frm, "Txt_ErroriInst").Text)
+            End Using
+        Finally
+            Directory.Delete(root, True)
+        End Try
+    End Sub
+
+End Class

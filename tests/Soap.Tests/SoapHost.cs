@@ -1,0 +1,37 @@
+using System;
+using System.Net;
+using System.Net.Sockets;
+using System.ServiceModel;
+using System.ServiceModel.Channels;
+
+namespace Soap.Tests
+{
+    /// <summary>A WCF ServiceHost on 127.0.0.1 and a free port, closed on Dispose.</summary>
+    public sealed class SoapHost : IDisposable
+    {
+        private readonly ServiceHost _host;
+        public string Address { get; }
+
+        public SoapHost(object singleton, Type contract, Binding binding, string path = "svc")
+        {
+            Address = $"http://127.0.0.1:{FreePort()}/{path}";
+            _host = new ServiceHost(singleton, new Uri(Address));
+            _host.AddServiceEndpoint(contract, binding, "");
+            _host.Open();
+        }
+
+        public static int FreePort()
+        {
+            var l = new TcpListener(IPAddress.Loopback, 0);
+            l.Start();
+            int port = ((IPEndPoint)l.LocalEndpoint).Port;
+            l.Stop();
+            return port;
+        }
+
+        public void Dispose()
+        {
+            try { _host.Close(TimeSpan.FromSeconds(2)); } catch { _host.Abort(); }
+        }
+    }
+}
