@@ -129,7 +129,7 @@ namespace SolnoVio
 
       HostLog.Info($"After parser UserInteractive: {Environment.UserInteractive} RunAsConsole: {parameters.AsConsoleMode}");
       // The parameters passed here may be the ones from the file, not from the command line.
-      ServiceUtility.Startup(startupHandler: new WebApiStartupHandler(), parameters: parameters, installerName: @"SolnoVio.exe");
+      ServiceUtility.Startup(handler: new WebApiStartupHandler(), parameters: parameters, exeFileName: @"SolnoVio.exe");
       return 0;
     }
 

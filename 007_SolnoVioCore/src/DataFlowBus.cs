@@ -5,7 +5,6 @@ using System.Threading.Tasks.Dataflow;
 using System.Threading.Tasks.Schedulers;
 
 using SolraDex.FenriVia.WFO.Shared;
-using SolraDex.FenriVia.WFO.Shared.Events;
 
 using WebApi.Shared;
 

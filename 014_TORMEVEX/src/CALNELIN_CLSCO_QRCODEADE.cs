@@ -216,7 +216,7 @@ namespace TORMEVEX
 
             // Creazione client Rest
             string token = "YOUR_APP_TOKEN";
-            string webApiUri = "https://invoiceqr.example/invoiceqrserver";
+            string webApiUri = Environment.GetEnvironmentVariable("TORMEVEX_INVOICEQR_URI") ?? "https://invoiceqr.example/invoiceqrserver";
 
             var client = new RestClient(webApiUri);
             client.Proxy = webProxy;

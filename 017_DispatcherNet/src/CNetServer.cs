@@ -454,7 +454,9 @@ namespace Dispatcher.Net
             {
                 try
                 {
-                    if ((SrvThd != null) && (SrvThd.ThreadState == ThreadState.Running))
+                    // IsAlive also covers a thread waiting in WaitOne or Poll, which must see the signal before
+                    // hSignal is closed below.
+                    if ((SrvThd != null) && SrvThd.IsAlive)
                     {
                         hSignal.Set();
                         // The 1500 ms join allows for the loop's one-second poll plus the 1 ms

@@ -257,7 +257,7 @@ L_ERROR:
         s = Format$(lNumber, "00000000")
         EncryptNumber = ""
         For i = 1 To 8
-            EncryptNumber = EncryptNumber & Chr$(Asc(Mid$(NUMBER_ENCRYPT_PASSWORD, i, 1)) + Val(Mid$(s, i, 1)))
+            EncryptNumber = EncryptNumber & Chr(Asc(Mid$(NUMBER_ENCRYPT_PASSWORD, i, 1)) + Val(Mid$(s, i, 1)))
         Next i
         Exit Function
     End Function

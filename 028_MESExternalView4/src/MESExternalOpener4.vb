@@ -101,7 +101,7 @@ Public Class MESExternalOpener4
         End If
 
         FSkinAssigned = New DevExpress.ExpressApp.Utils.BoolList
-        Dim _bec As MES.Configuration.BackEndConfiguration = MES.Configuration.BackEndConfiguration.LoadFromFile(cfg, False)
+        Dim _bec As Global.MES.Configuration.BackEndConfiguration = Global.MES.Configuration.BackEndConfiguration.LoadFromFile(cfg, False)
 
 
         Dim dbUser As String = _bec.DatabaseSettings.DBUser
@@ -112,7 +112,7 @@ Public Class MESExternalOpener4
 
         Dim myXpoOS As IObjectSpaceProvider = New XPObjectSpaceProvider(New ConnectionStringDataStoreProvider(connStr), XpoTypesInfoHelper.GetTypesInfo(), XpoTypesInfoHelper.GetXpoTypeInfoSource())
 
-        DirectCast(XpoTypesInfoHelper.GetTypesInfo(), DC.TypesInfo).RegisterEntities(New Type() {GetType(MES.BusinessObjects.EM90_UTENTI)})
+        DirectCast(XpoTypesInfoHelper.GetTypesInfo(), DC.TypesInfo).RegisterEntities(New Type() {GetType(Global.MES.BusinessObjects.EM90_UTENTI)})
 
 
         _app = New AWM.BackEnd.MESWindowsFormsApplication With {.Mode = "JalvotroEnterprise"}
@@ -124,7 +124,7 @@ Public Class MESExternalOpener4
         _app.ShowViewStrategy = New AWM.BackEnd.ModalShowViewStrategy(_app)
 
         _app.SplashScreen = Nothing
-        Dim logonP As MES.Module.CustomLogonParameters = _app.Security.LogonParameters
+        Dim logonP As Global.MES.Module.CustomLogonParameters = _app.Security.LogonParameters
         logonP.InitializeBG(_app.Mode)
 
         logonP.Database = dbName

@@ -10,7 +10,7 @@ Public Class GestioneConnessioni
         ConnessioniBindingSource.DataSource = d.Load
     End Sub
 
-    Private Sub ConnessioniDataGridView_DataError(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs)
+    Private Sub ConnessioniDataGridView_DataError(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles ConnessioniDataGridView.DataError
         ' Discards the pending edit on the current row so the rejected key value is not kept.
         ConnessioniBindingSource.CurrencyManager.CancelCurrentEdit()
         e.Cancel = True

@@ -740,8 +740,8 @@ Public Class CLSFW_ADMINAUTH
     ''' </summary>
     Private Function GetProxyElements(ByVal Reverse_proxy_filepath As String) As DataObject()
         Try
-            If Not File.Exists(Reverse_proxy_filepath) Then Return Nothing
-            Dim lines = File.ReadAllLines(Reverse_proxy_filepath)
+            If Not IO.File.Exists(Reverse_proxy_filepath) Then Return Nothing
+            Dim lines = IO.File.ReadAllLines(Reverse_proxy_filepath)
             Dim dataobject(lines.Count - 1) As DataObject
             Dim riga As Integer = 0
             For Each line In lines

@@ -3,8 +3,7 @@
 ''' constants below, because registered COM clients bind to them. Changing any of them breaks
 ''' existing callers.
 ''' </summary>
-<Global.System.Runtime.InteropServices.Guid("cf1810c8-b1a9-47de-b37f-33b18d9402b0"),
- Global.Microsoft.VisualBasic.ComClass("cf1810c8-b1a9-47de-b37f-33b18d9402b0", "adf202d7-c43e-4c20-8ed2-7294b01e6963", "cc22ce18-8fb7-4514-9a46-d24fea8f300f")>
+<Global.Microsoft.VisualBasic.ComClass("cf1810c8-b1a9-47de-b37f-33b18d9402b0", "adf202d7-c43e-4c20-8ed2-7294b01e6963", "cc22ce18-8fb7-4514-9a46-d24fea8f300f")>
 Public Class CLSFW_RET_PROCEDURA
   ''' <summary>
   ''' These constants repeat the GUIDs given to ComClass. Keep both places identical.
@@ -204,8 +203,7 @@ End Class
 ''' COM-visible user entry. It is created through CLSFW_RET_PROCEDURA.AddUser and exposed through
 ''' Users.
 ''' </summary>
-<Global.System.Runtime.InteropServices.Guid("d0a7bd37-dc59-403b-bcb2-778f016bc832"),
-Global.Microsoft.VisualBasic.ComClass("d0a7bd37-dc59-403b-bcb2-778f016bc832", "229df0fc-3a02-491d-b66b-0920aebc672c", "9156e265-e7f9-4e89-9039-41351109d6e9")>
+<Global.Microsoft.VisualBasic.ComClass("d0a7bd37-dc59-403b-bcb2-778f016bc832", "229df0fc-3a02-491d-b66b-0920aebc672c", "9156e265-e7f9-4e89-9039-41351109d6e9")>
 Public Class CLSFW_USER
   Public Const ClassId As String = "d0a7bd37-dc59-403b-bcb2-778f016bc832"
   Public Const InterfaceId As String = "229df0fc-3a02-491d-b66b-0920aebc672c"
@@ -250,8 +248,7 @@ End Class
 ''' <summary>
 ''' COM-visible group entry. It is created through AddGroup and exposed through Groups.
 ''' </summary>
-<Global.System.Runtime.InteropServices.Guid("e7a7a1d6-4d8c-495c-8fe5-21e73ff77113"),
-Global.Microsoft.VisualBasic.ComClass("e7a7a1d6-4d8c-495c-8fe5-21e73ff77113", "9b43a248-ea63-4b8e-9991-2aa6f6d4f941", "a0ab1d69-8352-40c1-a03f-3756117ae5e3")>
+<Global.Microsoft.VisualBasic.ComClass("e7a7a1d6-4d8c-495c-8fe5-21e73ff77113", "9b43a248-ea63-4b8e-9991-2aa6f6d4f941", "a0ab1d69-8352-40c1-a03f-3756117ae5e3")>
 Public Class CLSFW_GROUP
   Public Const ClassId As String = "e7a7a1d6-4d8c-495c-8fe5-21e73ff77113"
   Public Const InterfaceId As String = "9b43a248-ea63-4b8e-9991-2aa6f6d4f941"
@@ -295,8 +292,7 @@ End Class
 ''' <summary>
 ''' COM-visible company entry. It carries both an id and a separate code.
 ''' </summary>
-<Global.System.Runtime.InteropServices.Guid("a1b6ea22-c78a-4229-bae3-459e29f04047"),
-Global.Microsoft.VisualBasic.ComClass("a1b6ea22-c78a-4229-bae3-459e29f04047", "03571841-b456-434a-bbdd-cbe4657cc606", "e9b00550-3f62-4f58-95b1-950f5dbf3fd5")>
+<Global.Microsoft.VisualBasic.ComClass("a1b6ea22-c78a-4229-bae3-459e29f04047", "03571841-b456-434a-bbdd-cbe4657cc606", "e9b00550-3f62-4f58-95b1-950f5dbf3fd5")>
 Public Class CLSFW_COMPANY
   Public Const ClassId As String = "a1b6ea22-c78a-4229-bae3-459e29f04047"
   Public Const InterfaceId As String = "03571841-b456-434a-bbdd-cbe4657cc606"
@@ -352,8 +348,7 @@ End Class
 ''' <summary>
 ''' COM-visible pair of application name and version number, filled by AddAppVersion.
 ''' </summary>
-<Global.System.Runtime.InteropServices.Guid("6b830d1f-719a-450b-a98b-854f203b6f36"),
-Global.Microsoft.VisualBasic.ComClass("6b830d1f-719a-450b-a98b-854f203b6f36", "83fa65cf-68a9-4278-b15b-d753311a90c7", "44b19908-5fcc-43e6-a8c4-38e96d46bbd3")>
+<Global.Microsoft.VisualBasic.ComClass("6b830d1f-719a-450b-a98b-854f203b6f36", "83fa65cf-68a9-4278-b15b-d753311a90c7", "44b19908-5fcc-43e6-a8c4-38e96d46bbd3")>
 Public Class CLSFW_VERSION
   Public Const ClassId As String = "6b830d1f-719a-450b-a98b-854f203b6f36"
   Public Const InterfaceId As String = "83fa65cf-68a9-4278-b15b-d753311a90c7"
@@ -395,8 +390,7 @@ End Class
 ''' COM-visible registry record. Every field is a string held exactly as set, with no checks on
 ''' format or length.
 ''' </summary>
-<Global.System.Runtime.InteropServices.Guid("cabe7dd4-cdfb-4c1d-9d0e-83d9c63246af"),
-Global.Microsoft.VisualBasic.ComClass("cabe7dd4-cdfb-4c1d-9d0e-83d9c63246af", "32a01427-1216-4669-8342-8bc831216d39", "38ff2dd7-5bde-4b11-81ca-4007a898764e")>
+<Global.Microsoft.VisualBasic.ComClass("cabe7dd4-cdfb-4c1d-9d0e-83d9c63246af", "32a01427-1216-4669-8342-8bc831216d39", "38ff2dd7-5bde-4b11-81ca-4007a898764e")>
 Public Class CLSFW_ANAGRAFICA
 
   Public Const ClassId As String = "cabe7dd4-cdfb-4c1d-9d0e-83d9c63246af"

@@ -129,7 +129,7 @@ Public Class MESExternalOpener5
         Dim objectSpaceProvider As IObjectSpaceProvider = New DevExpress.ExpressApp.Xpo.XPObjectSpaceProvider(dataStoreProvider, DevExpress.ExpressApp.Xpo.XpoTypesInfoHelper.GetTypesInfo(), DevExpress.ExpressApp.Xpo.XpoTypesInfoHelper.GetXpoTypeInfoSource())
 
         CType(DevExpress.ExpressApp.Xpo.XpoTypesInfoHelper.GetTypesInfo(), DevExpress.ExpressApp.DC.TypesInfo).RegisterEntities(
-        {GetType(MES.BusinessObjects.EM90_UTENTI)})
+        {GetType(Global.MES.BusinessObjects.EM90_UTENTI)})
         _app = New MESWindowsFormsApplication() With {.Mode = "JalvotroEnterprise"}
 
 

@@ -263,6 +263,63 @@ Public Class CLSFW_APPLICATION
     End Sub
 
 
+    ''' <summary>
+    ''' Starts the program on this machine: ExeCompleteName, or the one set by Open when it is "". The file to
+    ''' open (quoted) and AdditionalParameters are its arguments; with no program the file is opened by the
+    ''' program associated with it. SyncExecute waits for the program to end.
+    ''' </summary>
+    Protected Sub OpenApplication(ByVal ExeCompleteName As String)
+        Dim exe As String = If(String.IsNullOrEmpty(ExeCompleteName), pCompleteApplicationName, ExeCompleteName)
+        Dim args As String = If(pAdditionalParameters, "")
+        Try
+            proc = New Process()
+            If String.IsNullOrEmpty(exe) AndAlso pFileToOpen IsNot Nothing Then
+                proc.StartInfo = New ProcessStartInfo(pFileToOpen.CompleteFileName) With {.UseShellExecute = True}
+            Else
+                If pFileToOpen IsNot Nothing Then args = (Chr(34) & pFileToOpen.CompleteFileName & Chr(34) & " " & args).Trim()
+                proc.StartInfo = New ProcessStartInfo(exe, args) With {.UseShellExecute = False}
+            End If
+            proc.Start()
+            If pSyncExecute Then proc.WaitForExit()
+        Catch ex As Exception
+            Me.SetStatus(CLSFW_PUBLICENUM.EnumStatusType.ERRORE_AVVIO_APPLICAZIONE, _
+                 System.Reflection.MethodInfo.GetCurrentMethod.DeclaringType.Name & " : " & _
+                 System.Reflection.MethodInfo.GetCurrentMethod.Name & " : " & ex.Message)
+            Throw
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Asks the client agent to start the program (command exec; flags 0 waits for it to end) or, with no
+    ''' program, to open the file with its associated program (command shellexec). A file on this machine
+    ''' is first copied to the client's temp folder.
+    ''' </summary>
+    Protected Sub OpenRemoteApplication(ByVal ExeCompleteName As String)
+        Dim exe As String = If(String.IsNullOrEmpty(ExeCompleteName), pCompleteApplicationName, ExeCompleteName)
+        Dim file As CLSFW_FILE = pFileToOpen
+        If file IsNot Nothing AndAlso file.Position = CLSFW_PUBLICENUM.EnumResourcePosition.SERVER Then file = CopyFileToClient()
+        Try
+            ConnectWebMode()
+            Dim cmd As String
+            If String.IsNullOrEmpty(exe) AndAlso file IsNot Nothing Then
+                cmd = New CLSFW_JSONPARSER.CMD_WebSGDOpenDefaultApp(Handle, GetNewReqID(), UnNormalizePath(file.CompleteFileName, False)).GetSerializedObject()
+            Else
+                Dim line As String = Chr(34) & UnNormalizePath(exe, False) & Chr(34)
+                If file IsNot Nothing Then line &= " " & Chr(34) & UnNormalizePath(file.CompleteFileName, False) & Chr(34)
+                If Not String.IsNullOrEmpty(pAdditionalParameters) Then line &= " " & pAdditionalParameters
+                cmd = New CLSFW_JSONPARSER.CMD_WebSGDOpenApp(Handle, GetNewReqID(), line, If(pSyncExecute, 0, 1)).GetSerializedObject()
+            End If
+            If CLSFW_JSONPARSER.DeserializeResponse(SendWebSGDCommand(cmd, False)).status <> 1 Then
+                Me.SetStatus(CLSFW_PUBLICENUM.EnumStatusType.ERRORE_AVVIO_APPLICAZIONE, _
+                     System.Reflection.MethodInfo.GetCurrentMethod.DeclaringType.Name & " : " & _
+                     System.Reflection.MethodInfo.GetCurrentMethod.Name & " : il client non ha avviato " & exe)
+                Throw New Exception("CLSFW_APPLICATION: il client non ha avviato l'applicazione")
+            End If
+        Finally
+            DisconnectWebMode()
+        End Try
+    End Sub
+
     Public Overloads Sub Dispose()
         Me.ResetStatus()
         Me.Dispose(True)

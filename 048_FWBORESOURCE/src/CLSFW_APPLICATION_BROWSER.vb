@@ -59,6 +59,32 @@ Public Class CLSFW_APPLICATION_BROWSER
     End Sub
 
 
+    ''' <summary>
+    ''' The program that opens http addresses (HKEY_CLASSES_ROOT\http\shell\open\command), without its
+    ''' arguments. A Unix client counts as installed and gets no path.
+    ''' </summary>
+    Protected Overrides Function CheckApplicationPath() As String
+        Dim cAppPath As String = ""
+        Try
+            If Me.IsUnixClient Then
+                pIsInstalled = True
+                Return ""
+            End If
+            Registry = New CLSFW_REGISTRY
+            cAppPath = Registry.ReadRegistryValue("HKEY_CLASSES_ROOT\http\shell\open\command", "").Trim()
+            If cAppPath.StartsWith(Chr(34)) Then
+                cAppPath = cAppPath.Substring(1, cAppPath.IndexOf(Chr(34), 1) - 1)
+            ElseIf cAppPath.Contains(" ") Then
+                cAppPath = cAppPath.Substring(0, cAppPath.IndexOf(" "c))
+            End If
+            pIsInstalled = (cAppPath <> "")
+        Catch ex As Exception
+            SetStatus(CLSFW_PUBLICENUM.EnumStatusType.ERRORE_SCONOSCIUTO, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name & " : " & Reflection.MethodBase.GetCurrentMethod().Name & " : " & ex.Message)
+            Throw ex
+        End Try
+        Return cAppPath
+    End Function
+
     'COM Visible methods
     Public Overloads Sub Dispose()
         Me.Dispose(True)

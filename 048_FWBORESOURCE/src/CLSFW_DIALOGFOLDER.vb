@@ -149,6 +149,19 @@ Partial Public Class CLSFW_DIALOGFOLDER
 
     End Function
 
+    ''' <summary>The folder dialog of this machine; the chosen folder goes to ReturnedValue.</summary>
+    Protected Overrides Sub ShowLocalDialog()
+        dlg = New System.Windows.Forms.FolderBrowserDialog()
+        dlg.Description = MyBase.Title
+        dlg.SelectedPath = MyBase.DirectoryDefault
+        If dlg.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+            ReturnedValue = dlg.SelectedPath
+            Action = CLSFW_PUBLICENUM.EnumUserAction.OK
+        Else
+            Action = CLSFW_PUBLICENUM.EnumUserAction.CANCEL
+        End If
+    End Sub
+
     ' ******************************************************************************************
     ' End Private Functions
     ' __________________________________________________________________________________________

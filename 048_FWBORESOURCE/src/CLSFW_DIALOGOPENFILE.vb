@@ -199,6 +199,23 @@ Partial Public Class CLSFW_DIALOGOPENFILE
 
     End Function
 
+    ''' <summary>The open-file dialog of this machine; the chosen file goes to ReturnedValue.</summary>
+    Protected Overrides Sub ShowLocalDialog()
+        dlg = New System.Windows.Forms.OpenFileDialog()
+        dlg.Title = MyBase.Title
+        dlg.InitialDirectory = MyBase.DirectoryDefault
+        dlg.DefaultExt = MyBase.ExtensionDefault
+        dlg.Filter = GetFilterString()
+        dlg.FilterIndex = MyBase.FilterDefault
+        dlg.FileName = MyBase.DefaultFileName
+        If dlg.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+            ReturnedValue = dlg.FileName
+            Action = CLSFW_PUBLICENUM.EnumUserAction.OK
+        Else
+            Action = CLSFW_PUBLICENUM.EnumUserAction.CANCEL
+        End If
+    End Sub
+
     ' ******************************************************************************************
     ' End Private Functions
     ' __________________________________________________________________________________________

@@ -159,6 +159,24 @@ Public Class CLSFW_DIALOGSAVEFILE
 
 
     End Function
+
+    ''' <summary>The save-file dialog of this machine; the chosen file goes to ReturnedValue.</summary>
+    Protected Overrides Sub ShowLocalDialog()
+        dlg = New SaveFileDialog()
+        dlg.Title = Title
+        dlg.InitialDirectory = MyBase.DirectoryDefault
+        dlg.DefaultExt = ExtensionDefault
+        dlg.Filter = GetFilterString()
+        dlg.FilterIndex = FilterDefault
+        dlg.FileName = MyBase.DefaultFileName
+        dlg.OverwritePrompt = OverwritePrompt
+        If dlg.ShowDialog() = DialogResult.OK Then
+            ReturnedValue = dlg.FileName
+            Action = CLSFW_PUBLICENUM.EnumUserAction.OK
+        Else
+            Action = CLSFW_PUBLICENUM.EnumUserAction.CANCEL
+        End If
+    End Sub
     Public Property OverwritePrompt As Boolean
         Get
             Return pOverwritePrompt

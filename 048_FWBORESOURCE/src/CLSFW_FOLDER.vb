@@ -124,7 +124,7 @@ Public Class CLSFW_FOLDER
     ''' + "a\b" creates "\\srv\share\a" and then "\\srv\share\a\b".
     ''' </summary>
     Private Sub CreateRemoteDir(Path As String, RelativePath As String)
-        Dim res As JSONRESPONSE
+        Dim res As CLSFW_JSONPARSER.WebSGDResponse
         Dim CMD As CLSFW_JSONPARSER.CMD_WebSGDCreateDir
 
         If Not Path.EndsWith("\") Then
@@ -169,12 +169,12 @@ Public Class CLSFW_FOLDER
         End Try
     End Sub
     Private Sub DeleteRemoteFolder(Optional Recursive As Boolean = True)
-        Dim res As JSONRESPONSE
+        Dim res As CLSFW_JSONPARSER.WebSGDResponse
         Dim CMD As CLSFW_JSONPARSER.CMD_WebSGDDeleteDir
 
         Try
             CMD = New CLSFW_JSONPARSER.CMD_WebSGDDeleteDir(Handle, GetNewReqID, UnNormalizePath(Root, False), Recursive)
-            res = CLSFW_JSONPARSER.DeserializeResponse(CMD.GetSerializedObject())
+            res = CLSFW_JSONPARSER.DeserializeResponse(SendWebSGDCommand(CMD.GetSerializedObject(), False))
             If res.status <> 1 Then
                 SetStatus(EnumStatusType.IMPOSSIBILE_CANCELLARE_CARTELLA, System.Reflection.MethodInfo.GetCurrentMethod.DeclaringType.Name & " : " & System.Reflection.MethodInfo.GetCurrentMethod.Name & " : " & "Impossibile cancellare la cartella")
                 Throw New Exception("CLSFW_FOLDER: Impossibile cancellare la cartella")
@@ -208,6 +208,58 @@ Public Class CLSFW_FOLDER
             If Me.RaiseException Then Throw ex
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Root is Path plus RelativePath. Position stays as the constructor set it: the client's in web
+    ''' mode, as for a folder chosen in the client's dialog.
+    ''' </summary>
+    Public Sub InitializeFromPath(Path As String, Optional RelativePath As String = "")
+        Try
+            ResetStatus()
+            pRelativePath = RelativePath
+            InitialPath = NormalizePath(Path, False)
+            SetRoot(AddRelativePath(InitialPath, RelativePath))
+            TempRoot = Root
+            Visibility = ResourceVisibility.EVERYONE
+            FileInfo = Nothing
+        Catch ex As Exception
+            SetStatus(EnumStatusType.ERRORE_SCONOSCIUTO, System.Reflection.MethodInfo.GetCurrentMethod.DeclaringType.Name & " : " & System.Reflection.MethodInfo.GetCurrentMethod.Name & " : " & ex.Message)
+            If Me.RaiseException Then Throw ex
+        End Try
+    End Sub
+
+    ''' <summary>Creates Path\RelativePath on this machine, or through the client agent for a CLIENT folder.</summary>
+    Private Sub CreateDir(Path As String, RelativePath As String)
+        If Position = EnumResourcePosition.CLIENT Then
+            CreateRemoteDir(UnNormalizePath(Path, False), RelativePath)
+        Else
+            CreateLocalDir()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Deletes the folder (with its content when Recursive), here or through the client agent. False and
+    ''' the status when it could not be deleted; the error is thrown only when RaiseException is set.
+    ''' </summary>
+    Public Function DeleteFolder(Optional Recursive As Boolean = True) As Boolean
+        Try
+            ResetStatus()
+            If Position = EnumResourcePosition.CLIENT Then
+                Try
+                    ConnectWebMode()
+                    DeleteRemoteFolder(Recursive)
+                Finally
+                    DisconnectWebMode()
+                End Try
+            Else
+                DeleteLocalFolder(Recursive)
+            End If
+            Return True
+        Catch ex As Exception
+            If Me.RaiseException Then Throw ex
+            Return False
+        End Try
+    End Function
 
     Public ReadOnly Property Path As String
         Get
@@ -282,7 +334,12 @@ Public Class CLSFW_FOLDER
             Dim sb = New StringBuilder()
             ' The return value is ignored, so if the call fails (for example when the path does
             ' not exist) the result is an empty string.
-            GetShortPathName(Me.Path, sb, 255)
+            Try
+                GetShortPathName(Me.Path, sb, 255)
+            Catch ex As Exception When TypeOf ex Is DllNotFoundException OrElse TypeOf ex Is EntryPointNotFoundException
+                ' No kernel32 (not Windows): paths there have no short form.
+                sb.Append(Me.Path)
+            End Try
             ServerAbsoluteShortPath = sb.ToString()
         End Get
     End Property

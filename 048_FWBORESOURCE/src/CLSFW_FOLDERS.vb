@@ -33,7 +33,7 @@ Public Class CLSFW_FOLDERS
         Me.New()
         Me.RaiseException = pRaiseException
     End Sub
-    Public Sub Dispose()
+    Public Overloads Sub Dispose()
         Dispose(True)
         GC.SuppressFinalize(Me)
     End Sub

@@ -452,7 +452,7 @@ Public Class CLSFW_LOG
     ''' </summary>
     Private Function GetParameter(ByVal Name As String, ByVal value As Object, Optional ByVal Direction As ParameterDirection = ParameterDirection.Input) As System.Data.Common.DbParameter
 
-        If pDatabase.Driver = DatabaseDriver.SQL Then
+        If pDatabase.Driver = EnumDataBaseDriver.SQLSERVER Then
             Dim cmd As New SqlClient.SqlParameter(Name, value)
             cmd.Direction = Direction
             Return cmd
@@ -462,7 +462,7 @@ Public Class CLSFW_LOG
         End If
     End Function
     Private Function GetParameter(ByVal Name As String, ByVal type As SqlDbType, Optional ByVal Direction As ParameterDirection = ParameterDirection.Input) As System.Data.Common.DbParameter
-        If pDatabase.Driver = DatabaseDriver.SQL Then
+        If pDatabase.Driver = EnumDataBaseDriver.SQLSERVER Then
             Dim cmd As New SqlClient.SqlParameter(Name, type)
             cmd.Direction = Direction
             Return cmd

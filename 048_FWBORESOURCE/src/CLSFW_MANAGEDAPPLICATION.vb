@@ -105,7 +105,7 @@ End Sub
 Protected Sub SetPropertyFromResource(ByRef Resource As CLSFW_MANAGEDAPPLICATION)
     ' Copies the base properties and the installed flag from another instance without
     ' repeating the path check.
-    MyBase.SetPropertyFromResource(Resource)
+    MyBase.SetPropertyFromResource(CType(Resource, CLSFW_APPLICATION))
     pIsInstalled = Resource.IsInstalled
 End Sub
 #End Region

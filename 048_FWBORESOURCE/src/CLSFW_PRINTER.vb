@@ -1090,6 +1090,66 @@ Public Class CLSFW_PRINTER
     ''' Manage print of server querying the client to print with attached printer
     ''' if not connected to a client this function will rain a silent error
     ''' </summary>
+    ''' <summary>The position a printer can have: the requested one in web mode, this machine otherwise.</summary>
+    Private Function GetPosition(ByVal Requested As CLSFW_PUBLICENUM.EnumResourcePosition) As CLSFW_PUBLICENUM.EnumResourcePosition
+        Return If(WebMode, Requested, CLSFW_PUBLICENUM.EnumResourcePosition.SERVER)
+    End Function
+
+    ''' <summary>
+    ''' Puts the default printer's name in PrinterName: the client's (command enum_printers) for a CLIENT
+    ''' printer, this machine's otherwise. False when there is none.
+    ''' </summary>
+    Private Function GetDefaultPrinter(ByRef PrinterName As String) As Boolean
+        If Position = CLSFW_PUBLICENUM.EnumResourcePosition.CLIENT Then
+            Try
+                ConnectWebMode()
+                Dim cmd As New CLSFW_JSONPARSER.CMD_WebSGDEnumPrinters(Handle, GetNewReqID(), "")
+                Dim rsp As CLSFW_JSONPARSER.WebSGDResponseEnumPrinters = CLSFW_JSONPARSER.DeserializeResponseEnumPrinters(SendWebSGDCommand(cmd.GetSerializedObject(), False))
+                If rsp.status = 1 AndAlso rsp.ret IsNot Nothing Then
+                    For Each p As CLSFW_JSONPARSER.ResponseEnumPrinters In rsp.ret
+                        If p.IsDefault Then
+                            PrinterName = p.printer
+                            Return True
+                        End If
+                    Next
+                End If
+                Return False
+            Finally
+                DisconnectWebMode()
+            End Try
+        End If
+        Dim settings As New System.Drawing.Printing.PrinterSettings()
+        PrinterName = settings.PrinterName
+        Return settings.IsDefaultPrinter AndAlso Not String.IsNullOrEmpty(PrinterName)
+    End Function
+
+    ''' <summary>
+    ''' Asks the client agent to print the PDF (command print_pdf); a file of this machine is first copied to
+    ''' the client's temp folder.
+    ''' </summary>
+    Private Sub RemotePrint(ByVal PDFFile As CLSFW_FILE, ByVal Copies As Integer, ByVal PrintRange As String)
+        Dim file As CLSFW_FILE = PDFFile
+        If file.Position = CLSFW_PUBLICENUM.EnumResourcePosition.SERVER Then
+            file = New CLSFW_FILE()
+            file.InitializeFromSystemFolder(CLSFW_PUBLICENUM.EnumSystemPath.USERTEMP, PDFFile.FileName)
+            PDFFile.CopyTo(file, True)
+            If PDFFile.Status <> CLSFW_PUBLICENUM.EnumStatusType.OK Then Throw New Exception(PDFFile.StatusDescription)
+        End If
+        Try
+            ConnectWebMode()
+            Dim cmd As New CLSFW_JSONPARSER.CMD_WebSGDPrintPDF(Handle, GetNewReqID(), pPrinterName, UnNormalizePath(file.CompleteFileName, False))
+            cmd.parameters.copies = Copies
+            cmd.parameters.pageRange = PrintRange
+            If CLSFW_JSONPARSER.DeserializeResponse(SendWebSGDCommand(cmd.GetSerializedObject(), False)).status <> 1 Then
+                SetStatus(CLSFW_PUBLICENUM.EnumStatusType.STAMPANTE_IMPOSSIBILE_STAMPARE_PDF, _
+                    Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name & " : " & Reflection.MethodBase.GetCurrentMethod().Name & " : il client non ha stampato il PDF")
+                Throw New Exception("CLSFW_PRINTER: il client non ha stampato il PDF")
+            End If
+        Finally
+            DisconnectWebMode()
+        End Try
+    End Sub
+
     Public Sub PrintPDFToClient(PDFFile As CLSFW_FILE, _
                          Optional Copies As Integer = 1, _
                          Optional PrintRange As String = "")

@@ -175,6 +175,14 @@ Partial Public Class CLSFW_PRINTERS
     ''' Funzione di libreria sconsigliata. Utilizzare invece la funzione GetPrinters
     ''' basata su Async.
     ''' </summary>
+    ''' <summary>Index of the printer with that name (case ignored); -1 when there is none.</summary>
+    Private Function FindPrinterByName(ByVal PrinterName As String) As Integer
+        For i As Integer = 0 To Resource.Count - 1
+            If String.Equals(CType(Resource(i), CLSFW_PRINTER).PrinterName, PrinterName, StringComparison.OrdinalIgnoreCase) Then Return i
+        Next
+        Return -1
+    End Function
+
     Public Function GetPrinterByName(ByVal PrinterName As String) As CLSFW_PRINTER
 
 

@@ -77,7 +77,7 @@ Public Class CLSFW_SERVERAPPLICATION
         ' Shadows hides rather than overrides, so a caller holding a base-class reference reaches
         ' the base Dispose instead. SuppressFinalize comes after cleanup so the runtime skips
         ' finalizing this instance.
-        Dispose(True)
+        MyBase.Dispose(True)
         GC.SuppressFinalize(Me)
     End Sub
 

@@ -46,7 +46,7 @@ Public Class CLSFW_SERVERREGISTRY
         ' Shadows hides rather than overrides, so a caller holding a base-class reference reaches
         ' the base Dispose instead. SuppressFinalize comes after cleanup so the runtime skips
         ' finalizing this instance.
-        Dispose(True)
+        MyBase.Dispose(True)
         GC.SuppressFinalize(Me)
     End Sub
 

@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Text
 Imports FWBO_CLIENTRESOURCE
 Imports FWBO_WEBSGD
-Imports FWBO_WEBSGD.CLSFW_JSONPARSER
+Imports FWBO_RESOURCE.CLSFW_JSONPARSER
 Imports FWBO_RESOURCE.CLSFW_PUBLICENUM
 Imports System.Reflection
 

@@ -6,13 +6,13 @@ using System.IO;
 using System.Xml;
 using RestSharp;
 using Solradex.LU;
-using SolraDex.Belnerix.Security;
-using SolraDex.Belnerix.GDPR.IO.Swagger.Api;
-using SolraDex.Belnerix.GDPR.IO.Swagger.Client;
+using SolraDex.Alyante.Security;
+using SolraDex.Alyante.GDPR.IO.Swagger.Api;
+using SolraDex.Alyante.GDPR.IO.Swagger.Client;
 
-using SolraDex.Belnerix.GDPR.IO.Swagger.Model;
+using SolraDex.Alyante.GDPR.IO.Swagger.Model;
 
-namespace SolraDex.Belnerix.GDPR
+namespace SolraDex.Alyante.GDPR
 {
     public static class LogPrivacy
     {

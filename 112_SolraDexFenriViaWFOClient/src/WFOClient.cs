@@ -510,7 +510,7 @@ namespace SolraDex.FenriVia.WFO.Client
         /// </summary>
         void SaveSubscription(int idSubscription)
         {
-            var s = new SolraDex.Belnerix.Security.PasswordStorage();
+            var s = new SolraDex.Alyante.Security.PasswordStorage();
 
             OpenConnection();
 

@@ -210,6 +210,9 @@ namespace SolraDex.FenriVia.WFO.MonEngine
 
             RestClient client = new RestClient();
 
+            // RestSharp 106.10 and later leave a new request without a JSON serializer.
+            request.JsonSerializer = new RestSharp.Serialization.Json.JsonSerializer();
+
             // The key arguments are sent as a JSON object mapping property name to value, built in
             // ValorizzaArgomenti.
             string sKeyArgvalue = request.JsonSerializer.Serialize(gdiKeyArgValues);

@@ -167,6 +167,8 @@ namespace SolraDex.FenriVia.WFO.MonEngine
             body.azienda = company;
             body.applicativo = APPID;
 
+            // RestSharp 106.10 and later leave a new request without a JSON serializer.
+            request.JsonSerializer = request.JsonSerializer ?? new RestSharp.Serialization.Json.JsonSerializer();
             // The body is serialized with the request's own JSON serializer and then sent as the
             // raw request body.
             return Execute<T>(request, request.JsonSerializer.Serialize(body));
@@ -192,6 +194,7 @@ namespace SolraDex.FenriVia.WFO.MonEngine
             request.AddHeader("X-TS-TOKEN", tokenAuth);
             request.AddHeader("Content-Type", "application/json; charset=utf-8");
             request.Method = Method.POST;
+            request.JsonSerializer = request.JsonSerializer ?? new RestSharp.Serialization.Json.JsonSerializer();
             request.JsonSerializer.ContentType = "application/json; charset=utf-8";
 
             logger.Trace($"request: {request.Resource} body: {jsonString}");

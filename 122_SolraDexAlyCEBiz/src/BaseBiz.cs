@@ -2,6 +2,7 @@
 
 using System;
 using System.Collections.Generic;
+using System.ComponentModel;
 using System.Diagnostics.CodeAnalysis;
 using System.Linq;
 using System.Transactions;
@@ -453,7 +454,7 @@ namespace SolraDex.AlyCE.Biz
  /// </summary>
  protected void VerifyInfrastructurePrecondition(TEntity item)
  {
- IEntityDescriptor bizEntity = _descriptorProvider.FindDescriptorsFromRootEntityName(typeof(TEntity).Name).BizDescriptor;
+ IBizDescriptor bizEntity = _descriptorProvider.FindDescriptorsFromRootEntityName(typeof(TEntity).Name).BizDescriptor;
 
  // only to check the validity of metadata
  // we haven't to verify semantic content

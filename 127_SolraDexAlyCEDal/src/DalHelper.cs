@@ -224,9 +224,9 @@ namespace SolraDex.AlyCE.Dal
                     order = keys.ToDictionary(key => key, key => SearchResultOrderMode.Asc);
                 }
             }
-            // The order mode is written via ToString, so the enum names must be valid SQL keywords
-            // such as Asc.
-            string orders = string.Join(", ", order.Select(p => string.Format("[{0}] {1}", p.Key.PropertyDBMapDescriptor.FieldName, p.Value)));
+            // The order mode is written as the SQL keyword ASC or DESC (the enum has other names
+            // for the same values).
+            string orders = string.Join(", ", order.Select(p => string.Format("[{0}] {1}", p.Key.PropertyDBMapDescriptor.FieldName, p.Value == SearchResultOrderMode.DESC ? "DESC" : "ASC")));
             return string.Format(" ORDER BY {0}", orders);
         }
 

@@ -97,7 +97,7 @@ namespace SolraDex.AlyCE.DomainModel
       return (OriginalValues.TryGetValue(propertyName, out value));
     }
 
-    internal override void InitializeWithDefaults()
+    public override void InitializeWithDefaults()
     {
       base.InitializeWithDefaults();
       ((IOriginalValueTrackingEntity)this).IsTrackingOriginalValueEnabled = true;

@@ -35,7 +35,7 @@ namespace Solradex.WcfLClient {
         }
 
         private static FindResponse FindService(int maxResults, TimeSpan duration) {
-            DiscoveryClient discoveryClient = new DiscoveryClient(new UdpDiscoveryEndpoint());
+            DiscoveryClient discoveryClient = new DiscoveryClient(CreateDiscoveryEndpoint());
             // find tutti i servizi di un determinato tipo che sono sul multicast ip 
             FindCriteria findCriteria = FindCriteria.CreateMetadataExchangeEndpointCriteria(typeof(ITSLicenceService));
             findCriteria.MaxResults = maxResults;
@@ -43,6 +43,16 @@ namespace Solradex.WcfLClient {
             // Synchronous call (Versione async anche presente)
             FindResponse findResult = discoveryClient.Find(findCriteria);
             return findResult;
+        }
+
+        // Il probe va all'indirizzo multicast di WS-Discovery, o all'indirizzo dato dal setting
+        // LicenceDiscoveryAddress (appSettings), ad es. soap.udp://127.0.0.1:3702
+        private static UdpDiscoveryEndpoint CreateDiscoveryEndpoint() {
+            string address = System.Configuration.ConfigurationManager.AppSettings["LicenceDiscoveryAddress"];
+            if (string.IsNullOrEmpty(address)) {
+                return new UdpDiscoveryEndpoint();
+            }
+            return new UdpDiscoveryEndpoint(DiscoveryVersion.WSDiscovery11, new Uri(address));
         }
 
     }

@@ -4,6 +4,7 @@ using SolraDex.AlyCE.Common.Authentication;
 using SolraDex.AlyCE.Common.Diagnostics;
 using SolraDex.AlyCE.Common.Messages;
 using SolraDex.AlyCE.Common.Session;
+using SolraDex.AlyCE.MetaData.DescriptorsProvider;
 using SolraDex.AlyCE.Shared.Contracts;
 using SolraDex.AlyCE.Shared.Diagnostics;
 using SolraDex.AlyCE.Shared.IO;
@@ -71,6 +72,15 @@ namespace SolraDex.AlyCE.Services
         public static IFileSystem FileSystem
         {
             get { return InternalFileSystem.Value; }
+        }
+
+        /// <summary>
+        /// The metadata: biz, entity and property descriptors, range values, saved queries
+        /// (SolraDex.AlyCE.MetaData, read from the metadata tables and cached).
+        /// </summary>
+        public static IDescriptorProvider DescriptorProvider
+        {
+            get { return MetaData.Descriptors.DescriptorProvider.Instance; }
         }
 
         /// <summary>

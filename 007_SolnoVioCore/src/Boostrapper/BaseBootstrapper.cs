@@ -9,7 +9,6 @@ using Nancy;
 using Nancy.Bootstrapper;
 using Nancy.Gzip;
 using Nancy.Extensions;
-using Nancy.Session;
 using Nancy.Security;
 using SolnoVio.Core.Authentication.Infrastructure.DataBase;
 using WebApi.Shared;

@@ -6,7 +6,6 @@ using SolnoVio.Core.Module;
 using Nancy;
 using Nancy.Bootstrapper;
 using Nancy.Conventions;
-using Nancy.Json;
 using Nancy.TinyIoc;
 using Newtonsoft.Json;
 using Nancy.Swagger.Modules;

@@ -7,7 +7,7 @@ using SolnoVio.Core.Authentication.Infrastructure.DataBase;
 using SolnoVio.Core.Module;
 using Nancy.TinyIoc;
 using WebApi.Shared;
-using DataFlowBus = Alyante.Health.DataFlowBus;
+using DataFlowBus = SolnoVio.Core.DataFlowBus;
 
 namespace SolnoVio.Core.Boostrapper
 {

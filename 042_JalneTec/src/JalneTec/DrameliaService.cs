@@ -37,7 +37,7 @@ namespace JalneTec
         public DrameliaService()
         {
             DrameliaClient = new RestClient();
-            DrameliaClient.BaseUrl = new Uri(DrameliaUrl);
+            DrameliaClient.BaseUrl = new Uri(Environment.GetEnvironmentVariable("JALNETEC_DRAMELIA_URI") ?? DrameliaUrl);
             // Sets the process-wide TLS versions; this overwrites any value set earlier, including
             // the wrapper's.
             ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls11 | SecurityProtocolType.Tls12;

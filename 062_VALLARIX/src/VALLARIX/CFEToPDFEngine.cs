@@ -1116,7 +1116,7 @@ namespace VALLARIX
                 }
 
 
-                RestClient restClient = new RestClient("https://fpr2html-prod.example/Rest");
+                RestClient restClient = new RestClient(Environment.GetEnvironmentVariable("VALLARIX_FPR2HTML_URI") ?? "https://fpr2html-prod.example/Rest");
                 restClient.Proxy = proxy;
 
                 restClient.AddDefaultHeader("Content-Type", "application/json");

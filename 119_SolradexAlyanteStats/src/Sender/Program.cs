@@ -6,12 +6,9 @@ using System.Data.SqlClient;
 using System.Xml.Serialization;
 using Solradex.Alyante.Stats.Utils;
 using System.Runtime.InteropServices;
-using SolraDex.Alyante.Stats.InfoStat;
 using Solradex.Alyante.Stats.InfoSender;
-using InfoSender;
 using Solradex.Alyante.Stats.Sender.Log;
 using Solradex.Alyante.Stats.Sender.Response;
-using Solradex.Alyante.Stats.BO.Loader;
 using SolraDex.Alyante.Security;
 using EVSAVAN;
 

@@ -128,7 +128,7 @@ namespace SolraDex.AlyCE.MetaData.Descriptors
         /// </summary>
         /// <param name="metaBiz">The metaBiz<see cref="MetaData.MetaBiz"/></param>
         /// <returns>The <see cref="BizDescriptor"/></returns>
-        private BizDescriptor FillBizDescriptor(MetaData.MetaBiz metaBiz)
+        private BizDescriptor FillBizDescriptor(MetaBiz metaBiz)
         {
             // Missing or removed biz metadata returns null instead of throwing, so callers must
             // check the result.
@@ -390,7 +390,7 @@ namespace SolraDex.AlyCE.MetaData.Descriptors
             {
                 // A relation with the same name and dependent entity that is already attached is
                 // skipped, so building the same descriptor twice does not duplicate relations.
-                if (entityDescriptor.ExternalRelations.Any(r => r.RelationName == externalRelation.ExternalRelationName && r.DependentEntityDescriptor.EntityName == externalRelation.ExternalEntityName))
+                if (entityDescriptor.ExternalRelations.Any<RelationDescriptor>(r => r.RelationName == externalRelation.ExternalRelationName && r.DependentEntityDescriptor.EntityName == externalRelation.ExternalEntityName))
                 {
                     continue;
                 }
@@ -499,7 +499,7 @@ namespace SolraDex.AlyCE.MetaData.Descriptors
                 var relationDescriptor = childExternalRelation.Item1;
 
                 var parent = childExternalRelation.Item2;
-                var ed = entityDescriptor.ExternalRelations.SingleOrDefault(er => er.DependentEntityDescriptor.EntityName == parent.ExternalEntityName &&
+                var ed = entityDescriptor.ExternalRelations.SingleOrDefault<RelationDescriptor>(er => er.DependentEntityDescriptor.EntityName == parent.ExternalEntityName &&
                                                                                 er.RelationName == parent.ExternalRelationName);
 
                 ed.AddChildRelation(relationDescriptor);
@@ -565,7 +565,7 @@ namespace SolraDex.AlyCE.MetaData.Descriptors
 
             foreach (var internalRel in metaEntity.InternalRelationsWhenPrincipal)
             {
-                if (entityDescriptor.InternalRelations.Any(
+                if (entityDescriptor.InternalRelations.Any<RelationDescriptor>(
                     r =>
                         r.RelationName == internalRel.InternalRelationName
                         && r.DependentEntityDescriptor.EntityName == internalRel.DependentEntityName))
@@ -575,7 +575,7 @@ namespace SolraDex.AlyCE.MetaData.Descriptors
 
                 // This check is the same as the one above, so it never skips a relation that the
                 // first check let through.
-                if (entityDescriptor.InternalRelations.Any(
+                if (entityDescriptor.InternalRelations.Any<RelationDescriptor>(
                     r =>
                         r.RelationName == internalRel.InternalRelationName
                         && r.DependentEntityDescriptor.EntityName == internalRel.DependentEntityName))

@@ -4,31 +4,7 @@ using SolraDex.AlyCE.Common.Messages;
 
 namespace SolraDex.AlyCE.DomainModel.Validations
 {
-    /// <summary>
-    /// Trim modes checked by TrimAttribute; None disables the check.
-    /// </summary>
-    public enum TrimTypes
-    {
-        /// <summary>
-        /// Left and right strings must be trimmed
-        /// </summary>
-        Both = 1,
-
-        /// <summary>
-        /// only left string must be trimmed
-        /// </summary>
-        LeftOnly = 2,
-
-        /// <summary>
-        /// only right string must be trimmed
-        /// </summary>
-        RightOnly = 3,
-
-        /// <summary>
-        /// No string must be checked
-        /// </summary>
-        None = 0
-    }
+    // The trim modes are SolraDex.AlyCE.DomainModel.TrimTypes, the ones the metadata stores.
     public class TrimAttribute : AlyCEValidationAttribute
     {
         /// <summary>

@@ -63,6 +63,35 @@ namespace SolraDex.AlyCE.DomainModel.Validations
             this.decimalPlaces = decimalPlaces;
         }
 
+        /// <summary>
+        /// For the named form: [WellFormedNumber(IntegerDigits = 8, DecimalDigits = 2)].
+        /// </summary>
+        public WellFormedNumberAttribute()
+        {
+        }
+
+        /// <summary>
+        /// The digits allowed before the decimal point: the precision less the decimal places.
+        /// </summary>
+        public int IntegerDigits
+        {
+            get { return this.precisionDigits - this.decimalPlaces; }
+            set { this.precisionDigits = value + this.decimalPlaces; }
+        }
+
+        /// <summary>
+        /// The decimal places allowed; the integer digits stay as they were.
+        /// </summary>
+        public int DecimalDigits
+        {
+            get { return this.decimalPlaces; }
+            set
+            {
+                this.precisionDigits += value - this.decimalPlaces;
+                this.decimalPlaces = value;
+            }
+        }
+
 		/// <summary>
 		/// Restituisce il codice di validazione associato all'attributo.
 		/// </summary>

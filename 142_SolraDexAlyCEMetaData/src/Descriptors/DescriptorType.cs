@@ -44,5 +44,14 @@ namespace SolraDex.AlyCE.MetaData.Descriptors
         [EnumMember]
         Identity = 1,
 
+        /// <summary>
+        /// A value the database computes.
+        /// </summary>
+        [EnumMember]
+        Calculated = 2,
+
+        // The names the data layer and the tools use: the identity column is the row's pointer.
+        Pointer = Identity,
+        Null = None,
     }
 }

@@ -218,7 +218,7 @@ namespace SolraDex.AlyCE.MetaData.Descriptors
             get
             {
                 var orderingInfoRowNumberProperty = this.OrderingInfos.Single(p => p.IsRowNumber);
-                return this.Properties.Single(p => p.PropertyName == orderingInfoRowNumberProperty.PropertyName);
+                return this.Properties.Single<PropertyDescriptor>(p => p.PropertyName == orderingInfoRowNumberProperty.PropertyName);
             }
         }
 
@@ -315,7 +315,7 @@ namespace SolraDex.AlyCE.MetaData.Descriptors
             {
                 var propertyList = Properties;
 
-                if ((EmbeddedEntityType == EmbeddedEntityTypeEnum.User && propertyList.Any(p => p.IsDBMapped))
+                if ((EmbeddedEntityType == EmbeddedEntityTypeEnum.User && propertyList.Any<PropertyDescriptor>(p => p.IsDBMapped))
                     || EmbeddedEntityType == EmbeddedEntityTypeEnum.Fake
                     || IsFreeExtension)
                 {
@@ -335,7 +335,7 @@ namespace SolraDex.AlyCE.MetaData.Descriptors
         {
             get
             {
-                return this.Properties.FirstOrDefault(x => x.IsDescription);
+                return this.Properties.FirstOrDefault<PropertyDescriptor>(x => x.IsDescription);
             }
         }
 
@@ -1365,12 +1365,12 @@ namespace SolraDex.AlyCE.MetaData.Descriptors
             };
 
             // Piene delle chiavi
-            foreach (var property in this.Properties.Where(P => P.IsKey).OrderBy(P => P.Order))
+            foreach (var property in this.Properties.Where<PropertyDescriptor>(P => P.IsKey).OrderBy(P => P.Order))
             {
                 relationDescriptor.PrincipalAssociationProperties.Add(property);
             }
 
-            foreach (var property in dependentEntity.Properties.Where(P => P.IsKey).OrderBy(P => P.Order))
+            foreach (var property in dependentEntity.Properties.Where<PropertyDescriptor>(P => P.IsKey).OrderBy(P => P.Order))
             {
                 relationDescriptor.DependentAssociationProperties.Add(property);
             }
@@ -1404,7 +1404,7 @@ namespace SolraDex.AlyCE.MetaData.Descriptors
             // Piene delle chiavi
             relationDescriptor.PrincipalAssociationProperties = masterRelationProperties;
 
-            foreach (var property in dependentEntity.Properties.Where(P => P.IsKey).OrderBy(P => P.Order))
+            foreach (var property in dependentEntity.Properties.Where<PropertyDescriptor>(P => P.IsKey).OrderBy(P => P.Order))
             {
                 relationDescriptor.DependentAssociationProperties.Add(property);
             }
@@ -1423,7 +1423,7 @@ namespace SolraDex.AlyCE.MetaData.Descriptors
         {
             get
             {
-                return this.InternalRelations.Any(r => string.Equals("StatoAttualeCO", r.DependentEntityDescriptor.EntityName));
+                return this.InternalRelations.Any<RelationDescriptor>(r => string.Equals("StatoAttualeCO", r.DependentEntityDescriptor.EntityName));
             }
         }
 
@@ -1437,7 +1437,7 @@ namespace SolraDex.AlyCE.MetaData.Descriptors
         {
             get
             {
-                return this.InternalRelations.Any(r => string.Equals("AttributiEstesiValoriCO", r.DependentEntityDescriptor.EntityName));
+                return this.InternalRelations.Any<RelationDescriptor>(r => string.Equals("AttributiEstesiValoriCO", r.DependentEntityDescriptor.EntityName));
             }
         }
 
@@ -1451,7 +1451,7 @@ namespace SolraDex.AlyCE.MetaData.Descriptors
         {
             get
             {
-                return this.InternalRelations.Any(r => string.Equals("PubblicazioneAttualeCO", r.DependentEntityDescriptor.EntityName));
+                return this.InternalRelations.Any<RelationDescriptor>(r => string.Equals("PubblicazioneAttualeCO", r.DependentEntityDescriptor.EntityName));
             }
         }
 
@@ -1467,9 +1467,9 @@ namespace SolraDex.AlyCE.MetaData.Descriptors
             List<ValidationResult> validationResults = new List<ValidationResult>();
 
             //// Validazione duplicate property name
-            var propertyDuplicate = from p in this.Properties.Select(P => P.PropertyName)
-                                          .Concat(this.InternalRelations.Select(I => I.PrincipalNavigationPropertyName))
-                                          .Concat(this.ExternalRelations.Select(X => X.PrincipalNavigationPropertyName))
+            var propertyDuplicate = from p in this.Properties.Select<PropertyDescriptor, string>(P => P.PropertyName)
+                                          .Concat(this.InternalRelations.Select<RelationDescriptor, string>(I => I.PrincipalNavigationPropertyName))
+                                          .Concat(this.ExternalRelations.Select<RelationDescriptor, string>(X => X.PrincipalNavigationPropertyName))
                                     group p by p into g
                                     where g.Count() > 1
                                     select g.Key;
@@ -1489,7 +1489,7 @@ namespace SolraDex.AlyCE.MetaData.Descriptors
 
             //// Validazione duplicate field name
             var fieldDuplicate = from fieldName in this.Properties
-                                 .Where(P => P.PropertyDBMapDescriptor != null)
+                                 .Where<PropertyDescriptor>(P => P.PropertyDBMapDescriptor != null)
                                  .Select(P => P.PropertyDBMapDescriptor.FieldName) 
                                     group fieldName by fieldName into g
                                        where g.Count() > 1

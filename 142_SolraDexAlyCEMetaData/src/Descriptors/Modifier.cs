@@ -20,6 +20,11 @@ namespace SolraDex.AlyCE.MetaData.Descriptors {
     Protected = 3,
 
     [EnumMember]
-    Private = 4
+    Private = 4,
+
+    // The Visual Basic names of the same levels, and the plain read-write accessor.
+    Friend = Internal,
+    ProtectedFriend = ProtectedInternal,
+    ReadWrite = Public
   }
 }

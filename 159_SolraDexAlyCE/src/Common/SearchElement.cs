@@ -24,6 +24,11 @@ namespace SolraDex.AlyCE.Common
         public int UniqueId { get; set; }
 
         /// <summary>
+        /// Puts the value before the field in the SQL comparison ("@p &lt; [field]").
+        /// </summary>
+        public bool Flip { get; set; }
+
+        /// <summary>
         /// Incomplete while no property is named.
         /// </summary>
         public override bool IsNotCompleted()

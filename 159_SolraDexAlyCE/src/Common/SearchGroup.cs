@@ -26,9 +26,22 @@ namespace SolraDex.AlyCE.Common
             get { return ExpressionList.Count; }
         }
 
+        /// <summary>
+        /// A node after the first that names no operator is joined with And; the first node joins
+        /// nothing, so an And or Or on it is dropped.
+        /// </summary>
         public void Add(SearchNode node)
         {
             if (node == null) throw new ArgumentNullException("node");
+            if (ExpressionList.Count == 0)
+            {
+                if (node.Operator == SearchLogicalOperators.And || node.Operator == SearchLogicalOperators.Or)
+                    node.Operator = SearchLogicalOperators.None;
+            }
+            else if (node.Operator == SearchLogicalOperators.None)
+            {
+                node.Operator = SearchLogicalOperators.And;
+            }
             ExpressionList.Add(node);
         }
 

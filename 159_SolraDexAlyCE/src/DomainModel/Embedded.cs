@@ -178,7 +178,12 @@ namespace SolraDex.AlyCE.DomainModel
     [EnumMember]None = 0,
     [EnumMember]Trim = 1,
     [EnumMember]TrimStart = 2,
-    [EnumMember]TrimEnd = 3
+    [EnumMember]TrimEnd = 3,
+    // The names TrimAttribute and the entities use.
+    Both = Trim,
+    LeftOnly = TrimStart,
+    RightOnly = TrimEnd,
+    End = TrimEnd
   }
 
   /// <summary>

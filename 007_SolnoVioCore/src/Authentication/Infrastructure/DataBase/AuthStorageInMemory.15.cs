@@ -7,8 +7,6 @@ namespace SolnoVio.Core.Authentication.Infrastructure.DataBase
 {
     public partial class AuthStorageInMemory : IAuthDataFactory, IConnectionStringSearcher, IStorageProvider
     {
-        private dynamic _db;
-
         public AuthEnv AddEnvironment(string envDto)
         {
             if (String.IsNullOrEmpty(envDto)) throw new System.ArgumentNullException("envDto");

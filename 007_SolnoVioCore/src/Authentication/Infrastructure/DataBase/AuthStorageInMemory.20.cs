@@ -26,7 +26,7 @@ namespace SolnoVio.Core.Authentication.Infrastructure.DataBase
                 var jclaim = JObject.Parse(claimDto);
 
                 int Id = jclaim.Value<int>("id");
-                var c = _db.Claims.FindById(Id);
+                AuthClaim c = _db.Claims.FindById(Id);
 
                 if (c == null)
                     throw new KeyNotFoundException(string.Format("Claim with ID: {0} not found ! ", Id));

@@ -29,5 +29,13 @@ namespace SolraDex.AlyCE.Protocol
 		/// </summary>
 		[DataMember]
 		public string Code { get; set; }
+
+		/// <summary>
+		/// An item compares as text by its value.
+		/// </summary>
+		public static explicit operator string(RangeValueItem item)
+		{
+			return item == null ? null : item.Value;
+		}
 	}
 }

@@ -1,0 +1,33 @@
+// Example for 171 (COM library Solradex.WcfLClient): the calls of its COM client - discover the licence service,
+// test the connection, validate on-line and off-line - against the licence server stand-in (stubs/Solradex.WcfLSLib)
+// started here on 127.0.0.1, which refuses every licence.
+using System;
+using System.Configuration;
+using Solradex.WcfLClient;
+using Solradex.WcfLSLib;
+
+class Program
+{
+    static void Main(string[] args)
+    {
+        int port = args.Length > 0 ? int.Parse(args[0]) : 8733;
+        int discoveryPort = new Uri(ConfigurationManager.AppSettings["LicenceDiscoveryAddress"]).Port;
+        using (new LicenceServerHost(port, discoveryPort))
+        {
+            string server = "127.0.0.1:" + port;
+
+            DiscoveryResponse found = new LicenceServiceDiscovery().Discover(1, TimeSpan.FromSeconds(3));
+            Console.WriteLine("Discovery: {0} endpoint(s) {1}", found.EndpointsCount, found.ComunicationException);
+
+            var test = new ServiceConnectionTest();
+            Console.WriteLine("Ping {0}: {1} {2}", server, test.Ping(server), test.ConnectionError);
+
+            var sender = new SenderIdInfo { ProductId = "P1", AppInstanceUId = Guid.NewGuid().ToString(), AppCurrentUserName = Environment.UserName, CustomerName = "ACME" };
+            OnLineResponse online = new OnLineValidator().Validate(sender, "<licence/>", server);
+            Console.WriteLine("On-line: {0} {1}", online.TermSignStatus, online.xmlError ?? online.ComunicationException);
+
+            OffLineResponse offline = new Solradex.WcfLClient.OffLineValidator().ValidateLicence("<portal/>", server);
+            Console.WriteLine("Off-line: {0}", offline.xmlError ?? offline.ComunicationException);
+        }
+    }
+}

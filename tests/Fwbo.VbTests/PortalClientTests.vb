@@ -1,0 +1,73 @@
+Imports EVSAVAN
+Imports Xunit
+
+Public Class PortalClientTests
+
+    Private Const Admin As String = "http://www.solradex.com/webservices/admin/types"
+
+    <Fact>
+    Public Sub LoginThenPortalVersionTalkToTheAdminService()
+        Using host As New SoapHost()
+            host.Answers("authLogin") = "<authLoginResponse xmlns=""" & Admin & """><result><login_id>7</login_id><token>tok-1</token></result></authLoginResponse>"
+            host.Answers("get_ver") = "<get_verResponse xmlns=""" & Admin & """><result><item xmlns=""""><application xmlns=""" & Admin & """>Alyante</application><version xmlns=""" & Admin & """>512</version></item></result></get_verResponse>"
+            Dim auth As New CLSFW_ADMINAUTH() With {.EndPointUrl = host.Prefix & "admin.asmx"}
+
+            Dim login As CLSFW_RET_PROCEDURA = auth.AuthLogin("mario", "segreta", 3)
+            Assert.False(login.IsError, login.ExceptionData)
+            Assert.Equal("tok-1", login.Token)
+            Assert.Contains("<username>mario</username>", host.Requests(0).Item2)
+            Assert.Contains("<company>3</company>", host.Requests(0).Item2)
+
+            auth.CurrentToken = login.Token
+            Dim ver As CLSFW_RET_PROCEDURA = auth.GetPortalVersion()
+            Assert.False(ver.IsError, ver.ExceptionData)
+            Dim item As CLSFW_VERSION = ver.Versions.Single()
+            Assert.Equal("Alyante", item.Application)
+            Assert.Equal("tok-1", host.Requests(1).Item3)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EmptyVersionListAndServiceFaultComeBackAsErrors()
+        Using host As New SoapHost()
+            host.Answers("get_ver") = "<get_verResponse xmlns=""" & Admin & """><result/></get_verResponse>"
+            Dim auth As New CLSFW_ADMINAUTH() With {.EndPointUrl = host.Prefix & "admin.asmx"}
+            Dim ver As CLSFW_RET_PROCEDURA = auth.GetPortalVersion()
+            Assert.True(ver.IsError)
+            Assert.Equal("99", ver.ErrCodField)
+
+            Dim logout As CLSFW_RET_PROCEDURA = auth.AuthLogout("tok")
+            Assert.True(logout.IsError)
+            Assert.Contains("operazione sconosciuta authLogout", logout.ExceptionData)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MenuManagerUpdatesTheProcedureDsn()
+        Using host As New SoapHost()
+            host.Answers("aggiorna_dsn_procedura") = "<aggiorna_dsn_proceduraResponse xmlns=""http://www.solradex.com/webservices/pw/types""><result><errcod>ok</errcod><retcod>0</retcod></result></aggiorna_dsn_proceduraResponse>"
+            Dim menu As New CLSFW_MENU_MANAGER() With {.EndPointUrl = host.Prefix & "pw.asmx"}
+            Dim ret As CLSFW_RET_PROCEDURA = menu.AggiornaDSN(42, "DSN=NUOVO")
+            Assert.False(ret.IsError, ret.ExceptionData)
+            Assert.Equal("ok", ret.ErrCodField)
+            Assert.Equal(0, ret.RetCodeField)
+            Assert.Contains("<id_proc>42</id_proc>", host.Requests.Single().Item2)
+            Assert.Contains("<dsn>DSN=NUOVO</dsn>", host.Requests.Single().Item2)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RegistrySearchReportsTheServiceError()
+        Using host As New SoapHost()
+            host.Answers("findAnag") = "<findAnagResponse xmlns=""http://www.solradex.com/webservices/au/types""><result><codice>5</codice><descrizione>token scaduto</descrizione></result></findAnagResponse>"
+            Dim anag As New CLSFW_ANAGUNI() With {.EndPointUrl = host.Prefix & "au.asmx"}
+            Dim ret As CLSFW_RET_PROCEDURA = anag.FindAnag("tok-9", partitaIva:="01234567890")
+            Assert.True(ret.IsError)
+            Assert.Equal("token scaduto", ret.ExceptionData)
+            Assert.Equal("tok-9", host.Requests.Single().Item3)
+            Assert.Contains("01234567890", host.Requests.Single().Item2)
+            Assert.DoesNotContain("codice_fiscale", host.Requests.Single().Item2)
+        End Using
+    End Sub
+
+End Class

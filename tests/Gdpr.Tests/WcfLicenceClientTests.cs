@@ -1,0 +1,105 @@
+using System;
+using System.Configuration;
+using Solradex.WcfLClient;
+using Solradex.WcfLSLib;
+using Xunit;
+
+namespace Gdpr.Tests
+{
+    // 171 Solradex.WcfLClient against the licence server stand-in on 127.0.0.1, which always refuses.
+    public class WcfLicenceClientTests : IDisposable
+    {
+        private readonly LicenceServerHost _server;
+        private readonly string _address;
+
+        public WcfLicenceClientTests()
+        {
+            var discovery = new Uri(ConfigurationManager.AppSettings["LicenceDiscoveryAddress"]);
+            int port = LocalServer.FreeTcpPort();
+            _server = new LicenceServerHost(port, discovery.Port);
+            _address = "127.0.0.1:" + port;
+        }
+
+        public void Dispose()
+        {
+            _server.Dispose();
+        }
+
+        private static SenderIdInfo Sender()
+        {
+            return new SenderIdInfo { ProductId = "P1", ProductPwd = "pwd", AppInstanceUId = Guid.NewGuid().ToString(), AppCurrentUserName = "mario", CustomerName = "ACME", CustomerVatCode = "01234567890" };
+        }
+
+        [Fact]
+        public void OnLineValidation_ThroughTheServer_IsRefused()
+        {
+            OnLineResponse rv = new OnLineValidator().Validate(Sender(), "<licence/>", _address);
+
+            Assert.False(rv.HasComunicationException(), rv.ComunicationException);
+            Assert.Contains("LICENCE_REFUSED", rv.xmlError);
+            Assert.Null(rv.XmlOut);
+            Assert.Equal(Solradex.WcfLClient.SignatureStatus.Unknow, rv.TermSignStatus);
+        }
+
+        [Fact]
+        public void OnLineValidation_InProcess_IsRefused()
+        {
+            OnLineResponse rv = new OnLineValidator().Validate(Sender(), "<licence/>", "");
+
+            Assert.False(rv.HasComunicationException(), rv.ComunicationException);
+            Assert.Contains("LICENCE_REFUSED", rv.xmlError);
+        }
+
+        [Fact]
+        public void OffLineValidation_ThroughTheServerAndInProcess_IsRefused()
+        {
+            OffLineResponse server = new Solradex.WcfLClient.OffLineValidator().ValidateLicence("<portal/>", _address);
+            OffLineResponse local = new Solradex.WcfLClient.OffLineValidator().ValidateLicence("<portal/>", null);
+
+            Assert.False(server.HasComunicationException(), server.ComunicationException);
+            Assert.Contains("LICENCE_REFUSED", server.xmlError);
+            Assert.Contains("LICENCE_REFUSED", local.xmlError);
+            Assert.Null(server.XmlOut);
+        }
+
+        [Fact]
+        public void Ping_ReachesTheServer_AndReportsAnUnreachableOne()
+        {
+            var test = new ServiceConnectionTest();
+            Assert.True(test.Ping(_address), test.ConnectionError);
+            Assert.Equal("", test.ConnectionError);
+
+            Assert.False(test.Ping("127.0.0.1:" + LocalServer.FreeTcpPort()));
+            Assert.NotEqual("", test.ConnectionError);
+        }
+
+        [Fact]
+        public void Validation_WithUnreachableServer_ReportsTheCommunicationError()
+        {
+            OnLineResponse rv = new OnLineValidator().Validate(Sender(), "<licence/>", "127.0.0.1:" + LocalServer.FreeTcpPort());
+
+            Assert.True(rv.HasComunicationException());
+            Assert.Equal(Solradex.WcfLClient.SignatureStatus.Unknow, rv.TermSignStatus);
+            Assert.Null(rv.xmlError);
+        }
+
+        [Fact]
+        public void Discovery_ProbesTheSettingAddressForTheLicenceService()
+        {
+            DiscoveryResponse rv = new LicenceServiceDiscovery().Discover(1, TimeSpan.FromSeconds(3));
+
+            Assert.True(_server.ProbesReceived > 0);
+            if (rv.EndpointsCount > 0)
+            {
+                Assert.Equal("127.0.0.1", rv.Endpoints[0].Host);
+                Assert.Equal(_server.ServiceAddress.Port, rv.Endpoints[0].Port);
+                Assert.Equal(Environment.MachineName, rv.CurrentMachineName);
+            }
+            else
+            {
+                // Mono's discovery client does not take in the answer: the run ends with its time-out message
+                Assert.True(rv.HasComunicationException());
+            }
+        }
+    }
+}

@@ -1,0 +1,139 @@
+Imports System.Collections.Concurrent
+Imports System.Xml.Serialization
+Imports SolraDex.Interceptor
+Imports Motore = SolraDex.Interceptor.Interceptor
+Imports SolraDex.Interceptor.PropertyCodes
+
+Public Class InterceptorTests
+    Inherits CartellaDiLavoro
+
+    Private ReadOnly Origine As String = Cartella("in")
+    Private ReadOnly Destinazione As String = Cartella("out")
+    Private ReadOnly Temporaneo As String = Cartella("tmp")
+    Private ReadOnly Informazioni As New ConcurrentQueue(Of String)
+    Private ReadOnly Intercettati As New ConcurrentQueue(Of String)
+
+    ' "np:" fails at once here (no named pipes), so the SQL Server insert is tried and refused quickly.
+    Private Function Regola(ByVal struttura As EnumStrutturaFile) As Controllore
+        Dim c As New Controllore With {.Descrizione = "Ordini", .Percorso = Origine, .Filtro = "*.txt", .StrutturaFile = struttura}
+        c.ProprietaTecniche.Add(New Proprieta("DITTA", "7"))
+        c.ProprietaTecniche.Add(New Proprieta("SERVER", "np:127.0.0.1"))
+        Return c
+    End Function
+
+    Private Function Configura(ByVal regola As Controllore) As Configurazione
+        Dim conf As New Configurazione With {.PercorsoOrigine = Origine, .PercorsoDestinazione = Destinazione,
+                                             .PercorsoTemporaneo = Temporaneo, .PercorsoFileLog = Cartella("log")}
+        conf.ElencoControllori.Add(regola)
+        ScriviConfigurazione(conf)
+        Return conf
+    End Function
+
+    Private Function Avvia() As Motore
+        Dim engine As New Motore
+        AddHandler engine.NotificaInformazione, Sub(s, e) Informazioni.Enqueue(e.Messaggio)
+        AddHandler engine.NotificaFileIntercettato, Sub(s, e) Intercettati.Enqueue(e.NomeFile)
+        engine.Avvia()
+        Return engine
+    End Function
+
+    Private Shared Function LeggiVoce(ByVal file As String) As VoceDaGestire
+        Using r As New StreamReader(file)
+            Return CType(New XmlSerializer(GetType(VoceDaGestire)).Deserialize(r), VoceDaGestire)
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub NuovoFileNellaCartellaControllataVieneSpostatoEAccodatoSeLaBaseDatiRifiuta()
+        Configura(Regola(EnumStrutturaFile.SenzaIntestazione))
+        Dim engine As Motore = Avvia()
+        Try
+            Assert.Equal(EnumInterceptorState.Avviato, engine.Stato)
+            File.WriteAllText(Path.Combine(Origine, "escluso.csv"), "x")
+            File.WriteAllText(Path.Combine(Origine, "ordine.txt"), "riga 1")
+
+            Assert.True(Attendi(Function() Directory.GetFiles(Temporaneo, "*.xml").Length = 1, 20))
+        Finally
+            engine.Arresta()
+        End Try
+
+        Assert.Equal(EnumInterceptorState.Fermo, engine.Stato)
+        Assert.Equal({Path.Combine(Origine, "escluso.csv")}, Directory.GetFiles(Origine))
+        Assert.Equal({Path.Combine(Origine, "ordine.txt")}, Intercettati.ToArray())
+        Dim spostato As String = Directory.GetFiles(Destinazione, "ordine *.txt").Single()
+        Assert.Equal("riga 1", File.ReadAllText(spostato))
+        Dim voce As VoceDaGestire = LeggiVoce(spostato & ".xml")
+        Assert.Equal(7, voce.CodiceDitta)
+        Assert.Equal("Ordini", voce.DescrizioneRegola)
+        Assert.Equal(Path.Combine(Origine, "ordine.txt"), voce.PercorsoCompleto)
+        Assert.Equal(Path.GetFileName(spostato) & ".xml", Path.GetFileName(Directory.GetFiles(Temporaneo, "*.xml").Single()))
+        Assert.Contains(Informazioni, Function(m) m.StartsWith("Errore in inserimento record nella base dati"))
+    End Sub
+
+    <Fact>
+    Public Sub FileConIntestazioneCedeLIntestazioneAllaVoceEConservaIlResto()
+        Configura(Regola(EnumStrutturaFile.ConIntestazione))
+        File.WriteAllText(Path.Combine(Origine, "import.txt"),
+                          "<VoceDaGestire><Utente>mario</Utente><CodiceDitta>0</CodiceDitta></VoceDaGestire>" & vbLf & "dati 1" & vbLf & "dati 2")
+
+        Dim engine As Motore = Avvia()
+        engine.Arresta()
+
+        Dim spostato As String = Directory.GetFiles(Destinazione, "import *.txt").Single()
+        Assert.Equal("dati 1" & vbLf & "dati 2", File.ReadAllText(spostato))
+        Dim voce As VoceDaGestire = LeggiVoce(spostato & ".xml")
+        Assert.Equal("mario", voce.Utente)
+        Assert.Equal(7, voce.CodiceDitta)
+        Assert.Equal("np:127.0.0.1", voce.Server)
+    End Sub
+
+    <Fact>
+    Public Sub VerificaConfrontaCartellaEFiltroSenzaMaiuscole()
+        Dim engine As New Motore
+        Dim c As New Controllore With {.Percorso = Origine.ToUpper(), .Filtro = "ORD*.TXT"}
+        Assert.True(engine.Verifica(c, Path.Combine(Origine, "ordine.txt")))
+        Assert.False(engine.Verifica(c, Path.Combine(Origine, "fattura.txt")))
+        Assert.False(engine.Verifica(c, Path.Combine(Destinazione, "ordine.txt")))
+        c.Filtro = ""
+        Assert.True(engine.Verifica(c, Path.Combine(Origine, "fattura.txt")))
+        c.Percorso = Nothing
+        Assert.False(engine.Verifica(c, Path.Combine(Origine, "ordine.txt")))
+    End Sub
+
+    <Theory>
+    <InlineData("origine", "Percorso origine non esistente. Impossibile avviare Interceptor")>
+    <InlineData("password", "Password utente non criptata. Impossibile avviare Interceptor")>
+    Public Sub ConfigurazioneNonValidaNonAvvia(ByVal difetto As String, ByVal messaggio As String)
+        Dim r As Controllore = Regola(EnumStrutturaFile.SenzaIntestazione)
+        If difetto = "password" Then r.ProprietaTecniche.Add(New Proprieta("PASSWORDUTENTE", "in chiaro"))
+        Dim conf As Configurazione = Configura(r)
+        If difetto = "origine" Then
+            conf.PercorsoOrigine = Path.Combine(Radice, "manca")
+            ScriviConfigurazione(conf)
+        End If
+
+        Dim engine As Motore = Avvia()
+
+        Assert.Equal(EnumInterceptorState.Fermo, engine.Stato)
+        Assert.Contains(messaggio, Informazioni)
+    End Sub
+
+    <Fact>
+    Public Sub ConnessioneConPasswordInChiaroBloccaLAvvio()
+        Configura(Regola(EnumStrutturaFile.SenzaIntestazione))
+        Dim elenco As New Connessioni
+        elenco.Add(New Connessione With {.Codice = "ERP", .SqlPassword = "in chiaro"})
+        Call New DALConnessioni().Save(elenco)
+
+        Dim engine As Motore = Avvia()
+
+        Assert.Equal(EnumInterceptorState.ErroreLetturaXML, engine.Stato)
+    End Sub
+
+    <Fact>
+    Public Sub SenzaConfigurazioneLAvvioFallisceConIlNomeDelFile()
+        Dim ex As Exception = Assert.ThrowsAny(Of Exception)(Sub() Call New Motore().Avvia())
+        Assert.StartsWith("Errore lettura file Configurazione (InterceptorConfig.xml)", ex.Message)
+    End Sub
+
+End Class

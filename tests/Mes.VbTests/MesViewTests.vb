@@ -1,0 +1,98 @@
+Imports DevExpress.ExpressApp.Xpo
+Imports DevExpress.Xpo.DB
+Imports SolraDex.Alyante.Security
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Public Class MesViewTests
+    Implements IDisposable
+
+    Private ReadOnly CartellaMes As String = Path.Combine(Path.GetTempPath(), "mes-" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly NomeDb As String = "MES" & Guid.NewGuid().ToString("N")
+
+    ''' <summary>Writes TSMESBackEnd.cfg and the orders of companies 1 and 2 under server/database/owner.</summary>
+    Private Sub PreparaMes(ByVal passwordNelCfg As String)
+        Directory.CreateDirectory(CartellaMes)
+        Dim cfg As New Global.MES.Configuration.BackEndConfiguration
+        cfg.DatabaseSettings.DBUser = "mes"
+        cfg.DatabaseSettings.DBPassword = passwordNelCfg
+        cfg.SaveToFile(Path.Combine(CartellaMes, "TSMESBackEnd.cfg"))
+
+        Dim ordini As DataTable = ConnectionStringDataStoreProvider.GetDatabase(
+            MSSqlConnectionProvider.GetConnectionString("127.0.0.1", "mes", "segreta", NomeDb)).Tables.Add("SitOrd")
+        ordini.Columns.Add("Azienda", GetType(Integer))
+        ordini.Columns.Add("Ordine", GetType(String))
+        ordini.Rows.Add(1, "ODL-001")
+        ordini.Rows.Add(2, "ODL-900")
+        ordini.Rows.Add(1, "ODL-002")
+    End Sub
+
+    Private Shared Function PasswordCifrata() As String
+        Return Convert.ToBase64String(Text.Encoding.UTF8.GetBytes(New PasswordStorage().XOREncrypt("segreta")))
+    End Function
+
+    ''' <summary>Shows the form and returns the orders listed by the view it holds.</summary>
+    Private Shared Function OrdiniMostrati(ByVal f As Form, ByVal vista As Control) As String()
+        f.Show()
+        Application.DoEvents()
+        Assert.Equal("viewSitePanel", vista.Name)
+        Dim grid As DataGridView = CType(vista.Controls.Find("grid", True).Single(), DataGridView)
+        Return grid.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells("Ordine").Value)).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub Vista4MostraGliOrdiniDellAziendaConPasswordCifrata()
+        PreparaMes(PasswordCifrata())
+        Using f As New MESExternalView4.MESExternalViewForm4
+            f.Initialize(CartellaMes, "127.0.0.1", NomeDb, "admin", "")
+            f.OpenView(1, MESExternalView4.ViewTypeEnum4.SitOrd)
+            Assert.Equal({"ODL-001", "ODL-002"}, OrdiniMostrati(f, f.Controls(0).Controls(0)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Vista2MostraGliOrdiniDellAzienda()
+        PreparaMes("segreta")
+        Using f As New MESExternalView2.MESExternalViewForm2
+            f.Initialize(CartellaMes, "127.0.0.1", NomeDb, "admin", "")
+            f.OpenView(2, MESExternalView2.ViewTypeEnum2.SitOrd)
+            Assert.Equal({"ODL-900"}, OrdiniMostrati(f, f.Controls(0).Controls(0)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Vista5MostraGliOrdiniDellAziendaConPasswordCifrata()
+        PreparaMes(PasswordCifrata())
+        Using f As New MESExternalView5.MESExternalViewForm5
+            f.Initialize(CartellaMes, "127.0.0.1", NomeDb, "admin", "")
+            f.OpenView(1, MESExternalView5.ViewTypeEnum5.SitOrd)
+            Assert.Equal({"ODL-001", "ODL-002"}, OrdiniMostrati(f, f.Controls(0).Controls(0)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Vista5SenzaCartellaOConfigurazioneNonSiInizializza()
+        Dim opener As New MESExternalView5.MESExternalOpener5
+        Assert.Equal("MESFolderPath", Assert.Throws(Of NullReferenceException)(Sub() opener.InitXafApplication("127.0.0.1", NomeDb, "admin", "")).Message)
+        opener.SetMESFolderPath(Path.GetTempPath())
+        Assert.Equal("TSMESBackEnd.cfg", Assert.Throws(Of NullReferenceException)(Sub() opener.InitXafApplication("127.0.0.1", NomeDb, "admin", "")).Message)
+        Using c As New MESExternalView5.MESExternalViewControl5
+            Assert.Throws(Of NullReferenceException)(Sub() c.OpenView(1, MESExternalView5.ViewTypeEnum5.SitOrd))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Vista5DataFormatDecifraSoloLaPasswordMarcata()
+        Assert.Equal("segreta", MESExternalView5.MESExternalOpener5.DataFormat(PasswordCifrata()))
+        Assert.Equal("in chiaro", MESExternalView5.MESExternalOpener5.DataFormat("in chiaro"))
+        Assert.Equal("", MESExternalView5.MESExternalOpener5.DataFormat(" "))
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Try
+            Directory.Delete(CartellaMes, True)
+        Catch
+        End Try
+    End Sub
+
+End Class

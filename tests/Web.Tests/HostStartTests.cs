@@ -1,0 +1,101 @@
+using System.IO;
+using System.Linq;
+using System.Net;
+using System.Net.Http;
+using Newtonsoft.Json.Linq;
+using SolnoVio;
+using Xunit;
+
+namespace Web.Tests
+{
+    public class HostStartTests
+    {
+        [Fact]
+        public void Program_started_with_ip_and_port_serves_the_home_route()
+        {
+            using (var host = new SolnoVioHost().Start())
+            {
+                var response = host.Send(HttpMethod.Get, "/api/nancy/");
+
+                Assert.Equal(HttpStatusCode.OK, response.StatusCode);
+                Assert.Equal("GET " + host.BaseUrl + "/api/nancy/", response.Text());
+            }
+        }
+
+        [Fact]
+        public void Config_file_switch_saves_the_parameters_and_overwritecfg_replaces_them()
+        {
+            using (var host = new SolnoVioHost())
+            {
+                host.Start("--asconsole -f host.json -s 127.0.0.1 -p " + host.Port);
+                host.Stop();
+                var saved = JObject.Parse(File.ReadAllText(Path.Combine(host.Folder, "host.json")));
+                Assert.Equal("127.0.0.1", (string)saved["ServerIp"]);
+                Assert.Equal(host.Port, (int)saved["ServerPort"]);
+                Assert.Null(saved["FileCfg"]);
+
+                var otherPort = host.Port + 1;
+                host.Start("--asconsole -f host.json -s 127.0.0.1 -p " + otherPort + " --overwritecfg", otherPort);
+                Assert.Equal(otherPort, (int)JObject.Parse(File.ReadAllText(Path.Combine(host.Folder, "host.json")))["ServerPort"]);
+            }
+        }
+
+        [Fact]
+        public void Cors_setting_answers_preflights_of_the_listed_origins_only()
+        {
+            using (var host = new SolnoVioHost())
+            {
+                var ini = Path.Combine(host.Folder, "SolnoVio.ini.test");
+                var settings = JObject.Parse(File.ReadAllText(ini));
+                settings["enableCORS"] = true;
+                settings["CorsDomains"] = "http://a.example http://b.example";
+                File.WriteAllText(ini, settings.ToString());
+                host.Start();
+
+                var preflight = new HttpRequestMessage(HttpMethod.Options, host.BaseUrl + "/api/auth/users");
+                preflight.Headers.Add("Origin", "http://b.example");
+                preflight.Headers.Add("Access-Control-Request-Method", "PUT");
+                var allowed = host.Client.SendAsync(preflight).Result;
+                Assert.Equal(HttpStatusCode.OK, allowed.StatusCode);
+                Assert.Equal("http://b.example", allowed.Headers.GetValues("Access-Control-Allow-Origin").Single());
+                Assert.Equal("true", allowed.Headers.GetValues("Access-Control-Allow-Credentials").Single());
+
+                var other = new HttpRequestMessage(HttpMethod.Get, host.BaseUrl + "/api/nancy/");
+                other.Headers.Add("Origin", "http://c.example");
+                Assert.False(host.Client.SendAsync(other).Result.Headers.Contains("Access-Control-Allow-Origin"));
+            }
+        }
+
+        [Fact]
+        public void Url_takes_the_configured_port_when_none_is_given()
+        {
+            var parameters = new WebApiCommandParameters { ServerIp = "127.0.0.1", ServerPort = 0 };
+            Assert.Equal("http://127.0.0.1:" + WebApi.Shared.CServerConfig.Config.ServerPort, parameters.Url);
+
+            parameters.ServerPort = 9999;
+            Assert.Equal("http://127.0.0.1:9999", parameters.Url);
+        }
+
+        [Fact]
+        public void Wrong_switch_ends_the_program_with_minus_one()
+        {
+            using (var host = new SolnoVioHost())
+            {
+                var info = new System.Diagnostics.ProcessStartInfo("mono", "SolnoVio.exe --nosuchswitch")
+                {
+                    WorkingDirectory = host.Folder,
+                    UseShellExecute = false,
+                    RedirectStandardError = true,
+                    RedirectStandardOutput = true
+                };
+                using (var process = System.Diagnostics.Process.Start(info))
+                {
+                    var help = process.StandardError.ReadToEnd();
+                    Assert.True(process.WaitForExit(30000));
+                    Assert.Equal(-1, (sbyte)process.ExitCode);
+                    Assert.Contains("[-s server ip]", help);
+                }
+            }
+        }
+    }
+}

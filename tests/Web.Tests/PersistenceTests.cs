@@ -1,0 +1,25 @@
+using System.Net;
+using System.Net.Http;
+using Xunit;
+
+namespace Web.Tests
+{
+    public class PersistenceTests
+    {
+        [Fact]
+        public void Auth_data_written_through_the_api_is_read_back_after_a_restart()
+        {
+            using (var host = new SolnoVioHost().Start())
+            {
+                Assert.Equal(HttpStatusCode.Created, host.AsAdmin(HttpMethod.Post, "/api/auth/users", "user_dto", "{\"name\":\"kept\",\"password_hash\":\"pw\"}").StatusCode);
+                Assert.Equal(HttpStatusCode.Created, host.AsAdmin(HttpMethod.Post, "/api/auth/environments", "environment_dto", "{\"scope\":\"keptenv\",\"description\":\"Kept\"}").StatusCode);
+                host.Stop();
+
+                host.Start();
+                Assert.Equal(HttpStatusCode.OK, host.AsAdmin(HttpMethod.Get, "/api/auth/users/kept").StatusCode);
+                Assert.Equal(HttpStatusCode.OK, host.AsAdmin(HttpMethod.Get, "/api/auth/environments/keptenv").StatusCode);
+                Assert.Equal(HttpStatusCode.OK, host.Send(HttpMethod.Get, "/api/nancy/authenticated", "kept", "pw").StatusCode);
+            }
+        }
+    }
+}
