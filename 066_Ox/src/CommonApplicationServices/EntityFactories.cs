@@ -12,6 +12,7 @@ using Ox.Sys.JalsaLio.OxIO;
 using Ox.Sys.JalsaLio.Contracts;
 using Ox.Sys.JalsaLio.Entity;
 using Ox.Sys.JalsaLio.Helpers;
+using Ox.CommonApplicationServices.Ressources;
 
 
 namespace Ox.CommonApplicationServices

@@ -134,7 +134,7 @@ namespace Ox.CommonApplicationServices
                 // Null is accepted and clears the image. Only this interface setter rejects a
                 // SendMode of None; the public setter does not check it. Any IFileObject that is
                 // not a FileObject is stored as null.
-                if (value != null && value.SendMode == SendModeFlags.None)
+                if (value != null && value.SendMode == SendModeStream.NotDefined)
                     throw new OxArgumentException("Image Url");
 
                 Image = value as FileObject; 

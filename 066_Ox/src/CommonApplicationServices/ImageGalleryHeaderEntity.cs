@@ -186,7 +186,7 @@ namespace Ox.CommonApplicationServices
                     fileString = STRUtils.TrimSpe(fileString, "/");
                     fileString = STRUtils.TrimSpe(fileString, "\\");
                 }
-                else if ((fileImageObject != null) && (fileImageObject.SendMode == FileSendMode.FilePathLibrary))
+                else if ((fileImageObject != null) && (fileImageObject.SendMode == SendModeStream.Url))
                 {
                     fileString = fileImageObject.Url;
                 }
@@ -246,7 +246,7 @@ namespace Ox.CommonApplicationServices
                 if (
                     (this.fileImageObject != null)
                     &&
-                    (this.fileImageObject.SendMode == FileSendMode.FilePathLibrary)
+                    (this.fileImageObject.SendMode == SendModeStream.Url)
                     &&
                     (!STRUtils.IsNullOrEmpty(FilesUtils.ExtractExtFileName(this.fileImageObject.Url)))
                     )

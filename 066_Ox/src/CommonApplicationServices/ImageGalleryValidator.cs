@@ -1,7 +1,6 @@
 using System;
 using Ox.Sys.JalsaLio;
 using Ox.Sys.JalsaLio.Entity;
-using SiteContext = Ox.Sys.JalsaLio.Context.SiteContext;
 using Ox.Sys.OxData;
 using Ox.Sys;
 using Ox.CommonApplicationServices.Contracts;
@@ -9,10 +8,7 @@ using Ox.CommonApplicationServices;
 using System.Drawing.Drawing2D;
 using System.Drawing.Imaging;
 using Ox.CommonApplicationServices.Imaging;
-using DM = Ox.CommonApplicationServices.DataModelLiterals;
-using MER = Ox.CommonApplicationServices.MediaEntityResult;
 using Ox.Sys.JalsaLio.Persistence;
-using CommonServiceSettings = Ox.CommonApplicationServices.ServiceSettings;
 
 namespace Ox.CommonApplicationServices
 {

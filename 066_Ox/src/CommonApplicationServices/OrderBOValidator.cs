@@ -4,6 +4,7 @@ using Ox.CommonApplicationServices.Ressources;
 using Ox.CommonApplicationServices.ValidatorClasses;
 using Ox.Framework.Sys.Utils;
 using Ox.Sys.JalsaLio;
+using Ox.Sys.JalsaLio.Contracts;
 using Ox.Sys.JalsaLio.Entity.Helpers;
 using Ox.Sys.JalsaLio.Helpers;
 

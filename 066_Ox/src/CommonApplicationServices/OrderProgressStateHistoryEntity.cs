@@ -7,7 +7,6 @@ using Ox.Sys.JalsaLio;
 using Ox.Sys.JalsaLio.Entity.OxCollections;
 using Ox.Sys.JalsaLio.Entity.OxCollections.OxGeneric;
 using Ox.CommonApplicationServices.Contracts;
-using ResultEnum = Ox.Sys.JalsaLio.JalsaLioEnums.OutPutResultEnum;
 
 
 namespace Ox.CommonApplicationServices {

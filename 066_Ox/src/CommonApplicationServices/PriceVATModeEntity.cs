@@ -1,7 +1,6 @@
 using System;
 using Ox.Sys;
 using System.Xml.Serialization;
-using AttributeSet = Ox.Sys.JalsaLio.AttributeSet;
 using System.ComponentModel;
 using Ox.Utilities;
 using Ox.Sys.JalsaLio.Entity;

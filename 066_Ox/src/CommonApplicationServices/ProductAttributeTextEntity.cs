@@ -8,7 +8,6 @@ using Ox.Sys.JalsaLio.Entity.OxCollections;
 using Ox.Sys.JalsaLio.Entity.OxCollections.OxGeneric;
 using Ox.CommonApplicationServices.ValidatorClasses;
 using Ox.CommonApplicationServices;
-using ResultEnum = Ox.Sys.JalsaLio.JalsaLioEnums.OutPutResultEnum;
 using Ox.CommonApplicationServices.Contracts;
 
 namespace Ox.CommonApplicationServices {

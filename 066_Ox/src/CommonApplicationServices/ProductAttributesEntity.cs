@@ -9,7 +9,6 @@ using Ox.Sys.JalsaLio.Entity.OxCollections.OxGeneric;
 using Ox.CommonApplicationServices.ValidatorClasses;
 using Ox.CommonApplicationServices;
 using Ox.CommonApplicationServices.ValidatorClasses;
-using ResultEnum = Ox.Sys.JalsaLio.JalsaLioEnums.OutPutResultEnum;
 using Ox.CommonApplicationServices.Contracts;
 
 

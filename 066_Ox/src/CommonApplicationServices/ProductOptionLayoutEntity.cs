@@ -2,6 +2,7 @@ using System;
 using Ox.Sys.JalsaLio;
 using Ox.Sys.JalsaLio.Entity;
 using Ox.CommonApplicationServices.Contracts;
+using Ox.CommonApplicationServices.ValidatorClasses;
 using System.ComponentModel;
 
 namespace Ox.CommonApplicationServices

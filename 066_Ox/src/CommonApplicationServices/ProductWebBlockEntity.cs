@@ -10,7 +10,6 @@ using Ox.CommonApplicationServices.ValidatorClasses;
 using Ox.CommonApplicationServices;
 using Ox.CommonApplicationServices.ValidatorClasses;
 using Ox.CommonApplicationServices.Contracts;
-using ResultEnum = Ox.Sys.JalsaLio.JalsaLioEnums.OutPutResultEnum;
 
 namespace Ox.CommonApplicationServices {
 	#region ProductWebBlockEntity

@@ -8,7 +8,6 @@ using Ox.Sys.JalsaLio;
 using Ox.Sys.JalsaLio.Entity.OxCollections;
 using Ox.Sys.JalsaLio.Entity.OxCollections.OxGeneric;
 using Ox.CommonApplicationServices;
-using ResultEnum = Ox.Sys.JalsaLio.JalsaLioEnums.OutPutResultEnum;
 using UseCaseType = System.String;
 using QuotationNumberType = System.String;
 using CompanyTypeType = System.String;

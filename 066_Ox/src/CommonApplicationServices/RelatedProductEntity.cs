@@ -7,7 +7,6 @@ using Ox.Sys.JalsaLio.Entity.OxCollections;
 using Ox.Sys.JalsaLio.Entity.OxCollections.OxGeneric;
 using Ox.CommonApplicationServices.Contracts;
 using Ox.CommonApplicationServices.ValidatorClasses;
-using ResultEnum = Ox.Sys.JalsaLio.JalsaLioEnums.OutPutResultEnum;
 using Ox.CommonApplicationServices;
 
 

@@ -7,9 +7,6 @@ using Ox.Sys.JalsaLio;
 using Ox.Sys.JalsaLio.Entity.OxCollections;
 using Ox.Sys.JalsaLio.Entity.OxCollections.OxGeneric;
 using QtyInStockType = System.Int32;
-using NUC = Ox.CommonApplicationServices.Contracts.INumberUnitTypeConstants;
-using UnitKey = Ox.CommonApplicationServices.Contracts.NumberUnitType;
-using ResultEnum = Ox.Sys.JalsaLio.JalsaLioEnums.OutPutResultEnum;
 using Ox.CommonApplicationServices;
 
 namespace Ox.CommonApplicationServices {

@@ -4,6 +4,7 @@ using Ox.Framework.Sys.Logging;
 using Ox.Framework.Sys.Utils;
 using Ox.Sys.JalsaLio;
 using Ox.Sys.JalsaLio.Entity.Helpers;
+using Ox.CommonApplicationServices.Ressources;
 
 namespace Ox.CommonApplicationServices
 {

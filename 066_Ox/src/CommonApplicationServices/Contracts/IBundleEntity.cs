@@ -44,6 +44,7 @@ namespace Ox.CommonApplicationServices.Contracts
 		/// Shortcut for Clear methods on BundleItems
 		/// </summary>
 		void Clear();
+		void Clear(bool disposeAll);
 
 		/// <summary>
 		/// Gets BundledItems property count.

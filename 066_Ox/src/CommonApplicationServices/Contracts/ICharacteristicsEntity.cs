@@ -23,6 +23,8 @@ namespace Ox.CommonApplicationServices.Contracts
 		/// Clear all the Characteristics.
 		/// </summary>
 		void Clear();
+		void Clear(bool disposeAll);
+		bool IsEmpty { get; }
 
 		/// <summary>
 		/// Gets the Count of Characteristics.

@@ -16,6 +16,7 @@ namespace Ox.CommonApplicationServices.Contracts
         void Add(IProductPackagingItemEntity ProductPackagingItemEntity);
         void AddRange(IProductPackagingItemEntity[] ProductPackagingItems);
         void Clear();
+        void Clear(bool disposeAll);
         int Count { get; }
         /// <summary>
         /// Meant for checking before an update whether the list has any items.

@@ -47,13 +47,13 @@ namespace Ox.CommonApplicationServices.ValidatorClasses
             // depends on those enum members staying the lowest and highest values with no gaps to
             // exclude.
             if (productOptionLayoutEntity.LayoutType == null
-                || productOptionLayoutEntity.LayoutType < (int)EProductOptionLayoutType.OptionList
-                || productOptionLayoutEntity.LayoutType > (int)EProductOptionLayoutType.Image
+                || productOptionLayoutEntity.LayoutType < (int)ProductOptionLayoutType.Min
+                || productOptionLayoutEntity.LayoutType > (int)ProductOptionLayoutType.Max
             )
             {
                 result.AppendLine(STRUtils.Format(SR.ProductOptionLayoutTypeNotValid,
-                    (int)EProductOptionLayoutType.OptionList,
-                    (int)EProductOptionLayoutType.Image
+                    (int)ProductOptionLayoutType.Min,
+                    (int)ProductOptionLayoutType.Max
                     )
                     );
                 // Failures here set StatusCode to 500 instead of IsError, and there is no early

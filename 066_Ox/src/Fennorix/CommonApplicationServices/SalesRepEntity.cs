@@ -2,14 +2,14 @@ using System;
 using System.ComponentModel;
 using System.Xml.Serialization;
 using Framework.Sys.Ressources;
-using Fennorix.CommonApplicationServices.Ressources;
-using Fennorix.Sys.JalsaLio;
-using Fennorix.Sys.JalsaLio.Entity;
-using Fennorix.Sys.JalsaLio.Helpers;
-using Fennorix.CommonApplicationServices.Contracts;
+using Ox.CommonApplicationServices.Ressources;
+using Ox.Sys.JalsaLio;
+using Ox.Sys.JalsaLio.Entity;
+using Ox.Sys.JalsaLio.Helpers;
+using Ox.CommonApplicationServices.Contracts;
 
 
-namespace Fennorix.CommonApplicationServices
+namespace Ox.CommonApplicationServices
 {
     /// <summary>
     /// The ServiceValidator attribute ties this type to SalesRepValidator, which checks all five

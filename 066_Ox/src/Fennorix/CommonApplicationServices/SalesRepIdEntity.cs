@@ -2,13 +2,13 @@ using System;
 using System.ComponentModel;
 using System.Xml.Serialization;
 using Framework.Sys.Ressources;
-using Fennorix.CommonApplicationServices.Ressources;
-using Fennorix.Sys.JalsaLio.Entity;
-using Fennorix.Sys.JalsaLio.Helpers;
-using Fennorix.CommonApplicationServices.Contracts;
-using Fennorix.Sys.JalsaLio.Entity.Helpers;
+using Ox.CommonApplicationServices.Ressources;
+using Ox.Sys.JalsaLio.Entity;
+using Ox.Sys.JalsaLio.Helpers;
+using Ox.CommonApplicationServices.Contracts;
+using Ox.Sys.JalsaLio.Entity.Helpers;
 
-namespace Fennorix.CommonApplicationServices
+namespace Ox.CommonApplicationServices
 {
     /// <summary>
     /// Carries only the identifying pair, code and e-mail. SalesRepEntity extends it with name and

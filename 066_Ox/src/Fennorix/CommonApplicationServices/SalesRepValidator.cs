@@ -1,11 +1,11 @@
-using Fennorix.Framework.Sys.Utils;
-using Fennorix.CommonApplicationServices.Contracts;
-using Fennorix.CommonApplicationServices.Ressources;
-using Fennorix.Sys.JalsaLio;
-using Fennorix.Sys.JalsaLio.Entity.Helpers;
+using Ox.Framework.Sys.Utils;
+using Ox.CommonApplicationServices.Contracts;
+using Ox.CommonApplicationServices.Ressources;
+using Ox.Sys.JalsaLio;
+using Ox.Sys.JalsaLio.Entity.Helpers;
 
 
-namespace Fennorix.CommonApplicationServices
+namespace Ox.CommonApplicationServices
 {
     /// <summary>
     /// Validation des entitees businesses SalesRep

@@ -1,8 +1,8 @@
-using Fennorix.Framework.Sys;
-using Fennorix.Framework.Sys.Interfaces;
-using Fennorix.Framework.Sys.Utils;
+using Ox.Framework.Sys;
+using Ox.Framework.Sys.Interfaces;
+using Ox.Framework.Sys.Utils;
 
-namespace Fennorix.Sys
+namespace Ox.Sys
 {
     /// <summary>Représente un attribut avec ou sans pramètres.</summary>
     public abstract class OxBaseAttribute : PRISATROBaseAttribute, IOxBaseAttribute

@@ -1,10 +1,10 @@
 using System;
-using Fennorix.Framework.Sys;
-using Fennorix.Framework.Sys.RegisterClasse.Classes;
-using Fennorix.Sys.OxComponentModel;
+using Ox.Framework.Sys;
+using Ox.Framework.Sys.RegisterClasse.Classes;
+using Ox.Sys.OxComponentModel;
 using System.Xml.Serialization;
 
-namespace Fennorix.Sys
+namespace Ox.Sys
 {
     /// <summary>
     /// Objet de base de la bibliothèque.

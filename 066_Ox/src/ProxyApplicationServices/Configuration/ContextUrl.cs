@@ -110,7 +110,15 @@ namespace Ox.ProxyApplicationServices.Configuration
             // SetContext is assigned once.
             _CurrentServerName = ContextUrl.URL_ServerName_PROD;
             _IsProd = false;
+            // The server can be chosen in the settings: PROD, SANDBOX or URL=address (for example
+            // URL=http://127.0.0.1:8080/ for tries on this machine).
+            string setting = ConfigurationUtils.ActifConfigManager.GetAppSetting(CST_SettingContext);
+            if (!STRUtils.IsNullOrWhiteSpace(setting))
+                SetArgsContext = new string[] { setting };
         }
+
+        /// <summary>The name of the setting that chooses the server.</summary>
+        internal const string CST_SettingContext = "PelmeZa.Context";
         #endregion
 
         #region static Property

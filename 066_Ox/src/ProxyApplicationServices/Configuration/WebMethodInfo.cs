@@ -145,7 +145,7 @@ namespace Ox.ProxyApplicationServices.Configuration
     /// Représente les informations, du paramètre.
     /// </summary>
     /// <typeparam name="T"></typeparam>
-    internal sealed class WebPropertyInfos<T> : IServicePropertyInfos
+    internal sealed class WebPropertyInfos<T> : IServicePropertyInfos, WebPropertyInfos
     {
         /// <summary>
         /// Nom de la propriété

@@ -1,5 +1,6 @@
 using System;
 using Ox.Framework.Sys;
+using Ox.Sys;
 using Ox.Sys.OxComponentModel;
 using Ox.ProxyApplicationServices.RuntimeServices.Contracts;
 using Ox.ProxyApplicationServices.Configuration;

@@ -12,6 +12,7 @@ using Ox.Framework.Sys;
 using Ox.Sys.JalsaLio;
 using Ox.Sys.JalsaLio.Contracts;
 using Ox.Sys.ModelException;
+using Ox.Sys.OxComponentModel;
 using Ox.Sys.OxCorp;
 
 namespace Ox.Sys.JalsaLio

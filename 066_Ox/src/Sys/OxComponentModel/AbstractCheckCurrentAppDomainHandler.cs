@@ -81,7 +81,7 @@ namespace Ox.Sys.OxComponentModel
 		protected virtual void InnerCheckAppDomain(object sender)
 		{
 			IResult result = this.DoInitializeAndCheckAppDomain(sender);
-			if (result.IsError())
+			if (result.IsError)
 			{
 				this.ThrowError(sender, result);
 			}

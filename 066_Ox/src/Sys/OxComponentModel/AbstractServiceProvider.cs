@@ -8,6 +8,7 @@ using Ox.Framework.Sys.PRISATRORemoting;
 using Ox.Framework.Sys;
 using Ox.Framework.Sys.Interfaces;
 using Ox.Framework.Sys.PRISATROCollection;
+using Ox.Sys.JalsaLio;
 
 
 namespace Ox.Sys.OxComponentModel

@@ -6,6 +6,7 @@ using System.Security.Permissions;
 using Ox.Framework.Sys.Utils;
 using Ox.Sys.ModelException;
 using Ox.Framework.Sys.PRISATRORemoting;
+using Ox.Sys.JalsaLio;
 
 namespace Ox.Sys.OxComponentModel
 {

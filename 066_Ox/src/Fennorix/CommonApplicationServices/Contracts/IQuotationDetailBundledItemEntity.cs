@@ -1,8 +1,8 @@
 using System;
-using Fennorix.Sys.JalsaLio.Entity;
+using Ox.Sys.JalsaLio.Entity;
 using System.Xml.Serialization;
 
-namespace Fennorix.CommonApplicationServices.Contracts
+namespace Ox.CommonApplicationServices.Contracts
 {
     /// <summary>
     /// XML root element name for this entity when serialized; renaming it changes the wire format

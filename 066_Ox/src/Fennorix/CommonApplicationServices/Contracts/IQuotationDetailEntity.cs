@@ -1,8 +1,8 @@
 using System;
-using Fennorix.Sys.JalsaLio.Entity;
+using Ox.Sys.JalsaLio.Entity;
 using System.Xml.Serialization;
 
-namespace Fennorix.CommonApplicationServices.Contracts
+namespace Ox.CommonApplicationServices.Contracts
 {
     /// <summary>
     /// Serialized under the XML root "QuotationDetail"; the element name is part of the contract.

@@ -1,8 +1,8 @@
 using System;
-using Fennorix.Sys.JalsaLio.Entity;
+using Ox.Sys.JalsaLio.Entity;
 using System.Xml.Serialization;
 
-namespace Fennorix.CommonApplicationServices.Contracts
+namespace Ox.CommonApplicationServices.Contracts
 {
     /// <summary>
     /// Extends the summary entity, so every summary field is also part of a full quotation under

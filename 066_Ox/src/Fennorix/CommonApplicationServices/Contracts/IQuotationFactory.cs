@@ -1,6 +1,6 @@
-using Fennorix.Sys.JalsaLio.Contracts;
+using Ox.Sys.JalsaLio.Contracts;
 
-namespace Fennorix.CommonApplicationServices.Contracts
+namespace Ox.CommonApplicationServices.Contracts
 {
     /// <summary>
     /// Creates each quotation entity type, so callers depend on this interface rather than on

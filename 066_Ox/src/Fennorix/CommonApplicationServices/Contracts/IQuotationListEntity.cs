@@ -1,7 +1,7 @@
-using Fennorix.Sys.JalsaLio.Entity;
+using Ox.Sys.JalsaLio.Entity;
 using System.Xml.Serialization;
 
-namespace Fennorix.CommonApplicationServices.Contracts
+namespace Ox.CommonApplicationServices.Contracts
 {
     /// <summary>
     /// Inherits the date range and sort flag from the header, then adds a list of quotation

@@ -1,8 +1,8 @@
 using System;
-using Fennorix.Sys.JalsaLio.Entity;
+using Ox.Sys.JalsaLio.Entity;
 using System.Xml.Serialization;
 
-namespace Fennorix.CommonApplicationServices.Contracts
+namespace Ox.CommonApplicationServices.Contracts
 {
     /// <summary>
     /// Shared filter for quotation lists. Either date may be null, and SetOrderDesc is a plain

@@ -1,6 +1,6 @@
 using System;
 
-namespace Fennorix.CommonApplicationServices.Contracts
+namespace Ox.CommonApplicationServices.Contracts
 {
     /// <summary>
     /// One tax breakdown row per rate. Unlike the other quotation entities, it does not extend

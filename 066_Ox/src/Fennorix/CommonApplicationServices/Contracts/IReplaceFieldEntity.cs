@@ -1,4 +1,4 @@
-namespace Fennorix.CommonApplicationServices.Contracts
+namespace Ox.CommonApplicationServices.Contracts
 {
     /// <summary>
     /// A plain name and value pair with no base entity interface.

@@ -1,6 +1,6 @@
-using Fennorix.Sys.JalsaLio.Contracts;
+using Ox.Sys.JalsaLio.Contracts;
 
-namespace Fennorix.CommonApplicationServices.Contracts
+namespace Ox.CommonApplicationServices.Contracts
 {
     /// <summary>
     /// Creates the sales rep entity, ID entity and list entity.

@@ -1,13 +1,13 @@
-using Fennorix.Framework.Sys.Contracts;
-using Fennorix.Framework.Sys.Interfaces;
-using Fennorix.Framework.Sys.PRISATROFactoryServices.Interfaces;
-using Fennorix.InternalConstants.Resources;
-using Fennorix.Sys.OxSecurity;
-using Fennorix.Sys.JalsaLio.Contracts;
-using Fennorix.Sys.JalsaLio.Contracts.Rules;
-using Fennorix.Sys.JalsaLio.Entity.Services;
+using Ox.Framework.Sys.Contracts;
+using Ox.Framework.Sys.Interfaces;
+using Ox.Framework.Sys.PRISATROFactoryServices.Interfaces;
+using Ox.InternalConstants.Resources;
+using Ox.Sys.OxSecurity;
+using Ox.Sys.JalsaLio.Contracts;
+using Ox.Sys.JalsaLio.Contracts.Rules;
+using Ox.Sys.JalsaLio.Entity.Services;
 
-namespace Fennorix.CommonApplicationServices.Contracts
+namespace Ox.CommonApplicationServices.Contracts
 {
     /// <summary>
     /// Service identifier 27; both operations here are reads.

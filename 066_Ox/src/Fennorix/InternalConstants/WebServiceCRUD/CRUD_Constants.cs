@@ -1,4 +1,4 @@
-namespace Fennorix.InternalConstants.WebServiceCRUD {
+namespace Ox.InternalConstants.WebServiceCRUD {
 
     /// <summary>
     /// These markers are HTML comments, so they stay invisible wherever the order instructions are

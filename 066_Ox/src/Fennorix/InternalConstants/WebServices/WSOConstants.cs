@@ -1,6 +1,6 @@
 using System.Collections.Generic;
 
-namespace Fennorix.InternalConstants.WebServices {
+namespace Ox.InternalConstants.WebServices {
     #region Acount Identity Services
     /// <summary>
     /// String operation names. Each class here is paired with the numeric class of the same name

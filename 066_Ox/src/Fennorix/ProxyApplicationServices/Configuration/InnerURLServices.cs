@@ -1,22 +1,22 @@
-using Fennorix.CommonApplicationServices;
-using Fennorix.Framework.Sys.Network.HTTPTransport.Utils;
-using Fennorix.Framework.Sys.Utils;
-using Fennorix.ProxyApplicationServices.Resources;
-using Fennorix.Sys;
-using Fennorix.Sys.OxSecurity;
-using Fennorix.Sys.JalsaLio;
-using Fennorix.Sys.JalsaLio.Contracts;
-using Fennorix.Sys.JalsaLio.Entity;
-using Fennorix.Sys.JalsaLio.Helpers;
+using Ox.CommonApplicationServices;
+using Ox.Framework.Sys.Network.HTTPTransport.Utils;
+using Ox.Framework.Sys.Utils;
+using Ox.ProxyApplicationServices.Resources;
+using Ox.Sys;
+using Ox.Sys.OxSecurity;
+using Ox.Sys.JalsaLio;
+using Ox.Sys.JalsaLio.Contracts;
+using Ox.Sys.JalsaLio.Entity;
+using Ox.Sys.JalsaLio.Helpers;
 using System;
 using System.Collections;
 using System.Collections.Generic;
 using System.Text;
 using System.Threading;
 
-namespace Fennorix.ProxyApplicationServices.Configuration
+namespace Ox.ProxyApplicationServices.Configuration
 {
-    internal static class InnerURLServices
+    internal static partial class InnerURLServices
     {
         /// <summary>
         /// Built by Init() inside the field initializer, so the whole table is filled on first use
@@ -277,6 +277,7 @@ namespace Fennorix.ProxyApplicationServices.Configuration
             InnerURLServices.InitDiscountRulePropertiesService(methods);
             InnerURLServices.InitProgressStateServices(methods);
             InnerURLServices.InitProductPackagingServices(methods);
+            InnerURLServices.InitContractServices(methods);
             // The token method is registered without a property descriptor, so it has no entity
             // schema.
             WebMethodInfo webMethodInfo = new WebMethodInfo("TokenServices", ContextUrl.Url("URL_TokenService"), (WebPropertyInfos)null, ModeSendValue.Form);

@@ -3,7 +3,6 @@ using Ox.Sys.JalsaLio;
 using Ox.Sys.JalsaLio.Entity.OxCollections.OxGeneric;
 using Ox.Framework.Sys.ComposantModel;
 using Ox.Framework.Sys.OxIO;
-using Ox.Framework.Sys.ComposantModel.Component;
 using Ox.Framework.Sys.Prisatro.Log;
 using Ox.Framework.Sys.LogManager;
 using Ox.Framework.Sys.LogManager.Events;

@@ -2,7 +2,6 @@ using System;
 using Ox.Framework.Sys.Prisatro.Log;
 using Ox.Sys.JalsaLio.Entity.Services;
 using Ox.Framework.Sys.ComposantModel;
-using Ox.Framework.Sys.ComposantModel.Component;
 using Ox.Sys.JalsaLio.Entity.OxCollections.OxGeneric;
 using Ox.Framework.Sys.LogManager;
 using Ox.Framework.Sys.OxIO;

@@ -5,7 +5,6 @@ using Ox.Framework.Sys.ComposantModel;
 using Ox.Framework.Sys.OxIO;
 using Ox.Framework.Sys.Prisatro.Log;
 using Ox.Framework.Sys.LogManager;
-using Ox.Framework.Sys.ComposantModel.Component;
 using Ox.Framework.Sys.LogManager.Events;
 using Ox.Sys.JalsaLio.Entity.Services;
 using Ox.Framework.Sys.Utils;

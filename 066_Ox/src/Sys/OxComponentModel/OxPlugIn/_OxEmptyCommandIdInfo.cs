@@ -29,7 +29,7 @@ namespace Ox.Sys.OxComponentModel.OxPlugIn
 			: base()
 		{
 			// All texts are empty strings, not null, so readers need no null check.
-			this.SetId(OxCommandId.EmptyCommandId());
+			this.SetId(OxCommandId.EmptyCommandId(null));
 			this.Text = string.Empty;
 			this.ToolTip = string.Empty;
 			this.Description = string.Empty;

@@ -3,6 +3,7 @@ using Ox.Framework.Sys;
 using Ox.Framework.Sys.PRISATRORemoting;
 using Ox.Framework.Sys.Utils;
 using Ox.Sys.ModelException;
+using Ox.Sys.JalsaLio;
 
 namespace Ox.Sys.OxComponentModel.SysServices
 {

@@ -1,15 +1,15 @@
 using System;
 using System.Reflection;
 
-using Fennorix.Framework.Base.Loggings;
-using Fennorix.Framework.Sys.Interfaces;
-using Fennorix.Framework.Sys.Interfaces.Loggings;
-using Fennorix.Framework.Sys.RegisterClasse.Classes;
-using Fennorix.Framework.Sys.Services;
-using Fennorix.Framework.Sys.Utils.Classes;
-using Fennorix.Framework.Sys.Ressources;
+using Ox.Framework.Base.Loggings;
+using Ox.Framework.Sys.Interfaces;
+using Ox.Framework.Sys.Interfaces.Loggings;
+using Ox.Framework.Sys.RegisterClasse.Classes;
+using Ox.Framework.Sys.Services;
+using Ox.Framework.Sys.Utils.Classes;
+using Ox.Framework.Sys.Ressources;
 
-namespace Fennorix.Framework.Sys.Utils
+namespace Ox.Framework.Sys.Utils
 {
     /// <summary>
     /// Classe de manipulation de type .NET

@@ -2,11 +2,11 @@
 
 using System;
 using System.Runtime.Serialization;
-using Fennorix.Sys.ModelException;
+using Ox.Sys.ModelException;
 
 #endregion
 
-namespace Fennorix.Sys.JalsaLio.Helpers
+namespace Ox.Sys.JalsaLio.Helpers
 {
     /// <summary>
     /// Not inherited; derived exceptions need their own.

@@ -1,7 +1,7 @@
 using System;
 using System.Runtime.Serialization;
 
-namespace Fennorix.Sys.JalsaLio.WSDictionnay
+namespace Ox.Sys.JalsaLio.WSDictionnay
 {
     [global::System.Serializable]
 	public class NotAssemblyContractException : WSDictionayException

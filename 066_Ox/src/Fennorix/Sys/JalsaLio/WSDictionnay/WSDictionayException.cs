@@ -1,8 +1,8 @@
 using System;
-using Fennorix.Sys.ModelException;
+using Ox.Sys.ModelException;
 using System.Runtime.Serialization;
 
-namespace Fennorix.Sys.JalsaLio.WSDictionnay
+namespace Ox.Sys.JalsaLio.WSDictionnay
 {
     [global::System.Serializable]
 	public class WSDictionayException : OxTechnicalException

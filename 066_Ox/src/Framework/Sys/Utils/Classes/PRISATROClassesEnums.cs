@@ -23,6 +23,7 @@ namespace Ox.Framework.Sys.Utils.Classes
     {
         gp_Standard = 0,
         gp_Libre = 1,
+        gp_Equilibre = 2,
     }
 
     public enum PRISATROTypeCastDictionnaire

@@ -1,11 +1,9 @@
 using System;
 using System.Net.Mail;
-using Fennorix.Framework.Sys.Utils;
-using Fennorix.Framework.Sys.Utils.ConfigurationUtils.RegisterSection;
-using Fennorix.Framework.Sys.Utils.ConfigurationUtils;
-using Fennorix.Framework.Sys.Network.EMail.Configuration;
+using Ox.Framework.Sys.Utils;
+using Ox.Framework.Sys.Network.EMail.Configuration;
 
-namespace Fennorix.Framework.Sys.Network.EMail
+namespace Ox.Framework.Sys.Network.EMail
 {
     /// <summary>
     /// Le controleur du gestionnaire de client smtp.

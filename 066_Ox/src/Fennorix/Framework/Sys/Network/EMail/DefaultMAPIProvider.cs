@@ -1,9 +1,9 @@
 using System;
 using System.Collections.Generic;
-using Fennorix.Framework.Sys.Interfaces;
-using Fennorix.Framework.Sys.Utils;
+using Ox.Framework.Sys.Interfaces;
+using Ox.Framework.Sys.Utils;
 
-namespace Fennorix.Framework.Sys.Network.EMail
+namespace Ox.Framework.Sys.Network.EMail
 {
     /// <summary>
     /// Le controleur d'application MAPI.

@@ -3,9 +3,9 @@ using System.Collections.Generic;
 using System.Linq;
 using System.Text;
 using System.Net.Mail;
-using Fennorix.Framework.Sys.Utils;
+using Ox.Framework.Sys.Utils;
 
-namespace Fennorix.Framework.Sys.Network.EMail
+namespace Ox.Framework.Sys.Network.EMail
 {
     /// <summary>
     /// Les outiles nécessaire lors de l'utilisation de la classe <see cref="System.Net.Mail.SmtpClient"/>.

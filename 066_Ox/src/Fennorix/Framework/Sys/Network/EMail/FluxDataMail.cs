@@ -2,7 +2,7 @@ using System;
 using System.Net.Mail;
 using System.Text;
 
-namespace Fennorix.Framework.Sys.Network.EMail
+namespace Ox.Framework.Sys.Network.EMail
 {
     /// <summary>Représentation d'un flux d'information d'un message electronique.</summary>
     public abstract class FluxDataMail : PRISATROObject

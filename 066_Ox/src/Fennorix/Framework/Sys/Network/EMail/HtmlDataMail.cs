@@ -3,10 +3,10 @@ using System.Collections.Generic;
 using System.IO;
 using System.Net.Mail;
 using System.Text;
-using Fennorix.Framework.Sys.Utils;
-using Fennorix.Framework.Sys.Utils.Classes;
+using Ox.Framework.Sys.Utils;
+using Ox.Framework.Sys.Utils.Classes;
 
-namespace Fennorix.Framework.Sys.Network.EMail
+namespace Ox.Framework.Sys.Network.EMail
 {
     /// <summary>Objet flux d'information de type HTML.</summary>
     public sealed class HtmlDataMail : FluxDataMail

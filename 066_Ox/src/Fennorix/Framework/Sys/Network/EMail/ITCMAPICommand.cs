@@ -1,9 +1,9 @@
 using System;
 using System.Diagnostics;
-using Fennorix.Framework.Sys.PRISATROReflection;
-using Fennorix.Framework.Sys.Interfaces;
+using Ox.Framework.Sys.PRISATROReflection;
+using Ox.Framework.Sys.Interfaces;
 
-namespace Fennorix.Framework.Sys.Network.EMail
+namespace Ox.Framework.Sys.Network.EMail
 {
     /// <summary>
     /// Contient les informations de construction d'un champs MAPI.
@@ -100,7 +100,7 @@ namespace Fennorix.Framework.Sys.Network.EMail
 
         public override void Validate(String value)
         {
-            if (!allowEmpty && Fennorix.Framework.Sys.Utils.STRUtils.IsNullOrEmpty(value))
+            if (!allowEmpty && Ox.Framework.Sys.Utils.STRUtils.IsNullOrEmpty(value))
             {
                 throw new PRISATROArgumentException(Name + " : value not defined!");
             }
@@ -116,7 +116,7 @@ namespace Fennorix.Framework.Sys.Network.EMail
         /// </summary>
         public override String GetValue(String value)
         {
-            if (Fennorix.Framework.Sys.Utils.STRUtils.IsNullOrEmpty(value))
+            if (Ox.Framework.Sys.Utils.STRUtils.IsNullOrEmpty(value))
             {
                 return null;
             }
@@ -148,11 +148,11 @@ namespace Fennorix.Framework.Sys.Network.EMail
         public override void Validate(String value)
         {
             // An empty recipient is allowed and gives a bare "mailto:".
-            if (Fennorix.Framework.Sys.Utils.STRUtils.IsNullOrEmpty(value))
+            if (Ox.Framework.Sys.Utils.STRUtils.IsNullOrEmpty(value))
             {
                 return;
             }
-            if (!Fennorix.Framework.Sys.Utils.RegexUtils.IsValidEMailAddress(value))
+            if (!Ox.Framework.Sys.Utils.RegexUtils.IsValidEMailAddress(value))
             {
                 throw new PRISATROMailAdressConverterException(Name + " : " + value);
             }
@@ -165,7 +165,7 @@ namespace Fennorix.Framework.Sys.Network.EMail
 
         public override String GetValue(String value)
         {
-            if (Fennorix.Framework.Sys.Utils.STRUtils.IsNullOrEmpty(value))
+            if (Ox.Framework.Sys.Utils.STRUtils.IsNullOrEmpty(value))
             {
                 // The scheme is always returned, so the command line always has a base.
                 return Name + ":";
@@ -196,13 +196,13 @@ namespace Fennorix.Framework.Sys.Network.EMail
 
         public override void Validate(String value)
         {
-            if (Fennorix.Framework.Sys.Utils.STRUtils.IsNullOrEmpty(value))
+            if (Ox.Framework.Sys.Utils.STRUtils.IsNullOrEmpty(value))
             {
                 return;
             }
             // Each file must exist at the time of the call; the whole value is checked as one
             // path.
-            if (!Fennorix.Framework.Sys.Utils.FilesUtils.Exists(value))
+            if (!Ox.Framework.Sys.Utils.FilesUtils.Exists(value))
             {
                 throw new PRISATROArgumentException(Name + " : file not exist --> " + value);
             }
@@ -215,7 +215,7 @@ namespace Fennorix.Framework.Sys.Network.EMail
 
         public override String GetValue(String value)
         {
-            if (Fennorix.Framework.Sys.Utils.STRUtils.IsNullOrEmpty(value))
+            if (Ox.Framework.Sys.Utils.STRUtils.IsNullOrEmpty(value))
             {
                 return null;
             }

@@ -1,8 +1,8 @@
 using System;
-using Fennorix.Framework.Sys.Utils;
-using Fennorix.Framework.Sys.Interfaces;
+using Ox.Framework.Sys.Utils;
+using Ox.Framework.Sys.Interfaces;
 
-namespace Fennorix.Framework.Sys.Network.EMail
+namespace Ox.Framework.Sys.Network.EMail
 {
     /// <summary>
     /// Permet (grâce à MAPI), sous Windows d'envoyer un mail,

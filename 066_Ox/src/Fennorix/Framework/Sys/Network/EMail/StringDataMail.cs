@@ -2,7 +2,7 @@ using System;
 using System.Net.Mail;
 using System.Text;
 
-namespace Fennorix.Framework.Sys.Network.EMail
+namespace Ox.Framework.Sys.Network.EMail
 {
     /// <summary>
     /// Flux de données contenant du texte brut.

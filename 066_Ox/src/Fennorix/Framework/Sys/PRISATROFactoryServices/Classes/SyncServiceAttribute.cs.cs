@@ -1,8 +1,8 @@
 using System;
 
-using Fennorix.Framework.Sys.Utils;
+using Ox.Framework.Sys.Utils;
 
-namespace Fennorix.Framework.Sys.PRISATROFactoryServices.Classes
+namespace Ox.Framework.Sys.PRISATROFactoryServices.Classes
 {
     /// <summary>
     /// Classe permettant de spécifier un attribute afin de déterminer

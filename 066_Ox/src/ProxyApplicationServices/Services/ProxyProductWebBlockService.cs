@@ -1,0 +1,23 @@
+// Written from the callers in this part (the original file is missing): the proxy of IProductWebBlockApplicationService.
+// Each operation posts its entity to the web method of the same name (InnerURLServices) and reads
+// the answer into the entity classes of the contract.
+using System;
+using Ox.CommonApplicationServices;
+using Ox.CommonApplicationServices.Contracts;
+using Ox.ProxyApplicationServices.Configuration;
+using Ox.Sys.JalsaLio;
+using Ox.Sys.JalsaLio.Contracts;
+using Ox.Sys.JalsaLio.Entity;
+using Ox.Sys.OxSecurity;
+
+namespace Ox.ProxyApplicationServices.Services
+{
+    [OxRegistryApplicationService(typeof(IProductWebBlockApplicationService))]
+    sealed class ProxyProductWebBlockService : BaseProxyApplicationService, IProductWebBlockApplicationService
+    {
+        public IDataResult<Int32> ProductWebBlockUpdate(IWSIdentity identity, IProductWebBlockEntity productWebBlock)
+        {
+            return InnerURLServices.CallWebMethodService<DataResultService<Int32>, IProductWebBlockEntity>(this, "ProductWebBlockUpdate", identity, productWebBlock);
+        }
+    }
+}
