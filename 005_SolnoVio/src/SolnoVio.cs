@@ -135,6 +135,7 @@ namespace SolnoVio
 
     private static void StartWebApp(string url)
     {
+      LongOperationsHost.Start();
       // Each pass runs one host instance. Setting resetEvent disposes the host and starts a new
       // one on the same url. Setting endEvent leaves the loop.
       while (true)
@@ -155,6 +156,7 @@ namespace SolnoVio
           }
         }
       }
+      LongOperationsHost.Stop();
     }
 
     private class WebApiStartupHandler : ICanHandleServiceStartup

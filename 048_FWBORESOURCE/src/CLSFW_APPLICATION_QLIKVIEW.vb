@@ -52,6 +52,7 @@ Public Class CLSFW_APPLICATION_QLIKVIEW
     Public Function QlikViewOpen(ByVal File As CLSFW_FILE, ByVal User As String, ByVal Password As String, Optional ByVal Serial As String = "") As Boolean
         Try
             ResetStatus()
+            pSavedFile = File
             If Position = CLSFW_PUBLICENUM.EnumResourcePosition.CLIENT Then
                 Try
                     ConnectWebMode()
@@ -70,6 +71,53 @@ Public Class CLSFW_APPLICATION_QLIKVIEW
             Return False
         End Try
     End Function
+
+    Private pEditEnabled As Boolean
+    Private pSavedFile As CLSFW_FILE
+
+    ''' <summary>Whether the documents are opened for editing (138's FrameworkApplicationQlikview).</summary>
+    Public Property EditEnabled() As Boolean
+        Get
+            Return pEditEnabled
+        End Get
+        Set(ByVal value As Boolean)
+            pEditEnabled = value
+        End Set
+    End Property
+
+    ''' <summary>The document last opened with QlikViewOpen (Nothing before).</summary>
+    Public ReadOnly Property SavedFile() As CLSFW_FILE
+        Get
+            Return pSavedFile
+        End Get
+    End Property
+
+    ''' <summary>Adds a BI document to BIFiles (a temporary archive created on first use).</summary>
+    Public Sub AddBIFile(ByVal File As CLSFW_FILE)
+        Try
+            ResetStatus()
+            If pBIFiles Is Nothing Then
+                pBIFiles = New CLSFW_FILESYSTEM().GenerateServerTemporaryZipFile()
+            End If
+            pBIFiles.AddFile(File)
+        Catch ex As Exception
+            SetStatus(CLSFW_PUBLICENUM.EnumStatusType.QLIKVIEW_IMPOSSIBILE_AGGIUNGERE_FILE, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name & " : " & Reflection.MethodBase.GetCurrentMethod().Name & " : " & ex.Message)
+            If RaiseException Then Throw ex
+        End Try
+    End Sub
+
+    ''' <summary>Adds a BI document given by its complete name on this machine.</summary>
+    Public Sub AddServerAbsoluteBIFile(ByVal FileName As String)
+        Dim file As New CLSFW_FILE()
+        file.InitializeFromManualServerFolder(FileName)
+        AddBIFile(file)
+    End Sub
+
+    Public Sub ClearFiles()
+        If pBIFiles IsNot Nothing Then IO.File.Delete(pBIFiles.CompleteFileName)
+        pBIFiles = Nothing
+        pSavedFile = Nothing
+    End Sub
 
     Public Overrides Function CopyObject() As CLSFW_VIRTUALRESOURCE
         ResetStatus()

@@ -98,7 +98,7 @@ Public Class CLSFW_FILE
     ''' <summary>Folder and name, e.g. "C:\TMS\Userfile\Temp\a.txt".</summary>
     Public ReadOnly Property CompleteFileName() As String
         Get
-            Return Root & "\" & pFileName
+            Return IO.Path.Combine(Root, pFileName)
         End Get
     End Property
 
@@ -283,6 +283,63 @@ Public Class CLSFW_FILE
         Finally
             DisconnectWebMode()
         End Try
+    End Sub
+
+    ''' <summary>Opens the file for reading (138's adapters); it must exist, else FILE_NON_TROVATO.</summary>
+    Public Overridable Sub OpenForRead()
+        Try
+            ResetStatus()
+            CheckServerFile()
+            If Not File.Exists(CompleteFileName) Then
+                SetStatus(EnumStatusType.FILE_NON_TROVATO, Me.GetType().Name & " : OpenForRead : " & CompleteFileName)
+                Throw New FileNotFoundException("CLSFW_FILE: file non trovato " & CompleteFileName)
+            End If
+            pOpenFileMode = EnumOpenFileMode.READ
+        Catch ex As Exception
+            Fail(ex)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Opens the file for writing: a missing file is created only with CreateIfNotExists (else
+    ''' FILE_NON_TROVATO), an existing one is emptied only with OverWrite.
+    ''' </summary>
+    Public Overridable Sub OpenForWrite(ByVal CreateIfNotExists As Boolean, ByVal OverWrite As Boolean)
+        Try
+            ResetStatus()
+            CheckServerFile()
+            pCreateIfNotExists = CreateIfNotExists
+            pOverWrite = OverWrite
+            If Not File.Exists(CompleteFileName) Then
+                If Not CreateIfNotExists Then
+                    SetStatus(EnumStatusType.FILE_NON_TROVATO, Me.GetType().Name & " : OpenForWrite : " & CompleteFileName)
+                    Throw New FileNotFoundException("CLSFW_FILE: file non trovato " & CompleteFileName)
+                End If
+                CreateWithOverWrite(False)
+            ElseIf OverWrite Then
+                CreateWithOverWrite(True)
+            End If
+            pOpenFileMode = EnumOpenFileMode.WRITE
+        Catch ex As Exception
+            Fail(ex)
+        End Try
+    End Sub
+
+    Public Overridable Sub Close()
+        pOpenFileMode = EnumOpenFileMode.CLOSEFILE
+    End Sub
+
+    ''' <summary>Reading and writing work on files of this machine only.</summary>
+    Protected Sub CheckServerFile()
+        If Position = EnumResourcePosition.CLIENT Then
+            SetStatus(EnumStatusType.FUNZIONE_NON_SUPPORTATA_IN_MODALITA_CLIENT, Me.GetType().Name & " : file sul client")
+            Throw New Exception("CLSFW_FILE: funzione non supportata in modalita' client")
+        End If
+    End Sub
+
+    ''' <summary>Records the error (keeping a more precise one already set) and rethrows it when RaiseException is set.</summary>
+    Protected Sub FailOperation(ByVal ex As Exception)
+        Fail(ex)
     End Sub
 
     Private Sub CheckAnswer(ByVal Answer As String)

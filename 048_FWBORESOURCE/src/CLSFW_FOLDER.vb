@@ -261,6 +261,67 @@ Public Class CLSFW_FOLDER
         End Try
     End Function
 
+    ''' <summary>User folders (temp, documents, desktop) of this machine, or of the client in web mode.</summary>
+    Public Sub InitializeFromSystemPath(SystemFilePath As EnumSystemPath, Optional RelativePath As String = "")
+        Try
+            ResetStatus()
+            pRelativePath = RelativePath
+            Position = If(WebMode, EnumResourcePosition.CLIENT, EnumResourcePosition.SERVER)
+            InitialPath = NormalizePath(FindSystemPath(SystemFilePath), False)
+            SetRoot(AddRelativePath(InitialPath, RelativePath))
+            TempRoot = Root
+            Visibility = ResourceVisibility.EVERYONE
+            FileInfo = Nothing
+        Catch ex As Exception
+            SetStatus(EnumStatusType.ERRORE_SCONOSCIUTO, System.Reflection.MethodInfo.GetCurrentMethod.DeclaringType.Name & " : " & System.Reflection.MethodInfo.GetCurrentMethod.Name & " : " & ex.Message)
+            If Me.RaiseException Then Throw ex
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Names of the files of the folder on this machine that match SearchPattern (all when empty),
+    ''' relative to the folder; an empty list for a folder that does not exist.
+    ''' </summary>
+    Public Function GetFileNames(Optional SearchPattern As String = "", Optional SearchOption As IO.SearchOption = IO.SearchOption.TopDirectoryOnly) As String()
+        Return ListEntries(True, SearchPattern, SearchOption)
+    End Function
+
+    Public Function GetSubFolderNames(Optional SearchPattern As String = "", Optional SearchOption As IO.SearchOption = IO.SearchOption.TopDirectoryOnly) As String()
+        Return ListEntries(False, SearchPattern, SearchOption)
+    End Function
+
+    Public Function FilesCount() As Integer
+        Return GetFileNames().Length
+    End Function
+
+    Public Function SubFoldersCount() As Integer
+        Return GetSubFolderNames().Length
+    End Function
+
+    Private Function ListEntries(Files As Boolean, SearchPattern As String, SearchOption As IO.SearchOption) As String()
+        Try
+            ResetStatus()
+            If Position = EnumResourcePosition.CLIENT Then
+                SetStatus(EnumStatusType.FUNZIONE_NON_SUPPORTATA_IN_MODALITA_CLIENT, Me.GetType().Name & " : cartella sul client")
+                Throw New Exception("CLSFW_FOLDER: funzione non supportata in modalita' client")
+            End If
+            If Not IO.Directory.Exists(Path) Then Return New String() {}
+            Dim pattern As String = If(String.IsNullOrEmpty(SearchPattern), "*", SearchPattern)
+            Dim entries As String() = If(Files, IO.Directory.GetFiles(Path, pattern, SearchOption), IO.Directory.GetDirectories(Path, pattern, SearchOption))
+            Dim prefix As Integer = IO.Path.GetFullPath(Path).TrimEnd(IO.Path.DirectorySeparatorChar).Length + 1
+            Dim names As New List(Of String)
+            For Each entry As String In entries
+                names.Add(IO.Path.GetFullPath(entry).Substring(prefix))
+            Next
+            names.Sort(StringComparer.OrdinalIgnoreCase)
+            Return names.ToArray()
+        Catch ex As Exception
+            If pStatus.code = EnumStatusType.OK Then SetStatus(EnumStatusType.ERRORE_SCONOSCIUTO, Me.GetType().Name & " : " & ex.Message)
+            If Me.RaiseException Then Throw ex
+            Return New String() {}
+        End Try
+    End Function
+
     Public ReadOnly Property Path As String
         Get
             Return Root

@@ -176,6 +176,7 @@ Public Class CLSFW_PUBLICENUM
         FILE = 0
         TEXT = 1
         ZIP = 2
+        XML = 3
         OnlyFile = FILE
     End Enum
 
@@ -185,6 +186,7 @@ Public Class CLSFW_PUBLICENUM
     Public Enum EnumOpenFileMode
         READ = 0
         WRITE = 1
+        CLOSEFILE = 2
         eOpen = READ
     End Enum
 
@@ -192,6 +194,7 @@ Public Class CLSFW_PUBLICENUM
         ANSI = 0
         UTF8 = 1
         DefaultEncoding = 2
+        UTF16 = 3
     End Enum
 
     ''' <summary>

@@ -289,14 +289,14 @@ Public MustInherit Class CLSFW_VIRTUALRESOURCE
         Dim path As String = Uri.UnescapeDataString(builder.Path)
         Return System.IO.Path.GetDirectoryName(path)
     End Function
-    Protected Function GetFileLocationDescription(ByVal FileLocation As Integer) As String
+    Public Function GetFileLocationDescription(ByVal FileLocation As Integer) As String
         Return FileUtility.GetFileLocationDescription(FileLocation)
 
     End Function
-    Protected Function GetSystemPathDescription(ByVal SystemPath As EnumSystemPath) As String
+    Public Function GetSystemPathDescription(ByVal SystemPath As EnumSystemPath) As String
         Return FileUtility.GetSystemPathDescription(SystemPath)
     End Function
-    Protected Function GetFixedPathDescription(ByVal FixedPath As EnumFixedPath) As String
+    Public Function GetFixedPathDescription(ByVal FixedPath As EnumFixedPath) As String
         Return FileUtility.GetFixedFolderDescription(FixedPath)
     End Function
     Protected Function GetServerPathDescription(ByVal ServerPath As Integer) As String

@@ -484,7 +484,8 @@ namespace SolraDex.AlyCE.Export
         {
             Boolean = 0,
             Number = 1,
-            String = 4
+            String = 4,
+            DateTime = 5
         }
     }
 }

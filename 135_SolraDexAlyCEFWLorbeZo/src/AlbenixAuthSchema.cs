@@ -1,4 +1,4 @@
-namespace SolraDex.AlyCE.FW_LorbeZo
+namespace SolraDex.AlyCE.FW_LorbeZo.Models
 {
     /// <summary>
     /// Payload shapes for the nonce and token exchange with the authentication service.

@@ -1,6 +1,7 @@
 using Newtonsoft.Json;
 using System;
 using System.Collections.Generic;
+using SolraDex.AlyCE.FW_LorbeZo.Models;
 
 namespace SolraDex.AlyCE.FW_LorbeZo
 {
@@ -24,6 +25,10 @@ namespace SolraDex.AlyCE.FW_LorbeZo
         public string statusCode { get; set; }
     }
 
+}
+
+namespace SolraDex.AlyCE.FW_LorbeZo.Models
+{
     public class DocumentStatus
     {
         public string id { get; set; }
@@ -38,6 +43,10 @@ namespace SolraDex.AlyCE.FW_LorbeZo
         public string title { get; set; }
     }
 
+}
+
+namespace SolraDex.AlyCE.FW_LorbeZo
+{
     public class IdSignData
     {
         public string documentId { get; set; }

@@ -1,6 +1,6 @@
 using System.Collections.Generic;
 
-namespace SolraDex.AlyCE.FW_LorbeZo
+namespace SolraDex.AlyCE.FW_LorbeZo.Requests
 {
 
     /// <summary>
@@ -67,6 +67,10 @@ namespace SolraDex.AlyCE.FW_LorbeZo
         public string pin { get; set; }
     }
 
+}
+
+namespace SolraDex.AlyCE.FW_LorbeZo.Models
+{
     public class NoncesRequest
     {
         public string id { get; set; }

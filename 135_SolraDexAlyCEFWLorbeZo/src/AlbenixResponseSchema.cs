@@ -1,6 +1,7 @@
 using Newtonsoft.Json;
+using SolraDex.AlyCE.FW_LorbeZo.Models;
 
-namespace SolraDex.AlyCE.FW_LorbeZo
+namespace SolraDex.AlyCE.FW_LorbeZo.Responses
 {
     public class SyncSignatureResponse
     {

@@ -69,6 +69,10 @@ namespace SolraDex.AlyCE.FW_LorbeZo
     }
 
 
+}
+
+namespace SolraDex.AlyCE.FW_LorbeZo.Exceptions
+{
     [Serializable]
     public class AlbenixRestException : Exception
     {

@@ -1,5 +1,6 @@
 using System;
 using System.Runtime.Serialization;
+using SolraDex.AlyCE.FW_LorbeZo.Responses;
 
 namespace SolraDex.AlyCE.FW_LorbeZo
 {

@@ -3,7 +3,7 @@ using System.IO;
 using System.Linq;
 using System.Collections.Generic;
 
-using Alyante.Security;
+using SolraDex.Alyante.Security;
 using SolraDex.AlyCE.Common;
 using SolraDex.AlyCE.Common.Authentication;
 using SolraDex.AlyCE.Shared.Diagnostics;

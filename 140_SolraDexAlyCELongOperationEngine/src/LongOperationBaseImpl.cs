@@ -81,6 +81,11 @@ namespace SolraDex.AlyCE.LongOperationEngine
             
         }
 
+        void ILongOpImplementation.ApplyInstanceDefaultsImplementation(BaseEntity entity)
+        {
+            ApplyInstanceDefaultsImplementation((TOpParams)entity);
+        }
+
         protected IUserAccount UserAccount
         {
             get

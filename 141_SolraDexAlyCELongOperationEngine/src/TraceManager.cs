@@ -97,7 +97,7 @@ namespace SolraDex.AlyCE.LongOperationEngine
         }
         #endregion
         #region TraceData
-        internal void AddTraceData(LongOperation operation, string traceCode, string userDescription, bool isError)
+        internal void AddTraceData(LongOperation operation, string traceCode, string userDescription = null, bool isError = false)
         {
             AddTraceData(operation.Id, traceCode, userDescription, isError);
         }

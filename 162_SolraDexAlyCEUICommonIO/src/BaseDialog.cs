@@ -41,7 +41,7 @@ namespace SolraDex.AlyCE.UI.Common.IO {
         }
  
         public virtual UserAction ShowDialog() {
-            return _dialog.ShowDialog();
+            return (UserAction)_dialog.ShowDialog();
         }
 
 	#endregion

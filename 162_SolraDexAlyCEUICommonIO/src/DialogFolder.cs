@@ -23,7 +23,7 @@ namespace SolraDex.AlyCE.UI.Common.IO {
         /// Calls the folder dialog's own ShowDialog rather than the base type's.
         /// </summary>
         public override UserAction ShowDialog() {
-            return (AdaptedDialog as FWBO_RESOURCE.CLSFW_DIALOGFOLDER).ShowDialog();
+            return (UserAction)(AdaptedDialog as FWBO_RESOURCE.CLSFW_DIALOGFOLDER).ShowDialog();
         }
 
         #endregion

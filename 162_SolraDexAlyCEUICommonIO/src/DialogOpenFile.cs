@@ -18,7 +18,7 @@ namespace SolraDex.AlyCE.UI.Common.IO {
         /// Overload that passes a file type; the inherited parameterless ShowDialog still works.
         /// </summary>
         public UserAction ShowDialog(FileType fileType) {
-            return ((FWBO_RESOURCE.CLSFW_DIALOGOPENFILE)AdaptedDialog).ShowDialog(fileType);
+            return (UserAction)((FWBO_RESOURCE.CLSFW_DIALOGOPENFILE)AdaptedDialog).ShowDialog(SolraDex.AlyCE.IO.FwboEnums.ToFw(fileType));
         }
 
 	#endregion

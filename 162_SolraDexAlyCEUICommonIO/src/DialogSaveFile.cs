@@ -23,7 +23,7 @@ namespace SolraDex.AlyCE.UI.Common.IO {
 	}
 
         public UserAction ShowDialog(FileType fileType) {
-            return ((FWBO_RESOURCE.CLSFW_DIALOGSAVEFILE)AdaptedDialog).ShowDialog(fileType);
+            return (UserAction)((FWBO_RESOURCE.CLSFW_DIALOGSAVEFILE)AdaptedDialog).ShowDialog(SolraDex.AlyCE.IO.FwboEnums.ToFw(fileType));
         }
 
 	#endregion

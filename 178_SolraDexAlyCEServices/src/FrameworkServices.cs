@@ -5,6 +5,7 @@ using SolraDex.AlyCE.Common.Diagnostics;
 using SolraDex.AlyCE.Common.Messages;
 using SolraDex.AlyCE.Common.Session;
 using SolraDex.AlyCE.MetaData.DescriptorsProvider;
+using SolraDex.AlyCE.Query;
 using SolraDex.AlyCE.Shared.Contracts;
 using SolraDex.AlyCE.Shared.Diagnostics;
 using SolraDex.AlyCE.Shared.IO;
@@ -81,6 +82,23 @@ namespace SolraDex.AlyCE.Services
         public static IDescriptorProvider DescriptorProvider
         {
             get { return MetaData.Descriptors.DescriptorProvider.Instance; }
+        }
+
+        /// <summary>
+        /// The query manager: loads, saves and runs the query descriptors, with their policies
+        /// (SolraDex.AlyCE.Query).
+        /// </summary>
+        public static IQueryManager QueryManager
+        {
+            get { return Query.QueryManager.Instance; }
+        }
+
+        /// <summary>
+        /// Builds the node trees of the query descriptors from the entity metadata.
+        /// </summary>
+        public static IMetadataInspector MetadataInspector
+        {
+            get { return MetaDataInspector.Instance; }
         }
 
         /// <summary>

@@ -1,6 +1,6 @@
 using SolraDex.AlyCE.Export.Interface;
 using SolraDex.AlyCE.Shared;
-using SpreadSheet;
+using static SolraDex.AlyCE.Export.SpreadSheet;
 
 namespace SolraDex.AlyCE.Export.Fields
 {

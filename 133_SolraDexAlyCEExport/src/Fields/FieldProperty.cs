@@ -1,4 +1,4 @@
-using SpreadSheet;
+using static SolraDex.AlyCE.Export.SpreadSheet;
 using SolraDex.AlyCE.DomainModel;
 using SolraDex.AlyCE.Export.Interface;
 using SolraDex.AlyCE.MetaData.Descriptors;

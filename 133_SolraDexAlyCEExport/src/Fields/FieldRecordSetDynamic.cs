@@ -1,5 +1,5 @@
 using System;
-using SpreadSheet;
+using static SolraDex.AlyCE.Export.SpreadSheet;
 using SolraDex.AlyCE.Export.Interface;
 using SolraDex.AlyCE.Interop;
 using SolraDex.AlyCE.Shared;

@@ -1,4 +1,4 @@
-using SpreadSheet;
+using static SolraDex.AlyCE.Export.SpreadSheet;
 using SolraDex.AlyCE.Export.Rows;
 using SolraDex.AlyCE.Shared;
 

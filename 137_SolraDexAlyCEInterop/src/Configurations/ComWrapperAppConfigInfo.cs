@@ -5,6 +5,8 @@ using SolraDex.AlyCE.Common.Configuration;
 using SolraDex.AlyCE.Common.Authentication;
 using System.Transactions;
 using SolraDex.AlyCE.Common.Authentication.AuthenticationAction;
+using SolraDex.AlyCE.Common.Diagnostics;
+using SolraDex.AlyCE.Shared.Diagnostics;
 
 namespace SolraDex.AlyCE.Interop.Configurations;
 

@@ -32,5 +32,17 @@ namespace SolraDex.AlyCE.Query
         /// Indica la tipologario di filtro Policy 
         /// </summary>
         Policy = 5, 
+        /// <summary>
+        /// Filtro impostato dal sistema (policies)
+        /// </summary>
+        System = Policy,
+        /// <summary>
+        /// Filtro aggiunto in AND ai filtri della query (lookup dei servizi web)
+        /// </summary>
+        And = 6,
+        // Kinds that the UI (161) gives to the filters it adds.
+        NodeGroupAnd = 7,
+        Delegated = 8,
+        Filter = 9
      }
 }

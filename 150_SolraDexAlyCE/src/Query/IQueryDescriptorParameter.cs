@@ -1,4 +1,4 @@
-using System.Xml.Serialization;
+using System.Xml.Linq;
 
 namespace SolraDex.AlyCE.Query
 {

@@ -23,6 +23,12 @@ namespace SolraDex.AlyCE.Query
         /// <summary>
         /// Or Not
         /// </summary>
-        OrNot = 3
+        OrNot = 3,
+        /// <summary>
+        /// Not (from the search filters)
+        /// </summary>
+        Not = 4,
+        NotAnd = AndNot,
+        NotOr = OrNot
     }
 }

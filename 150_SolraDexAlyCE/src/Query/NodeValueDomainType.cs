@@ -24,6 +24,10 @@ namespace SolraDex.AlyCE.Query
         /// <summary>
         /// UserName da login ovvero il PersName dell'utente collegato 
         /// </summary>
-        UserName = 4
+        UserName = 4,
+        // The policies (149) name the current company's parameter Number and the current
+        // language's String.
+        Number = CompanyCode,
+        String = LinguaCode
     }
 }

@@ -16,6 +16,12 @@ namespace SolraDex.AlyCE.Query
         /// <summary>
         /// Ordinamento Decrescente su un campo DataTable        
         /// </summary>
-        Desc = 2
+        Desc = 2,
+        Ascending = Asc,
+        AscendingOrder = Asc,
+        Descending = Desc,
+        ByDescending = Desc,
+        No = None,
+        NoOrder = None
     }
 }

@@ -24,6 +24,11 @@ namespace SolraDex.AlyCE.Query
         /// Query execution from custom sql text using Field Alias
         /// </summary>
         SqlCustomWithColumnName = 3,  
+        /// <summary>
+        /// No type chosen: standard execution
+        /// </summary>
+        None = Standard,
+        InMemory = DataInMemory
     }
 
 }

@@ -40,6 +40,31 @@ namespace SolraDex.AlyCE.Query
         /// <summary>
         /// 自定义节点
         /// </summary>
-        Custom
+        Custom,
+
+        // Names of the same kinds used by the metadata inspector, the query manager and the
+        // policies (149) and by the SQL executor (151). A root and an entity reached from its
+        // dependent side (internal relation) are Entity; a column is Property; a free extension
+        // (the extended attributes table) is Extension.
+        Root = Entity,
+        Owner = Entity,
+        LinkedProperty = Property,
+        PropertyField = Property,
+        Column = Property,
+        LinkedExtension = Extension,
+        Extended = Extension,
+        /// <summary>
+        /// Entity reached from its principal side (external relation)
+        /// </summary>
+        LinkedEntity = 6,
+        Collection = LinkedEntity,
+        /// <summary>
+        /// The node of the entity itself: never joined
+        /// </summary>
+        Self = 7,
+        /// <summary>
+        /// Entity joined only through its custom relation
+        /// </summary>
+        CollectionClosure = 8
     }
 }

@@ -592,7 +592,7 @@ namespace SolraDex.AlyCE.Query
         #endregion
 
         #region IFilterPolicy implementation
-        IList<string> IFilterPolicy.PoliciesToIgnore
+        public IList<string> PoliciesToIgnore
         {
             get
             {

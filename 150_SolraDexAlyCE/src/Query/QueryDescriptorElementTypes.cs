@@ -23,6 +23,17 @@ namespace SolraDex.AlyCE.Query
         /// <summary>
         /// Valore indefinito 
         /// </summary>
-        None = 3
+        None = 3,
+        // Names of the same kinds used by the executors (151), the query manager and the policies
+        // (149): a field, a fixed value (Where), a parameter, and the comparison without a right
+        // side (IsNull/Ordinal: Null and NotNull, whose value is null).
+        Field = CompareToField,
+        Constant = CompareToValue,
+        Parameter = CompareToParameter,
+        Where = CompareToValue,
+        IsNull = None,
+        Ordinal = None,
+        // The language policy names its column side Value: the right side is a column name.
+        Value = CompareToField
     }
 }

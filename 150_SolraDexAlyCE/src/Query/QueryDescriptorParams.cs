@@ -46,7 +46,7 @@ namespace SolraDex.AlyCE.Query
 
         #endregion Properties
 
-        public IEnumerator GetEnumerator()
+        public IEnumerator<IQueryDescriptorParameter> GetEnumerator()
         {
             return _parameters.GetEnumerator();
         }

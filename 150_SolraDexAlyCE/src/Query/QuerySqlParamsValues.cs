@@ -27,7 +27,7 @@ namespace SolraDex.AlyCE.Query
             get { return _parameters.Count; }
         }
 
-        public IEnumerator GetEnumerator()
+        public IEnumerator<KeyValuePair<string, object>> GetEnumerator()
         {
             return _parameters.GetEnumerator();
         }

@@ -63,7 +63,7 @@ namespace SolraDex.AlyCE.IO
 
         public FileType FileType
         {
-            get { return _file.FileType; }
+            get { return _file.FileType.ToShared(); }
         }
 
         /// <summary>
@@ -86,7 +86,7 @@ namespace SolraDex.AlyCE.IO
         {
             get
             {
-                return _file.OpenFileMode;
+                return _file.OpenFileMode.ToShared();
             }
         }
 
@@ -117,12 +117,12 @@ namespace SolraDex.AlyCE.IO
 
         public string FileDateTime
         {
-            get { return _file.FileDateTime; }
+            get { return _file.FileDateTime.ToString(); }
         }
 
         public int FileSize
         {
-            get { return _file.FileSize; }
+            get { return (int)_file.FileSize; }
         }
 
         public void Close()
@@ -185,22 +185,22 @@ namespace SolraDex.AlyCE.IO
 
         public void InitializeFromFixedFolder(FixedPath path, string fileName, string relativePath = "", OpenFileMode openFileMode = OpenFileMode.CloseFile)
         {
-            AdaptedFile.InitializeFromFixedFolder(path, fileName, relativePath, openFileMode);
+            AdaptedFile.InitializeFromFixedFolder(path.ToFw(), fileName, relativePath, openFileMode.ToFw());
         }
 
         public void InitializeFromSystemFolder(SystemPath path, string fileName, string relativePath = "", OpenFileMode openFileMode = OpenFileMode.CloseFile)
         {
-            AdaptedFile.InitializeFromSystemFolder(path, fileName, relativePath, openFileMode);
+            AdaptedFile.InitializeFromSystemFolder(path.ToFw(), fileName, relativePath, openFileMode.ToFw());
         }
 
         public void InitializeFromManualServerFolder(string FileName, string relativePath = "", OpenFileMode openFileMode = OpenFileMode.CloseFile)
         {
-            AdaptedFile.InitializeFromManualServerFolder(FileName, relativePath, openFileMode);
+            AdaptedFile.InitializeFromManualServerFolder(FileName, relativePath, openFileMode.ToFw());
         }
 
         public void InitializeFromServerFolder(int serverFilePath, string fileName, string relativePath = "", OpenFileMode openFileMode = OpenFileMode.CloseFile)
         {
-            AdaptedFile.InitializeFromServerFolder(serverFilePath, fileName, relativePath, openFileMode);
+            AdaptedFile.InitializeFromServerFolder(serverFilePath, fileName, relativePath, openFileMode.ToFw());
         }
 
         /// <summary>
@@ -214,7 +214,7 @@ namespace SolraDex.AlyCE.IO
                 throw new ArgumentNullException("folder");
             }
             FolderAdapter folderAdapter = (FolderAdapter)folder;
-            AdaptedFile.InitializeFromFolder(folderAdapter.AdaptedFolder, fileName, relativePath, openFileMode);
+            AdaptedFile.InitializeFromFolder(folderAdapter.AdaptedFolder, fileName, relativePath, openFileMode.ToFw());
         }
 
         /// <summary>

@@ -128,12 +128,12 @@ namespace SolraDex.AlyCE.IO
         /// </summary>
         public void InitializeFromSystemPath(SystemPath path)
         {
-            this.AdaptedFolder.InitializeFromSystemPath(path, "");
+            this.AdaptedFolder.InitializeFromSystemPath(path.ToFw(), "");
         }
 
         public void InitializeFromFixedPath(FixedPath path)
         {
-            this.AdaptedFolder.InitializeFromFixedPath(path, "");
+            this.AdaptedFolder.InitializeFromFixedPath(path.ToFw(), "");
         }
 
         public void InitializeFromPath(string path, string relativePath = "")

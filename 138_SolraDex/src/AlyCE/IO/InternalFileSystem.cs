@@ -83,17 +83,17 @@ namespace SolraDex.AlyCE.IO
 
         public string GetFileLocationDescription(FilesLocation location)
         {
-            return TempFile.AdaptedFile.GetFileLocationDescription(location);
+            return TempFile.AdaptedFile.GetFileLocationDescription((int)location);
         }
 
         public string GetFixedPathDescription(FixedPath path)
         {
-            return TempFile.AdaptedFile.GetFixedPathDescription(path);
+            return TempFile.AdaptedFile.GetFixedPathDescription(path.ToFw());
         }
 
         public string GetSystemPathDescription(SystemPath path)
         {
-            return TempFile.AdaptedFile.GetSystemPathDescription(path);
+            return TempFile.AdaptedFile.GetSystemPathDescription(path.ToFw());
         }
 
         #endregion
@@ -157,13 +157,13 @@ namespace SolraDex.AlyCE.IO
         public bool FileExistsFromFixedFolder(FixedPath filePath, string fileName, string relativePath = "")
         {
 
-            return this._fileSystem.FileExistsFromFixedFolder(filePath, fileName, relativePath);
+            return this._fileSystem.FileExistsFromFixedFolder(filePath.ToFw(), fileName, relativePath);
         }
 
         public bool FileExistsFromSystemFolder(FixedPath systemFilePath, string fileName, string relativePath = "")
         {
 
-            return this._fileSystem.FileExistsFromSystemFolder(systemFilePath, fileName, relativePath);
+            return this._fileSystem.FileExistsFromSystemFolder(systemFilePath.AsSystemPath(), fileName, relativePath);
 
         }
 
@@ -227,26 +227,26 @@ namespace SolraDex.AlyCE.IO
         /// </summary>
         public IFile OpenFileFromFixedFolder(FileType fileType, FixedPath fixedFilePath, string fileName, OpenFileMode fileMode, string relativePath = "", bool createIfNotExists = false, bool overWrite = false)
         {
-            CLSFW_FILE file = this._fileSystem.OpenFileFromFixedFolder(fileType, fixedFilePath, fileName, fileMode, relativePath, createIfNotExists, overWrite);
+            CLSFW_FILE file = this._fileSystem.OpenFileFromFixedFolder(fileType.ToFw(), fixedFilePath.ToFw(), fileName, fileMode.ToFw(), relativePath, createIfNotExists, overWrite);
             return this.GetFileFromWrappedFile(file);
         }
 
         public IFile GetFileFromFixedFolder(FileType fileType, FixedPath filePath, string fileName, string relativePath = "", OpenFileMode fileMode = OpenFileMode.Read)
         {
-            CLSFW_FILE file = this._fileSystem.GetFileFromFixedFolder(fileType, filePath, fileName, relativePath, fileMode);
+            CLSFW_FILE file = this._fileSystem.GetFileFromFixedFolder(fileType.ToFw(), filePath.ToFw(), fileName, relativePath, fileMode.ToFw());
             return this.GetFileFromWrappedFile(file);
         }
 
         public IFile OpenFileFromSystemFolder(FileType fileType, SystemPath envFilePath, string fileName, OpenFileMode fileMode, string relativePath = "", bool createIfNotExists = false, bool overWrite = false)
         {
-            CLSFW_FILE file = this._fileSystem.OpenFileFromSystemFolder(fileType, envFilePath, fileName, fileMode, relativePath, createIfNotExists, overWrite);
+            CLSFW_FILE file = this._fileSystem.OpenFileFromSystemFolder(fileType.ToFw(), envFilePath.ToFw(), fileName, fileMode.ToFw(), relativePath, createIfNotExists, overWrite);
             return this.GetFileFromWrappedFile(file);
 
         }
 
         public IFile GetFileFromSystemFolder(FileType fileType, SystemPath envFilePath, string fileName, string relativePath = "", OpenFileMode fileMode = OpenFileMode.Read)
         {
-            CLSFW_FILE file = this._fileSystem.GetFileFromSystemFolder(fileType, envFilePath, fileName, relativePath, fileMode);
+            CLSFW_FILE file = this._fileSystem.GetFileFromSystemFolder(fileType.ToFw(), envFilePath.ToFw(), fileName, relativePath, fileMode.ToFw());
             return this.GetFileFromWrappedFile(file);
         }
 
@@ -258,7 +258,7 @@ namespace SolraDex.AlyCE.IO
             }
             FolderAdapter adaptedFolder = (FolderAdapter)folder;
 
-            CLSFW_FILE file = this._fileSystem.OpenFileFromFolder(fileType, adaptedFolder.AdaptedFolder, fileName, fileMode, relativePath, createIfNotExists, overWrite);
+            CLSFW_FILE file = this._fileSystem.OpenFileFromFolder(fileType.ToFw(), adaptedFolder.AdaptedFolder, fileName, fileMode.ToFw(), relativePath, createIfNotExists, overWrite);
             return this.GetFileFromWrappedFile(file); 
         }
 
@@ -269,13 +269,13 @@ namespace SolraDex.AlyCE.IO
                 throw new ArgumentNullException("folder");
             }
             FolderAdapter adaptedfolder = (FolderAdapter)folder;
-            CLSFW_FILE file = this._fileSystem.GetFileFromFolder(fileType, adaptedfolder.AdaptedFolder, fileName, relativePath, fileMode);
+            CLSFW_FILE file = this._fileSystem.GetFileFromFolder(fileType.ToFw(), adaptedfolder.AdaptedFolder, fileName, relativePath, fileMode.ToFw());
             return this.GetFileFromWrappedFile(file);
         }
 
         public IFolder GetFolderFromFixedFolder(FixedPath fixedFilePath, string relativePath = "")
         {
-            CLSFW_FOLDER folder = this._fileSystem.GetFolderFromFixedFolder(fixedFilePath, relativePath);
+            CLSFW_FOLDER folder = this._fileSystem.GetFolderFromFixedFolder(fixedFilePath.ToFw(), relativePath);
 
             return this.GetFolderFromWrappedFolder(folder);
 
@@ -283,7 +283,7 @@ namespace SolraDex.AlyCE.IO
 
         public IFolder GetFolderFromSystemFolder(SystemPath filePath, string relativePath = "")
         {
-            CLSFW_FOLDER folder = this._fileSystem.GetFolderFromSystemFolder(filePath, relativePath);
+            CLSFW_FOLDER folder = this._fileSystem.GetFolderFromSystemFolder(filePath.ToFw(), relativePath);
 
             return this.GetFolderFromWrappedFolder(folder);
         }
@@ -305,11 +305,11 @@ namespace SolraDex.AlyCE.IO
 
         public bool FolderExistsFromFixedFolder(FixedPath fixedFilePath, string relativePath = "")
         {
-            return this._fileSystem.FolderExistsFromFixedFolder(fixedFilePath, relativePath);
+            return this._fileSystem.FolderExistsFromFixedFolder(fixedFilePath.ToFw(), relativePath);
         }
         public bool FolderExistsFromSystemFolder(FixedPath systemFilePath, string relativePath = "")
         {
-            return this._fileSystem.FolderExistsFromSystemFolder(systemFilePath, relativePath);
+            return this._fileSystem.FolderExistsFromSystemFolder(systemFilePath.AsSystemPath(), relativePath);
         }
         public bool FolderExistsFromFolder(IFolder folder, string relativePath = "")
         {
@@ -331,13 +331,13 @@ namespace SolraDex.AlyCE.IO
 
         public IFolder CreateFolderFromFixedFolder(FixedPath fixedFilePath, string folderPath)
         {
-            CLSFW_FOLDER folder = this._fileSystem.CreateFolderFromFixedFolder(fixedFilePath, folderPath);
+            CLSFW_FOLDER folder = this._fileSystem.CreateFolderFromFixedFolder(fixedFilePath.ToFw(), folderPath);
             return this.GetFolderFromWrappedFolder(folder);
         }
 
         public IFolder CreateFolderFromSystemFolder(SystemPath systemFilePath, string folderPath)
         {
-            CLSFW_FOLDER folder = this._fileSystem.CreateFolderFromSystemFolder(systemFilePath, folderPath);
+            CLSFW_FOLDER folder = this._fileSystem.CreateFolderFromSystemFolder(systemFilePath.ToFw(), folderPath);
             return this.GetFolderFromWrappedFolder(folder);
         }
 
@@ -357,12 +357,12 @@ namespace SolraDex.AlyCE.IO
         /// </summary>
         public bool DeleteFolderFromFixedFolder(FixedPath fixedFilePath, string folderPath, bool recursive = true)
         {
-            return this._fileSystem.DeleteFolderFromFixedFolder(fixedFilePath, folderPath, recursive);
+            return this._fileSystem.DeleteFolderFromFixedFolder(fixedFilePath.ToFw(), folderPath, recursive);
         }
 
         public bool DeleteFolderFromSystemFolder(SystemPath systemFilePath, string folderPath, bool recursive = true)
         {
-            return this._fileSystem.DeleteFolderFromSystemFolder(systemFilePath, folderPath, recursive);
+            return this._fileSystem.DeleteFolderFromSystemFolder(systemFilePath.ToFw(), folderPath, recursive);
         }
 
         public bool DeleteFolderFromFolder(IFolder folder, string folderPath, bool recursive = true)
@@ -390,7 +390,7 @@ namespace SolraDex.AlyCE.IO
 
         public IFile GetFileFromPath(FileType fileType, string completeFileName, string relativePath = "", OpenFileMode openFileMode = OpenFileMode.Read)
         {
-            CLSFW_FILE file = this._fileSystem.GetFileFromPath(fileType, completeFileName, relativePath, openFileMode);
+            CLSFW_FILE file = this._fileSystem.GetFileFromPath(fileType.ToFw(), completeFileName, relativePath, openFileMode.ToFw());
             return this.GetFileFromWrappedFile(file);
 
         }
@@ -404,7 +404,7 @@ namespace SolraDex.AlyCE.IO
 
         public IFile OpenFileFromPath(FileType fileType, string completeFileName, OpenFileMode fileMode, string relativePath = "", bool createIfNotExists = false, bool overWrite = false)
         {
-            CLSFW_FILE file = this._fileSystem.OpenFileFromPath(fileType, completeFileName, fileMode, relativePath, createIfNotExists, overWrite);
+            CLSFW_FILE file = this._fileSystem.OpenFileFromPath(fileType.ToFw(), completeFileName, fileMode.ToFw(), relativePath, createIfNotExists, overWrite);
             return this.GetFileFromWrappedFile(file);
         }
 
@@ -414,7 +414,7 @@ namespace SolraDex.AlyCE.IO
         /// </summary>
         public IFile OpenFileFromSystemFolder_ANSI(SystemPath envFilePath, string fileName, OpenFileMode fileMode, string relativePath = "", bool createIfNotExists = false, bool overWrite = false)
         {
-            CLSFW_FILE file = this._fileSystem.OpenFileFromSystemFolder_ANSI(envFilePath, fileName, fileMode, relativePath, createIfNotExists, overWrite);
+            CLSFW_FILE file = this._fileSystem.OpenFileFromSystemFolder_ANSI(envFilePath.ToFw(), fileName, fileMode.ToFw(), relativePath, createIfNotExists, overWrite);
             return this.GetFileFromWrappedFile(file);
         }
 
@@ -425,19 +425,19 @@ namespace SolraDex.AlyCE.IO
                 throw new ArgumentNullException("folder");
             }
             FolderAdapter adaptedfolder = (FolderAdapter)folder;
-            CLSFW_FILE file = this._fileSystem.OpenFileFromFolder_ANSI(adaptedfolder.AdaptedFolder, fileName, fileMode, relativePath, createIfNotExists, overWrite);
+            CLSFW_FILE file = this._fileSystem.OpenFileFromFolder_ANSI(adaptedfolder.AdaptedFolder, fileName, fileMode.ToFw(), relativePath, createIfNotExists, overWrite);
             return this.GetFileFromWrappedFile(file);
         }
 
         public IFile OpenFileFromPath_ANSI(string completeFileName, OpenFileMode fileMode, string relativePath = "", bool createIfNotExists = false, bool overWrite = false)
         {
-            CLSFW_FILE file = this._fileSystem.OpenFileFromPath_ANSI(completeFileName, fileMode, relativePath, createIfNotExists, overWrite);
+            CLSFW_FILE file = this._fileSystem.OpenFileFromPath_ANSI(completeFileName, fileMode.ToFw(), relativePath, createIfNotExists, overWrite);
             return this.GetFileFromWrappedFile(file);
         }
 
         public IFile OpenFileFromFixedFolder_ANSI(FixedPath fixedFilePath, string fileName, OpenFileMode fileMode, string relativePath = "", bool createIfNotExists = false, bool overWrite = false)
         {
-            CLSFW_FILE file = this._fileSystem.OpenFileFromFixedFolder_ANSI(fixedFilePath, fileName, fileMode, relativePath, createIfNotExists, overWrite);
+            CLSFW_FILE file = this._fileSystem.OpenFileFromFixedFolder_ANSI(fixedFilePath.ToFw(), fileName, fileMode.ToFw(), relativePath, createIfNotExists, overWrite);
             return this.GetFileFromWrappedFile(file);
         }
 

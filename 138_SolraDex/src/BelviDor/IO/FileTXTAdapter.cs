@@ -1,7 +1,7 @@
-using SolraDex.BelviDor.Shared.IO;
+using SolraDex.AlyCE.Shared.IO;
 using FWBO_RESOURCE;
 
-namespace SolraDex.BelviDor.IO
+namespace SolraDex.AlyCE.IO
 {
     /// <summary>
     /// Exposes a library text file through IFileTXT. Every member forwards straight to the wrapped
@@ -12,7 +12,7 @@ namespace SolraDex.BelviDor.IO
         private CLSFW_TEXTFILE _file = null;
 
         public FileTXTAdapter()
-            : this(null)
+            : this(new CLSFW_TEXTFILE())
         {
         }
 
@@ -34,17 +34,17 @@ namespace SolraDex.BelviDor.IO
         {
             get
             {
-                return _file.EncodingCharset;
+                return _file.EncodingCharset.ToShared();
             }
             set
             {
-                _file.EncodingCharset = value;
+                _file.EncodingCharset = value.ToFw();
             }
         }
 
         public EncodingType CheckServerEncodingType()
         {
-            return _file.CheckServerEncodingType();
+            return _file.CheckServerEncodingType().ToShared();
         }
 
         #endregion ITXTFile Membros

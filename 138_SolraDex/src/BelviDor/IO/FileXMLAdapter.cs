@@ -1,8 +1,8 @@
 using System;
-using SolraDex.BelviDor.Shared.IO;
+using SolraDex.AlyCE.Shared.IO;
 using FWBO_RESOURCE;
 
-namespace SolraDex.BelviDor.IO
+namespace SolraDex.AlyCE.IO
 {
     /// <summary>
     /// Exposes a library XML file as IFileXML. It covers both the reader side (Read, MoveTo*,
@@ -14,7 +14,7 @@ namespace SolraDex.BelviDor.IO
         private CLSFW_XMLFILE _file = null;
 
         public FileXMLAdapter()
-            : this(null)
+            : this(new CLSFW_XMLFILE())
         {
         }
 
@@ -56,11 +56,11 @@ namespace SolraDex.BelviDor.IO
         {
             get
             {
-                return _file.EncodingCharset;
+                return _file.EncodingCharset.ToShared();
             }
             set
             {
-                _file.EncodingCharset = value;
+                _file.EncodingCharset = value.ToFw();
             }
         }
 
@@ -80,11 +80,11 @@ namespace SolraDex.BelviDor.IO
         {
             get
             {
-                return _file.Formatting;
+                return (XmlFormatting)_file.Formatting;
             }
             set
             {
-                _file.Formatting = value;
+                _file.Formatting = (System.Xml.Formatting)value;
             }
         }
 
@@ -140,7 +140,7 @@ namespace SolraDex.BelviDor.IO
         {
             get
             {
-                return _file.NodeType;
+                return (XmlNodeType)_file.NodeType;
             }
         }
 
@@ -156,7 +156,7 @@ namespace SolraDex.BelviDor.IO
         {
             get
             {
-                return _file.WriteState;
+                return (XmlWriteState)_file.WriteState;
             }
         }
 
@@ -229,7 +229,7 @@ namespace SolraDex.BelviDor.IO
         /// </summary>
         public XmlNodeType MoveToContent()
         {
-            return _file.MoveToContent();
+            return (XmlNodeType)_file.MoveToContent();
         }
 
         public Boolean MoveToElement()

@@ -1,8 +1,8 @@
 using System;
-using SolraDex.BelviDor.Shared.IO;
+using SolraDex.AlyCE.Shared.IO;
 using FWBO_RESOURCE;
 
-namespace SolraDex.BelviDor.IO
+namespace SolraDex.AlyCE.IO
 {
     /// <summary>
     /// Exposes a library archive file as IFileZIP. It converts application file and folder wrappers
@@ -13,7 +13,7 @@ namespace SolraDex.BelviDor.IO
         private CLSFW_ZIPFILE _file = null;
 
         public FileZIPAdapter()
-            : this(null)
+            : this(new CLSFW_ZIPFILE())
         {
         }
 

@@ -9,7 +9,7 @@ using System.Threading;
 using TLI;
 using VSLangProj;
 
-namespace SolraDex.BelviDor.COMWrapperGenerator
+namespace SolraDex.AlyCE.COMWrapperGenerator
 {
     public class COMWrapperGeneratorExecutor
     {

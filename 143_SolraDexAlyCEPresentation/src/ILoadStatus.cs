@@ -1,0 +1,9 @@
+namespace SolraDex.AlyCE.Presentation
+{
+    /// <summary>
+    /// The loading status.
+    /// </summary>
+    public interface ILoadStatus : IStatus
+    {
+    }
+}
