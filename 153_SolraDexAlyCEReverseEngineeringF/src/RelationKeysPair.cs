@@ -1,10 +1,7 @@
 using System.Linq.Expressions;
 using System.Runtime.CompilerServices;
 using System.ComponentModel;
-using SolraDex.AlyCE.Reverse;
 using System.Xml.Serialization;
-using SolraDex.AlyCE.Utils;
-using SolraDex.AlyCE.Utils.MoveMetaFilesProcess;
 using System.Data.Entity.Core.Mapping;
 using System.Data.Entity.Core.Metadata.Edm;
 

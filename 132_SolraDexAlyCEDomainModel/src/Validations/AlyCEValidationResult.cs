@@ -87,7 +87,7 @@ namespace SolraDex.AlyCE.DomainModel.Validations
         /// <param name="propertyCode">The code of the property that raised the error</param>
         /// <param name="entityCode">The code of the entity of the <see cref="AlyCEValidationResult.PropertyCode"/></param>
         /// <param name="memberNames">Nomi delle propertie che hanno generato l'eccezione (se ricorsiva contiene il percorso delle entità per la property)</param>
-        public AlyCEValidationResult(MessageCodes validationCode, string[] args, bool isWarning, string propertyCode, string entityCode, IEnumerable<string> memberNames) : base(string.Empty, memberNames)
+        public AlyCEValidationResult(MessageCodes validationCode, string[] args, bool isWarning, string propertyCode, string entityCode, IEnumerable<string> memberNames = null) : base(string.Empty, memberNames)
         {
             ValidationCode = validationCode;
             this.IsWarning = isWarning;

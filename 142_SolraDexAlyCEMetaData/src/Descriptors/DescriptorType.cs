@@ -29,6 +29,15 @@ namespace SolraDex.AlyCE.MetaData.Descriptors
 
         [EnumMember]
         TPT = 2,
+
+        // The names the project generator (145) uses: one table for the whole hierarchy, or a
+        // table per type.
+        TablePerHierarchy = TPH,
+        Horizontal = TPH,
+        TablePerType = TPT,
+        TablePerClass = TPT,
+        Vertical = TPT,
+        Table = TPT,
     }
 
     /// <summary>

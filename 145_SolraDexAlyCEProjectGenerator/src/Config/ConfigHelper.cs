@@ -39,9 +39,8 @@ namespace SolraDex.AlyCE.ProjectGenerator.Config
             }
 
             var maping = new ExeConfigurationFileMap { ExeConfigFilename = applicationConfig };
-            // The third argument preloads every section, so sections can be read from this
-            // configuration before it is saved.
-            return ConfigurationManager.OpenMappedExeConfiguration(maping, ConfigurationUserLevel.None, true);
+            // Sections are read on first use (Mono has no overload that preloads them).
+            return ConfigurationManager.OpenMappedExeConfiguration(maping, ConfigurationUserLevel.None);
         }
 
         /// <summary>

@@ -15,7 +15,7 @@ namespace SolraDex.AlyCE.ProjectGenerator.IO
     /// <summary>
     /// Utility class regarding file operation TFS does not manage.
     /// </summary>
-    internal class FileUtils
+    internal static class FileUtils
     {
         #region [ public Methods ]
 
@@ -96,7 +96,7 @@ namespace SolraDex.AlyCE.ProjectGenerator.IO
         /// </summary>
         /// <param name="applicationLocation"></param>
         /// <returns></returns>
-        public static bool ExistLocation(string applicationLocation)
+        public static bool ExistLocation(this string applicationLocation)
         {
             return Directory.Exists(applicationLocation);
         }
@@ -472,7 +472,7 @@ namespace SolraDex.AlyCE.ProjectGenerator.IO
         /// Create directory given location
         /// </summary>
         /// <param name="location"></param>
-        public static void CreateDir(string location)
+        public static void CreateDir(this string location)
         {
             Directory.CreateDirectory(location);
         }

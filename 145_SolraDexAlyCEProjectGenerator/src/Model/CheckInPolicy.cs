@@ -14,5 +14,12 @@ namespace SolraDex.AlyCE.ProjectGenerator.Model
         NoTestProjectBuildError = 1 << 1,
         NoUnitTestError = 1 << 2,
         Always = 1 << 3,
+        // The names the tool's window uses: no condition, always, or blocked by project build
+        // errors, test project build errors or failed unit tests.
+        CheckInDefault = 0,
+        CheckInAlways = Always,
+        CheckInOnProjectError = NoProjectBuildError,
+        CheckInOnUnitTestProjectError = NoTestProjectBuildError,
+        CheckInOnUnitTestFailed = NoUnitTestError,
     }
 }

@@ -34,7 +34,14 @@ namespace SolraDex.AlyCE.ProjectGenerator.Model
         [LocationAttribute("UniTestWebApi")]
         UnitTestWebApi = 1 << 6,
 
-        AllTests = UnitTestServer | UnitTestWebApi
+        AllTests = UnitTestServer | UnitTestWebApi,
+        // The names the tool's window uses for the web services, the business model and their
+        // tests.
+        [LocationAttribute("WebApi")]
+        Service = WebApi,
+        [LocationAttribute("Server")]
+        Model_Business = Server,
+        Test = AllTests
         
     }
 }

@@ -5,6 +5,6 @@ namespace SolraDex.AlyCE.ProjectGenerator.Output
     /// </summary>
     public interface IOutputManager
     {
-        void Inform(string message, PriorityLevel priority);
+        void Inform(string message, PriorityLevel priority = PriorityLevel.Info);
     }
 }

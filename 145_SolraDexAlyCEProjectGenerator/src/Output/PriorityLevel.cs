@@ -8,6 +8,8 @@ namespace SolraDex.AlyCE.ProjectGenerator.Output
 		Debug,
 		Info,
 		Warning,
-		Error
+		Error,
+		// The name the tool's window uses.
+		Information = Info
 	}
 }

@@ -64,7 +64,7 @@ namespace SolraDex.AlyCE.ProjectGenerator.Services
             cancellationToken.ThrowIfCancellationRequested();
             var algorithm = new ProjectBuildAlgorithm<MsbuildProjectInfo>(dependencyGraph);
             var exceptionMessages = new List<string>();
-            var circularDependencyHandler = new QuickGraph.EdgeAction<MsbuildProjectInfo, QuickGraph.Edge<MsbuildProjectInfo>>(edge =>
+            var circularDependencyHandler = new QuikGraph.EdgeAction<MsbuildProjectInfo, QuikGraph.Edge<MsbuildProjectInfo>>(edge =>
             {
                 var exceptionMessage = string.Format("Circular reference found between project {0} and {1}", edge.Source.Name, edge.Target.Name);
                 exceptionMessages.Add(exceptionMessage);
@@ -88,12 +88,12 @@ namespace SolraDex.AlyCE.ProjectGenerator.Services
             var exceptionMessages = new List<string>();
             var projectList = new LinkedList<MsbuildProjectInfo>();
             var buildResult = true;
-            var circularDependencyHandler = new QuickGraph.EdgeAction<MsbuildProjectInfo, QuickGraph.Edge<MsbuildProjectInfo>>(edge =>
+            var circularDependencyHandler = new QuikGraph.EdgeAction<MsbuildProjectInfo, QuikGraph.Edge<MsbuildProjectInfo>>(edge =>
             {
                 var exceptionMessage = string.Format("Circular reference found between project {0} and {1}", edge.Source.Name, edge.Target.Name);
                 exceptionMessages.Add(exceptionMessage);
             });
-            var nextNodeHandler = new QuickGraph.VertexAction<MsbuildProjectInfo>(vertex =>
+            var nextNodeHandler = new QuikGraph.VertexAction<MsbuildProjectInfo>(vertex =>
             {
                 projectList.AddLast(vertex);
             });
@@ -195,11 +195,11 @@ namespace SolraDex.AlyCE.ProjectGenerator.Services
             if (!graph.ContainsVertex(v => v.Location == dependent.Location))
                 graph.AddVertex(dependent);
 
-            QuickGraph.Edge<MsbuildProjectInfo> egde;
+            QuikGraph.Edge<MsbuildProjectInfo> egde;
             // The edge runs from the principal to the project it depends on. TryGetEdge stops a
             // repeated reference from adding a second parallel edge.
             if (!graph.TryGetEdge(principal, dependent, out egde))
-                graph.AddEdge(new QuickGraph.Edge<MsbuildProjectInfo>(principal, dependent));
+                graph.AddEdge(new QuikGraph.Edge<MsbuildProjectInfo>(principal, dependent));
         }
 
         static MsbuildProjectInfoCollection ScanDirectory(string[] searchLocations, string criteria, ProjectBuildInfo buildRequest)

@@ -10,7 +10,7 @@ namespace SolraDex.AlyCE.ProjectGenerator.Services
 {
     public static class CommandService
     {
-        public static bool ExistCommandsForExecutionContext(ExecutionContext current, bool generationHasErrors)
+        public static bool ExistCommandsForExecutionContext(this ExecutionContext current, bool generationHasErrors)
         {
             // This counts only commands that satisfy both the context and the error-based run
             // condition.
@@ -38,7 +38,7 @@ namespace SolraDex.AlyCE.ProjectGenerator.Services
         /// Commands run lazily, one per enumeration step, so nothing runs unless the caller
         /// iterates.
         /// </summary>
-        public static IEnumerable<CommandExecutionResult> ExecuteCommandsForExecutionContext(ExecutionContext current)
+        public static IEnumerable<CommandExecutionResult> ExecuteCommandsForExecutionContext(this ExecutionContext current)
         {
             foreach (var cmd in ApplicationOptions.CommandsSection.ShellCommands.Where(c => c.ExecutionContext == current))
             {

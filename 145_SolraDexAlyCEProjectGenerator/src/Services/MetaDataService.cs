@@ -1,7 +1,7 @@
 using System;
 using System.Collections.Generic;
 using System.Linq;
-using QuickGraph;
+using QuikGraph;
 using SolraDex.AlyCE.Dal.MetaData;
 using SolraDex.AlyCE.DeveloperSettings;
 using SolraDex.AlyCE.DomainModel;

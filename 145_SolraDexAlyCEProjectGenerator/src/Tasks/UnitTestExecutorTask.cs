@@ -9,6 +9,8 @@ using SolraDex.AlyCE.ProjectGenerator.UnitTesting.Contracts;
 using SolraDex.AlyCE.ProjectGenerator.Model.MsBuild;
 using SolraDex.AlyCE.ProjectGenerator.Model.Build;
 using SolraDex.AlyCE.ProjectGenerator.UnitTesting.Data;
+using SolraDex.AlyCE.ProjectGenerator.Config;
+using SolraDex.AlyCE.ProjectGenerator.Output;
 using System.Threading;
 
 namespace SolraDex.AlyCE.ProjectGenerator.Tasks

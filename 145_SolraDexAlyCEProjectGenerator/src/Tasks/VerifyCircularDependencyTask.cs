@@ -46,7 +46,7 @@ namespace SolraDex.AlyCE.ProjectGenerator.Tasks
 			List<string> exceptionMessages = new List<string>();
 			// Collects every cycle instead of throwing on the first, so one exception reports all
 			// of them.
-			QuickGraph.EdgeAction<ComponentNode, QuickGraph.Edge<ComponentNode>> circularDependencyHandler
+			QuikGraph.EdgeAction<ComponentNode, QuikGraph.Edge<ComponentNode>> circularDependencyHandler
 				= edge =>
 				{
 					string message =
@@ -58,7 +58,7 @@ namespace SolraDex.AlyCE.ProjectGenerator.Tasks
 				};
 			// Empty handler attached for the duration of the computation; the algorithm's per-node
 			// event is not otherwise used here.
-			QuickGraph.VertexAction<ComponentNode> nextNodeHandler = vertex => { };
+			QuikGraph.VertexAction<ComponentNode> nextNodeHandler = vertex => { };
 
 			buildAlgorithm.CircularDependency += circularDependencyHandler;
 			buildAlgorithm.NextNode += nextNodeHandler;

@@ -479,7 +479,7 @@ protected void WriteFields(ClassInfo c)
             
             #line 129 "c:\Build\Tank\Projects\ALYCE-SOFTWARE\Codebase\Product\SolraDex.AlyCE.ProjectGenerator\CodeGeneration\Templates\CompilationUnitTemplate.tt"
 
-        c.Fields.EachFast((dynamic f) => { WriteDocumentation(f); WriteField(f); }, () => { });
+        c.Fields.EachFast((dynamic f) => { WriteDocumentation(f); ((dynamic)this).WriteField(f); }, () => { });
 
             
             #line default
@@ -1035,7 +1035,7 @@ protected void WriteProperties(ClassInfo c)
             #line hidden
             
             #line 249 "c:\Build\Tank\Projects\ALYCE-SOFTWARE\Codebase\Product\SolraDex.AlyCE.ProjectGenerator\CodeGeneration\Templates\CompilationUnitTemplate.tt"
-c.Properties.EachFast((dynamic p) => { WriteDocumentation(p); WriteProperty(p); }, NewLine);
+c.Properties.EachFast((dynamic p) => { WriteDocumentation(p); ((dynamic)this).WriteProperty(p); }, NewLine);
             
             #line default
             #line hidden
@@ -1160,7 +1160,7 @@ protected void WriteMethods(ClassInfo c)
             #line hidden
             
             #line 274 "c:\Build\Tank\Projects\ALYCE-SOFTWARE\Codebase\Product\SolraDex.AlyCE.ProjectGenerator\CodeGeneration\Templates\CompilationUnitTemplate.tt"
-c.MethodInfos.EachFast((dynamic m) => { WriteDocumentation(m); WriteMethod(m); }, NewLine);
+c.MethodInfos.EachFast((dynamic m) => { WriteDocumentation(m); ((dynamic)this).WriteMethod(m); }, NewLine);
             
             #line default
             #line hidden

@@ -30,7 +30,7 @@ namespace SolraDex.AlyCE.ProjectGenerator.Utils
             else if (FileUtils.FileExists(premakeExePath))
                 FileUtils.Delete(premakeExePath);
 
-            FileUtils.WriteFile(premakeExePath, Resources.premake4);
+            FileUtils.WriteFile(premakeExePath, Properties.Resources.premake4);
 
             _premakePath = premakeExePath;
 

@@ -8,7 +8,7 @@ namespace SolraDex.AlyCE.ProjectGenerator.Utils
     /// </summary>
     public class WorkspaceNameProvider
     {
-        public string GetWorkspaceName(bool isFwkWorkspace, bool generateUniqueName)
+        public string GetWorkspaceName(bool isFwkWorkspace, bool generateUniqueName = false)
         {
             // With generateUniqueName the name is derived from team project and machine, so two
             // machines never share a workspace name.

@@ -44,7 +44,7 @@ namespace SolraDex.AlyCE.ProjectGenerator.Workflows
 
             // The execution context stays at BeforeGetLatest only until this using block ends, so
             // connecting and fetching sources run under that stage.
-            using (new Model.Context.ExecutionContextIncrementer(executionContext: Model.ExecutionContext.BeforeGetLatest))
+            using (new Model.Context.ExecutionContextIncrementer(startExecutionContext: Model.ExecutionContext.BeforeGetLatest))
             {
                 ConnectToInfrastructure(ApplicationOptions.Tfs.InfrastructureSettings.GenerationSettings.WorkingWorkspaceName);
                 GetLatestVersionApplication(GetWorkspaceName);
@@ -60,7 +60,7 @@ namespace SolraDex.AlyCE.ProjectGenerator.Workflows
             {
                 try
                 {
-                    using (new Model.Context.ExecutionContextIncrementer(executionContext: Model.ExecutionContext.BeforeTaskExecution))
+                    using (new Model.Context.ExecutionContextIncrementer(startExecutionContext: Model.ExecutionContext.BeforeTaskExecution))
                     {
                         foreach (var task in TaskFactory.GetTasks(Context))
                         {

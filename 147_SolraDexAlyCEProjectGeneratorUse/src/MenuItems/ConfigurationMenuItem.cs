@@ -23,12 +23,12 @@ namespace SolraDex.AlyCE.ProjectGenerator.UserInterface.MenuItems
 
         public string Name
         {
-            get { return Resources.ConfigurationTitle; }
+            get { return Properties.Resources.ConfigurationTitle; }
         }
 
         public string Description
         {
-            get { return Resources.ConfigurationDescription; }
+            get { return Properties.Resources.ConfigurationDescription; }
         }
 
         public Uri ImageUri

@@ -24,12 +24,12 @@ namespace SolraDex.AlyCE.ProjectGenerator.UserInterface.MenuItems
 
         public string Name
         {
-            get { return Resources.WorkingComponentTitle; }
+            get { return Properties.Resources.WorkingComponentTitle; }
         }
 
         public string Description
         {
-            get { return Resources.GeneralOptionsDescription; }
+            get { return Properties.Resources.GeneralOptionsDescription; }
         }
 
         public Uri ImageUri

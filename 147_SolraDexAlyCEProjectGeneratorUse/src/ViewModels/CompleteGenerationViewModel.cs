@@ -349,7 +349,7 @@ namespace SolraDex.AlyCE.ProjectGenerator.UserInterface.ViewModels
 			//launch progress window
 			ProgressWindow progressWnd = ServiceLocator.Instance.GetInstance<ProgressWindow>();
 			progressWnd.WindowStartupLocation = System.Windows.WindowStartupLocation.CenterScreen;
-			progressWnd.ProgressTitle = Resources.AllComponentProcessing;
+			progressWnd.ProgressTitle = Properties.Resources.AllComponentProcessing;
 
 			//set workflow options
 			progressWnd.WorkflowInvoker = new WorkflowInvoker();

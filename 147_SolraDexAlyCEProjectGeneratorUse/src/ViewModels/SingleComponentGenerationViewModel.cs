@@ -367,7 +367,7 @@ namespace SolraDex.AlyCE.ProjectGenerator.UserInterface.ViewModels
             progressWnd.WindowStartupLocation = System.Windows.WindowStartupLocation.CenterScreen;
 			// The selected component name is substituted into the placeholder in the resource
 			// text.
-			progressWnd.ProgressTitle = string.Format(Resources.SingleComponentProcessing, ComponentName);
+			progressWnd.ProgressTitle = string.Format(Properties.Resources.SingleComponentProcessing, ComponentName);
 
 			//set workflow options
 			progressWnd.WorkflowInvoker = new WorkflowInvoker();

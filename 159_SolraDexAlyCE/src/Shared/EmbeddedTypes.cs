@@ -104,7 +104,7 @@ namespace SolraDex.AlyCE.Shared
     [EnumMember] LOPImplementation,
     [EnumMember] Standard = DataLayer,
     [EnumMember] LongOperation = LOPImplementation,
-    [EnumMember] Default = 3,
+    [EnumMember] Default = DataLayer,
     [EnumMember] ReadOnly = 4,
     [EnumMember] MultiSet = 5,
     [EnumMember] NotDBMapped = 6

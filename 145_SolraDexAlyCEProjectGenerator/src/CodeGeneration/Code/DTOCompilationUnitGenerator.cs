@@ -135,7 +135,7 @@ namespace SolraDex.AlyCE.ProjectGenerator.CodeGeneration.Code {
                     SetAccessModifier = AccessModifier.Public,
                     GetAccessModifier = AccessModifier.Public,
                     Name = relation.DTOPrincipalNavigationPropertyName,
-                    Type = DTORelationDescriptor.GetDTOType(relation)
+                    Type = relation.GetDTOType()
                 };
                 prop.Documentation = new DocumentationInfo();
                 prop.Documentation.AddFragment<SummaryFragment>(relation.GetDocumentation(), false);

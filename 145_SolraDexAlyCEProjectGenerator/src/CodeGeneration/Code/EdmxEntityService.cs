@@ -117,7 +117,7 @@ namespace SolraDex.AlyCE.ProjectGenerator.CodeGeneration.Code {
 				if(IsRelationWithVarianteField(internalRelation, hasVarianteNotDbMapped)) continue;
 
 				EntityNavigationProperty entityNavigationProperty = BuildEntityNavigationProperty(entity,
-					internalRelation.ReverseIfNeeded(keepMultiRelationFk: true), isExternal: false);
+					internalRelation.ReverseIfNeeded(true), isExternal: false);
 				entity.NavigationProperties.Add(entityNavigationProperty);
 			}
 
@@ -228,8 +228,8 @@ namespace SolraDex.AlyCE.ProjectGenerator.CodeGeneration.Code {
 		private EntityNavigationProperty BuildEntityNavigationProperty(Entity entity, IRelationDescriptor relation, bool isExternal) {
 			var entityNavigationProperty = new EntityNavigationProperty {
 				AccessModifier = AccessModifier.Public,
-				GetAccessModifier = relation.GetGetAccessModifier(hasCustom: false),
-				SetAccessModifier = relation.GetSetAccessModifier(hasCustom: false),
+				GetAccessModifier = relation.GetGetAccessModifier(false),
+				SetAccessModifier = relation.GetSetAccessModifier(false),
 				IsExternal = isExternal,
 				PrincipalTableName = relation.GetPrincipalTableName(isExternal),
 				DependentTableName = relation.GetDependentTableName(isExternal)

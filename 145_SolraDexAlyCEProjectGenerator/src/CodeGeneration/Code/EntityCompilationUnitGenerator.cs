@@ -986,7 +986,7 @@ WHERE CO5H_IDTIPO_CO5A = @idTipo
         private static ParmeterInfoProperty BuildObjParamInfoProperty()
         {
             var backingFieldName = ApplicationOptions.Component.EntitySettings.ObjectParamInternfacePropertyName;
-            var interfaceName = typeof(SolraDex.AlyCE.ProjectGenerator.Utils.IParamsInfoProvider).Name;
+            var interfaceName = typeof(SolraDex.AlyCE.ProjectGenerator.CodeGeneration.Code.IParamsInfoProvider).Name;
             var backingPropertyType = new ImplicitInterfaceProperty { Name = backingFieldName, InterfaceType = interfaceName, Type = typeof(BaseObjectParamsInfo).Name };
 
             var prop = new ParmeterInfoProperty
@@ -1052,7 +1052,7 @@ WHERE CO5H_IDTIPO_CO5A = @idTipo
             }
             else
             {
-                navigationType = relationDescriptor.GetDependantNavigationType();
+                navigationType = relationDescriptor.GetDependantNavigationType(false);
                 // An internal relation whose principal side is many is modelled as a fake single
                 // navigation backed by a collection.
                 if (relationDescriptor.PrincipalMultiplicity == "*")

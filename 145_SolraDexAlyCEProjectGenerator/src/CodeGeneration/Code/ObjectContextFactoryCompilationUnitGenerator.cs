@@ -1,7 +1,6 @@
 using System.Collections.Generic;
 using System.Linq;
 
-using SolraDex.AlyCE.ProjectGenerator.CodeGeneration.Entity;
 using SolraDex.AlyCE.ProjectGenerator.Common;
 using SolraDex.AlyCE.ProjectGenerator.Config;
 using SolraDex.AlyCE.ProjectGenerator.Model;

@@ -4,7 +4,6 @@ using System.Linq;
 
 using SolraDex.AlyCE.MetaData.Descriptors;
 using SolraDex.AlyCE.MetaData.Descriptors.Services;
-using SolraDex.AlyCE.ProjectGenerator.CodeGeneration.Entity;
 using SolraDex.AlyCE.ProjectGenerator.Common;
 using SolraDex.AlyCE.ProjectGenerator.Config;
 using SolraDex.AlyCE.ProjectGenerator.Extension.Metadata;

@@ -316,13 +316,13 @@ namespace SolraDex.AlyCE.ProjectGenerator.Extension.Metadata
             // multiplicity and navigation name are swapped; navigation modifiers keep their
             // original sides.
             var result = ObjectCloner.CloneObject((RelationDescriptor)relationDescriptor);
-            result.DependentAssociationProperties = relationDescriptor.PrincipalAssociationProperties;
-            result.DependentEntityDescriptor = relationDescriptor.PrincipalEntityDescriptor;
+            result.DependentAssociationProperties = (SolraDex.AlyCE.MetaData.Descriptors.PropertyDescriptorCollection)relationDescriptor.PrincipalAssociationProperties;
+            result.DependentEntityDescriptor = (EntityDescriptor)relationDescriptor.PrincipalEntityDescriptor;
             result.DependentMultiplicity = relationDescriptor.PrincipalMultiplicity;
             result.DependentNavigationPropertyName = relationDescriptor.PrincipalNavigationPropertyName;
 
-            result.PrincipalAssociationProperties = relationDescriptor.DependentAssociationProperties;
-            result.PrincipalEntityDescriptor = relationDescriptor.DependentEntityDescriptor;
+            result.PrincipalAssociationProperties = (SolraDex.AlyCE.MetaData.Descriptors.PropertyDescriptorCollection)relationDescriptor.DependentAssociationProperties;
+            result.PrincipalEntityDescriptor = (EntityDescriptor)relationDescriptor.DependentEntityDescriptor;
             result.PrincipalMultiplicity = relationDescriptor.DependentMultiplicity;
             result.PrincipalNavigationPropertyName = relationDescriptor.DependentNavigationPropertyName;
 

@@ -1,5 +1,5 @@
-using QuickGraph;
-using QuickGraph.Algorithms.Search;
+using QuikGraph;
+using QuikGraph.Algorithms.Search;
 
 namespace SolraDex.AlyCE.ProjectGenerator.Model.Dependency
 {

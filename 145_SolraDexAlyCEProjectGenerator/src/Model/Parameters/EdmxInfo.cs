@@ -1,6 +1,6 @@
 using SolraDex.AlyCE.EdmxGenerator;
 
-namespace SolraDex.AlyCE.ProjectGenerator.Model.Parameters
+namespace SolraDex.AlyCE.ProjectGenerator
 {
 	/// <summary>
 	/// Settings used to build an Entity Framework EDMX model.

@@ -18,6 +18,7 @@ namespace SolraDex.AlyCE.ProjectGenerator.UnitTesting.Contracts
         Passed,
         Completed,
         InProgress,
-        Pending
+        Pending,
+        Unknown
     }
 }

@@ -7,6 +7,10 @@ namespace SolraDex.AlyCE.ProjectGenerator.Model.CodeGeneration.Edmx
     {
         Default,
         String,
-        Binary
+        Binary,
+        // The names the EDMX generator uses.
+        Standard = Default,
+        VCData = String,
+        RCData = Binary
     }
 }

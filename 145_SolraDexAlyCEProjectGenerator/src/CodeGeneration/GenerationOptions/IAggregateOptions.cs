@@ -1,0 +1,10 @@
+namespace SolraDex.AlyCE.ProjectGenerator.CodeGeneration.GenerationOptions
+{
+    /// <summary>
+    /// All the options of a generation run in one object.
+    /// </summary>
+    public interface IAggregateOptions : ICommandOptions, ICodeGenerationOptions, IContextGenerationOptions, ISourceControlOptions,
+        IScheduledWorkflowOption, IBuildOptions, ITestExecutionOption
+    {
+    }
+}
