@@ -1,7 +1,5 @@
-// The e-shop SDK namespace that Types.cs imports; nothing of it is used by the files present.
-// Its operations (UserImport, ProductImport, TaxRateGetList, OrderGetMoreDetails,
-// ProductCharacteristicsUpdate, ProductUpdateQuantityInStock, ShippingTypeGetList) are those of
-// the Ox web-services SDK, part 066_Ox, which the missing main class is to be joined to.
+// The e-shop SDK namespace that Types.cs imports: the SDK is part 066_Ox (its Ox.* namespaces,
+// which CLSFW_MELNELIN uses); nothing is declared under this name.
 namespace OWSSDK
 {
 }

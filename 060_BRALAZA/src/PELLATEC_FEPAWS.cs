@@ -59,7 +59,7 @@ namespace BRALAZA
 
                 // GetTicket must come before DigestAuthentication because its Ticket and
                 // ClientIPAddress both feed the digest.
-                TicketOutputDC ticketOut = client.GetTicket(new BaseUserIdentityInputDC { Username = username });
+                TicketOutputDC ticketOut = client.GetTicket(new FEPA_UserAuthentication.BaseUserIdentityInputDC { Username = username });
 
                 //Caclcolo SHA1
                 string passwordSha1 = CalculateSHA1(username.ToLower() + password.ToLower());

@@ -1,5 +1,5 @@
-// Stand-in for the Dapper.Contrib package, which no registry serves: only the [Table] attribute,
-// the member that 046_FWBOMELNELIN uses (it names the table that a row class maps to).
+// Stand-in for the Dapper.Contrib package, which no registry serves: the [Table] attribute
+// (it names the table that a row class maps to, see SqlMapperExtensions.Insert).
 using System;
 
 namespace Dapper.Contrib.Extensions

@@ -24,11 +24,11 @@ namespace BRALAZA.FEPA_ServizioFEAttiva {
                 base(binding, remoteAddress) {
         }
         
-        public BRALAZA.FEPA_FileTransfer.GetFEOutputDC GetFE(BRALAZA.FEPA_FileTransfer.UserIdentityInputDC UserIdentity, int IdFattura) {
+        public BRALAZA.FEPA_ServizioFEAttiva.GetFEOutputDC GetFE(BRALAZA.FEPA_ServizioFEAttiva.UserIdentityInputDC UserIdentity, int IdFattura) {
             return base.Channel.GetFE(UserIdentity, IdFattura);
         }
         
-        public BRALAZA.FEPA_FileTransfer.SearchFEOutputDC SearchFE(BRALAZA.FEPA_FileTransfer.UserIdentityInputDC UserIdentity, BRALAZA.FEPA_FileTransfer.SearchFEInputDC SearchFE1) {
+        public BRALAZA.FEPA_ServizioFEAttiva.SearchFEOutputDC SearchFE(BRALAZA.FEPA_ServizioFEAttiva.UserIdentityInputDC UserIdentity, BRALAZA.FEPA_ServizioFEAttiva.SearchFEInputDC SearchFE1) {
             return base.Channel.SearchFE(UserIdentity, SearchFE1);
         }
     }
