@@ -28,7 +28,7 @@ namespace FenriVia.Configurator
         public void Refresh()
         {
             ClaimsConfigurationViewModel viewModel = (ClaimsConfigurationViewModel)DataContext;
-            viewModel.Refresh();
+            viewModel.Refresh(false);
         }
     }
 }

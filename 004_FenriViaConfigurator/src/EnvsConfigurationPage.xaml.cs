@@ -75,7 +75,7 @@ namespace FenriVia.Configurator
         public void Refresh()
         {
             var vm = (EnvsConfigurationViewModel)this.DataContext;
-            vm.Refresh();
+            vm.Refresh(false);
             // A password captured during navigation is put back into the box after the data
             // reloads. SetPassword clears it, so it is applied only once.
             if (_navigationPassword != null)

@@ -28,7 +28,7 @@ namespace FenriVia.Configurator
         public void Refresh()
         {
             UserClaimsConfigurationViewModel viewModel = (UserClaimsConfigurationViewModel)DataContext;
-            viewModel.Refresh();
+            viewModel.Refresh(false);
         }
     }
 }

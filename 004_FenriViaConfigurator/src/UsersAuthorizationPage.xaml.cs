@@ -27,7 +27,7 @@ namespace FenriVia.Configurator
         public void Refresh()
         {
             var vm = (UsersAuthorizationViewModel)this.DataContext;
-            vm.Refresh();
+            vm.Refresh(false);
         }
         private void NumberValidationTextBox(object sender, TextCompositionEventArgs e)
         {

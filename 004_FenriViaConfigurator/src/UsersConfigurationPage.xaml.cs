@@ -23,7 +23,7 @@ namespace FenriVia.Configurator
         public void Refresh()
         {
             var vm = (UsersConfigurationViewModel)this.DataContext;
-            vm.Refresh();
+            vm.Refresh(false);
         }
     }
 }

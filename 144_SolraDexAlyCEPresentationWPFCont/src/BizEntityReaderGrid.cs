@@ -6,6 +6,7 @@ using System.Windows;
 using System.Windows.Controls;
 using DevExpress.Xpf.Core.Native;
 using DevExpress.Xpf.Core;
+using DataGrid = SolraDex.AlyCE.Presentation.WPF.Controls.Core.Grid.DataGrid;
 
 namespace SolraDex.AlyCE.Presentation.WPF.Controls
 {
@@ -254,7 +255,7 @@ namespace SolraDex.AlyCE.Presentation.WPF.Controls
         {
             if (entityCollection.Count > 0)
             {
-                EntityCollection<BaseEntity> newSource = new EntityCollection<BaseEntity>(CurrentItemsSource);
+                EntityCollection<BaseEntity> newSource = new EntityCollection<BaseEntity>((System.Collections.Generic.IList<BaseEntity>)CurrentItemsSource);
                 foreach (var item in entityCollection)
                 {
                     newSource.Add(item);

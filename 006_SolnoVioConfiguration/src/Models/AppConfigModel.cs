@@ -1,6 +1,6 @@
 using WebApi.Shared;
 
-namespace SolnoVio.Configuration.Models
+namespace FenriVia.Configurator.Models
 {
     public class AppConfigModel : BaseModel
     {

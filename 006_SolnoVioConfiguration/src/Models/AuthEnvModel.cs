@@ -1,11 +1,11 @@
 using System;
 using System.Text;
 using System.Text.RegularExpressions;
-using SolnoVio.Configuration.Models.Base;
-using SolnoVio.Configuration.Repositories.DTOs;
+using FenriVia.Configurator.Models.Base;
+using FenriVia.Configurator.Repositories.DTOs;
 using SolraDex.AlyCE.IO.Environments;
 
-namespace SolnoVio.Configuration.Models
+namespace FenriVia.Configurator.Models
 {
     /// <summary>
     /// Environment with scope, description, production flag and SQL connection string. Server,

@@ -1,6 +1,6 @@
-using SolnoVio.Configuration.Repositories.DTOs;
+using FenriVia.Configurator.Repositories.DTOs;
 
-namespace SolnoVio.Configuration.Repositories
+namespace FenriVia.Configurator.Repositories
 {
     public interface IUserClaimsRepository
     {

@@ -1,7 +1,7 @@
-using SolnoVio.Configuration.Repositories.DTOs;
+using FenriVia.Configurator.Repositories.DTOs;
 using System.Collections.Generic;
 
-namespace SolnoVio.Configuration.Repositories
+namespace FenriVia.Configurator.Repositories
 {
     public interface IUsersRepository
     {

@@ -3,7 +3,7 @@ using System.Net;
 using System.Runtime.Serialization;
 using RestSharp;
 
-namespace SolnoVio.Configuration.Repositories
+namespace FenriVia.Configurator.Repositories
 {
     [Serializable]
     class ResponseException : Exception

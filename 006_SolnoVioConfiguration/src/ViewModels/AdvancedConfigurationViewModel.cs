@@ -3,12 +3,12 @@ using System.ComponentModel;
 using System.IO;
 using System.Windows.Input;
 using System.Windows.Media;
-using SolnoVio.Configuration.Models;
-using SolnoVio.Configuration.Properties;
-using SolnoVio.Configuration.Utilities;
-using SolnoVio.Configuration.ViewModels.Base;
+using FenriVia.Configurator.Models;
+using FenriVia.Configurator.Properties;
+using FenriVia.Configurator.Utilities;
+using FenriVia.Configurator.ViewModels.Base;
 
-namespace SolnoVio.Configuration.ViewModels
+namespace FenriVia.Configurator.ViewModels
 {
     /// <summary>
     /// Shows and saves the advanced settings (CORS domains, authorization database folder) and

@@ -1,8 +1,8 @@
-using SolnoVio.Configuration.ViewModels.Base;
-using SolnoVio.Configuration.ViewModels.Support;
+using FenriVia.Configurator.ViewModels.Base;
+using FenriVia.Configurator.ViewModels.Support;
 using System.Collections.Generic;
 
-namespace SolnoVio.Configuration.ViewModels
+namespace FenriVia.Configurator.ViewModels
 {
     public interface IUserClaimsUIService : IUIService
     {

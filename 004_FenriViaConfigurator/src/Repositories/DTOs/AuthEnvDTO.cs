@@ -19,6 +19,8 @@ namespace FenriVia.Configurator.Repositories.DTOs
 
         public string password { get; set; }
 
+        public string connectionstring { get; set; }
+
         /// <summary>
         /// Username and password are left out, so the text carries no credentials.
         /// </summary>

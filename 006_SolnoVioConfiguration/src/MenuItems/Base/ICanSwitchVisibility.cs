@@ -1,4 +1,4 @@
-namespace SolnoVio.Configuration.MenuItems.Base
+namespace FenriVia.Configurator.MenuItems.Base
 {
     /// <summary>
     /// ICanSwitchVisibility

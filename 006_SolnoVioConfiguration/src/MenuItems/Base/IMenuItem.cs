@@ -2,7 +2,7 @@ using System;
 using System.ComponentModel;
 using System.Windows.Controls;
 
-namespace SolnoVio.Configuration.MenuItems.Base
+namespace FenriVia.Configurator.MenuItems.Base
 {
 
     /// <summary>

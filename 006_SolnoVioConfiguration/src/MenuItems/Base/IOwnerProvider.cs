@@ -1,6 +1,6 @@
 using System.Windows.Controls;
 
-namespace SolnoVio.Configuration.MenuItems.Base
+namespace FenriVia.Configurator.MenuItems.Base
 {
     /// <summary>
     /// Every menu item constructor takes one of these and hands it to its base class.

@@ -1,4 +1,4 @@
-namespace SolnoVio.Configuration.Models.Base
+namespace FenriVia.Configurator.Models.Base
 {
     /// <summary>
     /// ICanValidateModel

@@ -1,7 +1,7 @@
 using System;
 using System.Collections.Generic;
 
-namespace SolnoVio.Configuration.Repositories.DTOs
+namespace FenriVia.Configurator.Repositories.DTOs
 {
     public interface IAuthDTO
     {

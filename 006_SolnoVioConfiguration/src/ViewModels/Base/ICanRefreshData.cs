@@ -1,4 +1,4 @@
-namespace SolnoVio.Configuration.ViewModels.Base
+namespace FenriVia.Configurator.ViewModels.Base
 {
     /// <summary>
     /// No access modifier, so only types in this assembly can use it.

@@ -1,4 +1,4 @@
-namespace SolnoVio.Configuration.ViewModels.Base
+namespace FenriVia.Configurator.ViewModels.Base
 {
     public interface ICanUpdatePassword
     {

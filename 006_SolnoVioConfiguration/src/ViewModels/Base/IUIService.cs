@@ -1,9 +1,9 @@
-using SolnoVio.Configuration.Models;
+using FenriVia.Configurator.Models;
 using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
 
-namespace SolnoVio.Configuration.ViewModels.Base
+namespace FenriVia.Configurator.ViewModels.Base
 {
     public interface IUIService
     {

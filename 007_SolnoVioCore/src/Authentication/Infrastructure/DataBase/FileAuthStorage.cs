@@ -94,6 +94,24 @@ namespace SolnoVio.Core.Authentication.Infrastructure.DataBase
             }
         }
 
+        /// <summary>
+        /// The environments of the storage that the service configuration (SolnoVio.ini) names, as
+        /// the configurator reads them; null when they can't be read.
+        /// </summary>
+        public static IList<AuthEnv> TryLoadEnvironmentsFromIniFile()
+        {
+            try
+            {
+                CServerConfig.Load();
+                return new FileAuthStorage(CServerConfig.Config.DbAuthPath, CServerConfig.Config.DbEnvPath)._environments.Load();
+            }
+            catch (Exception ex)
+            {
+                if (HostLog.IsWarnEnabled()) HostLog.Warn("FileAuthStorage: cannot read the environments of the configuration", ex);
+                return null;
+            }
+        }
+
         public override bool LoadEnvironments()
         {
             lock (_lock)

@@ -2,7 +2,6 @@ using DevExpress.Xpf.Core;
 using System;
 using System.Threading.Tasks;
 using System.Windows;
-using SolraDex.AlyCE.BizDescriptor;
 using SolraDex.AlyCE.BizDescriptorChecker;
 using SolraDex.AlyCE.Presentation.Commands;
 using SolraDex.AlyCE.Tools.Controls.ViewModels;
@@ -711,14 +710,14 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.ViewModels
 
         #region pupop cancel and accept
 
-        private Commands.DelegateCommand _dialogCancelCommand;
+        private DelegateCommand _dialogCancelCommand;
 
-        public Commands.DelegateCommand DialogCancelCommand
+        public DelegateCommand DialogCancelCommand
         {
             get
             {
                 if (_dialogCancelCommand == null)
-                    _dialogCancelCommand = new Commands.DelegateCommand(DialogCancelCommandExecuted, DialogCancelCommandCanExecuted);
+                    _dialogCancelCommand = new DelegateCommand(DialogCancelCommandExecuted, DialogCancelCommandCanExecuted);
                 return _dialogCancelCommand;
             }
         }
@@ -735,14 +734,14 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.ViewModels
             DialogContentViewModel = null;
         }
 
-        private Commands.DelegateCommand _dialogOKCommand;
+        private DelegateCommand _dialogOKCommand;
 
-        public Commands.DelegateCommand DialogOKCommand
+        public DelegateCommand DialogOKCommand
         {
             get
             {
                 if (_dialogOKCommand == null)
-                    _dialogOKCommand = new Commands.DelegateCommand(DialogOKCommandExecuted, DialogOKCommandCanExecuted);
+                    _dialogOKCommand = new DelegateCommand(DialogOKCommandExecuted, DialogOKCommandCanExecuted);
                 return _dialogOKCommand;
             }
         }

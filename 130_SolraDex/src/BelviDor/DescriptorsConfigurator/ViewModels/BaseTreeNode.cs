@@ -2,7 +2,7 @@ using System.ComponentModel;
 
 
 
-namespace SolraDex.BelviDor.DescriptorsConfigurator.ViewModels
+namespace SolraDex.AlyCE.DescriptorsConfigurator.ViewModels
 {
     public class BaseTreeNode: INotifyPropertyChanged
     {

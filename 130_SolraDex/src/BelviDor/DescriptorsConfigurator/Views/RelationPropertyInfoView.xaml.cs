@@ -4,11 +4,11 @@ using System.Windows.Controls;
 using System.Windows.Input;
 using System.Windows.Media.Animation;
 using DevExpress.Mvvm.UI;
-using SolraDex.BelviDor.DescriptorsConfigurator.ViewModels;
+using SolraDex.AlyCE.DescriptorsConfigurator.ViewModels;
 using DevExpress.Xpf.Editors;
-using SolraDex.BelviDor.Tools.Controls.View;
+using SolraDex.AlyCE.Tools.Controls.View;
 
-namespace SolraDex.BelviDor.DescriptorsConfigurator.Views
+namespace SolraDex.AlyCE.DescriptorsConfigurator.Views
 {
     /// <summary>
     /// Interaction logic for RelationPropertyInfoView.xaml

@@ -1,11 +1,11 @@
 using System;
 using System.Windows.Controls;
 using DevExpress.Xpf.Editors;
-using SolraDex.BelviDor.Presentation.WPF.Support;
-using SolraDex.BelviDor.Tools.Controls.View;
+using SolraDex.AlyCE.Presentation.WPF.Support;
+using SolraDex.AlyCE.Tools.Controls.View;
 using System.Windows;
 
-namespace SolraDex.BelviDor.DescriptorsConfigurator.Views.Environment
+namespace SolraDex.AlyCE.DescriptorsConfigurator.Views.Environment
 {
     /// <summary>
     /// Interaction logic for AnagServiceView.xaml

@@ -4,9 +4,9 @@ using System.Windows;
 using System.Windows.Controls;
 using System.Windows.Media.Animation;
 using DevExpress.Mvvm.UI;
-using SolraDex.BelviDor.DescriptorsConfigurator.ViewModels;
+using SolraDex.AlyCE.DescriptorsConfigurator.ViewModels;
 
-namespace SolraDex.BelviDor.DescriptorsConfigurator.Views.Environment
+namespace SolraDex.AlyCE.DescriptorsConfigurator.Views.Environment
 {
     /// <summary>
     /// Interaction logic for DeserializationLevelRecordView.xaml

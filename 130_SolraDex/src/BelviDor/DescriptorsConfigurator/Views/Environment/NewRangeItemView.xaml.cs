@@ -1,7 +1,7 @@
 using System.Windows.Controls;
-using SolraDex.BelviDor.Tools.Controls.View;
+using SolraDex.AlyCE.Tools.Controls.View;
 
-namespace SolraDex.BelviDor.DescriptorsConfigurator.Views.Environment
+namespace SolraDex.AlyCE.DescriptorsConfigurator.Views.Environment
 {
     /// <summary>
     /// Interaction logic for NewRangeItemView.xaml

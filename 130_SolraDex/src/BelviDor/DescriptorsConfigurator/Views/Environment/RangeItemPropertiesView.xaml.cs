@@ -3,9 +3,9 @@ using System;
 using System.Windows;
 using System.Windows.Controls;
 using System.Windows.Media.Animation;
-using SolraDex.BelviDor.Tools.Controls.View;
+using SolraDex.AlyCE.Tools.Controls.View;
 
-namespace SolraDex.BelviDor.DescriptorsConfigurator.Views.Environment
+namespace SolraDex.AlyCE.DescriptorsConfigurator.Views.Environment
 {
     /// <summary>
     /// Interaction logic for RangeItemPropertiesView.xaml
