@@ -148,7 +148,7 @@ Public Class ConnStringHelper
             server, user, pwd, database)
     End Function
 
-    Private Shared Function BuildFromADODBConnection(connstring As String) As String
+    Public Shared Function BuildFromADODBConnection(connstring As String) As String
         Dim kd As New Generic.SortedDictionary(Of String, String)
 
         Dim token = connstring.Split(";".ToCharArray())

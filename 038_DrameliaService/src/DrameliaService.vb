@@ -23,7 +23,7 @@ Inherits System.ServiceProcess.ServiceBase
 
     Private basePath As String = System.AppDomain.CurrentDomain.BaseDirectory
     Private configFile As String = basePath & "JalvotroMonitorEventService.exe.config"
-    Private crypt As ShaCrypt = New ShaCrypt("<ShaCrypt passphrase>")
+    Private crypt As ShaCrypt = New ShaCrypt("CRYPT_KEY_PLACEHOLDER")
 
     Private connectionStrings As New ArrayList
 
@@ -473,6 +473,19 @@ Inherits System.ServiceProcess.ServiceBase
         ' crea l'array ServicesToRun in modo da includere anche l'oggetto
         ' servizio aggiuntivo.  
         ServicesToRun = New System.ServiceProcess.ServiceBase() {New DrameliaService}
+        ' Console mode ("/console"), where no service manager starts the service: it runs until Ctrl+C.
+        If Environment.GetCommandLineArgs().Contains("/console") Then
+            Dim service As DrameliaService = CType(ServicesToRun(0), DrameliaService)
+            Dim stopped As New System.Threading.ManualResetEvent(False)
+            AddHandler Console.CancelKeyPress, Sub(sender, e)
+                                                   e.Cancel = True
+                                                   stopped.Set()
+                                               End Sub
+            service.OnStart(New String() {})
+            stopped.WaitOne()
+            service.OnStop()
+            Return
+        End If
         ' Blocks until the service stops.
         System.ServiceProcess.ServiceBase.Run(ServicesToRun)
     End Sub

@@ -109,6 +109,19 @@ Public Class JalvotroMonitorEventService
         ' vengano avviati quando Services.Exe carica il processo.
         ServicesToRun = New System.ServiceProcess.ServiceBase() {New JalvotroMonitorEventService}
 
+        ' Console mode ("/console"), where no service manager starts the service: it runs until Ctrl+C.
+        If Environment.GetCommandLineArgs().Contains("/console") Then
+            Dim service As JalvotroMonitorEventService = CType(ServicesToRun(0), JalvotroMonitorEventService)
+            Dim stopped As New System.Threading.ManualResetEvent(False)
+            AddHandler Console.CancelKeyPress, Sub(sender, e)
+                                                   e.Cancel = True
+                                                   stopped.Set()
+                                               End Sub
+            service.OnStart(New String() {})
+            stopped.WaitOne()
+            service.OnStop()
+            Return
+        End If
         System.ServiceProcess.ServiceBase.Run(ServicesToRun)
     End Sub
 

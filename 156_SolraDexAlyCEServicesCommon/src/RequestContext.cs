@@ -6,7 +6,7 @@ namespace SolraDex.AlyCE.Services.Common
     /// Single-bit flags, so kinds can be combined and tested with bitwise checks.
     /// </summary>
     [Flags]
-    public enum RequestContext
+    public enum RequestContext : long
     {
         None = 0,
 
@@ -32,6 +32,87 @@ namespace SolraDex.AlyCE.Services.Common
 
         ReadWrite = ReadOnly | Create | Update | Delete,
 
-        Other = 1 << 7
+        Other = 1 << 7,
+
+        // The request kinds of the controllers and managers built on this framework; each is its own
+        // bit, so each can stand as its own case and be combined in Capabilities.
+        Search = 1L << 8,
+
+        Read = 1L << 9,
+
+        Get = 1L << 10,
+
+        Detail = 1L << 11,
+
+        Details = 1L << 12,
+
+        List = 1L << 13,
+
+        Item = 1L << 14,
+
+        Keys = 1L << 15,
+
+        Insert = 1L << 16,
+
+        Add = 1L << 17,
+
+        Post = 1L << 18,
+
+        Patch = 1L << 19,
+
+        Additional = 1L << 20,
+
+        ForceId = 1L << 21,
+
+        CreateBusinessContext = 1L << 22,
+
+        BIZ = 1L << 23,
+
+        READ = 1L << 24,
+
+        VALIDATE_PROPERTIES = 1L << 25,
+
+        EditBiz = 1L << 26,
+
+        ReadBiz = 1L << 27,
+
+        ListGrid = 1L << 28,
+
+        ListGridConfigurationGrid = 1L << 29,
+
+        DirectAccess = 1L << 30,
+
+        LoadCollection = 1L << 31,
+
+        LoadCollectionPage = 1L << 32,
+
+        LoadGogoIndexedValue = 1L << 33,
+
+        Coll_LoadCollection = 1L << 34,
+
+        Coll_LoadCollectionPage = 1L << 35,
+
+        Link_LoadGogoIndexedValues = 1L << 36,
+
+        Detail_Collect = 1L << 37,
+
+        Inferiti = 1L << 38,
+
+        Active = 1L << 39,
+
+        Deleted = 1L << 40,
+
+        Template = 1L << 41,
+
+        Report = 1L << 42,
+
+        Actions = 1L << 43,
+
+        HasHypermedia = 1L << 44,
+
+        /// <summary>
+        /// Every kind: the default Capabilities of a controller.
+        /// </summary>
+        All = ~0L
     }
 }

@@ -9,7 +9,7 @@ using System.Runtime.Serialization;
 
 namespace SolraDex.AlyCE.Services.Common
 {
-    public class Utils
+    public static class Utils
     {
         /// <summary>
         /// Shared by every call; it is built once in the static constructor and never changed
@@ -41,12 +41,12 @@ namespace SolraDex.AlyCE.Services.Common
             return JsonConvert.SerializeObject(obj, JsonSettings);
         }
 
-        public static T FromJson<T>(string body)
+        public static T FromJson<T>(this string body)
         {
             return (T)FromJson(body, typeof(T));
         }
 
-        public static object FromJson(string body, Type dtoType)
+        public static object FromJson(this string body, Type dtoType)
         {
             if (dtoType == null) throw new ArgumentNullException("dtoType");
 
@@ -75,12 +75,12 @@ namespace SolraDex.AlyCE.Services.Common
             return sb.ToString();
         }
 
-        public static T FromXml<T>(string body)
+        public static T FromXml<T>(this string body)
         {
             return (T)FromXml(body, typeof(T));
         }
 
-        public static object FromXml(string body, Type dtoType)
+        public static object FromXml(this string body, Type dtoType)
         {
             body = body ?? String.Empty;
 

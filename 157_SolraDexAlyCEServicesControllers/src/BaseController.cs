@@ -6,7 +6,6 @@ using System.Data.SqlClient;
 using System.Diagnostics;
 using System.IO;
 using System.Linq;
-using System.Net;
 using System.Security.Claims;
 using System.Threading;
 using System.Threading.Tasks;
@@ -452,7 +451,7 @@ namespace SolraDex.AlyCE.Services.Controllers
                     System.Diagnostics.Debug.Assert( !String.Equals( "text/html", response.ContentType, StringComparison.OrdinalIgnoreCase ), "!String.Equals('text/html', response.ContentType, Keys.StrComp)" );
                 }
 
-                response.StatusCode = result.StatusCode;
+                response.StatusCode = (HttpStatusCode)result.StatusCode;
                 return response;
             } );
         }
@@ -573,7 +572,7 @@ namespace SolraDex.AlyCE.Services.Controllers
                 System.Diagnostics.Debug.Assert( result != null, "result != null" );
 
                 var response = (Response)result.Content;
-                response.StatusCode = result.StatusCode;
+                response.StatusCode = (HttpStatusCode)result.StatusCode;
                 response.ContentType = result.ContentType;
                 return response;
             } );
@@ -606,7 +605,7 @@ namespace SolraDex.AlyCE.Services.Controllers
                 System.Diagnostics.Debug.Assert( result != null, "result != null" );
 
                 var response = (Response)result.Content;
-                response.StatusCode = result.StatusCode;
+                response.StatusCode = (HttpStatusCode)result.StatusCode;
                 response.ContentType = result.ContentType;
                 return response;
             } );
@@ -662,7 +661,7 @@ namespace SolraDex.AlyCE.Services.Controllers
                     System.Diagnostics.Debug.Assert( !String.Equals( "text/html", response.ContentType, StringComparison.OrdinalIgnoreCase ), "!String.Equals('text/html', response.ContentType, Keys.StrComp)" );
                 }
 
-                response.StatusCode = result.StatusCode;
+                response.StatusCode = (HttpStatusCode)result.StatusCode;
                 return response;
             } );
         }
@@ -705,7 +704,7 @@ namespace SolraDex.AlyCE.Services.Controllers
                 System.Diagnostics.Debug.Assert( dto != null, "dto != null" );
                 var response = ResponseUtils.Serialize( this, dto );
                 System.Diagnostics.Debug.Assert( !String.Equals( "text/html", response.ContentType, StringComparison.OrdinalIgnoreCase ), "!String.Equals('text/html', response.ContentType, Keys.StrComp)" );
-                response.StatusCode = result.StatusCode;
+                response.StatusCode = (HttpStatusCode)result.StatusCode;
                 return response;
             } );
         }
@@ -743,7 +742,7 @@ namespace SolraDex.AlyCE.Services.Controllers
                 System.Diagnostics.Debug.Assert( dto != null, "dto != null" );
                 var response = ResponseUtils.Serialize( this, dto );
                 System.Diagnostics.Debug.Assert( !String.Equals( "text/html", response.ContentType, StringComparison.OrdinalIgnoreCase ), "!String.Equals('text/html', response.ContentType, Keys.StrComp)" );
-                response.StatusCode = result.StatusCode;
+                response.StatusCode = (HttpStatusCode)result.StatusCode;
                 return response;
             } );
         }
@@ -1024,7 +1023,7 @@ namespace SolraDex.AlyCE.Services.Controllers
                                  IsMultiDb = true,
                                  PermissionsContext = this.PermissionContext
                              };
-            config.ConnectionString = connectionString;
+            ((IUserConfiguration)config).ConnectionString = connectionString;
 
             // NB: viene raccolto il Language Code corrente e impostata la cultura corrente per le risorse restituite nel messaggio
             // http://datatracker.ietf.org/doc/draft-ietf-httpbis-p6-cache/ - 7.4 Storing Variants
@@ -1378,7 +1377,7 @@ namespace SolraDex.AlyCE.Services.Controllers
             Debug.Assert( dto1 != null, "dto != null" );
             var response = ResponseUtils.Serialize( this, dto1 );
             Debug.Assert( !String.Equals( "text/html", response.ContentType, StringComparison.OrdinalIgnoreCase ), "!String.Equals('text/html', response.ContentType, Keys.StrComp)" );
-            response.StatusCode = result.StatusCode;
+            response.StatusCode = (HttpStatusCode)result.StatusCode;
             return response;
         }
 
@@ -1407,7 +1406,7 @@ namespace SolraDex.AlyCE.Services.Controllers
             Debug.Assert( dto != null, "dto != null" );
             var response = ResponseUtils.Serialize( this, dto );
             Debug.Assert( !String.Equals( "text/html", response.ContentType, StringComparison.OrdinalIgnoreCase ), "!String.Equals('text/html', response.ContentType, Keys.StrComp)" );
-            response.StatusCode = result.StatusCode;
+            response.StatusCode = (HttpStatusCode)result.StatusCode;
             return response;
         }
 
@@ -1442,7 +1441,7 @@ namespace SolraDex.AlyCE.Services.Controllers
             Debug.Assert( dto != null, "dto != null" );
             var response = ResponseUtils.Serialize( this, dto );
             Debug.Assert( !String.Equals( "text/html", response.ContentType, StringComparison.OrdinalIgnoreCase ), "!String.Equals('text/html', response.ContentType, Keys.StrComp)" );
-            response.StatusCode = result.StatusCode;
+            response.StatusCode = (HttpStatusCode)result.StatusCode;
             return response;
         }
 
@@ -1467,7 +1466,7 @@ namespace SolraDex.AlyCE.Services.Controllers
             {
                 var response = (Response)strResult;
                 response.ContentType = result.ContentType;
-                response.StatusCode = result.StatusCode;
+                response.StatusCode = (HttpStatusCode)result.StatusCode;
                 return response;
             }
 
@@ -1485,7 +1484,7 @@ namespace SolraDex.AlyCE.Services.Controllers
                 var url = Request.Url.Path.TrimEnd('/');
                 result1.Headers["Location"] = String.Format("{0}/{1}", url, result.ResourceId );
             }
-            result1.StatusCode = result.StatusCode;
+            result1.StatusCode = (HttpStatusCode)result.StatusCode;
             return result1;
         }
 

@@ -15,7 +15,7 @@ using SolraDex.AlyCE.Services.Common.Params;
 using SolraDex.AlyCE.Services.Common.Results;
 using SolraDex.AlyCE.Services.Controllers.Helpers;
 using SolraDex.AlyCE.Services.Managers;
-using Keys = SolraDex.AlyCE.Services.Common.Keys;
+using Keys = WebApi.Shared.Keys;
 using RequestContext = SolraDex.AlyCE.Services.Common.RequestContext;
 #endregion
 
@@ -186,7 +186,7 @@ namespace SolraDex.AlyCE.Services.Controllers
                 }
                 // Status and content type always come from the manager's result, replacing the
                 // defaults of the string-to-response conversion.
-                response.StatusCode = result.StatusCode;
+                response.StatusCode = (HttpStatusCode)result.StatusCode;
                 response.ContentType = result.ContentType;
                 return response;
             });
@@ -243,7 +243,7 @@ namespace SolraDex.AlyCE.Services.Controllers
                     // data, not HTML.
                     Debug.Assert(string.Equals("text/html", response.ContentType, StringComparison.OrdinalIgnoreCase) == false, "!String.Equals('text/html', response.ContentType, Keys.StrComp)");
                 }
-                response.StatusCode = result.StatusCode;
+                response.StatusCode = (HttpStatusCode)result.StatusCode;
                 return response;
             });
         }
@@ -285,7 +285,7 @@ namespace SolraDex.AlyCE.Services.Controllers
                 // OK streams the file at ResourcePath. NotFound returns no body. Any other code
                 // returns the result's Content. The result's status and content type are applied
                 // in both non-OK cases.
-                switch (result.StatusCode)
+                switch ((HttpStatusCode)result.StatusCode)
                 {
                     case HttpStatusCode.OK:
                         var resourcePath = result.ResourcePath;
@@ -294,11 +294,11 @@ namespace SolraDex.AlyCE.Services.Controllers
                     case HttpStatusCode.NotFound:
                     default:
                         Nancy.Response res;
-                        if (result.StatusCode == HttpStatusCode.NotFound)
+                        if ((HttpStatusCode)result.StatusCode == HttpStatusCode.NotFound)
                             res = Nancy.Response.NoBody;
                         else
                             res = result.Content;
-                        res.StatusCode = result.StatusCode;
+                        res.StatusCode = (HttpStatusCode)result.StatusCode;
                         res.ContentType = result.ContentType;
                         return res;
                 }

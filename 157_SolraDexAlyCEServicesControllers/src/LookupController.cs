@@ -175,7 +175,7 @@ ORDER BY qdr.[Id] DESC
 
                 // The status code always comes from the manager's result, whether or not a DTO was
                 // returned.
-                response.StatusCode = result.StatusCode;
+                response.StatusCode = (HttpStatusCode)result.StatusCode;
                 return response;
             });
         }

@@ -176,7 +176,7 @@ namespace SolraDex.AlyCE.Services.Controllers
                                   var result = notifyManager.Notify(notifyParams);
 
                                   var response = new Response {
-                                      StatusCode = result.StatusCode
+                                      StatusCode = (HttpStatusCode)result.StatusCode
                                   };
 
                                   // Elapsed time covers everything from the log at start through

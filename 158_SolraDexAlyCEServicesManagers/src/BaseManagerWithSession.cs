@@ -97,7 +97,7 @@ namespace SolraDex.AlyCE.Services.Managers
         /// unchanged, so callers see the original type, such as NotFoundException,
         /// ConflictException or BadRequestException.
         /// </summary>
-        public LookupResult Lookup(Services.Common.Params.LookupParams @params)
+        public LookupResult Lookup(SolraDex.AlyCE.Services.Common.Params.LookupParams @params)
         {
             if (@params == null)
             {
@@ -478,8 +478,8 @@ namespace SolraDex.AlyCE.Services.Managers
             searchGroup.AddSearch(filter);
 
             Query.Helpers.QueryDescriptorHelper.AddFilters(
-                clauseRoot: descriptor.ClauseRoot,
-                items: searchGroup,
+                clauseGroup: descriptor.ClauseRoot,
+                filters: searchGroup,
                 filterType: FilterType.And);
         }
 
@@ -504,7 +504,7 @@ namespace SolraDex.AlyCE.Services.Managers
 
             // Names every registered IManager resource whose root entity matches, exact and
             // case-sensitive; the list may be empty.
-            var resources = IoC.IoCContainer.Instance.ResolveAll<IManager>()
+            var resources = AlyCE.IoC.IoCContainer.Instance.ResolveAll<IManager>()
                 .Where(m => string.Equals(m.RootEntityName, managerRootEntityName))
                 .Select(m => m.ResourceName)
                 .ToArray();

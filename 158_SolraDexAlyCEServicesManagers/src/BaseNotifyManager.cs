@@ -133,7 +133,7 @@ WHERE FW7A_CODAPP = @AppName AND FW7B_CODNOT = @NotifyName";
             var client = new RestClient(url);
             // Header and body hooks run after the method is fixed from configuration and before
             // the call, so overrides can only shape the request, not pick its target.
-            var request = new RestRequest(item.RequestType);
+            var request = new RestRequest((Method)item.RequestType);
             HandleRequestHeader(request, @params);
             HandleRequestBody(request, @params);
 

@@ -18,6 +18,7 @@ namespace SolraDex.AlyCE.Services.Managers
     using global::SolraDex.AlyCE.Services.Common.Params;
     using global::SolraDex.AlyCE.Services.Common.Results;
     using global::SolraDex.AlyCE.Services.Managers.Services;
+    using global::WebApi.Shared;
 
     using DateTime = System.DateTime;
     #endregion
@@ -35,7 +36,7 @@ namespace SolraDex.AlyCE.Services.Managers
         IJobDTO IJobManager.MapDTO(string body)
         {
             // 00: map
-            var result = DTOUtils.Map<JobDTO>(body, false);
+            IJobDTO result = DTOUtils.Map<JobDTO>(body, false);
             if (result == null)
                 return null;
 

@@ -16,6 +16,7 @@ Partial Public Class InteropUserControl
         GREEN = 4
         PURPLE = 5
         DARKBLUE = 6
+        AUTO = 7
     End Enum
     ''' <summary>
     ''' No member is 0, so an unassigned value of this type matches no named mode.

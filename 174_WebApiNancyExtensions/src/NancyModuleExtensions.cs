@@ -73,7 +73,7 @@ namespace WebApiNancyExtensions
 
         }
 
-        public static void RequiresSecurityInfrastructureRolesAsync(this INancyModule module, string[] validroles)
+        public static void RequiresSecurityInfrastructureRolesAsync(this INancyModule module, params string[] validroles)
         {
 
             // The authentication hook is added ahead of the role hook, so unauthenticated callers

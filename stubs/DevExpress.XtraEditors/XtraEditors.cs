@@ -42,12 +42,19 @@ namespace DevExpress.Skins
 
 namespace DevExpress.LookAndFeel
 {
+    public enum LookAndFeelStyle { Flat, UltraFlat, Style3D, Office2003, WindowsXP, Skin }
+
     /// <summary>The application-wide look-and-feel: the name of the active skin.</summary>
     public class UserLookAndFeel
     {
         public static UserLookAndFeel Default { get; } = new UserLookAndFeel();
 
         public string SkinName { get; private set; } = "";
+
+        /// <summary>The painting style of a control that does not follow the application-wide look-and-feel.</summary>
+        public LookAndFeelStyle Style { get; set; } = LookAndFeelStyle.Skin;
+
+        public bool UseDefaultLookAndFeel { get; set; } = true;
 
         public event EventHandler StyleChanged;
 

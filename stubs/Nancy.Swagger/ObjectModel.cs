@@ -23,7 +23,8 @@ namespace Swagger.ObjectModel
         Header,
         Path,
         FormData,
-        Body
+        Body,
+        Form
     }
 
     public enum CollectionFormats
@@ -44,6 +45,19 @@ namespace Swagger.ObjectModel
         public string Type { get; set; }
         public string Format { get; set; }
         public IEnumerable<object> Enum { get; set; }
+        public CollectionFormats? CollectionFormat { get; set; }
+        public object Default { get; set; }
+    }
+
+    /// <summary>The request body, with the type of its schema.</summary>
+    public class BodyParameter : Parameter
+    {
+        public Type SchemaType { get; set; }
+    }
+
+    public class Header
+    {
+        public string Description { get; set; }
     }
 
     /// <summary>The Swagger type and format of a .NET type; null for a complex type.</summary>
@@ -51,6 +65,11 @@ namespace Swagger.ObjectModel
     {
         public string Type { get; private set; }
         public string Format { get; private set; }
+
+        public static bool IsPrimitive(Type type)
+        {
+            return FromType(type) != null;
+        }
 
         public static Primitive FromType(Type type)
         {

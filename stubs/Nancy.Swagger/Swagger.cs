@@ -12,10 +12,11 @@ using Newtonsoft.Json;
 using Newtonsoft.Json.Linq;
 using Newtonsoft.Json.Serialization;
 using Swagger.ObjectModel;
+using Swagger.ObjectModel.Builders;
 
 namespace Nancy.Swagger
 {
-    public class SwaggerModelData
+    public partial class SwaggerModelData
     {
         public Type ModelType { get; set; }
         public string Description { get; set; }
@@ -26,6 +27,7 @@ namespace Nancy.Swagger
         public string Description { get; set; }
         public Type SchemaType { get; set; }
         public bool IsArray { get; set; }
+        public IDictionary<string, Header> Headers { get; } = new Dictionary<string, Header>();
     }
 
     public class SwaggerRouteData
@@ -60,67 +62,6 @@ namespace Nancy.Swagger
         }
     }
 
-    public class OperationBuilder
-    {
-        private readonly SwaggerRouteData _data;
-
-        internal OperationBuilder(SwaggerRouteData data)
-        {
-            _data = data;
-        }
-
-        public OperationBuilder OperationId(string id) { _data.OperationId = id; return this; }
-        public OperationBuilder Tags(params string[] tags) { foreach (var t in tags) _data.Tags.Add(t); return this; }
-        public OperationBuilder Summary(string summary) { _data.Summary = summary; return this; }
-        public OperationBuilder Description(string description) { _data.Description = description; return this; }
-        public OperationBuilder ConsumeMimeTypes(params string[] types) { foreach (var t in types) _data.Consumes.Add(t); return this; }
-        public OperationBuilder ProduceMimeTypes(params string[] types) { foreach (var t in types) _data.Produces.Add(t); return this; }
-        public OperationBuilder Parameters(IEnumerable<Parameter> parameters) { foreach (var p in parameters) _data.Parameters.Add(p); return this; }
-
-        public OperationBuilder Response(int statusCode, Action<ResponseBuilder> response)
-        {
-            var builder = new ResponseBuilder();
-            response(builder);
-            _data.Responses[statusCode] = builder.Data;
-            return this;
-        }
-    }
-
-    public class ResponseBuilder
-    {
-        internal readonly SwaggerResponseData Data = new SwaggerResponseData();
-
-        public ResponseBuilder Schema<T>(Action<SchemaBuilder> schema = null)
-        {
-            Data.SchemaType = typeof(T);
-            if (schema != null) schema(new SchemaBuilder(Data));
-            return this;
-        }
-
-        public ResponseBuilder Description(string description)
-        {
-            Data.Description = description;
-            return this;
-        }
-    }
-
-    public class SchemaBuilder
-    {
-        private readonly SwaggerResponseData _data;
-
-        internal SchemaBuilder(SwaggerResponseData data)
-        {
-            _data = data;
-        }
-
-        /// <summary>The response is a collection of the schema type.</summary>
-        public SchemaBuilder CollectionFormat(CollectionFormats format)
-        {
-            _data.IsArray = true;
-            return this;
-        }
-    }
-
     public static class RouteDescriptionExtensions
     {
         public static SwaggerRouteData AsSwagger(this RouteDescription description, Action<SwaggerRouteDataBuilder> builder)
@@ -137,6 +78,9 @@ namespace Nancy.Swagger.Services
     public interface ISwaggerModelCatalog
     {
         SwaggerModelData AddModel<T>();
+        void AddModels(params Type[] types);
+        SwaggerModelData GetModelForType<T>();
+        SwaggerModelData GetModelForType(Type type);
         IEnumerable<SwaggerModelData> Models { get; }
     }
 
@@ -152,10 +96,35 @@ namespace Nancy.Swagger.Services
 
         public SwaggerModelData AddModel<T>()
         {
+            return Add(typeof(T));
+        }
+
+        public void AddModels(params Type[] types)
+        {
+            foreach (var type in types) Add(type);
+        }
+
+        public SwaggerModelData GetModelForType<T>()
+        {
+            return GetModelForType(typeof(T));
+        }
+
+        /// <summary>The model of the type, or null when it was not added.</summary>
+        public SwaggerModelData GetModelForType(Type type)
+        {
+            lock (_models) return _models.FirstOrDefault(m => m.ModelType == type);
+        }
+
+        /// <summary>The model of the type, added with one property description per public property.</summary>
+        private SwaggerModelData Add(Type type)
+        {
             lock (_models)
             {
-                var model = _models.FirstOrDefault(m => m.ModelType == typeof(T));
-                if (model == null) _models.Add(model = new SwaggerModelData { ModelType = typeof(T) });
+                var model = _models.FirstOrDefault(m => m.ModelType == type);
+                if (model != null) return model;
+                _models.Add(model = new SwaggerModelData { ModelType = type });
+                foreach (var property in type.GetProperties(System.Reflection.BindingFlags.Public | System.Reflection.BindingFlags.Instance).Where(p => p.CanRead && p.GetIndexParameters().Length == 0))
+                    model.Properties.Add(new SwaggerModelPropertyData { Name = property.Name, Type = property.PropertyType });
                 return model;
             }
         }
@@ -179,6 +148,33 @@ namespace Nancy.Swagger.Services
         public IEnumerable<Tag> Tags
         {
             get { lock (_tags) return _tags.ToList(); }
+        }
+    }
+
+    /// <summary>Types documented as another type (e.g. decimal as double), for the whole document.</summary>
+    public static class SwaggerTypeMapping
+    {
+        private static readonly Dictionary<Type, Type> Mappings = new Dictionary<Type, Type>();
+
+        public static bool IsMappedType(Type type)
+        {
+            lock (Mappings) return Mappings.ContainsKey(type);
+        }
+
+        public static void AddTypeMapping(Type type, Type mappedType)
+        {
+            lock (Mappings) Mappings[type] = mappedType;
+        }
+
+        /// <summary>The type a type is documented as, following the mappings.</summary>
+        public static Type GetMappedType(Type type)
+        {
+            lock (Mappings)
+            {
+                Type mapped;
+                for (var i = 0; i < 10 && Mappings.TryGetValue(type, out mapped); i++) type = mapped;
+                return type;
+            }
         }
     }
 
@@ -250,12 +246,12 @@ namespace Nancy.Swagger.Modules
                     var item = paths[path] as JObject;
                     if (item == null) paths[path] = item = new JObject();
                     var data = metadataModule == null ? null : metadataModule.GetMetadata(route) as SwaggerRouteData;
-                    item[route.Method.ToLowerInvariant()] = Operation(route, data, definitions);
+                    item[route.Method.ToLowerInvariant()] = Operation(route, data, definitions, models);
                 }
             }
             foreach (var model in models.Models)
             {
-                var schema = Definition(model.ModelType, definitions);
+                var schema = Definition(model.ModelType, definitions, models);
                 if (model.Description != null) schema["description"] = model.Description;
             }
             var document = new JObject
@@ -270,7 +266,7 @@ namespace Nancy.Swagger.Modules
             return document;
         }
 
-        private static JObject Operation(RouteDescription route, SwaggerRouteData data, JObject definitions)
+        private static JObject Operation(RouteDescription route, SwaggerRouteData data, JObject definitions, ISwaggerModelCatalog models)
         {
             var operation = new JObject();
             var responses = new JObject();
@@ -290,12 +286,19 @@ namespace Nancy.Swagger.Modules
             if (data.Parameters.Count > 0)
                 operation["parameters"] = new JArray(data.Parameters.Select(p =>
                 {
-                    var parameter = new JObject { ["name"] = p.Name, ["in"] = ToCamel(p.In.ToString()) };
+                    var parameter = new JObject { ["name"] = p.Name, ["in"] = p.In == ParameterIn.Form ? "formData" : ToCamel(p.In.ToString()) };
                     if (p.Description != null) parameter["description"] = p.Description;
                     if (p.Required.HasValue) parameter["required"] = p.Required.Value;
                     if (p.Type != null) parameter["type"] = p.Type;
                     if (p.Format != null) parameter["format"] = p.Format;
                     if (p.Enum != null) parameter["enum"] = new JArray(p.Enum);
+                    if (p.CollectionFormat.HasValue) parameter["collectionFormat"] = p.CollectionFormat.Value.ToString().ToLowerInvariant();
+                    var body = p as BodyParameter;
+                    if (body != null && body.SchemaType != null)
+                    {
+                        Definition(body.SchemaType, definitions, models);
+                        parameter["schema"] = new JObject { ["$ref"] = "#/definitions/" + body.SchemaType.Name };
+                    }
                     return parameter;
                 }));
             foreach (var response in data.Responses)
@@ -303,41 +306,67 @@ namespace Nancy.Swagger.Modules
                 var r = new JObject { ["description"] = response.Value.Description ?? string.Empty };
                 if (response.Value.SchemaType != null)
                 {
-                    Definition(response.Value.SchemaType, definitions);
+                    Definition(response.Value.SchemaType, definitions, models);
                     var reference = new JObject { ["$ref"] = "#/definitions/" + response.Value.SchemaType.Name };
                     r["schema"] = response.Value.IsArray ? new JObject { ["type"] = "array", ["items"] = reference } : reference;
                 }
+                if (response.Value.Headers.Count > 0)
+                    r["headers"] = new JObject(response.Value.Headers.Select(h => new JProperty(h.Key, new JObject { ["type"] = "string", ["description"] = h.Value.Description ?? string.Empty })));
                 responses[response.Key.ToString()] = r;
             }
             operation["responses"] = responses;
             return operation;
         }
 
-        private static JObject Definition(Type type, JObject definitions)
+        /// <summary>
+        /// The schema of a type; a type of the model catalog is described by its model (property
+        /// names, types, descriptions, required and enum values), another type by its public properties.
+        /// </summary>
+        private static JObject Definition(Type type, JObject definitions, ISwaggerModelCatalog models)
         {
             var existing = definitions[type.Name] as JObject;
             if (existing != null) return existing;
             var schema = new JObject { ["type"] = "object" };
             definitions[type.Name] = schema;
             var properties = new JObject();
-            var contract = Resolver.ResolveContract(type) as JsonObjectContract;
-            if (contract != null)
+            var model = models.GetModelForType(type);
+            if (model != null)
             {
-                foreach (var property in contract.Properties.Where(p => !p.Ignored && p.Readable))
+                var required = new JArray();
+                foreach (var property in model.Properties)
                 {
-                    var primitive = Primitive.FromType(property.PropertyType);
-                    var p = new JObject();
-                    if (primitive != null)
-                    {
-                        p["type"] = primitive.Type;
-                        if (primitive.Format != null) p["format"] = primitive.Format;
-                    }
-                    else p["type"] = "object";
-                    properties[property.PropertyName] = p;
+                    var p = PropertySchema(property.Type ?? typeof(object));
+                    if (property.Description != null) p["description"] = property.Description;
+                    if (property.Enum != null) p["enum"] = new JArray(property.Enum);
+                    if (property.Required) required.Add(property.Name);
+                    properties[property.Name] = p;
+                }
+                if (required.Count > 0) schema["required"] = required;
+            }
+            else
+            {
+                var contract = Resolver.ResolveContract(type) as JsonObjectContract;
+                if (contract != null)
+                {
+                    foreach (var property in contract.Properties.Where(p => !p.Ignored && p.Readable))
+                        properties[property.PropertyName] = PropertySchema(property.PropertyType);
                 }
             }
             schema["properties"] = properties;
             return schema;
+        }
+
+        private static JObject PropertySchema(Type type)
+        {
+            var primitive = Primitive.FromType(SwaggerTypeMapping.GetMappedType(type));
+            var p = new JObject();
+            if (primitive != null)
+            {
+                p["type"] = primitive.Type;
+                if (primitive.Format != null) p["format"] = primitive.Format;
+            }
+            else p["type"] = typeof(System.Collections.IEnumerable).IsAssignableFrom(type) ? "array" : "object";
+            return p;
         }
 
         private static string ToCamel(string text)

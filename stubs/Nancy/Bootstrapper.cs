@@ -62,7 +62,8 @@ namespace Nancy.Bootstrapper
         Task<NancyContext> HandleRequest(Request request, Func<NancyContext, NancyContext> preRequest, CancellationToken cancellationToken);
     }
 
-    /// <summary>The assemblies of the application that take part: those referencing Nancy.</summary>
+    /// <summary>The assemblies of the application that take part: those referencing Nancy or one of its
+    /// packages (an assembly whose name starts with "Nancy").</summary>
     public static class AppDomainAssemblyTypeScanner
     {
         private static readonly string[] Ignored = { "System", "Microsoft", "mscorlib", "Mono", "Newtonsoft", "NLog", "xunit", "netstandard", "NuGet", "testhost" };
@@ -101,7 +102,7 @@ namespace Nancy.Bootstrapper
                         var nancy = typeof(INancyModule).Assembly;
                         _assemblies = AppDomain.CurrentDomain.GetAssemblies()
                             .Where(a => !a.IsDynamic && !IsIgnored(a.GetName().Name))
-                            .Where(a => a == nancy || a.GetReferencedAssemblies().Any(r => r.Name == nancy.GetName().Name))
+                            .Where(a => a == nancy || a.GetReferencedAssemblies().Any(r => r.Name.StartsWith("Nancy", StringComparison.OrdinalIgnoreCase)))
                             .ToList();
                     }
                     return _assemblies;
@@ -369,37 +370,48 @@ namespace Nancy
 
         /// <summary>
         /// Matches the request segments; the score ranks literal segments over constrained captures
-        /// over plain captures, so "/users/5" prefers "/users/{id:int}" to "/users/{name}".
+        /// over plain captures, so "/users/5" prefers "/users/{id:int}" to "/users/{name}". An
+        /// optional segment may also be left out in the middle of the path ("{env}/{vertical?}/users").
         /// </summary>
         public bool TryMatch(string[] path, out DynamicDictionary parameters, out int score)
         {
+            var values = new Dictionary<string, object>();
+            score = Match(0, 0, path, values);
             parameters = new DynamicDictionary();
-            score = 0;
-            int i = 0;
-            foreach (var segment in _segments)
+            foreach (var value in values) parameters[value.Key] = value.Value;
+            return score >= 0;
+        }
+
+        /// <summary>The score of the best match of the segments from s on against the path from i on, -1 when none.</summary>
+        private int Match(int s, int i, string[] path, Dictionary<string, object> values)
+        {
+            if (s == _segments.Length) return i == path.Length ? 0 : -1;
+            var segment = _segments[s];
+            if (segment.Greedy)
             {
-                if (segment.Greedy)
-                {
-                    if (i >= path.Length && !segment.Optional) return false;
-                    parameters[segment.Name] = string.Join("/", path.Skip(i));
-                    score += 1;
-                    i = path.Length;
-                    continue;
-                }
-                if (i >= path.Length)
-                {
-                    if (!segment.Optional) return false;
-                    if (segment.Default != null) parameters[segment.Name] = segment.Default;
-                    score += 1;
-                    continue;
-                }
-                object value;
-                if (!segment.Matches(path[i], out value)) return false;
-                if (segment.Name != null) parameters[segment.Name] = value;
-                score += segment.Name == null ? 10000 : segment.Constraint != null ? 1000 : 100;
-                i++;
+                if (i >= path.Length && !segment.Optional) return -1;
+                var rest = Match(s + 1, path.Length, path, values);
+                if (rest < 0) return -1;
+                values[segment.Name] = string.Join("/", path.Skip(i));
+                return rest + 1;
             }
-            return i == path.Length;
+            object value;
+            if (i < path.Length && segment.Matches(path[i], out value))
+            {
+                var taken = new Dictionary<string, object>();
+                var rest = Match(s + 1, i + 1, path, taken);
+                if (rest >= 0)
+                {
+                    foreach (var pair in taken) values[pair.Key] = pair.Value;
+                    if (segment.Name != null && value != null) values[segment.Name] = value;
+                    return rest + (segment.Literal != null ? 10000 : segment.Constraint != null ? 1000 : 100);
+                }
+            }
+            if (!segment.Optional || segment.Literal != null) return -1;
+            var skipped = Match(s + 1, i, path, values);
+            if (skipped < 0) return -1;
+            if (segment.Default != null) values[segment.Name] = segment.Default;
+            return skipped + 1;
         }
 
         private sealed class Segment
@@ -413,10 +425,12 @@ namespace Nancy
 
             public static Segment Parse(string text)
             {
-                if (!(text.StartsWith("{", StringComparison.Ordinal) && text.EndsWith("}", StringComparison.Ordinal)))
+                var open = text.IndexOf('{');
+                if (open < 0 || !text.EndsWith("}", StringComparison.Ordinal))
                     return new Segment { Literal = text };
-                var inner = text.Substring(1, text.Length - 2);
-                var segment = new Segment();
+                var inner = text.Substring(open + 1, text.Length - open - 2);
+                // A literal before the capture ("users{.format?}") must stand in the request segment.
+                var segment = new Segment { Literal = open > 0 ? text.Substring(0, open) : null };
                 var question = inner.IndexOf('?');
                 if (question >= 0)
                 {
@@ -439,6 +453,13 @@ namespace Nancy
             {
                 result = value;
                 if (Name == null) return string.Equals(Literal, value, StringComparison.OrdinalIgnoreCase);
+                if (Literal != null)
+                {
+                    if (!value.StartsWith(Literal, StringComparison.OrdinalIgnoreCase)) return false;
+                    value = value.Substring(Literal.Length);
+                    result = value.Length == 0 ? null : value;
+                    if (value.Length == 0) return Optional;
+                }
                 switch (Constraint)
                 {
                     case null:
@@ -546,6 +567,7 @@ namespace Nancy
                 DynamicDictionary parameters;
                 int score;
                 if (!route.TryMatch(segments, out parameters, out score)) continue;
+                if (route.Description.Condition != null && !route.Description.Condition(context)) continue;
                 pathMatched = true;
                 if (!string.Equals(route.Description.Method, method, StringComparison.OrdinalIgnoreCase)) continue;
                 if (score > bestScore)

@@ -12,7 +12,7 @@ using System.Linq.Expressions;
 
 namespace Nancy
 {
-    public class DynamicDictionary : DynamicObject, IEnumerable<string>
+    public class DynamicDictionary : DynamicObject, IEnumerable<string>, IDictionary<string, object>
     {
         private readonly IDictionary<string, dynamic> _values = new Dictionary<string, dynamic>(StringComparer.OrdinalIgnoreCase);
 
@@ -84,6 +84,79 @@ namespace Nancy
         IEnumerator IEnumerable.GetEnumerator()
         {
             return GetEnumerator();
+        }
+
+        // As a dictionary (Request.Query and Request.Form read "as IDictionary<string, object>"):
+        // the values are the DynamicDictionaryValue of each name.
+
+        object IDictionary<string, object>.this[string key]
+        {
+            get
+            {
+                dynamic value;
+                if (!_values.TryGetValue(key, out value)) throw new KeyNotFoundException(key);
+                return value;
+            }
+            set { this[key] = value; }
+        }
+
+        ICollection<string> IDictionary<string, object>.Keys
+        {
+            get { return _values.Keys; }
+        }
+
+        ICollection<object> IDictionary<string, object>.Values
+        {
+            get { return _values.Values.Cast<object>().ToList(); }
+        }
+
+        bool ICollection<KeyValuePair<string, object>>.IsReadOnly
+        {
+            get { return false; }
+        }
+
+        public bool Remove(string key)
+        {
+            return _values.Remove(key);
+        }
+
+        public bool TryGetValue(string key, out object value)
+        {
+            dynamic found;
+            var ok = _values.TryGetValue(key, out found);
+            value = found;
+            return ok;
+        }
+
+        void ICollection<KeyValuePair<string, object>>.Add(KeyValuePair<string, object> item)
+        {
+            this[item.Key] = item.Value;
+        }
+
+        public void Clear()
+        {
+            _values.Clear();
+        }
+
+        bool ICollection<KeyValuePair<string, object>>.Contains(KeyValuePair<string, object> item)
+        {
+            dynamic value;
+            return _values.TryGetValue(item.Key, out value) && Equals((object)value, item.Value);
+        }
+
+        void ICollection<KeyValuePair<string, object>>.CopyTo(KeyValuePair<string, object>[] array, int arrayIndex)
+        {
+            foreach (var pair in _values) array[arrayIndex++] = new KeyValuePair<string, object>(pair.Key, pair.Value);
+        }
+
+        bool ICollection<KeyValuePair<string, object>>.Remove(KeyValuePair<string, object> item)
+        {
+            return _values.Remove(item.Key);
+        }
+
+        IEnumerator<KeyValuePair<string, object>> IEnumerable<KeyValuePair<string, object>>.GetEnumerator()
+        {
+            return _values.Select(p => new KeyValuePair<string, object>(p.Key, p.Value)).GetEnumerator();
         }
     }
 

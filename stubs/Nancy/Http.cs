@@ -83,6 +83,23 @@ namespace Nancy
         /// <summary>The query string with its leading '?', or empty.</summary>
         public string Query { get; set; }
 
+        public static implicit operator Url(Uri uri)
+        {
+            return new Url
+            {
+                Scheme = uri.Scheme,
+                HostName = uri.Host,
+                Port = uri.Port,
+                Path = uri.AbsolutePath,
+                Query = uri.Query
+            };
+        }
+
+        public static implicit operator Uri(Url url)
+        {
+            return new Uri(url.ToString(), UriKind.Absolute);
+        }
+
         public override string ToString()
         {
             var port = Port.HasValue && !((Scheme == "http" && Port == 80) || (Scheme == "https" && Port == 443))
@@ -180,6 +197,17 @@ namespace Nancy
         public bool IsInMemory
         {
             get { return true; }
+        }
+
+        /// <summary>The rest of the stream (from its start when it can seek), buffered.</summary>
+        public static RequestStream FromStream(Stream stream, long expectedLength, bool disableStreamSwitching)
+        {
+            if (stream.CanSeek) stream.Position = 0;
+            using (var buffer = new MemoryStream())
+            {
+                stream.CopyTo(buffer);
+                return new RequestStream(buffer.ToArray());
+            }
         }
     }
 

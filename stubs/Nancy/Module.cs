@@ -82,6 +82,12 @@ namespace Nancy
                 set { Add(name, path, value); }
             }
 
+            /// <summary>A route that only matches while the condition holds for the request.</summary>
+            public Func<dynamic, dynamic> this[string name, string path, Func<NancyContext, bool> condition]
+            {
+                set { Add(name, path, condition, value); }
+            }
+
             public Func<dynamic, CancellationToken, Task<dynamic>> this[string path, bool runAsync]
             {
                 set { Add(string.Empty, path, value); }
@@ -94,13 +100,23 @@ namespace Nancy
 
             private void Add(string name, string path, Func<dynamic, dynamic> action)
             {
-                Add(name, path, (parameters, token) => Task.FromResult<dynamic>(action(parameters)));
+                Add(name, path, null, action);
+            }
+
+            private void Add(string name, string path, Func<NancyContext, bool> condition, Func<dynamic, dynamic> action)
+            {
+                Add(name, path, condition, (parameters, token) => Task.FromResult<dynamic>(action(parameters)));
             }
 
             private void Add(string name, string path, Func<dynamic, CancellationToken, Task<dynamic>> action)
             {
+                Add(name, path, null, action);
+            }
+
+            private void Add(string name, string path, Func<NancyContext, bool> condition, Func<dynamic, CancellationToken, Task<dynamic>> action)
+            {
                 var fullPath = Combine(_module.ModulePath, path);
-                _module._routes.Add(new Route(new RouteDescription(name ?? string.Empty, _method, fullPath), action));
+                _module._routes.Add(new Route(new RouteDescription(name ?? string.Empty, _method, fullPath, condition), action));
             }
 
             private static string Combine(string modulePath, string path)
@@ -230,13 +246,17 @@ namespace Nancy.Routing
 {
     public class RouteDescription
     {
-        public RouteDescription(string name, string method, string path)
+        public RouteDescription(string name, string method, string path, Func<NancyContext, bool> condition = null)
         {
             Name = name;
             Method = method;
             Path = path;
+            Condition = condition;
             Segments = path.Split(new[] { '/' }, StringSplitOptions.RemoveEmptyEntries);
         }
+
+        /// <summary>When set, the route matches a request only while this returns true for it.</summary>
+        public Func<NancyContext, bool> Condition { get; private set; }
 
         public string Name { get; private set; }
         public string Method { get; private set; }
@@ -257,7 +277,7 @@ namespace Nancy.Routing
         public RouteDescription Description { get; private set; }
         public Func<dynamic, CancellationToken, Task<dynamic>> Action { get; private set; }
 
-        public Task<dynamic> Invoke(DynamicDictionary parameters, CancellationToken cancellationToken)
+        public Task<dynamic> Invoke(dynamic parameters, CancellationToken cancellationToken)
         {
             return Action(parameters, cancellationToken);
         }

@@ -58,6 +58,52 @@ Namespace Global.Solradex.Framework.DAL
             End Using
         End Function
 
+        ''' <summary>Esegue il comando e restituisce il numero di righe interessate (050).</summary>
+        Public Shared Function ExecuteNonQuery(ByVal commandType As CommandType, ByVal commandText As String) As Integer
+            Using cn As New SqlConnection(ConnectionString)
+                cn.Open()
+                Using cmd As New SqlCommand(commandText, cn)
+                    cmd.CommandType = commandType
+                    Return cmd.ExecuteNonQuery()
+                End Using
+            End Using
+        End Function
+
+        ''' <summary>Esegue la query e ne restituisce i risultati (050).</summary>
+        Public Shared Function ExecuteDataSet(ByVal commandType As CommandType, ByVal commandText As String) As DataSet
+            Using cn As New SqlConnection(ConnectionString)
+                Using cmd As New SqlCommand(commandText, cn)
+                    cmd.CommandType = commandType
+                    Dim ds As New DataSet
+                    Using da As New SqlDataAdapter(cmd)
+                        da.Fill(ds)
+                    End Using
+                    Return ds
+                End Using
+            End Using
+        End Function
+
+        ''' <summary>Apre e chiude una connessione alla base dati: un errore di connessione esce come eccezione (050).</summary>
+        Public Shared Sub TestDb()
+            Using cn As New SqlConnection(ConnectionString)
+                cn.Open()
+            End Using
+        End Sub
+
+        ''' <summary>
+        ''' True quando la base dati ha le tabelle del WorkFlow (FW8Y_ATTIVAZIONIWFO); False anche quando
+        ''' non si riesce a verificarlo (050).
+        ''' </summary>
+        Public Shared ReadOnly Property HasWFO As Boolean
+            Get
+                Try
+                    Return ExecuteScalar(CommandType.Text, "SELECT CASE WHEN OBJECT_ID('dbo.FW8Y_ATTIVAZIONIWFO', 'U') IS NULL THEN 0 ELSE 1 END") = 1
+                Catch ex As Exception
+                    Return False
+                End Try
+            End Get
+        End Property
+
     End Class
 
 End Namespace

@@ -5,12 +5,11 @@ using System.Runtime.InteropServices;
 namespace BRINOVO
 {
     /// <summary>
-    /// The Guid must equal the component's interface IID, and TypeIdentifier lets other
-    /// declarations with that Guid count as the same type. As a dual interface, declaration order
-    /// fixes the vtable slots, so never reorder or insert members.
+    /// The Guid must equal the component's interface IID. As a dual interface, declaration order
+    /// fixes the vtable slots, so never reorder or insert members. (Built in the BRINOVO interop
+    /// stand-in, stubs/BRINOVO, with the coclass.)
     /// </summary>
     [ComImport, Guid("D77A03FA-B3A3-429B-8051-81A6F8D0A57B")]
-    [System.Runtime.InteropServices.TypeIdentifier]
     public interface _CLSIE_NUCLEO
     {
         /// <summary>

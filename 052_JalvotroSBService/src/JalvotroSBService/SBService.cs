@@ -249,7 +249,7 @@ namespace JalvotroSBService
             {
                 // Also stores into the field. elaboraRealTime works through its own local of the
                 // same name.
-                Pcls_NucleoGE = (BRINOVO.CLSIE_NUCLEO)Activator.CreateInstance(Type.GetTypeFromCLSID(new Guid("6af223c3-06be-4bd5-a77a-12e0f72044af")));
+                Pcls_NucleoGE = new BRINOVO.CLSIE_NUCLEO();
                 Pcls_NucleoGE.set_NomeServer(ref NomeServer);
                 Pcls_NucleoGE.set_UserIdDB(ref UserIdDB);
                 Pcls_NucleoGE.set_PasswordDB(ref PasswordDB);
@@ -313,15 +313,15 @@ namespace JalvotroSBService
                     sqlConn.Open();
                     int idditta = -1;
                     // Positional layout. Item 2 is key=user and item 3 is Pwd= plus the password,
-                    // which is why Substring(4) is used. Item 4 is key=login user, and item 5 has
-                    // a 9-character key prefix before the login password.
+                    // which is why Substring(4) is used. Item 4 is key=login user, and item 5 is
+                    // PwdJalvotro= plus the login password.
                     string usrid = split[2].Split(new Char[] { '=' })[1];
                     string password = crypt.DecryptData(split[3].Substring(4));
                     // An empty decrypt result means the text is used as written.
                     password = password != "" ? password : split[3].Substring(4);
                     string usrloginid = split[4].Split(new Char[] { '=' })[1];
-                    string passworduserlogin = crypt.DecryptData(split[5].Substring(9));
-                    passworduserlogin = passworduserlogin != "" ? passworduserlogin : split[5].Substring(9);
+                    string passworduserlogin = crypt.DecryptData(split[5].Substring(12));
+                    passworduserlogin = passworduserlogin != "" ? passworduserlogin : split[5].Substring(12);
 
                     //*** seleziona tutte le ditte rilevanti ancora non elaborate in ordine di ditta
                     System.Data.SqlClient.SqlCommand command = new System.Data.SqlClient.SqlCommand("SELECT DISTINCT SB04_DITTA_CG18, SB01_ID FROM SB04_CODAREQUEST " +

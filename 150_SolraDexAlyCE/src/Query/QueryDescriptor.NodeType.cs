@@ -65,6 +65,10 @@ namespace SolraDex.AlyCE.Query
         /// <summary>
         /// Entity joined only through its custom relation
         /// </summary>
-        CollectionClosure = 8
+        CollectionClosure = 8,
+        // The names the UI lookup filters (163) give the entity nodes under the root: the tables
+        // of internal relations and the views of external ones.
+        Table = Entity,
+        View = LinkedEntity
     }
 }

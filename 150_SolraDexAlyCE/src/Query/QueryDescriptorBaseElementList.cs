@@ -32,6 +32,11 @@ namespace SolraDex.AlyCE.Query
             _items.Add(InternalCreateElement(item));
         }
 
+        public void Clear()
+        {
+            _items.Clear();
+        }
+
         public virtual bool Remove(T item)
         {
             return _items.Remove(item);

@@ -247,10 +247,10 @@ namespace SolraDex.AlyCE.Services.Common.DTO
             var typeMaps = Mapper.Configuration.GetAllTypeMaps().Where(map => map.DestinationType == dtoType);
             foreach (var typeMap in typeMaps)
             {
-                var propertyMaps = typeMap.GetPropertyMaps();
+                var propertyMaps = typeMap.PropertyMaps;
                 foreach (var propertyMap in propertyMaps)
                 {
-                    var destinationProperty = propertyMap.DestinationProperty;
+                    var destinationProperty = propertyMap.DestinationMember;
 
                     if (!string.Equals(destinationProperty.Name, dtoPropertyName, StringComparison.OrdinalIgnoreCase)) continue;
 
@@ -272,7 +272,7 @@ namespace SolraDex.AlyCE.Services.Common.DTO
             var typeMaps = Mapper.Configuration.GetAllTypeMaps().Where(map => map.DestinationType == dtoType);
             foreach (var typeMap in typeMaps)
             {
-                var propertyMaps = typeMap.GetPropertyMaps();
+                var propertyMaps = typeMap.PropertyMaps;
                 foreach (var propertyMap in propertyMaps)
                 {
                     var sourceProperty = propertyMap.SourceMember;
@@ -280,7 +280,7 @@ namespace SolraDex.AlyCE.Services.Common.DTO
 
                     if (!string.Equals(sourceProperty.Name, entityPropertyName, StringComparison.OrdinalIgnoreCase)) continue;
 
-                    var destinationProperty = propertyMap.DestinationProperty as PropertyInfo;
+                    var destinationProperty = propertyMap.DestinationMember as PropertyInfo;
                     return destinationProperty;
                 }
             }

@@ -81,7 +81,7 @@ namespace SolraDex.AlyCE.Services.Controllers.Helpers
         /// </summary>
         /// <param name="descriptions">Descrizioni</param>
         /// <returns>Stringa</returns>
-        internal static string TryGetDescription(IDescriptions descriptions)
+        internal static string TryGetDescription(this IDescriptions descriptions)
         {
             // The full description is preferred over the short one. Empty strings count as
             // missing, so the result is either text or null, never "".

@@ -81,7 +81,7 @@ namespace SolraDex.AlyCE.Services.Controllers.Metadata
             // The DefaultDTO argument asks for a response schema, so the 200 response can carry
             // JobStatusDTO.
             this.Describe[controller.GetStatusOp] = description => description.AsSwagger(with =>
-                with.Operation(op => op.DefaultDTO(requiresResponseSchema:true).OperationId(controller.GetStatusOp)
+                with.Operation(op => op.DefaultDTO(true).OperationId(controller.GetStatusOp)
                      .Tag(this.Tag.Name).Summary("Get stato job").Description("Recupera lo stato corrente del job")
                      .Parameters(new Parameter
                      {

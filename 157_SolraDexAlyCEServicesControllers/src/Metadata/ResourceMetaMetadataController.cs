@@ -12,12 +12,12 @@ namespace SolraDex.AlyCE.Services.Controllers.Metadata
 {
     /// <summary>
     /// Swagger documentation module for the domain-metadata resource; the wrapped controller is
-    /// built with isDoc: true and only supplies operation names here.
+    /// built with routing disabled and only supplies operation names here.
     /// </summary>
     public class ResourceMetaMetadataController : V1MetadataController<ResourceMetaDTO>
     {
         public ResourceMetaMetadataController(ISwaggerModelCatalog modelCatalog, ISwaggerTagCatalog tagCatalog, IConnectionStringSearcher searcher)
-            : base(new ResourceMetaController(isDoc: true), modelCatalog, tagCatalog, searcher)
+            : base(new ResourceMetaController(true), modelCatalog, tagCatalog, searcher)
         { }
 
         protected override void OnTagCreated()

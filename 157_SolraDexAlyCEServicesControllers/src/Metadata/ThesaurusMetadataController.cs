@@ -14,12 +14,12 @@ namespace SolraDex.AlyCE.Services.Controllers.Metadata
 {
     /// <summary>
     /// Swagger documentation module for the thesaurus resource; the wrapped controller is built
-    /// with isDoc: true and only supplies operation names here.
+    /// with routing disabled and only supplies operation names here.
     /// </summary>
     public class ThesaurusMetadataController : V1MetadataController<ThesaurusDTO>
     {
         public ThesaurusMetadataController(ISwaggerModelCatalog modelCatalog, ISwaggerTagCatalog tagCatalog, IConnectionStringSearcher searcher)
-            : base(new ThesaurusController(isDoc: true), modelCatalog, tagCatalog, searcher)
+            : base(new ThesaurusController(true), modelCatalog, tagCatalog, searcher)
         { }
 
         protected override void OnTagCreated()

@@ -7,6 +7,7 @@ using Nancy.Extensions;
 using Nancy.IO;
 using Nancy.Testing;
 using RestSharp;
+using RestSharp.Authenticators;
 
 namespace SolraDex.AlyCE.Services.Controllers.Testing
 {
@@ -144,12 +145,11 @@ namespace SolraDex.AlyCE.Services.Controllers.Testing
           continue;
 
         // Header values are joined with ',': ["a","b"] becomes "a,b".
-        var param = new Parameter
-        {
-          Name = header.Key,
-          Value = String.Join(",", header.Value),
-          Type = ParameterType.HttpHeader
-        };
+        var param = new Parameter(
+          header.Key,
+          String.Join(",", header.Value),
+          ParameterType.HttpHeader
+        );
         Console.WriteLine("=> : {0}", param);
         request.AddParameter(param);
       }

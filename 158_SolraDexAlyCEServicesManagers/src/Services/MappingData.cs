@@ -2,6 +2,7 @@ using System;
 using System.Collections.Generic;
 using System.Linq.Expressions;
 using System.Reflection;
+using AutoMapper;
 using SolraDex.AlyCE.DomainModel;
 using SolraDex.AlyCE.Services.Common.Exceptions;
 using SolraDex.AlyCE.Shared.Diagnostics;
@@ -58,10 +59,10 @@ namespace SolraDex.AlyCE.Services.Managers.Services {
             //  che dovrebbero essere convertite in "error 400" piuttosto che come genericissimi "error 500"
             //  approfittando di questa configurazione, prendo in carico il mio lavoro di convalida ...
             //
-            if (propertyMap.CustomExpression != null) {
+            if (propertyMap.CustomMapExpression != null) {
                 // Only the body is kept, e.g. src.Country.Description; Apply walks it as a chain
                 // of member accesses from the root entity.
-                Expression = propertyMap.CustomExpression.Body;
+                Expression = propertyMap.CustomMapExpression.Body;
             }
             //
             // questa proprietà dovrebbe sempre contenere delle PropertyInfo

@@ -24,8 +24,8 @@ namespace SolraDex.AlyCE.Services.Managers.Services {
                 // Names match case-insensitively. If several type maps target TDTO and two of them
                 // map the same name, SingleOrDefault throws InvalidOperationException.
                 var propertyMap = (
-                    from typeMap in Mapper.Configuration.GetAllTypeMaps() where typeMap.DestinationType == typeof(TDTO) from pmap in typeMap.GetPropertyMaps() 
-                        select pmap).SingleOrDefault(map => string.Equals(map.DestinationProperty.Name, dtoPropertyName, StringComparison.OrdinalIgnoreCase)
+                    from typeMap in Mapper.Configuration.GetAllTypeMaps() where typeMap.DestinationType == typeof(TDTO) from pmap in typeMap.PropertyMaps 
+                        select pmap).SingleOrDefault(map => string.Equals(map.DestinationMember.Name, dtoPropertyName, StringComparison.OrdinalIgnoreCase)
                     );
                 //
                 // "error 400": mi è stato pasato una proprietà modellata dal DTO

@@ -1,0 +1,4 @@
+// A namespace that BaseManagerTests.cs imports without using a type of it.
+namespace SolraDex.AlyCE.Services.ModelBinders
+{
+}

@@ -1,0 +1,115 @@
+Imports Monitor.Tests
+Imports JalvotroMonitorEvent
+
+''' <summary>The monitor console (050, JalvotroMonitorEvent.exe), on the settings of its services.</summary>
+Public Class MonitorConsoleTests
+
+    Private Shared Function Settings(ByVal logFolder As String) As String
+        Return Monitor.Setting("notice1", "1") & Monitor.Setting("timer1", "5:30") & Monitor.Setting("lastExecution1", "") &
+               Monitor.Setting("notice2", "2") & Monitor.Setting("timer2", "06:15") & Monitor.Setting("lastExecution2", "01/01/2001") &
+               Monitor.Setting("fileLogName", logFolder) & Monitor.Setting("fileLogMonthsPreserve", "3")
+    End Function
+
+    Private Shared Function OpenConsole() As MainForm
+        Dim frm As New MainForm()
+        frm.Show()
+        Application.DoEvents()
+        Return frm
+    End Function
+
+    <Fact>
+    Public Sub LoadFillsTheListsFromTheServicesSettings()
+        Dim logs As String = Monitor.TempFolder()
+        Using db As New FakeSqlServer()
+            Monitor.WriteServiceConfig(db, Settings(logs), "DITTA1", "DITTA2")
+            Using frm As MainForm = OpenConsole()
+                Dim lista = Monitor.Find(Of ListView)(frm, "lstDatabaseName")
+                Assert.Equal({"DITTA1", "DITTA2"}, lista.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToArray())
+                Assert.Equal("127.0.0.1," & db.Port, Monitor.Find(Of TextBox)(frm, "txbServer").Text)
+                Assert.Equal("sapwd", Monitor.Find(Of TextBox)(frm, "txbPassword").Text)
+                Dim tree = Monitor.Find(Of TreeView)(frm, "TreeView1")
+                Assert.Equal({"DITTA1", "DITTA2"}, tree.Nodes("nodeRoot").Nodes("nodeDatabases").Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text).ToArray())
+                Assert.True(Monitor.Find(Of RadioButton)(frm, "rbtnIntSingle").Checked)
+                Assert.Equal("5", Monitor.Find(Of TextBox)(frm, "txbIntSingle").Text)
+                Assert.Equal("30", Monitor.Find(Of TextBox)(frm, "txbIntSingle2").Text)
+                Assert.True(Monitor.Find(Of RadioButton)(frm, "rbtnDayGroup").Checked)
+                Assert.False(Monitor.Find(Of TextBox)(frm, "txbIntGroup").Enabled)
+                Assert.Equal("06", Monitor.Find(Of TextBox)(frm, "txbHoursGroup").Text)
+                Assert.Equal(3, Monitor.Find(Of ComboBox)(frm, "ComboBox1").Items.Count)
+            End Using
+        End Using
+        Directory.Delete(logs, True)
+    End Sub
+
+    <Fact>
+    Public Sub AddTestsTheDatabaseAndApplySavesItInTheServicesLayout()
+        Dim logs As String = Monitor.TempFolder()
+        Dim messages As New List(Of String)
+        Using db As New FakeSqlServer()
+            Monitor.WriteServiceConfig(db, Settings(logs), "DITTA1")
+            Using frm As MainForm = OpenConsole()
+                Using Monitor.AnswerMessageBoxes(messages)
+                    Monitor.Click(frm, "btnAdd")
+                    Monitor.Find(Of TextBox)(frm, "txbDatabase").Text = "DITTA3"
+                    Monitor.Click(frm, "btnAdd")
+                    Assert.True(Monitor.Find(Of Button)(frm, "btnRegistra").Enabled)
+                    Monitor.Click(frm, "btnRegistra")
+                End Using
+            End Using
+        End Using
+        Assert.Equal({"Inserire il nome di un database e di un server prima di aggiungerlo alla lista ", "Impostazioni memorizzate con successo"}, messages.ToArray())
+
+        Dim saved As ArrayList = SetConfig.getAllConStrings(Monitor.ConsoleConfig)
+        Assert.Equal(2, saved.Count)
+        Dim parts As String() = CStr(saved(1)).Split(";"c)
+        Assert.Equal("Provider=SQLOLEDB", parts(0))
+        Assert.Equal("User ID=sa", parts(2))
+        Assert.Equal("sapwd", Monitor.Crypt.DecryptData(parts(3).Substring(4)))
+        Assert.Equal("Initial Catalog=DITTA3", parts(4))
+        Directory.Delete(logs, True)
+    End Sub
+
+    <Fact>
+    Public Sub InfoTestsTheSelectedDatabaseOrAsksForOne()
+        Dim logs As String = Monitor.TempFolder()
+        Dim messages As New List(Of String)
+        Using db As New FakeSqlServer()
+            Monitor.WriteServiceConfig(db, Settings(logs), "DITTA1")
+            Using frm As MainForm = OpenConsole()
+                Using Monitor.AnswerMessageBoxes(messages)
+                    Monitor.Click(frm, "btnInfo")
+                    Monitor.Find(Of ListView)(frm, "lstDatabaseName").Items(0).Selected = True
+                    Monitor.Click(frm, "btnInfo")
+                End Using
+            End Using
+        End Using
+        Assert.Equal({"Nessun database selezionato", "Connessione al database DITTA1 effettuata correttamente"}, messages.ToArray())
+        Directory.Delete(logs, True)
+    End Sub
+
+    <Fact>
+    Public Sub StartAndStopActOnTheServiceOfTheSelectedSection()
+        Dim logs As String = Monitor.TempFolder()
+        Dim messages As New List(Of String)
+        Using db As New FakeSqlServer()
+            Monitor.WriteServiceConfig(db, Settings(logs), "DITTA1")
+            Using frm As MainForm = OpenConsole()
+                Using Monitor.AnswerMessageBoxes(messages)
+                    ' The connection parameters have no service.
+                    Monitor.Click(frm, "btnStart")
+                    Assert.Empty(messages)
+                    ' The Dramelia section drives DrameliaService; the service manager is Windows' own,
+                    ' so here the call fails and the console reports it.
+                    Monitor.SetField(frm, "App", 3)
+                    Monitor.Click(frm, "btnStart")
+                    Monitor.Click(frm, "btnStop")
+                End Using
+            End Using
+        End Using
+        Assert.Equal({"Errore inaspettato: consultare il file log", "Errore inaspettato: consultare il file log"}, messages.ToArray())
+        Dim errors As String = File.ReadAllText(logs & "Error_LogMonitorEventi_" & Date.Now.ToString("yyyyMMdd") & ".txt")
+        Assert.Contains("avvio del servizio DrameliaService", errors)
+        Assert.Contains("arresto del servizio DrameliaService", errors)
+        Directory.Delete(logs, True)
+    End Sub
+End Class
