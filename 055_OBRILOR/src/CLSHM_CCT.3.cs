@@ -107,6 +107,14 @@ namespace OBRILOR
                         // used to parse the value.
                         metadataCct.Add(metadataKey, DateTime.Parse(value.ToString()).ToString("yyyy-MM-ddTHH:mm:ss"));
                         break;
+                    case "DateTimeNameValueDC":
+                    case "DecimalNameValueDC":
+                    case "IntegerNameValueDC":
+                    case "NameValueDC":
+                        // The numbered fields take the name/value record built above.
+                        property.SetValue(obj2, value, null);
+                        metadataCct.Add(metadataKey, ((dynamic)value).Value.ToString());
+                        break;
                     default:
                         // An empty string sets nothing and is not recorded, so the property keeps
                         // its previous value.

@@ -9,45 +9,14 @@ using Xunit;
 
 namespace Knos.Tests
 {
-    /// <summary>The Knos CS and FE Attiva services on this machine (WCF, basicHttp), on the part's own contracts.</summary>
+    /// <summary>The FE Attiva services on this machine (WCF, basicHttp), on the part's own contracts (the Knos CS ones: KnosCsService).</summary>
     [ServiceBehavior(InstanceContextMode = InstanceContextMode.Single)]
-    internal sealed class AttivaServices : CSC_UserAuthentication.IUserAuthentication, CSC_FileTransfer.IFileTransfer, CSC_ServizioCS.IServizioCS,
-        BRALAZA.FEPA_UserAuthentication.IUserAuthentication, IServizioFEAttiva, IFileTransfer
+    internal sealed class AttivaServices : BRALAZA.FEPA_UserAuthentication.IUserAuthentication, IServizioFEAttiva, IFileTransfer
     {
         public readonly List<string> Calls = new List<string>();
-        public CSC_FileTransfer.UploadPdIInputDC LastPdI;
         public UploadFEInputDC LastFE;
         public SearchFEInputDC LastSearch;
         public string LastToken;
-
-        public CSC_UserAuthentication.TicketOutputDC GetTicket(CSC_UserAuthentication.BaseUserIdentityInputDC identity)
-        {
-            if (identity.Username != "utente")
-                throw new FaultException("Utente sconosciuto");
-            return new CSC_UserAuthentication.TicketOutputDC { Ticket = "T1", ClientIPAddress = "127.0.0.1" };
-        }
-
-        public CSC_UserAuthentication.AuthenticationOutputDC DigestAuthentication(CSC_UserAuthentication.DigestAuthenticationInputDC input)
-        {
-            Calls.Add("CS digest " + input.Ticket + " " + input.Digest.Length);
-            return new CSC_UserAuthentication.AuthenticationOutputDC
-            {
-                UserIdentity = new CSC_UserAuthentication.UserIdentityDC { SecurityToken = "cs-token" },
-                ServiceInfo = new CSC_UserAuthentication.ServiceInfoDC { ServiceVersion = "2.1" }
-            };
-        }
-
-        public CSC_FileTransfer.UploadPdIOutputDC UploadPdI(CSC_FileTransfer.UserIdentityInputDC identity, CSC_FileTransfer.UploadPdIInputDC input)
-        {
-            LastToken = identity.SecurityToken;
-            LastPdI = input;
-            return new CSC_FileTransfer.UploadPdIOutputDC { IdPdI = 501 };
-        }
-
-        public CSC_ServizioCS.GetPdIOutputDC GetPdI(CSC_ServizioCS.UserIdentityInputDC identity, int idPdI, bool downloadFile)
-        {
-            return new CSC_ServizioCS.GetPdIOutputDC { InfoPdI = new CSC_ServizioCS.InfoPdIDC { IdPdI = idPdI, IdStatus = 3, StatusName = "Conservato", DateChangeStatus = new DateTime(2024, 3, 1) } };
-        }
 
         public BRALAZA.FEPA_UserAuthentication.AuthenticationOutputDC BasicAuthentication(BRALAZA.FEPA_UserAuthentication.BasicAuthenticationInputDC input)
         {
@@ -110,6 +79,7 @@ namespace Knos.Tests
     public sealed class AttivaFixture : IDisposable
     {
         internal readonly AttivaServices Services = new AttivaServices();
+        internal readonly KnosCsService Cs = new KnosCsService();
         public readonly string ConfigXml;
         private readonly List<LocalService> hosts = new List<LocalService>();
 
@@ -118,9 +88,9 @@ namespace Knos.Tests
             string url = LocalService.FreeBaseAddress();
             string[][] endpoints =
             {
-                new[] { "CSC_UserAuthentication.IUserAuthentication", "/cs/auth" },
-                new[] { "CSC_FileTransfer.IFileTransfer", "/cs/file" },
-                new[] { "CSC_ServizioCS.IServizioCS", "/cs/servizio" },
+                new[] { "OBRILOR.UserAuthentication.IUserAuthentication", "/cs/auth" },
+                new[] { "OBRILOR.FileTransfer.IFileTransfer", "/cs/file" },
+                new[] { "OBRILOR.ServizioCS.IServizioCS", "/cs/servizio" },
                 new[] { "BRALAZA.FEPA_UserAuthentication.IUserAuthentication", "/fe/auth" },
                 new[] { "BRALAZA.FEPA_ServizioFEAttiva.IServizioFEAttiva", "/fe/servizio" },
                 new[] { "BRALAZA.FEPA_FileTransfer.IFileTransfer", "/fe/file" },
@@ -129,8 +99,8 @@ namespace Knos.Tests
             string cs = "", fe = "";
             for (int i = 0; i < endpoints.Length; i++)
             {
-                Type contract = typeof(PELLATEC_CSCWS).Assembly.GetType(endpoints[i][0]);
-                hosts.Add(new LocalService(Services, contract, new BasicHttpBinding(), url, endpoints[i][1]));
+                Type contract = (i < 3 ? typeof(OBRILOR.CLSHM_CCT) : typeof(PELLATEC_CSCWS)).Assembly.GetType(endpoints[i][0]);
+                hosts.Add(new LocalService(i < 3 ? (object)Cs : Services, contract, new BasicHttpBinding(), url, endpoints[i][1]));
                 string endpoint = "<endpoint name=\"" + names[i] + "\" address=\"" + url + endpoints[i][1] + "\" binding=\"basicHttpBinding\" contract=\"" + endpoints[i][0] + "\" />";
                 if (i < 3) cs += endpoint; else fe += endpoint;
             }
@@ -185,7 +155,7 @@ namespace Knos.Tests
             Assert.Null(error);
             Assert.Equal("cs-token", token);
             Assert.Equal("2.1", version);
-            Assert.Contains("CS digest T1 40", knos.Services.Calls);
+            Assert.Contains("CS digest T1 40", knos.Cs.Calls);
         }
 
         [Fact]
@@ -211,11 +181,11 @@ namespace Knos.Tests
                 "IT", "222", "222", "Cliente", "", "", "D", ref id, ref error);
             Assert.Null(error);
             Assert.Equal(501, id);
-            Assert.Equal("cs-token", knos.Services.LastToken);
-            Assert.Equal(1001, knos.Services.LastPdI.DatiDocumento.IdTipoDocumento);
-            Assert.Equal("7", knos.Services.LastPdI.DatiDocumento.AdditionalStringParameters["NumeroDocumento"]);
-            Assert.Equal(64, knos.Services.LastPdI.DatiDocumento.HashValue.Length);
-            Assert.Equal("Cliente", knos.Services.LastPdI.SoggettoDestinazione.Denominazione);
+            Assert.Equal("cs-token", knos.Cs.LastToken);
+            Assert.Equal(1001, knos.Cs.LastPdI.DatiDocumento.IdTipoDocumento);
+            Assert.Equal("7", knos.Cs.LastPdI.DatiDocumento.AdditionalStringParameters["NumeroDocumento"]);
+            Assert.Equal(64, knos.Cs.LastPdI.DatiDocumento.HashValue.Length);
+            Assert.Equal("Cliente", knos.Cs.LastPdI.SoggettoDestinazione.Denominazione);
         }
 
         [Fact]

@@ -1,0 +1,113 @@
+using System;
+using System.Collections.Generic;
+using System.ServiceModel;
+using System.Text;
+using OBRILOR.FileTransfer;
+using OBRILOR.ServizioCS;
+using OBRILOR.UserAuthentication;
+using CsFile = OBRILOR.FileTransfer;
+using CsServizio = OBRILOR.ServizioCS;
+
+namespace Knos.Tests
+{
+    /// <summary>The Knos CS (preservation) services on this machine, on the contracts of 055 (also used by 060).</summary>
+    [ServiceBehavior(InstanceContextMode = InstanceContextMode.Single, IncludeExceptionDetailInFaults = true)]
+    internal sealed class KnosCsService : IUserAuthentication, IFileTransfer, IServizioCS
+    {
+        public readonly List<string> Calls = new List<string>();
+        public UploadPdIInputDC LastPdI;
+        public UploadTypedPdIInputDC LastTypedPdI;
+        public string LastToken;
+        public string LastLanguage;
+
+        private void ReadLanguage()
+        {
+            int header = OperationContext.Current.IncomingMessageHeaders.FindHeader("Language", "KnosCSServices");
+            LastLanguage = header < 0 ? null : OperationContext.Current.IncomingMessageHeaders.GetHeader<string>(header);
+        }
+
+        public AuthenticationOutputDC BasicAuthentication(BasicAuthenticationInputDC input)
+        {
+            ReadLanguage();
+            Calls.Add("CS basic " + input.UserName);
+            if (input.Password != "pwd")
+                throw new FaultException("Credenziali errate");
+            return new AuthenticationOutputDC { UserIdentity = new UserIdentityDC { Username = input.UserName, SecurityToken = "cs-token" } };
+        }
+
+        public TicketOutputDC GetTicket(OBRILOR.UserAuthentication.BaseUserIdentityInputDC identity)
+        {
+            if (identity.Username != "utente")
+                throw new FaultException("Utente sconosciuto");
+            return new TicketOutputDC { Ticket = "T1", ClientIPAddress = "127.0.0.1" };
+        }
+
+        public AuthenticationOutputDC DigestAuthentication(DigestAuthenticationInputDC input)
+        {
+            Calls.Add("CS digest " + input.Ticket + " " + input.Digest.Length);
+            return new AuthenticationOutputDC
+            {
+                UserIdentity = new UserIdentityDC { SecurityToken = "cs-token" },
+                ServiceInfo = new ServiceInfoDC { ServiceVersion = "2.1" }
+            };
+        }
+
+        public UploadPdIOutputDC UploadPdI(CsFile.UserIdentityInputDC identity, UploadPdIInputDC input)
+        {
+            LastToken = identity.SecurityToken;
+            LastPdI = input;
+            return new UploadPdIOutputDC { IdPdI = 501 };
+        }
+
+        public UploadPdIOutputDC_v2 UploadPdI_v2(CsFile.UserIdentityInputDC identity, UploadTypedPdIInputDC input)
+        {
+            ReadLanguage();
+            LastToken = identity.SecurityToken;
+            LastTypedPdI = input;
+            return new UploadPdIOutputDC_v2 { IdPdI = "PDI-77" };
+        }
+
+        public GetPdIOutputDC GetPdI(CsServizio.UserIdentityInputDC identity, int idPdI, bool downloadFile)
+        {
+            return new GetPdIOutputDC { InfoPdI = new InfoPdIDC { IdPdI = idPdI, IdStatus = 3, StatusName = "Conservato", DateChangeStatus = new DateTime(2024, 3, 1) } };
+        }
+
+        /// <summary>The preserved file of a PdI: "Registro-{id}.pdf.p7m"; "0" is a PdI with no file.</summary>
+        public GetTypedPdIOutputDC_v2 GetTypedPdI_v2(CsServizio.UserIdentityInputDC identity, string idPdI, bool downloadFile)
+        {
+            LastToken = identity.SecurityToken;
+            Calls.Add("GetTypedPdI_v2 " + idPdI + " " + downloadFile);
+            if (idPdI == "0")
+                return new GetTypedPdIOutputDC_v2();
+            return new GetTypedPdIOutputDC_v2
+            {
+                InfoTypedPdI = new InfoPdI2014DC_v2
+                {
+                    IdPdI = idPdI,
+                    FileInfo = new CsServizio.FileInfoDC_v2
+                    {
+                        FileName = "Registro-" + idPdI + ".pdf.p7m", FileType = CsServizio.PdIFileType.pdf_p7m,
+                        FileContent = Encoding.UTF8.GetBytes("signed " + idPdI), HashType = CsServizio.HashType.SHA256
+                    }
+                }
+            };
+        }
+
+        SearchPdIOutputDC IServizioCS.SearchPdI(CsServizio.UserIdentityInputDC u, SearchPdIInputDC s) { throw new NotSupportedException(); }
+        GetTypedPdIOutputDC IServizioCS.GetTypedPdI(CsServizio.UserIdentityInputDC u, int id, bool d) { throw new NotSupportedException(); }
+        SearchTypedPdIOutputDC IServizioCS.SearchTypedPdI(CsServizio.UserIdentityInputDC u, SearchPdIInputDC s) { throw new NotSupportedException(); }
+        SearchTypedPdIOutputDC_v2 IServizioCS.SearchTypedPdI_v2(CsServizio.UserIdentityInputDC u, SearchPdIInputDC s) { throw new NotSupportedException(); }
+        RichiestaACCOutputDC IServizioCS.RichiediAttestatoCorrettaConservazione(CsServizio.UserIdentityInputDC u, RichiestaACCInputDC a) { throw new NotSupportedException(); }
+        RichiestaACCOutputDC_v2 IServizioCS.RichiediAttestatoCorrettaConservazione_v2(CsServizio.UserIdentityInputDC u, RichiestaACCInputDC_v2 a) { throw new NotSupportedException(); }
+        GetTipoDocumentoOutputDC IServizioCS.GetTipoDocumento(CsServizio.UserIdentityInputDC u, int id) { throw new NotSupportedException(); }
+        GetTipoDocumentoOutputDC_v2 IServizioCS.GetTipoDocumento_v2(CsServizio.UserIdentityInputDC u, string id) { throw new NotSupportedException(); }
+        SearchTipoDocumentoOutputDC IServizioCS.GetTipiDocumenti(CsServizio.UserIdentityInputDC u, SearchTipoDocumentoInputDC s) { throw new NotSupportedException(); }
+        SearchTipoDocumentoOutputDC_v2 IServizioCS.GetTipiDocumenti_v2(CsServizio.UserIdentityInputDC u, SearchTipoDocumentoInputDC s) { throw new NotSupportedException(); }
+        SearchPdAOutputDC IServizioCS.GetRandomIdPdAList(CsServizio.UserIdentityInputDC u, int max) { throw new NotSupportedException(); }
+        SearchPdAOutputDC_v2 IServizioCS.GetRandomIdPdAList_v2(CsServizio.UserIdentityInputDC u, int max) { throw new NotSupportedException(); }
+        RichiestaAttestatiOutputDC IServizioCS.RichiediAttestatiCorrettaConservazione(CsServizio.UserIdentityInputDC u, RichiestaACCInputDC[] r) { throw new NotSupportedException(); }
+        RichiestaAttestatiOutputDC_v2 IServizioCS.RichiediAttestatiCorrettaConservazione_v2(CsServizio.UserIdentityInputDC u, RichiestaACCInputDC_v2[] r) { throw new NotSupportedException(); }
+        VerificaAttestatiOutputDC IServizioCS.VerificaAttestatiCorrettaConservazione(CsServizio.UserIdentityInputDC u, int id) { throw new NotSupportedException(); }
+        VerificaAttestatiOutputDC_v2 IServizioCS.VerificaAttestatiCorrettaConservazione_v2(CsServizio.UserIdentityInputDC u, string id) { throw new NotSupportedException(); }
+    }
+}

@@ -1,0 +1,171 @@
+using System;
+using System.Collections.Generic;
+using System.Dynamic;
+using System.IO;
+using System.Text;
+using OBRILOR;
+using OBRILOR.FileTransfer;
+using Xunit;
+
+namespace Knos.Tests
+{
+    /// <summary>The Knos CS services where CLSHM_CCT finds them: {url}/knos/wcf/CS/*.svc/http/binary (binary over HTTP).</summary>
+    public sealed class KnosCsFixture : IDisposable
+    {
+        internal readonly KnosCsService Cs = new KnosCsService();
+        public readonly string Url = LocalService.FreeBaseAddress();
+        private readonly List<LocalService> hosts = new List<LocalService>();
+
+        public KnosCsFixture()
+        {
+            hosts.Add(new LocalService(Cs, typeof(OBRILOR.UserAuthentication.IUserAuthentication), new CustomHTTPBinding(false), Url, "/knos/wcf/CS/UserAuthentication.svc/http/binary"));
+            hosts.Add(new LocalService(Cs, typeof(IFileTransfer), new CustomHTTPBinding(false), Url, "/knos/wcf/CS/FileTransfer.svc/http/binary"));
+            hosts.Add(new LocalService(Cs, typeof(OBRILOR.ServizioCS.IServizioCS), new CustomHTTPBinding(false), Url, "/knos/wcf/CS/ServizioCS.svc/http/binary"));
+        }
+
+        public void Dispose()
+        {
+            hosts.ForEach(h => h.Dispose());
+        }
+    }
+
+    public class ObrilorTests : IClassFixture<KnosCsFixture>
+    {
+        private readonly KnosCsFixture knos;
+        private readonly List<string> errors = new List<string>();
+
+        public ObrilorTests(KnosCsFixture knos)
+        {
+            this.knos = knos;
+        }
+
+        /// <summary>
+        /// The component as the VB6 program makes it: ErroreCCT handled, the company database given.
+        /// CaricaParametri reads HM30_PARGEN on SQL Server, not here: the test sets what it loads.
+        /// </summary>
+        private CLSHM_CCT Cct(string password = "pwd", byte tipoFirma = 1)
+        {
+            CLSHM_CCT cct = new CLSHM_CCT();
+            cct.ErroreCCT += (message, code) => errors.Add(code + " " + message);
+            Assert.ThrowsAny<Exception>(() => cct.ConnectionStringNET = "Data Source=127.0.0.1,1;Initial Catalog=ALYANTE;Connect Timeout=1");
+            cct.Url = knos.Url;
+            cct.HttpsMode = false;
+            cct.UserName = "utente";
+            cct.Password = password;
+            cct.TipoFirma = tipoFirma;
+            return cct;
+        }
+
+        private static dynamic Configurazione(string guid)
+        {
+            dynamic ditta = new ExpandoObject();
+            ditta.RagSoc = "Azienda Spa";
+            ditta.CodiceFiscale = "01234567890";
+            ditta.PartitaIva = "01234567890 ";
+            dynamic configurazione = new ExpandoObject();
+            configurazione.Classe = "PdI2014DC";
+            configurazione.GUID = guid;
+            configurazione.Ditta = ditta;
+            return configurazione;
+        }
+
+        [Fact]
+        public void LoginAuthenticatesWithTheStoredCredentialsInItalian()
+        {
+            CLSHM_CCT cct = Cct();
+            Assert.True(cct.Login());
+            Assert.Equal("cs-token", cct.UserIdentity.SecurityToken);
+            Assert.Contains("CS basic utente", knos.Cs.Calls);
+            Assert.Equal("it", knos.Cs.LastLanguage);
+            Assert.Empty(errors);
+        }
+
+        [Fact]
+        public void LoginRefusedIsReportedAsError1()
+        {
+            CLSHM_CCT cct = Cct("wrong");
+            Assert.False(cct.Login());
+            Assert.Equal(new[] { "1 Errore autenticazione: i parametri utilizzati non sono corretti" }, errors);
+        }
+
+        [Fact]
+        public void PubblicaUploadsTheTypedPdISignedByTheCaller()
+        {
+            string file = Path.Combine(Path.GetTempPath(), "registro-" + Guid.NewGuid().ToString("N") + ".pdf");
+            File.WriteAllText(file, "%PDF registro");
+            CLSHM_CCT cct = Cct();
+            cct.Firma += (string fPath, ref string fSigned) => { fSigned = fPath + ".p7m"; File.WriteAllText(fSigned, "p7m " + File.ReadAllText(fPath)); };
+            bool terminata = false;
+            cct.PubblicazioneTerminata += () => terminata = true;
+
+            cct.Pubblica(Configurazione("G-1"), "1", file, new[] { "AnnoRegistro", "CodiceIPA", "DataPrimaRegistrazione", "Obbera1" },
+                new object[] { 2024, "IPA1", new DateTime(2024, 1, 2), "libro giornale" }, null, null, "2024", "Libro giornale 2024");
+
+            PdI2014DC pdi = Assert.IsType<PdI2014DC>(knos.Cs.LastTypedPdI.PdIBase);
+            Assert.Equal("cs-token", knos.Cs.LastToken);
+            Assert.Equal(2024, pdi.AnnoRegistro);
+            Assert.Equal("IPA1", pdi.CodiceIPA);
+            Assert.Equal(new DateTime(2024, 1, 2), pdi.DataPrimaRegistrazione);
+            Assert.Equal("obbera1", pdi.Obbera1.Name);
+            Assert.Equal(Path.GetFileName(file) + ".p7m", pdi.FileName);
+            Assert.Equal(PdIFileType.pdf_p7m, pdi.FileType);
+            Assert.Equal("p7m %PDF registro", Encoding.UTF8.GetString(pdi.FileContent));
+            Assert.Equal(HashType.SHA256, pdi.HashType);
+            Assert.Equal(64, pdi.HashValue.Length);
+            // The id is then recorded in HM38_GAMMADOCMAN on SQL Server (joined, not run here).
+            Assert.False(terminata);
+            Assert.Single(errors);
+            Assert.StartsWith("3 Errore in Pubblica", errors[0]);
+        }
+
+        [Fact]
+        public void PubblicaOnTheSigningHubLooksUpTheSignerInsteadOfUploading()
+        {
+            string file = Path.GetTempFileName();
+            CLSHM_CCT cct = Cct(tipoFirma: 0);
+            bool firma = false;
+            cct.Firma += (string fPath, ref string fSigned) => firma = true;
+            knos.Cs.Calls.Clear();
+
+            Assert.False(cct.Pubblica(Configurazione("G-2"), "1", file, null, null, null, null, null, null));
+
+            // The signer (CGW2_WEBACCOUNT) and the hub's settings are on SQL Server: not run here.
+            Assert.False(firma);
+            Assert.Empty(knos.Cs.Calls);
+            Assert.Single(errors);
+            Assert.StartsWith("2 ", errors[0]);
+        }
+
+        [Fact]
+        public void GetPubblicationDownloadsThePreservedFileToTemp()
+        {
+            CLSHM_CCT cct = Cct();
+            string path = null;
+            Assert.True(cct.GetPubblication("42", ref path));
+            Assert.Equal(Path.Combine(Path.GetTempPath(), "Registro-42.pdf.p7m"), path);
+            Assert.Equal("signed 42", File.ReadAllText(path));
+            Assert.Contains("GetTypedPdI_v2 42 True", knos.Cs.Calls);
+            Assert.Empty(errors);
+        }
+
+        [Fact]
+        public void ImportaWritesTheNewFilesAndKeepsTheExistingOnes()
+        {
+            string folder = Path.Combine(Path.GetTempPath(), "obrilor-" + Guid.NewGuid().ToString("N"));
+            Directory.CreateDirectory(folder);
+            File.WriteAllText(Path.Combine(folder, "Registro-1.pdf.p7m"), "local");
+            CLSHM_CCT cct = Cct();
+            cct.DefaultPath = folder;
+            int nuovi = -1, esistenti = -1;
+            cct.ImportazioneEseguita += (n, e) => { nuovi = n; esistenti = e; };
+
+            Assert.True(cct.Importa(new[] { "1", "2", "0" }));
+
+            Assert.Equal(1, nuovi);
+            Assert.Equal(1, esistenti);
+            Assert.Equal("local", File.ReadAllText(Path.Combine(folder, "Registro-1.pdf.p7m")));
+            Assert.Equal("signed 2", File.ReadAllText(Path.Combine(folder, "Registro-2.pdf.p7m")));
+            Assert.Equal(new[] { "5 Errore: File CCT 0 non disponibile" }, errors);
+        }
+    }
+}
