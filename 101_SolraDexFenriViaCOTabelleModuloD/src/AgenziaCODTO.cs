@@ -12,5 +12,29 @@ namespace SolraDex.FenriVia.CO_TabelleModulo.DTO
 		public AgenziaCODTO()
 		{
 		}
+
+		[DataMember]
+		public decimal CodiceAgenziaCO { get; set; }
+
+		[DataMember]
+		public decimal CodBanca { get; set; }
+
+		[DataMember]
+		public string Descrizione { get; set; }
+
+		[DataMember]
+		public decimal? IdmediaCg99 { get; set; }
+
+		[DataMember]
+		public string Localita { get; set; }
+
+		[DataMember]
+		public string Prov { get; set; }
+
+		/// <summary>
+		/// The branch code (CodiceAgenziaCO of the entity).
+		/// </summary>
+		[DataMember]
+		public decimal Codice { get; set; }
 	}
 }

@@ -12,5 +12,23 @@ namespace SolraDex.FenriVia.CO_TabelleModulo.DTO
 		public AnagraficaIntermedioCODTO()
 		{
 		}
+
+		[DataMember]
+		public string Descr { get; set; }
+
+		[DataMember]
+		public decimal DittaCg18 { get; set; }
+
+		[DataMember]
+		public decimal? IdmediaCg99 { get; set; }
+
+		[DataMember]
+		public decimal Idprov { get; set; }
+
+		[DataMember]
+		public decimal Intermedio { get; set; }
+
+		[DataMember]
+		public decimal Tipocf { get; set; }
 	}
 }

@@ -13,5 +13,35 @@ namespace SolraDex.FenriVia.CO_TabelleModulo	.DTO
 		public AnagraficaSezionaleCODTO()
 		{
 		}
+
+		[DataMember]
+		public string Caustcoll { get; set; }
+
+		[DataMember]
+		public string Descsez { get; set; }
+
+		[DataMember]
+		public decimal DittaCg18 { get; set; }
+
+		[DataMember]
+		public int? Idagentecoll { get; set; }
+
+		[DataMember]
+		public decimal Idprov { get; set; }
+
+		[DataMember]
+		public decimal IndIntra1213 { get; set; }
+
+		[DataMember]
+		public decimal IndRegione { get; set; }
+
+		[DataMember]
+		public decimal IndTipologia { get; set; }
+
+		[DataMember]
+		public decimal? PuntovenCg7a { get; set; }
+
+		[DataMember]
+		public string Sezionale { get; set; }
 	}
 }

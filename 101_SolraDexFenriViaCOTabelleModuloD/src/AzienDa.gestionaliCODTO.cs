@@ -12,5 +12,11 @@ namespace SolraDex.FenriVia.CO_TabelleModulo.DTO
 		public BancaCODTO()
 		{
 		}
+
+		[DataMember]
+		public decimal CodiceBanca { get; set; }
+
+		[DataMember]
+		public string Descr { get; set; }
 	}
 }

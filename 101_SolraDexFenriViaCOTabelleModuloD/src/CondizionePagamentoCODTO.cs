@@ -12,5 +12,11 @@ namespace SolraDex.FenriVia.CO_TabelleModulo.DTO
 		public CondizionePagamentoCODTO()
 		{
 		}
+
+		[DataMember]
+		public string CodPag { get; set; }
+
+		[DataMember]
+		public string Descr { get; set; }
 	}
 }

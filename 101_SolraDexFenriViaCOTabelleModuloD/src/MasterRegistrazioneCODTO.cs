@@ -12,5 +12,26 @@ namespace SolraDex.FenriVia.CO_TabelleModulo.DTO
 		public MasterRegistrazioneCODTO()
 		{
 		}
+
+		[DataMember]
+		public decimal Numreg { get; set; }
+
+		[DataMember]
+		public string Utentecre { get; set; }
+
+		[DataMember]
+		public string Gruppocre { get; set; }
+
+		[DataMember]
+		public System.DateTime? Datacre { get; set; }
+
+		[DataMember]
+		public string Utentevar { get; set; }
+
+		[DataMember]
+		public string Gruppovar { get; set; }
+
+		[DataMember]
+		public System.DateTime? Datavar { get; set; }
 	}
 }

@@ -12,5 +12,14 @@ namespace SolraDex.FenriVia.CO_TabelleModulo.DTO
 		public SedeCODTO()
 		{
 		}
+
+		[DataMember]
+		public decimal DittaCg18 { get; set; }
+
+		[DataMember]
+		public decimal Codice { get; set; }
+
+		[DataMember]
+		public string Descr { get; set; }
 	}
 }

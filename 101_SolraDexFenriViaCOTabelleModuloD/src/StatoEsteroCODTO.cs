@@ -12,5 +12,14 @@ namespace SolraDex.FenriVia.CO_TabelleModulo.DTO
 		public StatoEsteroCODTO()
 		{
 		}
+
+		[DataMember]
+		public decimal Codice { get; set; }
+
+		[DataMember]
+		public string Descr { get; set; }
+
+		[DataMember]
+		public string CodIso { get; set; }
 	}
 }

@@ -12,5 +12,11 @@ namespace SolraDex.FenriVia.CO_TabelleModulo.DTO
 		public TipologiaIndirizzoCODTO()
 		{
 		}
+
+		[DataMember]
+		public int IdCg1j { get; set; }
+
+		[DataMember]
+		public int Tipo { get; set; }
 	}
 }

@@ -12,5 +12,11 @@ namespace SolraDex.FenriVia.CO_TabelleModulo.DTO
 		public ValutaCODTO()
 		{
 		}
+
+		[DataMember]
+		public string Codice { get; set; }
+
+		[DataMember]
+		public string Descr { get; set; }
 	}
 }

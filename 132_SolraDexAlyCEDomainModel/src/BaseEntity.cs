@@ -22,7 +22,7 @@ namespace SolraDex.AlyCE.DomainModel
     /// except while it is being attached or mapped.
     /// </summary>
     [DataContract(IsReference = true)]
-    public abstract class BaseEntity : IEntity, IEntityWithChildren, INotifyPropertyChanging, INotifyPropertyChanged
+    public abstract class BaseEntity : IEntity, IEntityWithChildren, IEntityWithProperties, INotifyPropertyChanging, INotifyPropertyChanged
     {
         protected const string StatePropertyName = "State";
         protected const string InternalStatePropertyName = "InternalState";

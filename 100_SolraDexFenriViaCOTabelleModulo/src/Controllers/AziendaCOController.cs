@@ -59,7 +59,7 @@ namespace SolraDex.FenriVia.CO_TabelleModulo.Controllers
         {
             // The id may arrive as a path segment or, if that is empty, as a form field; the path
             // wins when both are present.
-            String id = r.UrlVariables["id"];
+            String id = ((dynamic)r.UrlVariables)["id"];
 
             if (String.IsNullOrEmpty(id))
             {
@@ -95,7 +95,7 @@ namespace SolraDex.FenriVia.CO_TabelleModulo.Controllers
 
             // The status always comes from the manager, so a found record and a not-found one
             // differ only by that code.
-            response.StatusCode = result.StatusCode;
+            response.StatusCode = (HttpStatusCode)result.StatusCode;
 
             return response;
         }

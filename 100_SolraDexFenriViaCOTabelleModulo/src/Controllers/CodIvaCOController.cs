@@ -58,7 +58,7 @@ namespace SolraDex.FenriVia.CO_TabelleModulo.Controllers
         {
             // The path id takes precedence; the form field "id" is only read when the path segment
             // is empty.
-            String id = r.UrlVariables["id"];
+            String id = ((dynamic)r.UrlVariables)["id"];
 
             if (String.IsNullOrEmpty(id))
             {
@@ -82,7 +82,7 @@ namespace SolraDex.FenriVia.CO_TabelleModulo.Controllers
             // Response.
             var response = (Response)result.Content;
             response.ContentType = result.ContentType;
-            response.StatusCode = result.StatusCode;
+            response.StatusCode = (HttpStatusCode)result.StatusCode;
             return response;
         }
     }

@@ -69,7 +69,7 @@ namespace SolraDex.FenriVia.CO_TabelleModulo.Controllers
             {
                 // The cast yields null when the segment is absent, so the check below covers both
                 // a missing and an empty identifier and answers with a bad request.
-                var urlMedia = (string)r.UrlVariables[IdMedia];
+                var urlMedia = (string)((dynamic)r.UrlVariables)[IdMedia];
                 if (string.IsNullOrEmpty(urlMedia))
                 {
                     var message = string.Format("mandatory parameter '{0}' not specified", IdMedia);
@@ -84,7 +84,7 @@ namespace SolraDex.FenriVia.CO_TabelleModulo.Controllers
                 var response = (Response)result.Content;
                 
                 response.ContentType = result.ContentType;
-                response.StatusCode = result.StatusCode;
+                response.StatusCode = (HttpStatusCode)result.StatusCode;
                 return response;
             };
             AddToPost(DefaultPath, getDefaultPath,
@@ -102,7 +102,7 @@ namespace SolraDex.FenriVia.CO_TabelleModulo.Controllers
         {
             Func<RequestParams<HypermediaManager>, Response> GetAllPaths = r =>
             {
-                var urlMedia = (string)r.UrlVariables[IdMedia];
+                var urlMedia = (string)((dynamic)r.UrlVariables)[IdMedia];
                 if (string.IsNullOrEmpty(urlMedia))
                 {
                     var message = string.Format("mandatory parameter '{0}' not specified", IdMedia);
@@ -117,7 +117,7 @@ namespace SolraDex.FenriVia.CO_TabelleModulo.Controllers
                 var response = (Response)result.Content;
 
                 response.ContentType = result.ContentType;
-                response.StatusCode = result.StatusCode;
+                response.StatusCode = (HttpStatusCode)result.StatusCode;
 
                 return response;
             };
@@ -134,7 +134,7 @@ namespace SolraDex.FenriVia.CO_TabelleModulo.Controllers
         {
             Func<RequestParams<HypermediaManager>, Response> GetDefaultMedia = r =>
             {
-                var urlMedia = (string)r.UrlVariables[IdMedia];
+                var urlMedia = (string)((dynamic)r.UrlVariables)[IdMedia];
                 if (string.IsNullOrEmpty(urlMedia))
                 {
                     var message = string.Format("mandatory parameter '{0}' not specified", IdMedia);
@@ -145,7 +145,7 @@ namespace SolraDex.FenriVia.CO_TabelleModulo.Controllers
                 Debug.Assert(result != null, "result != null");
 
                 Response response;
-                var status = result.StatusCode;
+                var status = (HttpStatusCode)result.StatusCode;
                 // Only a successful lookup reads the file at ResourcePath; any other status
                 // returns the manager's own content.
                 if (status == HttpStatusCode.OK)
@@ -201,7 +201,7 @@ namespace SolraDex.FenriVia.CO_TabelleModulo.Controllers
         {
             Func<RequestParams<HypermediaManager>, Response> getAllMedias = r =>
             {
-                var urlMedia = (string)r.UrlVariables[IdMedia];
+                var urlMedia = (string)((dynamic)r.UrlVariables)[IdMedia];
                 if (string.IsNullOrEmpty(urlMedia))
                 {
                     var message = string.Format("mandatory parameter '{0}' not specified", IdMedia);
@@ -212,7 +212,7 @@ namespace SolraDex.FenriVia.CO_TabelleModulo.Controllers
                 Debug.Assert(result != null, "result != null");
 
                 Response response;
-                var status = result.StatusCode;
+                var status = (HttpStatusCode)result.StatusCode;
                 // Same flow as the default media operation: only an OK result leads to the file
                 // being read.
                 if (status == HttpStatusCode.OK)

@@ -45,7 +45,7 @@ namespace SolraDex.FenriVia.CO_TabelleModulo.Managers
 
             try
             {
-                var biz = CreateBiz();
+                var biz = CreateBiz(RequestContext.Search);
                 Debug.Assert(biz != null, "biz != null");
 
                 var info = new SimpleSearchRequestInfo("AziendaCOSet");

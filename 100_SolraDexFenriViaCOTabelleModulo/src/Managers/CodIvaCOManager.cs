@@ -39,7 +39,7 @@ namespace SolraDex.FenriVia.CO_TabelleModulo.Managers
 
             try
             {
-                var biz = CreateBiz();
+                var biz = CreateBiz(RequestContext.Read);
                 Debug.Assert(biz != null, "biz != null");
                 ICodIvaCOBiz CodIvaCOBiz = (ICodIvaCOBiz)biz;
                 // A missing id is read as an empty code rather than passed on as null.

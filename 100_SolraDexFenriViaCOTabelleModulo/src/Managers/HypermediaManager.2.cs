@@ -7,7 +7,7 @@ using SolraDex.AlyCE.DomainModel;
 using SolraDex.AlyCE.Services.Common;
 using SolraDex.AlyCE.Services.Common.Exceptions;
 using SolraDex.AlyCE.Services.Common.Results;
-using SolraDex.AlyCE.Services.FrameworkServices;
+using static SolraDex.AlyCE.Services.FrameworkServices;
 using SolraDex.AlyCE.Services.Managers;
 using SolraDex.AlyCE.Services.Managers.Services;
 using SolraDex.Alyante.CO_TabelleModulo;

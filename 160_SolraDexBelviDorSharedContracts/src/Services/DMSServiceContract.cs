@@ -20,7 +20,7 @@ namespace SolraDex.AlyCE.Shared.Contracts.Services
     /// </summary>
     public static class DMSAssemblyInfo
     {
-        public static string DMSAssemblyName = "SolraDex.Belnerix.Biz.CO_Extendibility";
+        public static string DMSAssemblyName = "SolraDex.Alyante.Biz.CO_Extendibility";
         public static string DMSClassName = "DMSService";
     }
     /// <summary>

@@ -1,6 +1,6 @@
 #pragma warning disable 1591
 
-namespace SolraDex.Belnerix.CO_Extendibility { 
+namespace SolraDex.Alyante.CO_Extendibility { 
 	using System.Collections.Generic;
 	using System.Runtime.Serialization;
 	using System.ComponentModel.DataAnnotations;

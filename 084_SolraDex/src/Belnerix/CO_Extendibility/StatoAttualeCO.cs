@@ -14,7 +14,7 @@ using SolraDex.AlyCE.Dal;
 
 #endregion
 
-namespace SolraDex.Belnerix.CO_Extendibility
+namespace SolraDex.Alyante.CO_Extendibility
 {
 	#region class StatoAttualeCO
 	/// <summary>

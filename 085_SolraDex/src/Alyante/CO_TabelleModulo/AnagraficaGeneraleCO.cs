@@ -103,6 +103,11 @@ namespace SolraDex.Alyante.CO_TabelleModulo {
 		
 		#endregion Private fields
 		
+		/// <summary>
+		/// The entity's name, under which the history configuration names its fields.
+		/// </summary>
+		public const string ElementName = "AnagraficaGeneraleCO";
+		
 		#region Construction and initialization
 		
 		/// <summary>

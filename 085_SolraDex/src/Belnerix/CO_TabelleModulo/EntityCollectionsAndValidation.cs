@@ -4,7 +4,7 @@ using System.Runtime.Serialization;
 using System.Xml.Serialization;
 using SolraDex.AlyCE.DomainModel;
 
-namespace SolraDex.Belnerix.CO_TabelleModulo
+namespace SolraDex.Alyante.CO_TabelleModulo
 {
     #region ConfigStoricoCOSet
 

@@ -2,7 +2,7 @@ using System;
 using SolraDex.AlyCE.Biz;
 using SolraDex.AlyCE.DomainModel;
 
-namespace SolraDex.Belnerix.CO_TabelleModulo
+namespace SolraDex.Alyante.CO_TabelleModulo
 {
     /// <summary>
     /// Read-only contract over the VAnagraficaGeneraleCO view, with the same code-and-date lookups

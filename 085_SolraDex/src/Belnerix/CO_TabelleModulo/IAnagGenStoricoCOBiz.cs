@@ -1,7 +1,7 @@
 using SolraDex.AlyCE.Biz;
 using System;
 
-namespace SolraDex.Belnerix.CO_TabelleModulo
+namespace SolraDex.Alyante.CO_TabelleModulo
 {
     public interface IAnagGenStoricoCOBiz : 
                     ITypedBiz<AnagGenStoricoCO, AnagGenStoricoCO.AnagGenStoricoCOKey, AnagGenStoricoCOSet>, IBizReaderWithCache

@@ -1,6 +1,6 @@
 using SolraDex.AlyCE.Biz;
 
-namespace SolraDex.Belnerix.CO_TabelleModulo
+namespace SolraDex.Alyante.CO_TabelleModulo
 {
     public interface ICodIvaCOBiz : ITypedBiz<CodIvaCO, CodIvaCO.CodIvaCOKey, CodIvaCOSet>, IBizReaderWithCache
     {

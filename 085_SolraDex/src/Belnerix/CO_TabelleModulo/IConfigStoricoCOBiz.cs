@@ -1,7 +1,7 @@
 using System.Collections.Generic;
 using SolraDex.AlyCE.Biz;
 
-namespace SolraDex.Belnerix.CO_TabelleModulo
+namespace SolraDex.Alyante.CO_TabelleModulo
 {
     public interface IConfigStoricoCOBiz : ITypedBiz<ConfigStoricoCO, ConfigStoricoCO.ConfigStoricoCOKey, ConfigStoricoCOSet>, IBizReaderWithCache
     {

@@ -1,6 +1,6 @@
 using SolraDex.AlyCE.Biz;
 
-namespace SolraDex.Belnerix.CO_TabelleModulo
+namespace SolraDex.Alyante.CO_TabelleModulo
 {
     public interface ILinguaCOBiz : ITypedBiz<LinguaCO, LinguaCO.LinguaCOKey, LinguaCOSet>, IBizReaderWithCache
     {

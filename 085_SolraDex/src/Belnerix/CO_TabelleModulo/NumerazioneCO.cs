@@ -6,7 +6,7 @@ using System.ComponentModel.DataAnnotations;
 using SolraDex.AlyCE.DomainModel;
 using SolraDex.AlyCE.DomainModel.Validations;
 
-namespace SolraDex.Belnerix.CO_TabelleModulo
+namespace SolraDex.Alyante.CO_TabelleModulo
 {
 #region NumerazioneCO
 

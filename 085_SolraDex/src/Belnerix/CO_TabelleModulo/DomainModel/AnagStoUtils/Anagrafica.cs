@@ -2,7 +2,7 @@ using System.Xml.Serialization;
 
 #pragma warning disable 1591
 
-namespace SolraDex.Belnerix.CO_TabelleModulo.DomainModel.AnagStoUtils
+namespace SolraDex.Alyante.CO_TabelleModulo.DomainModel.AnagStoUtils
 {
     /// <remarks/>
     [System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "4.0.30319.18020")]

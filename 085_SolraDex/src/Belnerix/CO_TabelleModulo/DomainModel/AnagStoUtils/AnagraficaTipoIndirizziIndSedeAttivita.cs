@@ -1,6 +1,6 @@
 using System.Xml.Serialization;
 
-namespace SolraDex.Belnerix.CO_TabelleModulo.DomainModel.AnagStoUtils
+namespace SolraDex.Alyante.CO_TabelleModulo.DomainModel.AnagStoUtils
 {
     /// <remarks/>
     [System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "4.0.30319.18020")]
