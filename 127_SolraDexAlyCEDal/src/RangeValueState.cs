@@ -26,6 +26,16 @@ namespace SolraDex.AlyCE.Dal
         public DateTime? DataValidita { get; set; }
 
         /// <summary>
+        /// The values of IndTipoStato that the state workflow (163) treats apart: a state that asks
+        /// for a decision (approve or reject), and the state a rejection leads to.
+        /// </summary>
+        public static class TipoStatoDecision
+        {
+            public const byte Decision = 2;
+            public const byte Rifiuta = 3;
+        }
+
+        /// <summary>
         /// True when both items belong to the same workflow with the same validity date.
         /// </summary>
         public static bool CheckFlussoDataValidita(RangeValueItem item, RangeValueItem other)

@@ -19,7 +19,7 @@ namespace SolraDex.AlyCE.UI.Components
 	/// <summary>
 	/// UI control for business logic 'ArticoloSottocodiciLookup'.
 	/// </summary>
-	internal class BRIRENEXArticoloSottocodiciLookup : SolraDex.AlyCE.UI.Common.Components.Controls.BaseBRIRENEXRuntimeValueLookup
+	internal class BRIRENEXArticoloSottocodiciLookup : SolraDex.AlyCE.UI.Common.Components.Controls.BaseTMSRuntimeValueLookup
 	{
 		/// <summary>
 		/// Initializes a new <see cref="BRIRENEXArticoloSottocodiciLookup"/> instance.

@@ -364,11 +364,13 @@ namespace SolraDex.AlyCE.UI.Components
         private IMessageContextService _messageContext;
     }
 
+#if false // a second copy of IAttributiEstesiService (IAttributiEstesiService.cs holds the one that is built)
     public interface IAttributiEstesiService
     {
         void StartLookupGestioneCollegataRange();
         void StartLookupRange(IAttributiEstesiAnagContract anagAttributo);
         void SetEditedValue(IRow row, string colName, object val);
     }
+#endif
 
 }

@@ -493,7 +493,7 @@ namespace SolraDex.AlyCE.UI.Components
                 codice += part;
             }
 
-            var result = this._biz.Read(this.CodicePdc, codice, this.SearchFilters);
+            var result = this._biz.Decode(this.CodicePdc, codice, this.SearchFilters);
             return result != null;
         }
 

@@ -70,10 +70,10 @@ namespace SolraDex.AlyCE.UI.Components
             }
             // Both key parts feed the read, and the provider's current SearchFilters narrow it
             // further.
-            var codicePdc = Convert.ToDecimal(key.GetPropertyValue("CodicePc01"));
+            var codicePdc = System.Convert.ToDecimal(key.GetPropertyValue("CodicePc01"));
             var conto = (string)key.GetPropertyValue("Conto");
-            var entity = _biz.Read(codicePdc, conto, _service.SearchFilters);
-            return entity;
+            var entity = _biz.Decode(codicePdc, conto, _service.SearchFilters);
+            return (BaseEntity)entity;
         }
 
         /// <summary>

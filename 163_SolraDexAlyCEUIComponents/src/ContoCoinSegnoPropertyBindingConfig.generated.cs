@@ -21,7 +21,7 @@ namespace SolraDex.AlyCE.UI.Components
         /// <param name="bindingPath"></param>
         /// <param name="bindingMode">Declares using which <see cref="BindingMode"/> perform update operations.</param>
 		public ContoCoinSegnoPropertyBindingConfig(string bindingPath, System.Windows.Data.BindingMode bindingMode)
-			: base(BRIRENEXContoCoin.SegnoProperty, bindingPath, System.Windows.Data.BindingMode.OneWay, typeof(SolraDex.AlyCE.Shared.IndicatoreSegno))
+			: base(BRIRENEXContoCoin.SegnoProperty, bindingPath, System.Windows.Data.BindingMode.OneWay, typeof(SolraDex.AlyCE.UI.Components.IndicatoreSegno))
 		{
 
 		}

@@ -21,7 +21,7 @@ namespace SolraDex.AlyCE.UI.Components
         /// <param name="bindingPath"></param>
         /// <param name="bindingMode">Declares using which <see cref="BindingMode"/> perform update operations.</param>
 		public ContoCoinTipoContoIndustrialePropertyBindingConfig(string bindingPath, System.Windows.Data.BindingMode bindingMode)
-			: base(BRIRENEXContoCoin.TipoContoIndustrialeProperty, bindingPath, System.Windows.Data.BindingMode.OneWay, typeof(SolraDex.AlyCE.Shared.TipologiaContoIndustriale))
+			: base(BRIRENEXContoCoin.TipoContoIndustrialeProperty, bindingPath, System.Windows.Data.BindingMode.OneWay, typeof(SolraDex.AlyCE.UI.Components.TipologiaContoIndustriale))
 		{
 
 		}

@@ -14,7 +14,7 @@ using SolraDex.AlyCE.UI.Common.Layouts;
 using SolraDex.AlyCE.UI.Common.Programs;
 using SolraDex.AlyCE.UI.Common.Services;
 using SolraDex.AlyCE.UI.Common.Viewmodels;
-using SolraDex.AlyCE.Services.FrameworkServices;
+using static SolraDex.AlyCE.Services.FrameworkServices;
 using SolraDex.AlyCE.Common.DynQuery;
 using SolraDex.AlyCE.Common.DynamicQuery;
 using SolraDex.AlyCE.Common.Messages;

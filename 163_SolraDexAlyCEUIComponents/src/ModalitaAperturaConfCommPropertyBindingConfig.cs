@@ -1,6 +1,6 @@
 using System.Windows.Data;
 using SolraDex.AlyCE.UI.Common.Binders.Configs;
-using SolraDex.AlyCE.UI.Common.Messages.ConfCommInfo;
+using static SolraDex.AlyCE.UI.Common.Messages.ConfCommInfo;
 
 namespace SolraDex.AlyCE.UI.Components {
 

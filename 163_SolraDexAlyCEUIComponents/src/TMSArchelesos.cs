@@ -8,7 +8,7 @@ namespace SolraDex.AlyCE.UI.Components
 	using System.Windows;
 	using System.Windows.Controls;
 	using System.Windows.Data;
-	using Shared.Contracts.DomainModel;
+	using SolraDex.AlyCE.Shared.Contracts.DomainModel;
 	using SolraDex.AlyCE.Services;
 	using SolraDex.AlyCE.Shared.Contracts.Services;
 	using UI.Common.Binders;
@@ -98,6 +98,18 @@ namespace SolraDex.AlyCE.UI.Components
 			HandleEnabling();
 			NotifyViewModel();
 			HandleLayout();
+		}
+
+		/// <summary>
+		/// Places the children again for the new state and sends their places to the client.
+		/// </summary>
+		private void HandleLayout()
+		{
+			DoLayout();
+			if (IsActive)
+			{
+				Host.CreateController(this).SendComputedLayoutDataUpdates();
+			}
 		}
 
 		private void HandleEnabling()
@@ -239,7 +251,7 @@ namespace SolraDex.AlyCE.UI.Components
 					Style = TMSButton.ButtonStyle.Image,
 					Image = "lookup",
 					ImageAlignment = TMSButton.ButtonImageAlignment.ImageCentred,
-					ImageDimension = UI.Common.Components.ImageDimension.Height
+					ImageDimension = ImageDimension.Height
 				};
 			parent.AddControl(_btnLookup);
 			Binder.Add(_btnLookup, new CommandPropertyBindingConfig(ToMethod(o => o.ClickLookup()).Name, ToMethod(o => o.CanClickLookup()).Name));

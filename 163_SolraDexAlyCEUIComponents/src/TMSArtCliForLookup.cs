@@ -72,6 +72,19 @@ namespace SolraDex.AlyCE.UI.Components
             }
         }
 
+        private TResult GetRuntimeValue<TResult>([System.Runtime.CompilerServices.CallerMemberName] string identifier = null)
+        {
+            return base.GetRuntimeValue<TResult>(identifier);
+        }
+
+        /// <summary>
+        /// Sets the runtime value named after the calling property.
+        /// </summary>
+        private void SetRuntimeValue(object value, [System.Runtime.CompilerServices.CallerMemberName] string identifier = null)
+        {
+            base.SetRuntimeValue(identifier, value);
+        }
+
         protected internal override FilterInfo GetLookupInfo()
         {
             // An explicit lookup info wins over the one built from the current values.

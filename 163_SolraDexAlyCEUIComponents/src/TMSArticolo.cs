@@ -10,7 +10,7 @@ using SolraDex.AlyCE.UI.Common.Components;
 using SolraDex.AlyCE.UI.Common.Components.Controls;
 using SolraDex.AlyCE.UI.Common.Controllers;
 using SolraDex.AlyCE.UI.Common.Layouts;
-using SolraDex.AlyCE.UI.Common.Messages.ConfCommInfo;
+using static SolraDex.AlyCE.UI.Common.Messages.ConfCommInfo;
 using SolraDex.AlyCE.UI.Common.Programs;
 using SolraDex.AlyCE.UI.Common.Services;
 using UIHelper = SolraDex.AlyCE.UI.Common.Helpers.UI;

@@ -1,5 +1,6 @@
 using System.Collections.Generic;
 using SolraDex.AlyCE.UI.Common.Binders.Configs;
+using SolraDex.AlyCE.UI.Common.Components;
 using SolraDex.AlyCE.UI.Common.Components.Controls;
 using SolraDex.AlyCE.UI.Common.Components.Volatile.ExtendedAttributes;
 using SolraDex.AlyCE.UI.Common.Descriptors.Base;

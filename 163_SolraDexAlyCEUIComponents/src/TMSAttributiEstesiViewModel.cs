@@ -30,7 +30,7 @@ using SolraDex.AlyCE.UI.Common.ViewModels;
 using SolraDex.AlyCE.UI.Services;
 using SolraDex.Common.Eventing;
 
-using Cell = SolraDex.AlyCE.UI.Common.Components.Controls.Grid.Row.Cell;
+using Cell = SolraDex.AlyCE.UI.Common.Components.Controls.Grid.Cell;
 #endregion
 
 namespace SolraDex.AlyCE.UI.Components

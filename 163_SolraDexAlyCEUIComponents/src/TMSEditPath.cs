@@ -9,6 +9,7 @@ namespace SolraDex.AlyCE.UI.Components
     using System.Linq.Expressions;
     using System.ComponentModel;
     using System.Windows.Data;
+    using SolraDex.AlyCE.Protocol;
     using SolraDex.AlyCE.Shared.IO;
     using SolraDex.AlyCE.UI.Common.Binders;
     using SolraDex.AlyCE.UI.Common.Binders.Configs;
@@ -263,7 +264,7 @@ namespace SolraDex.AlyCE.UI.Components
                 new RangeValuesPropertyBindingConfig(ToProperty(o => o.AvailablePaths)));
             this.Binder.Add(
                 this.PathType,
-                new SelectedItemPropertyBindingConfig(ToProperty(o => o.SelectedPath), BindingMode.TwoWay, shouldNotifyAutoSelectionChanged: false));
+                new SelectedItemPropertyBindingConfig(ToProperty(o => o.SelectedPath), BindingMode.TwoWay, handleAsValueType: false));
 
             this.Path = new TMSTextValue
             {

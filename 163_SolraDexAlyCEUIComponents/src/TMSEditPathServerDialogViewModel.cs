@@ -11,7 +11,7 @@ using SolraDex.AlyCE.Shared.IO;
 using SolraDex.AlyCE.UI.Common.Components.Controls.Grid;
 using SolraDex.AlyCE.UI.Common.Components.Controls.Grid.Data;
 using SolraDex.AlyCE.UI.Common.Components.Controls.Grid.Extensions;
-using SolraDex.AlyCE.UI.Common.Components.Controls.TMSMessageBox;
+using static SolraDex.AlyCE.UI.Common.Components.Controls.TMSMessageBox;
 using SolraDex.AlyCE.UI.Common.Helpers;
 using SolraDex.AlyCE.UI.Common.Services;
 using SolraDex.AlyCE.UI.Common.ViewModels;

@@ -381,7 +381,7 @@ namespace SolraDex.AlyCE.UI.Components
                 return;
             }
 
-            if (_provider.DialogType == DialogFileType.Open)
+            if (_provider.DialogType == SolraDex.AlyCE.UI.Components.DialogType.Open)
             {
                 var dialog = new DialogOpenFile();
                 SetDefaultDirectory(dialog, comboPath);

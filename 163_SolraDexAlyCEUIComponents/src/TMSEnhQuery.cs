@@ -678,6 +678,32 @@ namespace SolraDex.AlyCE.UI.Components
             return box != null && box.Index > 0;
         }
 
+        /// <summary>
+        /// Moves the filter box of the alias to the first row; the rows are laid out again and
+        /// sent to the client with their new tab order.
+        /// </summary>
+        public void MoveToTop(string alias)
+        {
+            if (string.IsNullOrEmpty(alias))
+            {
+                throw new ArgumentNullException("alias");
+            }
+
+            TMSEnhQueryBox box = this._container.AllBoxes().SingleOrDefault(b => Equals(b.Alias, alias));
+            if (box == null)
+            {
+                return;
+            }
+
+            using (this.MessageContext())
+            {
+                box.MoveToTop(this._container);
+                this.FixTabIndexes();
+                this._container.DoLayout();
+                this.Host.CreateController(this._container).SendComputedLayoutDataUpdates();
+            }
+        }
+
         private IOverlayPanel _valuesInContainer;
         /// <summary>
         /// Only one values-in overlay is open at a time, so any previous one is hidden first. The

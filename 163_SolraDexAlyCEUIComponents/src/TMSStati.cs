@@ -280,11 +280,11 @@ namespace SolraDex.AlyCE.UI.Components
             {
                 // Index 0 is the advance item and index 1 the force item; reordering the items
                 // above changes which command each one runs.
-                TMSContextMenuItem menuItem = (TMSContextMenuItem)ctrlMenu.ContextMenu.Items[0];
+                TMSContextMenuItem menuItem = (TMSContextMenuItem)ctrlMenu.ContextMenu.MenuItems[0];
 
                 this.Binder.Add(menuItem, new CommandPropertyBindingConfig("ClickMenuLookup", "CanClickMenuLookup"));
 
-                menuItem = (TMSContextMenuItem)ctrlMenu.ContextMenu.Items[1];
+                menuItem = (TMSContextMenuItem)ctrlMenu.ContextMenu.MenuItems[1];
 
                 // The force item runs the history command, not a grid command.
                 this.Binder.Add(menuItem, new CommandPropertyBindingConfig("ClickMenuLookupStorico", "CanClickMenuLookupStorico"));

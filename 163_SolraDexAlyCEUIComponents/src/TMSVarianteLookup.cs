@@ -244,7 +244,7 @@ namespace SolraDex.AlyCE.UI.Components
             }
             rootFilter.AddSearch(opzioniGroup);
 
-            rootFilter.AddSearch(TMSVarianteDescriptor.OpzioneCodVarPropertyName, CurrentCodVar);
+            rootFilter.AddSearch(TMSVarianteDescriptor.OpzioneCodVarPropertyName, SearchComparer.Equal, CurrentCodVar);
             filterInfo.Add(rootFilter);
             return filterInfo;
         }

@@ -14,6 +14,8 @@ namespace SolraDex.AlyCE.UI.Components {
         Alphabetic,
         Numeric,
         Alphanumeric,
-        RegExp
+        RegExp,
+        AlphanumericUpperCase,
+        StringOrNumeric
     }
 }

@@ -41,6 +41,11 @@ namespace SolraDex.AlyCE.MetaData.Descriptors {
     /// </summary>
     bool IsAutoFill { get;}
 
+    /// <summary>
+    /// The property holds the entity's document-archive publication (shown by the archiving control).
+    /// </summary>
+    bool IsPubblicazioneDMS { get; set; }
+
     Nullable<char> AutoFillChar { get; set; }
 
     Nullable<TrimTypes> AutoTrimMode { get;set; }

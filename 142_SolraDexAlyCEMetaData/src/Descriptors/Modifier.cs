@@ -21,6 +21,8 @@ namespace SolraDex.AlyCE.MetaData.Descriptors {
 
     [EnumMember]
     Private = 4,
+    [EnumMember]
+    None = 5,
 
     // The Visual Basic names of the same levels, and the plain read-write accessor.
     Friend = Internal,

@@ -95,6 +95,12 @@ namespace SolraDex.AlyCE.MetaData.Descriptors
         }
 
         /// <summary>
+        /// The property holds the entity's document-archive publication; the metadata sets it.
+        /// </summary>
+        [DataMember]
+        public bool IsPubblicazioneDMS { get; set; }
+
+        /// <summary>
         /// Carattere autofill.
         /// </summary>
         [DataMember]

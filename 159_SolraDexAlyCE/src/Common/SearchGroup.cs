@@ -45,6 +45,44 @@ namespace SolraDex.AlyCE.Common
             ExpressionList.Add(node);
         }
 
+        /// <summary>
+        /// Removes every node of the group.
+        /// </summary>
+        public void Clear()
+        {
+            ExpressionList.Clear();
+        }
+
+        /// <summary>
+        /// A copy of the group and of every node under it, so changing the copy leaves the
+        /// original as it is.
+        /// </summary>
+        public object Clone()
+        {
+            var copy = new SearchGroup { Operator = Operator };
+            foreach (var node in ExpressionList)
+            {
+                var group = node as SearchGroup;
+                var element = node as SearchElement;
+                if (group != null)
+                    copy.ExpressionList.Add((SearchGroup)group.Clone());
+                else if (element != null)
+                    copy.ExpressionList.Add(new SearchElement
+                    {
+                        Operator = element.Operator,
+                        PropertyName = element.PropertyName,
+                        Comparer = element.Comparer,
+                        Value = element.Value,
+                        FieldName = element.FieldName,
+                        UniqueId = element.UniqueId,
+                        Flip = element.Flip
+                    });
+                else
+                    copy.ExpressionList.Add(node);
+            }
+            return copy;
+        }
+
         public bool Remove(SearchNode node)
         {
             return ExpressionList.Remove(node);

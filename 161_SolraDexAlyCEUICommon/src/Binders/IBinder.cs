@@ -16,6 +16,6 @@ namespace SolraDex.AlyCE.UI.Common.Binders
   /// </summary>
   public interface IBinder : IBindable, IDisposable
   {
-    void Add(BaseComponent component, BaseBindingConfig config);
+    IBinder Add(BaseComponent component, BaseBindingConfig config);
   }
 }

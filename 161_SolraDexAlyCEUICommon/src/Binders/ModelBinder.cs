@@ -212,7 +212,7 @@ namespace SolraDex.AlyCE.UI.Common.Binders
         /// </summary>
         /// <param name="component"></param>
         /// <param name="config"></param>
-        public void Add(BaseComponent component, BaseBindingConfig config)
+        public IBinder Add(BaseComponent component, BaseBindingConfig config)
         {
             if (component == null)
                 throw new ArgumentNullException("component");
@@ -229,6 +229,8 @@ namespace SolraDex.AlyCE.UI.Common.Binders
             BaseCommandPropertyBindingConfig cpconfig = config as BaseCommandPropertyBindingConfig;
             if (cpconfig != null)
                 InternalAdd(component, cpconfig);
+
+            return this;
         }
 
         /// <summary>

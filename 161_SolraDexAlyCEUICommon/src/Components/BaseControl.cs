@@ -190,7 +190,7 @@ namespace SolraDex.AlyCE.UI.Common.Components
         #endregion
 
         #region ICanHandleExternalShortcuts
-        void ICanHandleExternalShortcuts.AddExternalShortcuts(IEnumerable<BaseShortcut> externalShortcuts)
+        public void AddExternalShortcuts(IEnumerable<BaseShortcut> externalShortcuts)
         {
             InternalAddExternalShortcuts(externalShortcuts);
         }
@@ -271,6 +271,11 @@ namespace SolraDex.AlyCE.UI.Common.Components
         public IEnumerable<IConfigVarianteContract> ConfigurazioniVariante
         {
             get { return FrameworkServices.SessionData.ConfigurazioniVariante; }
+        }
+
+        public SolraDex.AlyCE.Shared.Contracts.Configurations.ISessionStorage Storage
+        {
+            get { return FrameworkServices.SessionData.Storage; }
         }
         #endregion
 

@@ -343,7 +343,8 @@ namespace SolraDex.AlyCE.UI.Common.Components {
             TopLeft,
             CenterOwner,
             CenterScreen,
-            MousePosition
+            MousePosition,
+            StartOS
         }
 
         public ICallerInfo CallerInfo{ get; internal set; }
@@ -460,7 +461,7 @@ namespace SolraDex.AlyCE.UI.Common.Components {
             this.ShowMessageBox(deferred.Title, deferred.Message, deferred.Flags, deferred.Callback);
         }
 
-        public void ShowMessageBox(string title, string message, TMSMessageBox.Style flags, Action<TMSMessageBox.Result> callback) {
+        public void ShowMessageBox(string title, string message, TMSMessageBox.Style flags = TMSMessageBox.Style.OKOnly, Action<TMSMessageBox.Result> callback = null) {
             if (string.IsNullOrEmpty(title)) {
                 throw new ArgumentNullException("title");
             }
@@ -538,7 +539,7 @@ namespace SolraDex.AlyCE.UI.Common.Components {
 
         internal OperationInfo Operation { get; set; }
 
-        public void StartProgram(StartProgramInfo info, ExternalCallerInfoResponse callback) {
+        public void StartProgram(StartProgramInfo info, ExternalCallerInfoResponse callback = null) {
             if (info == null) {
                 throw new ArgumentNullException("info");
             }
@@ -554,7 +555,7 @@ namespace SolraDex.AlyCE.UI.Common.Components {
             ctrl.StartProgram(info);
         }
 
-        public void StartHypermedia(decimal? codiceHypermedia, ExternalCallerInfoResponse response) {
+        public void StartHypermedia(decimal? codiceHypermedia, ExternalCallerInfoResponse response = null) {
             string idMedia = null;
             if (codiceHypermedia.HasValue) {
                 // The invariant culture keeps the decimal separator independent of the user's

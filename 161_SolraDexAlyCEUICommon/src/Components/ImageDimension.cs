@@ -16,6 +16,8 @@ namespace SolraDex.AlyCE.UI.Common.Components
     /// <summary>
     /// immagine grande
     /// </summary>
-    Big
+    Big,
+    Large,
+    Height
   }
 }

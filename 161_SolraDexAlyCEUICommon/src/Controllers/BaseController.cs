@@ -770,7 +770,7 @@ namespace SolraDex.AlyCE.UI.Common.Controllers
 			return false;
 		}
 
-		IEnumerable<VBRenderAction> ICanComputeLayoutDataUpdates.ComputeLayoutDataUpdates()
+		public IEnumerable<VBRenderAction> ComputeLayoutDataUpdates()
 		{
 			if (this.ShouldEvaluateCreateLayoutData() == false)
 				return EmptyPartsArray;

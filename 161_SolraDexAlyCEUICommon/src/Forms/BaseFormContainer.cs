@@ -126,7 +126,7 @@ namespace SolraDex.AlyCE.UI.Common.Forms
         {
             if (adapt)
             {
-                LayoutInfo.ExpandToInclude(innerForm.LayoutInfo);
+                ((ILayoutInfoSet)LayoutInfo).ExpandToInclude(innerForm.LayoutInfo);
             }
             else
             {

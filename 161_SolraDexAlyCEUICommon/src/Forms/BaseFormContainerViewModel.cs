@@ -8,7 +8,6 @@ using SolraDex.AlyCE.UI.Common.Components;
 using SolraDex.AlyCE.UI.Common.Components.Parameters;
 using SolraDex.AlyCE.UI.Common.Controllers;
 using SolraDex.AlyCE.UI.Common.Notifications;
-using SolraDex.AlyCE.UI.Common.Validation;
 using SolraDex.AlyCE.UI.Common.ViewModels;
 
 namespace SolraDex.AlyCE.UI.Common.Forms

@@ -8,7 +8,7 @@ namespace SolraDex.AlyCE.UI.Common.Forms {
   using SolraDex.AlyCE.UI.Common.Components.Controls.Grid.Columns;
   using SolraDex.AlyCE.UI.Common.Components.Controls.Grid.Data;
   using SolraDex.AlyCE.UI.Common.Components.Controls.Grid.Row;
-  using SolraDex.AlyCE.UI.Common.Components.Controls.TMSGrid;
+  using static SolraDex.AlyCE.UI.Common.Components.Controls.BRIRENEXGrid;
   using SolraDex.AlyCE.UI.Common.Helpers;
   using SolraDex.AlyCE.UI.Common.Models;
   using SolraDex.AlyCE.UI.Common.Services;
@@ -105,7 +105,7 @@ namespace SolraDex.AlyCE.UI.Common.Forms {
 
       // Values are stored in ValueExtractor order, which is the order the caller gets in the JSON
       // array. For example, fields {"Code","Year"} give [code, year].
-      String[] valueExtractor = LookupInfo.ValueExtractor;
+      String[] valueExtractor = ((LookupInfoDTO)LookupInfo).ValueExtractor;
       Object[] lookupValues = new Object[valueExtractor.Length];
       for (Int32 i = 0; i < valueExtractor.Length; i++) {
         String valueField = valueExtractor[i];

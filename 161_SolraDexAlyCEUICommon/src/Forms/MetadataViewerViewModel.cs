@@ -7,7 +7,7 @@ namespace SolraDex.AlyCE.UI.Common.Forms
     using System.Linq;
     using Components.Controls.Grid;
     using Components.Controls.Grid.Data;
-    using Components.Controls.TMSGrid;
+    using static SolraDex.AlyCE.UI.Common.Components.Controls.BRIRENEXGrid;
     using Models;
     using MetadataViewer;
     using MetaData.Descriptors;

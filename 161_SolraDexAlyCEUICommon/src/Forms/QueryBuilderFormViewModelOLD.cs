@@ -356,7 +356,7 @@ namespace SolraDex.AlyCE.UI.Common.Forms
                             {
                                 PropertyName = left.Alias,
                                 Description = left.Description,
-                                Comparer = c.CompareOperator.ConvertComparer(),
+                                Comparer = QueryDescriptorHelper.ConvertComparer(c.CompareOperator),
                                 Type = left.ActualFieldType,
                                 Value = right.Value,
                             };
@@ -574,7 +574,7 @@ namespace SolraDex.AlyCE.UI.Common.Forms
                 };
                 group.AddSearch(element);
             }
-            clause.AddFilters(group, FilterType.Delegated);
+            QueryDescriptorHelper.AddFilters(clause, group, FilterType.Delegated);
 
             // A new id is generated on each export, so each export publishes a separate named
             // query under the lookup's name.

@@ -5,7 +5,7 @@ namespace SolraDex.AlyCE.UI.Common.Helpers
 	using System.Reflection;
 	using Models;
 
-	public class ReflectionHelper
+	public static class ReflectionHelper
 	{
 		public static MethodInfo MethodInfo<T>(Expression<Action<T>> expression)
 		{
@@ -55,7 +55,7 @@ namespace SolraDex.AlyCE.UI.Common.Helpers
 			return pi;
         }
 
-		public static NullableInfo GetNullableInfo(Type type)
+		public static NullableInfo GetNullableInfo(this Type type)
 		{
 			#region pre-condition
 
@@ -72,7 +72,7 @@ namespace SolraDex.AlyCE.UI.Common.Helpers
 			return new NullableInfo(isNullable, isValueType, underlyingType);
 		}
 
-		public static object CreateInstance(Type type)
+		public static object CreateInstance(this Type type)
 		{
 			#region pre-condition
 

@@ -91,7 +91,7 @@ namespace SolraDex.AlyCE.UI.Common.Helpers
         /// Walks up the parent chain until a BaseForm is found; a form with an empty Parent is its
         /// own caller.
         /// </summary>
-        internal static Guid GetCallerId(BaseComponent root)
+        internal static Guid GetCallerId(this BaseComponent root)
         {
             #region code-contracts
 

@@ -1,5 +1,6 @@
 using System;
 using System.Drawing;
+using System.Web;
 using SolraDex.AlyCE.Shared;
 using SolraDex.AlyCE.UI.Common.Components;
 using SolraDex.AlyCE.UI.Common.Messages;
@@ -49,7 +50,7 @@ namespace SolraDex.AlyCE.UI.Common.Helpers
 
         #region serialization
 
-        public static TResult FromJSON<TResult>(string json)
+        public static TResult FromJSON<TResult>(this string json)
 		{
 			// A null or empty input yields default(TResult) instead of a parse error.
 			if (string.IsNullOrEmpty(json))

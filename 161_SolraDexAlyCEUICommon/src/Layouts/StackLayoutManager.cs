@@ -1,4 +1,5 @@
 using System;
+using System.Linq;
 using System.Windows.Controls;
 using SolraDex.AlyCE.UI.Common.Components;
 using SolraDex.AlyCE.UI.Common.Components.Controls;
@@ -33,6 +34,26 @@ namespace SolraDex.AlyCE.UI.Common.Layouts
 		/// <summary>
 		/// Crea una nuova istanza di <see cref="StackLayoutManager"/> impostando <paramref name="orientation"/>
 		/// </summary>
+		/// <summary>
+		/// With stretch the children's dimensions are scaled so that together they fill the
+		/// container along the stack.
+		/// </summary>
+		public StackLayoutManager(Orientation orientation, bool invert = false, bool stretch = false)
+			: this(orientation, invert)
+		{
+			_stretch = stretch;
+		}
+
+		private readonly bool _stretch;
+
+		private double StretchFactor(System.Collections.Generic.IEnumerable<BaseControl> controls, double length)
+		{
+			if (!_stretch)
+				return 1;
+			var total = controls.Sum(c => ((StackLayoutInfo)c.LayoutInfo).Dim);
+			return total > 0 ? length / total : 1;
+		}
+
 		public StackLayoutManager(Orientation orientation, bool invert)
 		{
 			// The parameterless constructor uses vertical and not inverted.
@@ -65,9 +86,10 @@ namespace SolraDex.AlyCE.UI.Common.Layouts
 			if (container == null) { throw new ArgumentNullException("container"); }
 
 			// eseguiamo il posizionamento de controlli
-			var controls = TakeControls<StackLayoutInfo>(container);
+			var controls = TakeControls<StackLayoutInfo>(container).ToList();
 
 			var ctrlRect = container.LayoutInfo.Size;
+			var scale = StretchFactor(controls, ctrlRect.Height);
 
 			// nel caso di invert facciamo partire il posizionamento dalla fine del container
 			var top = invert ? ctrlRect.Height : 0;
@@ -84,7 +106,7 @@ namespace SolraDex.AlyCE.UI.Common.Layouts
 
 
 				// calcoliamo la posizione e la misura verticale
-				var h = linfo.Dim;
+				var h = linfo.Dim * scale;
 				// Dim is the full slot including margins; the control gets Dim minus its top and
 				// bottom margins.
 				linfo.Size = new System.Windows.Size(w, h - (margin.Top + margin.Bottom));
@@ -118,9 +140,10 @@ namespace SolraDex.AlyCE.UI.Common.Layouts
 			if (container == null) { throw new ArgumentNullException("container"); }
 
 			// eseguiamo il posizionamento de controlli
-			var controls = TakeControls<StackLayoutInfo>(container);
+			var controls = TakeControls<StackLayoutInfo>(container).ToList();
 
 			var ctrlRect = container.LayoutInfo.Size;
+			var scale = StretchFactor(controls, ctrlRect.Width);
 
 			// nel caso di invert facciamo partire il posizionamento dalla fine del container
 			var left = invert ? ctrlRect.Width : 0;
@@ -133,7 +156,7 @@ namespace SolraDex.AlyCE.UI.Common.Layouts
 				var margin = linfo.Margin;
 
 				// calcoliamo la posizione e la misura orizzontale
-				var w = linfo.Dim;
+				var w = linfo.Dim * scale;
 				linfo.Size = new System.Windows.Size(w - (margin.Left + margin.Right), ctrlRect.Height - (margin.Top + margin.Bottom));
 
 				// calcoliamo il posizionamento a seconda se dobbiamo posizionare dalla fine o dall'inizio

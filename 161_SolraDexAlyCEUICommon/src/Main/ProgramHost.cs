@@ -615,7 +615,7 @@ namespace SolraDex.AlyCE.UI.Common.Main
 									 IsMultiDb = true
 								 };
 
-				userConfig.ConnectionString = connectionString;
+				((IUserConfiguration)userConfig).ConnectionString = connectionString;
 
 				//creation
 				_sessionService.DestroyCurrentSession();

@@ -211,8 +211,7 @@ namespace SolraDex.AlyCE.UI.Common.Messages
                     }
                     callback(ret);
                 }
-                                                     )
-                               { });
+                                                     ));
             }
             catch (System.Exception ex)
             {

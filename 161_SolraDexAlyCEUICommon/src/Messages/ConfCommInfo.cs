@@ -63,6 +63,7 @@ namespace SolraDex.AlyCE.UI.Common.Messages
             TsAperturaConfCommSimulazione,
             TsAperturaConfCommGenerazione,
             TsAperturaConfCommGenerazioneForzata,
+            Confezione,
         }
 
         public void StartAction( IStartProgramService caller, Action<ConfCommInfoResponse> callback )

@@ -11,6 +11,10 @@ namespace SolraDex.AlyCE.UI.Common.Messages
         ShowViewer = 1,
         ShowLinks = 2,
         Publish = 3,
-        LookupProtocol = 4
+        LookupProtocol = 4,
+        PubblicazioneDocumento = Publish,
+        LookUpProtocollo = LookupProtocol,
+        AccessoQB = ShowViewer,
+        ConsultazioneCollegamenti = ShowLinks
     }
 }

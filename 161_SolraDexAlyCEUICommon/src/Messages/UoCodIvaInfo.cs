@@ -42,8 +42,7 @@ namespace SolraDex.AlyCE.UI.Common.Messages
                                                                                   }
                                                                                   callback(ret);
                                                                               }
-                                                  )
-                    {});
+                                                  ));
             }
             catch (Exception ex)
             {

@@ -13,7 +13,7 @@ namespace SolraDex.AlyCE.UI.Common.Models
     {
         #region fields
 
-        protected static readonly ILogManager Logger = Services.FrameworkServices.Logger;
+        protected static readonly ILogManager Logger = SolraDex.AlyCE.Services.FrameworkServices.Logger;
 
         private readonly IList<NotifyCollectionChangedEventHandler> _listeners = new List<NotifyCollectionChangedEventHandler>(); 
 

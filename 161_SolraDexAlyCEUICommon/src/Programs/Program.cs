@@ -15,7 +15,7 @@ namespace SolraDex.AlyCE.UI.Common.Programs
     /// </summary>
     /// <see cref="IDisposable"/>
     public abstract class Program :
-        Messages.IMessageBroker,
+        IMessageBroker,
         IDisposable
     {
         private bool _disposed;

@@ -16,7 +16,7 @@ namespace SolraDex.AlyCE.UI.Common.Serializers
     {
         #region fields
 
-        private static readonly ILogManager Logger = Services.FrameworkServices.Logger;
+        private static readonly ILogManager Logger = SolraDex.AlyCE.Services.FrameworkServices.Logger;
         #endregion
 
         #region public methods

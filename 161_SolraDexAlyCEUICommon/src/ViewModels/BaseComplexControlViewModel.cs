@@ -60,6 +60,20 @@ namespace SolraDex.AlyCE.UI.Common.ViewModels
       public event PropertyChangedEventHandler PropertyChanged;
 
       /// <summary>
+      /// Notifies a change of the property the expression reads (for example () => Caption).
+      /// </summary>
+      protected void NotifyPropertyChanged<T>(System.Linq.Expressions.Expression<Func<T>> property)
+      {
+         var member = property == null ? null : property.Body as System.Linq.Expressions.MemberExpression;
+         if (member == null)
+         {
+            throw new ArgumentException("Expected a property expression", "property");
+         }
+
+         NotifyPropertyChanged(member.Member.Name);
+      }
+
+      /// <summary>
       /// Method called to raise the <see cref="PropertyChanged"/> event.
       /// </summary>
       /// <param name="propertyName">Name of the property to notify</param>

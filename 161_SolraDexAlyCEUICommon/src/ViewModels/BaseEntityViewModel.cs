@@ -396,7 +396,7 @@ namespace SolraDex.AlyCE.UI.Common.ViewModels
                             {
                                 if (Logger.IsInfoEnabled()) { Logger.Info("Riesecuzione operazione su richiesta dell'utente"); }
 
-                                bag.AddWarningsToByPass(warns);
+                                bag.AddWarningsToByPass(warns.OfType<Warning>());
                                 // The rerun happens inside the message box callback. It does not
                                 // clear the bag first and does not check the bag again afterwards,
                                 // so errors or new warnings from the second run are left in the
@@ -881,7 +881,7 @@ namespace SolraDex.AlyCE.UI.Common.ViewModels
             // descriptor property.
             IEnumerable<IGetPropertyValue> dataEx = new List<BaseEntity>() { Entity };
 
-            IContent content = new Standard
+            IContent content = new SolraDex.AlyCE.Export.Content.Standard
             {
                 Data = dataEx,
                 Fields = Entity.CurrentEntityDescriptor.Properties.Select(p => new FieldProperty(p)),

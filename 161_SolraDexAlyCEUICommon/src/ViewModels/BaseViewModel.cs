@@ -671,6 +671,11 @@ namespace SolraDex.AlyCE.UI.Common.ViewModels
             get { return FrameworkServices.SessionData.ConfigurazioniVariante; }
         }
 
+        public SolraDex.AlyCE.Shared.Contracts.Configurations.ISessionStorage Storage
+        {
+            get { return FrameworkServices.SessionData.Storage; }
+        }
+
         #endregion
 
         #region IDisposable

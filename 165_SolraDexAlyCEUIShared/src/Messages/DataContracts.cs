@@ -36,7 +36,15 @@ namespace SolraDex.AlyCE.UI.Shared.Messages
         DeviceToProteo,
         ProteoToDevice,
         ServiceToProteo,
-        ProteoToService
+        ProteoToService,
+        ClientToProteo,
+        Client_To_Service,
+        Device_Proteo,
+        Event,
+        Proteo_Service,
+        Proteo_To_Device,
+        Request,
+        Service_Proteo
     }
 
     [Serializable]
@@ -44,7 +52,9 @@ namespace SolraDex.AlyCE.UI.Shared.Messages
     {
         None,
         Process,
-        Form
+        Form,
+        Service,
+        UI
     }
 
     [Serializable]
@@ -54,7 +64,13 @@ namespace SolraDex.AlyCE.UI.Shared.Messages
         Request,
         Response,
         Action,
-        FrmkAction
+        FrmkAction,
+        AdpRequest,
+        Async,
+        Execute,
+        Notify,
+        Suspend,
+        TriPartite
     }
 
     [Serializable]
@@ -68,6 +84,12 @@ namespace SolraDex.AlyCE.UI.Shared.Messages
         getListOfRunningInstances,
         getListOfPersistedInstances,
         VBRenderAction,
+        ClearProgramControl,
+        CreateProgram,
+        EventRequest,
+        OperationRequest,
+        StartNewInstance,
+        StartNewProgram,
 
         /// <summary>
         /// Pinned to 999 so it stays apart from the implicit values above, leaving room to add
@@ -101,7 +123,9 @@ namespace SolraDex.AlyCE.UI.Shared.Messages
         UIAction,
         [Obsolete("non usare")]
         FormEvent,
-        VBRenderAction
+        VBRenderAction,
+        ControlCollection,
+        Keyboard
     }
 
     [Serializable]
@@ -130,7 +154,12 @@ namespace SolraDex.AlyCE.UI.Shared.Messages
         DataFromExternalProgram,
         CanEndWorkarea,
         CanChangeCompany,
-        CloseProgram
+        CloseProgram,
+        CanChangeCompanyCode,
+        GetSessionData,
+        RunTimeCallBack,
+        Screen,
+        StartRequest
     }
 
     [Serializable]
@@ -150,7 +179,16 @@ namespace SolraDex.AlyCE.UI.Shared.Messages
         CloseWorkArea,
         CanChangeCompany,
         UpdateSessionData,
-        CloseProgram
+        CloseProgram,
+        CanChangeCompanyCode,
+        CanEndWorkarea,
+        CloseWorkarea,
+        CreateProgram,
+        GetSessionData,
+        ModifySessionData,
+        Response,
+        ReturnValue,
+        StartNewProgram
     }
 
     [Serializable]

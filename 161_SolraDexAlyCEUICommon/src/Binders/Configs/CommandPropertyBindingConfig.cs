@@ -20,9 +20,9 @@ namespace SolraDex.AlyCE.UI.Common.Binders.Configs
         /// <summary>
         /// Costruttore della configurazione del binding di una proprietà di tipo ICommand
         /// </summary>
-        /// <param name="executeAction">Funzione da associare al binding del command</param>
-        /// <param name="canExecuteFunc">Funzione per la verifica del command</param>
-        public CommandPropertyBindingConfig(string executeAction, string canExecuteFunc) : base(BaseCommandControl.CommandProperty, executeAction, canExecuteFunc) {}
+        /// <param name="commandName">Funzione da associare al binding del command</param>
+        /// <param name="canExecuteMethodName">Funzione per la verifica del command</param>
+        public CommandPropertyBindingConfig(string commandName, string canExecuteMethodName) : base(BaseCommandControl.CommandProperty, commandName, canExecuteMethodName) {}
 
         public override void BeforeApply(BaseComponent component)
         {
@@ -31,7 +31,7 @@ namespace SolraDex.AlyCE.UI.Common.Binders.Configs
             base.BeforeApply(component);
             // A TMSGrid only accepts this binding without a CanExecute function; a null or empty
             // CanExecuteFunc, as set by the single-argument constructor, passes.
-            if (((Object) component is SolraDex.AlyCE.UI.Common.Components.Controls.TMSGrid) && !(String.IsNullOrEmpty(this.CanExecuteFunc)))
+            if (((Object) component is SolraDex.AlyCE.UI.Common.Components.Controls.BRIRENEXGrid) && !(String.IsNullOrEmpty(this.CanExecuteFunc)))
             {
                 // Raised for any TMSGrid given a non-empty CanExecuteFunc.
                 throw new ArgumentException("CanExecute non abilitato");

@@ -19,7 +19,7 @@ namespace SolraDex.AlyCE.UI.Common.Binders.Configs
     public SelectedItemPropertyBindingConfig(string bindingPath)
       : this(bindingPath, BindingMode.TwoWay, true)
     { }
-    public SelectedItemPropertyBindingConfig(string bindingPath, BindingMode bindingMode, bool handleAsValueType)
+    public SelectedItemPropertyBindingConfig(string bindingPath, BindingMode bindingMode, bool handleAsValueType = true)
       : base(BaseRangeValuesControl.SelectedItemProperty, bindingPath, bindingMode)
     {
       this.HandleAsValueType = handleAsValueType;

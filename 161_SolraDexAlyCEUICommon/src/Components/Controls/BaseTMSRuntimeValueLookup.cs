@@ -62,7 +62,7 @@ namespace SolraDex.AlyCE.UI.Common.Components.Controls
         /// <exception cref="System.ArgumentNullException">identifier</exception>
         /// <exception cref="System.Exception">should never happen!</exception>
         /// <exception cref="System.ArgumentException">GetRuntimeValueEventArgs returned 'Cancel' for identifier '" + identifier + "'</exception>
-        public TResult GetRuntimeValue<TResult>(string identifier)
+        public TResult GetRuntimeValue<TResult>([System.Runtime.CompilerServices.CallerMemberName] string identifier = null)
         {
             if (string.IsNullOrEmpty(identifier))
             {

@@ -15,7 +15,11 @@ namespace SolraDex.AlyCE.UI.Common.Components.Shortcuts
             External = 1,
 
             /// <summary> Form scope.</summary>
-            Form = 2
+            Form = 2,
+
+            VisualTree = 3,
+
+            Application = 4
         }
 
         /// <summary>

@@ -193,7 +193,7 @@ namespace SolraDex.AlyCE.UI.Common.Controllers.Grid
             var res = new JObject();
             res.Add(new JProperty("visible", true));
             var arrFooters = new JArray();
-            foreach (var col in component.Columns.Where(c => c.Footer != BRIRENEXGrid.Footer.None))
+            foreach (var col in component.Columns.Where(c => c.Footer != GridFooterCalc.None))
             {
                 var currentFooter = JObject.FromObject(GetColumnFooter(col));
                 arrFooters.Add(currentFooter);
@@ -448,7 +448,7 @@ namespace SolraDex.AlyCE.UI.Common.Controllers.Grid
                         firstChildrenArr = new JArray { row.Id, 1, Encode(row.GetGroupText(Grid.Columns.GetColumnByFieldName(row.FieldGrouping))) };
                     }
                     childrenArr.Add(new JProperty("r", firstChildrenArr));
-                    if (Grid.Data.GridDataLoad == BRIRENEXGrid.LoadType.Full)
+                    if (Grid.Data.GridDataLoad == BRIRENEXGrid.DataLoad.Full)
                     {
                         // se LoadType non è il Full devo inviare un JArray vuoto. mi serve il tag c per il lenght.
                         childrenArr.Add(GetDataGroupedChildren(row, insertData));
@@ -1697,7 +1697,7 @@ namespace SolraDex.AlyCE.UI.Common.Controllers.Grid
         {
             var value = Grid.Data.GetColumnFooter(col);
             var footerText = string.Empty;
-            if (col.Footer != BRIRENEXGrid.Footer.None)
+            if (col.Footer != GridFooterCalc.None)
             {
                 // The footer text is the footer enum name followed by " = " and the computed
                 // value. A column with no footer gets an empty content.

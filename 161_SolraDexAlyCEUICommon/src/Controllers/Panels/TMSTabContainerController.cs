@@ -29,7 +29,7 @@ namespace SolraDex.AlyCE.UI.Common.Controllers.Panels
 
 		private JArray CreateTabItems()
 		{
-			IEnumerable<IItem> items = ((IControlEnumerable) ((TMSTabContainer) Component).GetControls()).Cast<IItem>();
+			IEnumerable<IItem> items = ((TMSTabContainer) Component).GetControls().Cast<IItem>();
 			return CreateItemsArray(items);
 		}
 

@@ -9,6 +9,15 @@ namespace SolraDex.AlyCE.UI.Common.Descriptors.Base
     SetLink,
     Both,
     Binding,
-    Shortcuts
+    Shortcuts,
+    // The names the UI descriptions (164) give the same links: "get" and "set" of a control, both,
+    // the shortcuts link, and the update a lookup asks of the value control it is paired with.
+    Get = GetLink,
+    Set = SetLink,
+    InputOnly = GetLink,
+    OutputOnly = SetLink,
+    TwoWays = Both,
+    Update = Both,
+    ToShortcut = Shortcuts
   }
 }

@@ -15,7 +15,8 @@ namespace SolraDex.AlyCE.UI.Common.Descriptors.Panels
         public enum ContainerType
         {
             Sidebar,
-            Tabber
+            Tabber,
+            SideBar = Sidebar
         }
         
         public TMSContainerDescriptor(string name) : base(name)

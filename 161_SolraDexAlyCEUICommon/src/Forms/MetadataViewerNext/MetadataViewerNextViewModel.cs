@@ -141,7 +141,7 @@ namespace SolraDex.AlyCE.UI.Common.Forms.MetadataViewerNext
 			{
 				// Dynamic load lets child nodes be filled as they are expanded rather than reading
 				// the whole tree at once.
-				GridDataLoad = SolraDex.AlyCE.UI.Common.Components.Controls.TMSGrid.DataLoad.Dynamic
+				GridDataLoad = SolraDex.AlyCE.UI.Common.Components.Controls.BRIRENEXGrid.DataLoad.Dynamic
 			};
 		}
 

@@ -11,7 +11,6 @@ using SolraDex.AlyCE.Query;
 using SolraDex.AlyCE.Query.Exceptions;
 using SolraDex.AlyCE.Query.Services;
 using SolraDex.AlyCE.Common;
-using String = SolraDex.AlyCE.Shared.String;
 
 namespace SolraDex.AlyCE.UI.Common.Components.Controls.Grid {
 

@@ -3,8 +3,9 @@ using System.Collections.Generic;
 using System.Linq;
 using System.Runtime.Serialization;
 using SolraDex.AlyCE.Export.Interface;
-using SolraDex.AlyCE.Export.SpreadSheet;
+using static SolraDex.AlyCE.Export.SpreadSheet;
 using SolraDex.AlyCE.MetaData.Descriptors;
+using SolraDex.AlyCE.Shared;
 using SolraDex.AlyCE.Services;
 using SolraDex.AlyCE.UI.Common.Components.Controls.Grid.Bands;
 using SolraDex.AlyCE.UI.Common.Components.Controls.Grid.Format;
@@ -75,6 +76,13 @@ namespace SolraDex.AlyCE.UI.Common.Components.Controls.Grid.Columns
 
 		[DataMember]
 		public IDictionary<string, string> ImageList { get; set; }
+
+		/// <summary>
+		/// A text column.
+		/// </summary>
+		public BaseColumn(string title, string fieldname) : this(title, fieldname, BRIRENEXGrid.ColumnType.Text)
+		{
+		}
 
 		/// <summary>
 		/// Band is applied through its setter, so a null band stores band id 1 rather than 0.
@@ -287,7 +295,7 @@ namespace SolraDex.AlyCE.UI.Common.Components.Controls.Grid.Columns
 		/// </summary>
 		public Func<IRow, ICol, string> Convert { get; set; }
 
-		Func<ICell, IFormatCell> ICol.CellsFormat { get;set; }
+		public Func<ICell, IFormatCell> CellsFormat { get;set; }
 		#endregion
 
 		/// <summary>
@@ -469,13 +477,13 @@ namespace SolraDex.AlyCE.UI.Common.Components.Controls.Grid.Columns
 					case BRIRENEXGrid.ColumnType.Lookup:
 					case BRIRENEXGrid.ColumnType.Hyperlink:
 					case BRIRENEXGrid.ColumnType.StatiLiteEdit:
-						return SpreadCellType.STRING;
+						return SpreadCellType.String;
 					case BRIRENEXGrid.ColumnType.Date:
-						return SpreadCellType.NUMERIC;
+						return SpreadCellType.Number;
 					case BRIRENEXGrid.ColumnType.Check:
-						return SpreadCellType.BOOLEAN;
+						return SpreadCellType.Boolean;
 					case BRIRENEXGrid.ColumnType.Currency:
-						return SpreadCellType.NUMERIC;
+						return SpreadCellType.Number;
 				}
 
 				// Any column type not listed above makes export fail here.
