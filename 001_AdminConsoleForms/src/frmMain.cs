@@ -33,6 +33,8 @@ namespace AdminConsole.Forms
             Constants.KeyBoard = keyboard1;
             Constants.StdFont = treeView1.Font;
             Constants.ContextMenuStrip = contextMenuStrip1;
+            // Sort() orders the nodes by length of their text, then by the text.
+            treeView1.TreeViewNodeSorter = new NodeSorter();
         }
 
         /// <summary>
@@ -69,7 +71,9 @@ namespace AdminConsole.Forms
                 } while (count > 0);
                 if (sb.Length > 0)
                 {
-                    var array = JArray.Parse(sb.ToString());
+                    // The master answers {"Servers":[...]}; a bare array is taken as it is.
+                    var reply = JToken.Parse(sb.ToString());
+                    var array = reply as JArray ?? (JArray)reply["Servers"];
                     foreach (var r in array)
                     {
                         _remtoeServers.Add(new RemoteServerBase(r.ToString(Formatting.None)));

@@ -5,6 +5,7 @@ using apd.WebSockets.Rfc6455;
 using System;
 using System.Net;
 using System.Threading.Tasks;
+using QuaveVan;
 
 namespace WPF_Dispatch
 {

@@ -7,6 +7,7 @@ using System;
 using System.Net;
 using System.Security.Cryptography.X509Certificates;
 using System.Threading.Tasks;
+using QuaveVan;
 
 namespace WPF_Dispatch
 {

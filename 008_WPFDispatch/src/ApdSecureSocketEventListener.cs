@@ -9,6 +9,7 @@ using apd.Sockets.Default;
 using apd.Sockets.Deflate;
 using apd.Sockets.Extensibility;
 using apd.WebSockets.Rfc6455;
+using QuaveVan;
 
 namespace WPF_Dispatch
 {

@@ -7,6 +7,7 @@ using apd.Sockets.Default;
 using apd.Sockets.Extensibility;
 using apd.Sockets.Deflate;
 using apd.WebSockets.Rfc6455;
+using QuaveVan;
 
 
 namespace WPF_Dispatch

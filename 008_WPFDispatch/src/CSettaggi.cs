@@ -3,6 +3,7 @@ using System.IO;
 using Newtonsoft.Json;
 using System.Linq;
 using Newtonsoft.Json.Linq;
+using PellaLor;
 
 namespace WPF_Dispatch
 {

@@ -61,7 +61,9 @@ namespace WPF_Dispatch
                         // Each entry must be "Category/Counter" or "Category/Counter/Instance". A
                         // string without '/' throws on sc[1].
                         string[] sc = c.Split('/');
-                        _pc[i].MachineName = h;
+                        // The local machine is the counter's default ("."); naming it is not
+                        // supported on every platform.
+                        if (h != Dns.GetHostName()) _pc[i].MachineName = h;
                         _pc[i].CategoryName = sc[0];
                         _pc[i].CounterName = sc[1];
                         if (sc.Length == 3) _pc[i].InstanceName = sc[2];

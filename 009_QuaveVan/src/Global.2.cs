@@ -53,11 +53,15 @@ namespace QuaveVan
         public static readonly ConcurrentDictionary<string, SessionData> GlobalSessionDataDictionary = new ConcurrentDictionary<string, SessionData>();
 
         /// <summary>
-        /// The private setter is never called in this class, so it stays null unless set from
-        /// inside this class.
+        /// Set by LoadBalanceServer.StartLoadBalancer from its configuration.
         /// </summary>
-        public static Uri[] BaseUri{ get; private set; }
+        public static Uri[] BaseUri{ get; internal set; }
 
-        public static Uri WebsocketUri { get; private set; }
+        public static Uri WebsocketUri { get; internal set; }
+
+        /// <summary>
+        /// The request handlers of the load-balancer socket, tried in this order.
+        /// </summary>
+        internal static readonly System.Collections.Generic.List<SocketModule> ModuleList = SocketModule.CreateModules();
     }
 }

@@ -34,7 +34,7 @@ namespace QuaveVan
     #endregion
     #region middleware socket handling
     /// <summary>
-    /// Server states, from Stopped through Fault.
+    /// Server states, from Stopped through Inactive.
     /// </summary>
     public enum ServerStatus
     {
@@ -42,7 +42,9 @@ namespace QuaveVan
         Active,
         Maxsession,
         Deleted,
-        Fault
+        Fault,
+        Normal,
+        Inactive
     }
     #endregion
 }

@@ -5,6 +5,7 @@ using System.Drawing;
 namespace RdpClient {
     partial class Form1 : Form {
         private System.ComponentModel.IContainer components = null;
+        private AxMSTSCLib.AxMsRdpClient5NotSafeForScripting rdpClient;
 
         protected override void Dispose(bool disposing) {
             if (disposing && (components != null))

@@ -7,8 +7,8 @@ using System.Threading.Tasks;
 using apd.Sockets;
 using NLog;
 using WPF_Dispatch.Interface;
-using CSettaggi;
-using CGlobalLog;
+using static WPF_Dispatch.CSettaggi;
+using static WPF_Dispatch.CGlobalLog;
 
 namespace WPF_Dispatch.EndPoint
 {

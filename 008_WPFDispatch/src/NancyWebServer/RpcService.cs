@@ -12,7 +12,6 @@ using System.Linq;
 using System.ServiceProcess;
 using System.Xml;
 using WPF_Dispatch.NancyWebServer;
-using WPF_Dispatch.WpfSession;
 
 namespace WPF_Dispatch.NancyWebServer
 {
@@ -112,7 +111,7 @@ namespace WPF_Dispatch.NancyWebServer
              
                                     CGlobalLog.Globallog.Log(NLog.LogLevel.Debug, String.Format("Execute RPC command AddRemoteViewer:{0}", id));
                                     XmlDocument xdoc = new XmlDocument();
-                                    xdoc.Load(NLog.LogManager.ConfigurationFile);
+                                    xdoc.Load(AppDomain.CurrentDomain.BaseDirectory + "NLog.config");
                                     XmlNodeList individualNodes = xdoc.GetElementsByTagName("rules");
                                     foreach (XmlNode childrenNode in individualNodes[0].ChildNodes)
                                     {
@@ -135,7 +134,7 @@ namespace WPF_Dispatch.NancyWebServer
                                                     targets.AppendChild(xdoc.CreateWhitespace("\n\t"));
                                                     targets.AppendChild(target);
                                                     targets.AppendChild(xdoc.CreateWhitespace("\n"));
-                                                    xdoc.Save(NLog.LogManager.ConfigurationFile);
+                                                    xdoc.Save(AppDomain.CurrentDomain.BaseDirectory + "NLog.config");
                                                     NLog.LogManager.Configuration.Reload();
                                                     break;
                                                 }
@@ -157,7 +156,7 @@ namespace WPF_Dispatch.NancyWebServer
                                     String ip = System.Net.WebUtility.UrlDecode(context.Request.Query["delremoteviewer"]); 
                                     CGlobalLog.Globallog.Log(NLog.LogLevel.Debug, String.Format("Execute RPC command DelRemoteViewer netHost:{0}", ip));
                                     XmlDocument xdoc = new XmlDocument();
-                                    xdoc.Load(NLog.LogManager.ConfigurationFile);
+                                    xdoc.Load(AppDomain.CurrentDomain.BaseDirectory + "NLog.config");
                                     XmlNodeList individualNodes = xdoc.GetElementsByTagName("rules");
                                     foreach (XmlNode childrenNode in individualNodes[0].ChildNodes)
                                     {
@@ -180,7 +179,7 @@ namespace WPF_Dispatch.NancyWebServer
                                                                 if (trNode.Attributes["name"].Value == ip)
                                                                 {
                                                                     targetNode[0].RemoveChild(trNode);
-                                                                    xdoc.Save(NLog.LogManager.ConfigurationFile);
+                                                                    xdoc.Save(AppDomain.CurrentDomain.BaseDirectory + "NLog.config");
                                                                     NLog.LogManager.Configuration.Reload();
                                                                     break;
                                                                 }

@@ -15,7 +15,7 @@ namespace WPF_Dispatch.NancyWebServer
         {
             Get["/image_cache/{img}"] = param =>
             {
-                var fullPath = CSettaggi.Settaggi.ImgSavePath+"\\"+param.img;
+                var fullPath = CSettaggi.Settaggi.ImgSavePath+Path.DirectorySeparatorChar+param.img;
                 // The folder check runs before File.Exists, so a name that resolves outside the
                 // cache folder gets the same 404 as a missing file.
                 if (string.IsNullOrEmpty(fullPath) || !IsInsideFolder(CSettaggi.Settaggi.ImgSavePath, (string)fullPath) || !File.Exists(fullPath))
@@ -155,7 +155,7 @@ namespace WPF_Dispatch.NancyWebServer
             {
                 // The trailing separator stops a sibling such as "images2" from matching the
                 // prefix "images".
-                var baseFull = Path.GetFullPath(folder + "\\");
+                var baseFull = Path.GetFullPath(folder + Path.DirectorySeparatorChar);
                 var full = Path.GetFullPath(path);
                 return full.Length > baseFull.Length
                        && full.StartsWith(baseFull, StringComparison.OrdinalIgnoreCase);

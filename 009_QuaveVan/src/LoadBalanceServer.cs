@@ -1,0 +1,66 @@
+using System;
+using System.Threading;
+using System.Threading.Tasks;
+using QuaveVan.CalneNex;
+
+namespace QuaveVan
+{
+    /// <summary>
+    /// The load-balancer master as the dispatcher starts it: the settings of VBRPath are loaded (QuaveVan),
+    /// the web server listens on BaseUri, the socket for the servers on ServerIp:ServerPort, and the servers
+    /// that connect there are served one LoadBalancerServer each.
+    /// </summary>
+    public class LoadBalanceServer : IDisposable
+    {
+        private readonly LbConfiguration _configuration;
+        private readonly QuaveVan _quaveVan;
+        private Timer _clientPoll;
+
+        public LoadBalanceServer(LbConfiguration configuration)
+        {
+            _configuration = configuration ?? new LbConfiguration();
+            if (_configuration.Logger != null) HostLog.Logger = _configuration.Logger;
+            _quaveVan = new QuaveVan();
+        }
+
+        public void StartLoadBalancer()
+        {
+            Global.BaseUri = new[] { new Uri(_configuration.BaseUri) };
+            Global.WebsocketUri = new Uri($"ws://{_configuration.ServerIp}:{_configuration.ServerPort}/");
+            Global.LoadBalancerServer.Start();
+            var period = Math.Max(1, Global.ClientPollTimer);
+            _clientPoll = new Timer(OnClientPoll, null, period, period);
+        }
+
+        public void StopLoadBalancer()
+        {
+            _clientPoll?.Dispose();
+            _clientPoll = null;
+            Global.LoadBalancerServer.Stop();
+            _quaveVan.StopLoadBalancer();
+        }
+
+        public CRemoteServerFactory GetRemoteServer()
+        {
+            return Global.LoadBalancerServer.GetRemoteServer();
+        }
+
+        /// <summary>Serves every connection accepted since the last look.</summary>
+        private void OnClientPoll(object state)
+        {
+            IPClient client;
+            while (Global.IpClients.TryDequeue(out client))
+            {
+                var server = new LoadBalancerServer(client.EndPoint) { IpClient = client };
+                var ipclient = client;
+                Task.Run(() => server.Start(ipclient));
+            }
+        }
+
+        public void Dispose()
+        {
+            _clientPoll?.Dispose();
+            _quaveVan.Dispose();
+        }
+    }
+}

@@ -1,0 +1,311 @@
+using System;
+using System.Collections.Generic;
+using System.Diagnostics;
+using System.IO;
+using System.Linq;
+using System.Net;
+using System.Net.Http;
+using System.Threading;
+using LoadBalancer.Net;
+using Newtonsoft.Json.Linq;
+using Xunit;
+
+namespace Dispatcher.Tests
+{
+    /// <summary>
+    /// The dispatcher (008) as its own process, started as the README says: from a folder of its own
+    /// that holds its test settings (config.test), with a stand-in master that records what it is told.
+    /// </summary>
+    public sealed class DispatcherProcess : IDisposable
+    {
+        private readonly Process _process;
+
+        public DispatcherProcess()
+        {
+            Master = new FakeDispatcher(new Dictionary<string, string>());
+            Folder = Path.Combine(Path.GetTempPath(), "dispatcher-008-" + Guid.NewGuid().ToString("N"));
+            Directory.CreateDirectory(Folder);
+            foreach (var file in Directory.GetFiles(AppDomain.CurrentDomain.BaseDirectory))
+                File.Copy(file, Path.Combine(Folder, Path.GetFileName(file)));
+            WebPort = Net.FreePort();
+            SocketPort = Net.FreePort();
+            var config = JObject.Parse(File.ReadAllText(Path.Combine(Folder, "config.test")));
+            config["WebServer"] = "127.0.0.1@" + WebPort;
+            config["serverPORT"] = SocketPort;
+            config["localPORT"] = Net.FreePort();
+            config["UriHttpMasterTp"] = Master.BaseUri;
+            File.WriteAllText(Path.Combine(Folder, "config.test"), config.ToString());
+
+            var start = new ProcessStartInfo("mono", "WPFDispatch.exe")
+            {
+                WorkingDirectory = Folder,
+                UseShellExecute = false,
+                RedirectStandardOutput = true,
+                RedirectStandardError = true
+            };
+            start.EnvironmentVariables["MONO_IOMAP"] = "all";
+            start.EnvironmentVariables["VBRPath"] = Folder + "/";
+            _process = Process.Start(start);
+            _process.StandardOutput.ReadToEndAsync();
+            _process.StandardError.ReadToEndAsync();
+            Http = new HttpClient { Timeout = TimeSpan.FromSeconds(20) };
+            WaitForWebServer();
+        }
+
+        public string Folder { get; private set; }
+        public int WebPort { get; private set; }
+        public int SocketPort { get; private set; }
+        public FakeDispatcher Master { get; private set; }
+        public HttpClient Http { get; private set; }
+
+        public string BaseUri
+        {
+            get { return $"http://127.0.0.1:{WebPort}/"; }
+        }
+
+        public void WaitForWebServer()
+        {
+            var deadline = DateTime.Now.AddSeconds(60);
+            while (DateTime.Now < deadline)
+            {
+                try
+                {
+                    if (Http.GetAsync(BaseUri + "admin/?getconfig").Result.IsSuccessStatusCode) return;
+                }
+                catch (Exception)
+                {
+                }
+                if (_process.HasExited) throw new InvalidOperationException("The dispatcher ended with code " + _process.ExitCode);
+                Thread.Sleep(250);
+            }
+            throw new TimeoutException("The dispatcher's web server did not answer on " + BaseUri);
+        }
+
+        public string Admin(string command)
+        {
+            return Http.GetStringAsync(BaseUri + "admin/?" + command).Result;
+        }
+
+        public void Dispose()
+        {
+            try
+            {
+                if (!_process.HasExited) _process.Kill();
+                _process.WaitForExit(10000);
+            }
+            catch (Exception)
+            {
+            }
+            Http.Dispose();
+            Master.Dispose();
+            try { Directory.Delete(Folder, true); } catch (Exception) { }
+        }
+    }
+
+    /// <summary>008: its web server, its admin commands and its client socket.</summary>
+    public class DispatcherTests : IClassFixture<DispatcherProcess>
+    {
+        private readonly DispatcherProcess _dispatcher;
+
+        public DispatcherTests(DispatcherProcess dispatcher)
+        {
+            _dispatcher = dispatcher;
+        }
+
+        private HttpResponseMessage Get(string path)
+        {
+            return _dispatcher.Http.GetAsync(_dispatcher.BaseUri + path).Result;
+        }
+
+        [Fact]
+        public void WebServer_ServesCachedImagesHypermediaAndTheLogPost()
+        {
+            var cache = Path.Combine(_dispatcher.Folder, "cache");
+            File.WriteAllBytes(Path.Combine(cache, "logo.png"), new byte[] { 137, 80, 78, 71 });
+            var image = Get("image_cache/logo.png");
+            Assert.Equal(HttpStatusCode.OK, image.StatusCode);
+            Assert.Equal("image/png", image.Content.Headers.ContentType.MediaType);
+            Assert.Equal(new byte[] { 137, 80, 78, 71 }, image.Content.ReadAsByteArrayAsync().Result);
+            Assert.Equal(HttpStatusCode.NotFound, Get("image_cache/missing.png").StatusCode);
+            Assert.Equal(HttpStatusCode.NotFound, Get("image_cache/..%2Fconfig.test").StatusCode);
+
+            // The dispatcher puts its own picture in the hypermedia cache at start.
+            var hypermedia = Get("hypermedia?f=dispatcher");
+            Assert.Equal(HttpStatusCode.OK, hypermedia.StatusCode);
+            Assert.Equal("image/jpeg", hypermedia.Content.Headers.ContentType.MediaType);
+            Assert.Equal(HttpStatusCode.NotFound, Get("hypermedia?f=nothing").StatusCode);
+
+            var log = _dispatcher.Http.PostAsync(_dispatcher.BaseUri + "log", new StringContent("client log")).Result;
+            Assert.Equal(HttpStatusCode.OK, log.StatusCode);
+        }
+
+        [Fact]
+        public void AdminCommands_ReportSessionsCountersAndWorkareas()
+        {
+            // The demo licence starts one RDP session.
+            var sessions = (JArray)JObject.Parse(_dispatcher.Admin("getrdplist"))["rdplist"];
+            Assert.Single(sessions);
+            Assert.Equal("127.0.0.1:3389", (string)sessions[0]["Rdpserver"]);
+            Assert.Empty((JArray)JObject.Parse(_dispatcher.Admin("getrdp=nobody"))["rdp"]);
+            Assert.False(string.IsNullOrEmpty((string)JObject.Parse(_dispatcher.Admin("getcounters"))["hostname"]));
+            Assert.StartsWith("KO", _dispatcher.Admin("activewa=nobody@VBRPipe1"));
+            Assert.Equal("OK", _dispatcher.Admin("closerdp=1"));
+            Assert.Equal("OK", _dispatcher.Admin("closeallrdp"));
+            // Exactly one known command per request.
+            Assert.Equal(HttpStatusCode.NotImplemented, Get("admin/?nosuchcommand").StatusCode);
+            Assert.Equal(HttpStatusCode.NotImplemented, Get("admin/?getrdplist&getconfig").StatusCode);
+        }
+
+        [Fact]
+        public void AdminCommands_LoadAndSaveTheConfiguration()
+        {
+            var config = JObject.Parse(_dispatcher.Admin("getconfig"));
+            Assert.Equal(_dispatcher.SocketPort, (int)config["serverPORT"]);
+            config["serverID"] = "Dispatcher_Test";
+            Assert.Equal("OK - New configuration loaded", _dispatcher.Admin("setconfig=" + Uri.EscapeDataString(config.ToString(Newtonsoft.Json.Formatting.None))));
+            Assert.Equal("Dispatcher_Test", (string)JObject.Parse(_dispatcher.Admin("getconfig"))["serverID"]);
+            Assert.Equal("KO - Load error", _dispatcher.Admin("setconfig=" + Uri.EscapeDataString("{not json")));
+
+            Assert.Equal("OK - Configuration saved", _dispatcher.Admin("saveconfig=false"));
+            var saved = File.ReadAllText(Path.Combine(_dispatcher.Folder, "config.ini"));
+            // Stored encrypted, not as JSON.
+            Assert.DoesNotContain("Dispatcher_Test", saved);
+            Assert.NotEqual('{', saved[0]);
+        }
+
+        [Fact]
+        public void AdminCommands_ManageTheLogConfigurationAndItsViewers()
+        {
+            var file = Path.Combine(_dispatcher.Folder, "NLog.config");
+            Assert.Equal(File.ReadAllText(file), _dispatcher.Admin("getlogcfg"));
+
+            Assert.Equal("OK - Add Remote Viewer execute", _dispatcher.Admin("addremoteviewer=127.0.0.1:9876"));
+            Assert.Contains("udp://127.0.0.1:9876", File.ReadAllText(file));
+            Assert.Equal("OK - Remove Remote Viewer execute", _dispatcher.Admin("delremoteviewer=127.0.0.1:9876"));
+            Assert.DoesNotContain("127.0.0.1:9876", File.ReadAllText(file));
+
+            var changed = File.ReadAllText(file).Replace("minlevel=\"Info\"", "minlevel=\"Debug\"");
+            Assert.Equal("OK - Configuration Logger saved", _dispatcher.Admin("savelogcfg=" + Uri.EscapeDataString(changed)));
+            Assert.Contains("minlevel=\"Debug\"", File.ReadAllText(file));
+        }
+
+        [Fact]
+        public void Socket_GivesEachClientAPipe_AndTheMasterIsTold()
+        {
+            var received = new System.Collections.Concurrent.BlockingCollection<string>();
+            using (var client = new ApdDeflateSocket(CancellationToken.None))
+            {
+                Assert.False(client.Connect("127.0.0.1", _dispatcher.SocketPort));
+                client.EventReceive = (s, m) => received.Add(m);
+                string first;
+                Assert.True(received.TryTake(out first, 20000));
+                Assert.Contains("dispatcher_pipe_ready", first);
+            }
+            // The listener reported this dispatcher as Normal when it started.
+            Assert.Contains(_dispatcher.Master.Requests, r => r.StartsWith("POST /master/admin/slavestatus", StringComparison.Ordinal) && r.Contains("status=Normal"));
+        }
+    }
+
+    /// <summary>
+    /// 008's session cache: the portal keeps each client's session data in PostgreSQL (bp098_tbcache,
+    /// keyed by the MD5 of its token); a client that starts a program with that token gets it. The
+    /// local server comes from servers/start-postgres.sh (run here when it is not up yet).
+    /// </summary>
+    public class DispatcherSessionCacheTests : IClassFixture<DispatcherProcess>
+    {
+        private const string Connection = "Host=127.0.0.1;Port=5432;Username=postgres;Password=postgres;Database=dbportale;Timeout=5";
+        private readonly DispatcherProcess _dispatcher;
+
+        public DispatcherSessionCacheTests(DispatcherProcess dispatcher)
+        {
+            _dispatcher = dispatcher;
+        }
+
+        private static Npgsql.NpgsqlConnection OpenCache()
+        {
+            try
+            {
+                var connection = new Npgsql.NpgsqlConnection(Connection);
+                connection.Open();
+                return connection;
+            }
+            catch (Exception)
+            {
+                var script = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "servers", "start-postgres.sh"));
+                using (var start = Process.Start(new ProcessStartInfo("bash", $"\"{script}\"") { UseShellExecute = false }))
+                    start.WaitForExit(120000);
+                var connection = new Npgsql.NpgsqlConnection(Connection);
+                connection.Open();
+                return connection;
+            }
+        }
+
+        [Fact]
+        public void StartCommand_TakesTheSessionOfItsTokenFromThePortalCache()
+        {
+            var token = "token-" + Guid.NewGuid().ToString("N");
+            string key;
+            using (var md5 = System.Security.Cryptography.MD5.Create())
+                key = string.Concat(md5.ComputeHash(System.Text.Encoding.UTF8.GetBytes(token)).Select(b => b.ToString("x2")));
+            var xml = "<?xml version=\"1.0\"?><sessione><utente><login>mrossi</login></utente><client><remote_ip>10.1.1.1</remote_ip></client></sessione>";
+            using (var cache = OpenCache())
+            using (var insert = new Npgsql.NpgsqlCommand("INSERT INTO bp098_tbcache (bp098_key, bp098_value) VALUES (@key, @value)", cache))
+            {
+                insert.Parameters.AddWithValue("@key", key);
+                insert.Parameters.AddWithValue("@value", Convert.ToBase64String(System.Text.Encoding.UTF8.GetBytes("header " + xml)));
+                insert.ExecuteNonQuery();
+            }
+
+            var received = new System.Collections.Concurrent.BlockingCollection<string>();
+            using (var client = new ApdDeflateSocket(CancellationToken.None))
+            {
+                Assert.False(client.Connect("127.0.0.1", _dispatcher.SocketPort));
+                client.EventReceive = (s, m) => received.Add(m);
+                string ready;
+                Assert.True(received.TryTake(out ready, 20000));
+                var session = "S" + Guid.NewGuid().ToString("N").Substring(0, 8);
+                client.Send($"{{\"action\":\"system\",\"sub\":\"execute\",\"sessionID\":\"{session}\",\"workareaID\":\"W1\",\"procID\":\"1\",\"GW_TOKEN\":\"{token}\",\"value\":\"program\"}}\n");
+
+                // The session data is kept for the program as datisessioni/<session>.xml under VBRPath.
+                var file = Path.Combine(_dispatcher.Folder, "datisessioni", session + ".xml");
+                var deadline = DateTime.Now.AddSeconds(20);
+                while (!File.Exists(file) && DateTime.Now < deadline) Thread.Sleep(200);
+                Assert.Equal(xml, File.ReadAllText(file));
+                // The RDP session is now bound to the client's session.
+                Assert.Single((JArray)JObject.Parse(_dispatcher.Admin("getrdp=" + session))["rdp"]);
+            }
+        }
+    }
+
+    /// <summary>008: restart by its admin command (StopServer, then StartServer).</summary>
+    public class DispatcherRestartTests : IClassFixture<DispatcherProcess>
+    {
+        private readonly DispatcherProcess _dispatcher;
+
+        public DispatcherRestartTests(DispatcherProcess dispatcher)
+        {
+            _dispatcher = dispatcher;
+        }
+
+        [Fact]
+        public void RestartCommand_StopsAndStartsTheServers()
+        {
+            // The answer is written after the restart, by the web server that the restart stopped,
+            // so it may not arrive; the servers that come back show that it ran.
+            try
+            {
+                _dispatcher.Admin("restart");
+            }
+            catch (AggregateException)
+            {
+            }
+            _dispatcher.WaitForWebServer();
+            Assert.Single((JArray)JObject.Parse(_dispatcher.Admin("getrdplist"))["rdplist"]);
+            // Stopping marks the dispatcher Inactive with the master, starting marks it Normal again.
+            var deadline = DateTime.Now.AddSeconds(20);
+            while (_dispatcher.Master.Requests.Count(r => r.Contains("status=Normal")) < 2 && DateTime.Now < deadline) Thread.Sleep(200);
+            Assert.Contains(_dispatcher.Master.Requests, r => r.Contains("status=Inactive"));
+            Assert.Equal(2, _dispatcher.Master.Requests.Count(r => r.Contains("status=Normal")));
+        }
+    }
+}
