@@ -1996,7 +1996,7 @@ WHERE FW8I_ID <= @MaxIdToProcess AND ISNULL(FW8I_INDVALIDA, 0) = 0 AND FW8I_FLGE
             foreach (var argument in argumentsFunction)
             {
                 string cause = null;
-                object value = argument.CalculateExpression(paramValues, ref cause);
+                object value = argument.CalculateExpression(paramValues, out cause);
 
                 // A failed expression is logged and left out of the dictionary.
                 if (!string.IsNullOrEmpty(cause))

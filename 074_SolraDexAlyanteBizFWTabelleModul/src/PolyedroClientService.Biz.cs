@@ -53,6 +53,8 @@ namespace SolraDex.Alyante.Biz.FW_TabelleModulo
 			// logs in.
 			request.AddHeader("X-TS-TOKEN", tokenAuth);
 			request.AddHeader("Content-Type", "application/json; charset=utf-8");
+            // RestSharp 106.10 and later leave a new request without a serializer.
+            request.JsonSerializer = request.JsonSerializer ?? new RestSharp.Serialization.Json.JsonSerializer();
             request.JsonSerializer.ContentType = "application/json; charset=utf-8";
 
 			if (body != null)

@@ -136,7 +136,7 @@ namespace SolraDex.FenriVia.FW_TabelleModulo.Controllers
                 // other type.
                 Response response = (Response)opResult.Content;
                 response.ContentType = opResult.ContentType;
-                response.StatusCode = opResult.StatusCode;
+                response.StatusCode = (Nancy.HttpStatusCode)opResult.StatusCode;
 
                 return response;
             };
@@ -176,7 +176,7 @@ namespace SolraDex.FenriVia.FW_TabelleModulo.Controllers
                         response = ResponseUtils.Serialize(this, bizFW_Polyedro_Configurazione);
                         response.ContentType = "application/json; charset=utf-8";
                     }
-                    response.StatusCode = opResult.StatusCode;
+                    response.StatusCode = (Nancy.HttpStatusCode)opResult.StatusCode;
 
                     return response;
                 };
@@ -217,7 +217,7 @@ namespace SolraDex.FenriVia.FW_TabelleModulo.Controllers
                         response = ResponseUtils.Serialize(this, dtoResult);
                         response.ContentType = "application/json; charset=utf-8";
                     }
-                    response.StatusCode = opResult.StatusCode;
+                    response.StatusCode = (Nancy.HttpStatusCode)opResult.StatusCode;
 
                     return response;
                 };
@@ -276,7 +276,7 @@ namespace SolraDex.FenriVia.FW_TabelleModulo.Controllers
                     // Only a 200 result is serialized from PolyedroCompanyResult. Any other status
                     // returns the manager's own Content, which is cast to Response and fails at
                     // the cast if it is not one.
-                    if (opResult.StatusCode == HttpStatusCode.OK)
+                    if (opResult.StatusCode == System.Net.HttpStatusCode.OK)
                     {
                         response = ResponseUtils.Serialize(this, opResult.PolyedroCompanyResult);
                     }
@@ -287,7 +287,7 @@ namespace SolraDex.FenriVia.FW_TabelleModulo.Controllers
                     // The manager decides the content type on both branches, including the
                     // serialized success case.
                     response.ContentType = opResult.ContentType;
-                    response.StatusCode = opResult.StatusCode;
+                    response.StatusCode = (Nancy.HttpStatusCode)opResult.StatusCode;
 
                     return response;
                 };
@@ -324,7 +324,7 @@ namespace SolraDex.FenriVia.FW_TabelleModulo.Controllers
                 var opResult = request.Manager.JoinCompanies(joinParams);
                 Response response = (Response)opResult.Content;
                 response.ContentType = opResult.ContentType;
-                response.StatusCode = opResult.StatusCode;
+                response.StatusCode = (Nancy.HttpStatusCode)opResult.StatusCode;
 
                 return response;
             };
@@ -358,7 +358,7 @@ namespace SolraDex.FenriVia.FW_TabelleModulo.Controllers
                 var opResult = request.Manager.UnjoinCompanies(joinParams);
                 Response response = (Response)opResult.Content;
                 response.ContentType = opResult.ContentType;
-                response.StatusCode = opResult.StatusCode;
+                response.StatusCode = (Nancy.HttpStatusCode)opResult.StatusCode;
 
                 return response;
             };

@@ -7,7 +7,7 @@ namespace SolraDex.Alyante.Biz.FW_TabelleModulo.COMInterfaces.FWBOEspressione
 
     /// <summary>
     /// Only expOK has an explicit value, and the other codes follow it as 1 to 5. Adding or
-    /// reordering a member changes the numbers.
+    /// reordering a member changes the numbers. expNoError is another name of expOK.
     /// </summary>
     public enum expErrorCode
     {
@@ -16,7 +16,8 @@ namespace SolraDex.Alyante.Biz.FW_TabelleModulo.COMInterfaces.FWBOEspressione
         expUnknownFunction,
         expUnknownOperator,
         expWrongNumberOfArguments,
-        expInvalidInputforFunction
+        expInvalidInputforFunction,
+        expNoError = expOK
     }
 
     public enum expTipoOperatore

@@ -24,6 +24,14 @@ namespace SolraDex.Alyante.FW_TabelleModulo
         /// <summary>
         /// Admin Message Activity
         /// </summary>
-        MessageAdmin  = 4
+        MessageAdmin  = 4,
+        /// <summary>
+        /// Generic message (the notice of a system event).
+        /// </summary>
+        Generic = 5,
+        /// <summary>
+        /// Personal message: the only type that keeps its expiry date.
+        /// </summary>
+        Personal = 6
     }
 }

@@ -13,7 +13,7 @@ using SolraDex.AlyCE.DomainModel.Validations;
 
 #endregion
 
-namespace SolraDex.Belnerix.FW_TabelleModulo
+namespace SolraDex.Alyante.FW_TabelleModulo
 {
 	#region Classe di dominio
 

@@ -15,7 +15,7 @@ using SolraDex.AlyCE.DomainModel.Views;
 
 #endregion
 
-namespace SolraDex.Belnerix.FW_TabelleModulo
+namespace SolraDex.Alyante.FW_TabelleModulo
 {
 	#region Classe di dominio
 

@@ -2,7 +2,7 @@ using System.Collections.Generic;
 using SolraDex.AlyCE.DomainModel;
 using System.Runtime.Serialization;
 
-namespace SolraDex.Belnerix.FW_TabelleModulo
+namespace SolraDex.Alyante.FW_TabelleModulo
 {
 	/// <summary>
 	/// The Set type for the  <see cref="CondizioneWFOFWSet" /> .
@@ -42,7 +42,7 @@ namespace SolraDex.Belnerix.FW_TabelleModulo
 		{
 			// The cast yields null when the owner is a BaseEntity of another type or absent, so
 			// items then keep their existing Parent.
-			EventoWFOFW parentEntity = this.ParentEntity as EventoWFOFW;
+			EventoWFOFW parentEntity = ((IEntityCollection)this).ParentEntity as EventoWFOFW;
 			if (parentEntity != null) 
 			{
 				// Every item added to a set owned by an EventoWFOFW is linked back to that event.

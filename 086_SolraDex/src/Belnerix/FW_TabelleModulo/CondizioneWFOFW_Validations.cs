@@ -1,7 +1,7 @@
 using SolraDex.AlyCE.DomainModel;
 using System.ComponentModel.DataAnnotations;
 
-namespace SolraDex.Belnerix.FW_TabelleModulo
+namespace SolraDex.Alyante.FW_TabelleModulo
 {
 	/// <summary>
 	/// Override for metadata on class <see cref="CondizioneWFOFW"/>.

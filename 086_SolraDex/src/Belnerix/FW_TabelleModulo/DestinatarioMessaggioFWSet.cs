@@ -2,7 +2,7 @@ using System.Collections.Generic;
 using SolraDex.AlyCE.DomainModel;
 using System.Runtime.Serialization;
 
-namespace SolraDex.Belnerix.FW_TabelleModulo
+namespace SolraDex.Alyante.FW_TabelleModulo
 {
 	/// <summary>
 	/// The Set type for the  <see cref="DestinatarioMessaggioFWSet" /> .
@@ -42,7 +42,7 @@ namespace SolraDex.Belnerix.FW_TabelleModulo
 		{
 			// Any owner other than a MessaggioFW, including none, makes the cast null and leaves
 			// the item's Parent untouched.
-			MessaggioFW parentEntity = this.ParentEntity as MessaggioFW;
+			MessaggioFW parentEntity = ((IEntityCollection)this).ParentEntity as MessaggioFW;
 			if (parentEntity != null) 
 			{
 				// Each recipient added while a MessaggioFW owns the set gets that message as

@@ -2,7 +2,7 @@ using System.Collections.Generic;
 using SolraDex.AlyCE.DomainModel;
 using System.Runtime.Serialization;
 
-namespace SolraDex.Belnerix.FW_TabelleModulo
+namespace SolraDex.Alyante.FW_TabelleModulo
 {
 	/// <summary>
 	/// The Set type for the  <see cref="DestinatarioParametricoFWSet" /> .

@@ -1,6 +1,6 @@
 using System.Runtime.Serialization;
 
-namespace SolraDex.Belnerix.FW_TabelleModulo
+namespace SolraDex.Alyante.FW_TabelleModulo
 {
     /// <summary>
     /// Collection of message folders. It adds no attach logic of its own.

@@ -1,6 +1,6 @@
-namespace SolraDex.Belnerix.FW_TabelleModulo
+namespace SolraDex.Alyante.FW_TabelleModulo
 {
-    using SolraDex.Belnerix.CO_TabelleModulo;
+    using SolraDex.Alyante.CO_TabelleModulo;
     using SolraDex.AlyCE.Shared.Contracts;
     using System.ComponentModel.DataAnnotations;
     using SolraDex.AlyCE.DomainModel;

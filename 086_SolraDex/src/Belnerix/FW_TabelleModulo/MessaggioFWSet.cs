@@ -1,7 +1,7 @@
-namespace SolraDex.Belnerix.FW_TabelleModulo
+namespace SolraDex.Alyante.FW_TabelleModulo
 {
     using System.Collections.Generic;
-    using SolraDex.Belnerix.CO_TabelleModulo;
+    using SolraDex.Alyante.CO_TabelleModulo;
     using System.Runtime.Serialization;
     using SolraDex.AlyCE.DomainModel;
     using SolraDex.AlyCE.DomainModel.Services;
