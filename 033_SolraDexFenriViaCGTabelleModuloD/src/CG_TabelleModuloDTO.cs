@@ -19,6 +19,15 @@ namespace SolraDex.FenriVia.CG_TabelleModulo.DTO
 		{
 		}
 
+		/// <summary>
+		/// The group's number, the key of the resource.
+		/// </summary>
+		[DataMember]
+		public decimal Gruppo { get; set; }
+
+		[DataMember]
+		public string Descr { get; set; }
+
 	}
 }
 namespace SolraDex.FenriVia.CG_TabelleModulo.DTO
@@ -34,6 +43,21 @@ namespace SolraDex.FenriVia.CG_TabelleModulo.DTO
 			: base()
 		{
 		}
+
+		/// <summary>
+		/// The account's group: with Conto the key of the resource, passed on the query string.
+		/// </summary>
+		[DataMember]
+		public decimal GruppoCg10 { get; set; }
+
+		/// <summary>
+		/// The ten-character account code, the id of the resource.
+		/// </summary>
+		[DataMember]
+		public string Conto { get; set; }
+
+		[DataMember]
+		public string Descr { get; set; }
 
 	}
 }

@@ -1,12 +1,12 @@
 using System;
 using SolraDex.AlyCE.Biz;
-using SolraDex.Belnerix.PD_LorreLor;
+using SolraDex.Alyante.PD_LorreLor;
 using SolraDex.AlyCE.Dal;
 using SolraDex.AlyCE.Dal.ExtensionProperty;
 using SolraDex.AlyCE.Metadata;
 
 
-namespace SolraDex.Belnerix.Biz.PD_LorreLor {
+namespace SolraDex.Alyante.Biz.PD_LorreLor {
 	/// <summary>
 	/// Logica di business per Operatori RTL.
 	/// </summary>

@@ -1,13 +1,13 @@
 using SolraDex.AlyCE.Biz;
-using SolraDex.Belnerix.PD_LorreLor;
+using SolraDex.Alyante.PD_LorreLor;
 using SolraDex.AlyCE.Dal;
 using SolraDex.AlyCE.Dal.ExtensionProperty;
 using SolraDex.AlyCE.Metadata;
 
 
-namespace SolraDex.Belnerix.Biz.PD_LorreLor {
+namespace SolraDex.Alyante.Biz.PD_LorreLor {
 	/// <summary>
-	/// DAL per l'entità <see cref='SolraDex.Belnerix.PD_LorreLor.McStockLotPD'/>.
+	/// DAL per l'entità <see cref='SolraDex.Alyante.PD_LorreLor.McStockLotPD'/>.
 	/// </summary>
 	public class McStockLotPDBizDal : BaseDal<McStockLotPD, McStockLotPD.McStockLotPDKey, McStockLotPDSet> {
 

@@ -1,6 +1,6 @@
 using System;
 using System.Linq;
-using SolraDex.AlyCE.Services.FrameworkServices;
+using static SolraDex.AlyCE.Services.FrameworkServices;
 
 namespace SolraDex.Alyante.CG_TabelleModulo
 {

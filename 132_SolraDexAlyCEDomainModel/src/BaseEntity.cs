@@ -34,6 +34,8 @@ namespace SolraDex.AlyCE.DomainModel
 
         private bool _isAttaching;
 
+        private List<string> _modifiedProperties;
+
         private IEntityDescriptor _currentEntityDescriptor;
 
         /// <summary>
@@ -71,6 +73,11 @@ namespace SolraDex.AlyCE.DomainModel
             {
                 InternalState = State.Modified;
             }
+            if (propertyName != StatePropertyName && propertyName != InternalStatePropertyName && !_isAttaching)
+            {
+                var modified = _modifiedProperties ?? (_modifiedProperties = new List<string>());
+                if (!modified.Contains(propertyName)) modified.Add(propertyName);
+            }
 
             var handler = PropertyChanged;
             if (handler != null)
@@ -84,6 +91,15 @@ namespace SolraDex.AlyCE.DomainModel
         #region State
 
         /// <summary>
+        /// The properties (and relations) set since the entity was created or last made Unchanged,
+        /// in the order of their first change; values loaded by the DAL do not count.
+        /// </summary>
+        public IReadOnlyList<string> GetModifiedProperties()
+        {
+            return _modifiedProperties == null ? new List<string>() : new List<string>(_modifiedProperties);
+        }
+
+        /// <summary>
         /// The state of this entity alone.
         /// </summary>
         public State InternalState
@@ -94,6 +110,8 @@ namespace SolraDex.AlyCE.DomainModel
                 if (_internalState == value) return;
                 OnPropertyChanging(InternalStatePropertyName);
                 _internalState = value;
+                // An Unchanged entity has no pending change.
+                if (value == State.Unchanged && _modifiedProperties != null) _modifiedProperties.Clear();
                 OnPropertyChanged(InternalStatePropertyName);
             }
         }
@@ -119,6 +137,19 @@ namespace SolraDex.AlyCE.DomainModel
                 InternalState = value;
                 OnPropertyChanged(StatePropertyName);
             }
+        }
+
+        /// <summary>
+        /// Makes the entity and the entities of its internal relations Unchanged, as they are after
+        /// a read, for instance once a biz has completed a read entity.
+        /// </summary>
+        public void SetGraphUnchanged()
+        {
+            foreach (var dependent in GetDependentEntities().OfType<BaseEntity>().ToList())
+            {
+                dependent.SetGraphUnchanged();
+            }
+            InternalState = State.Unchanged;
         }
 
         /// <summary>

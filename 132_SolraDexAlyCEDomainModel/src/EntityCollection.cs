@@ -193,7 +193,7 @@ namespace SolraDex.AlyCE.DomainModel
     /// Contains the collection of removed entities.
     /// </summary>
     [DataMember]
-    protected internal ObservableCollection<TEntity> RemovedItems { get; set; }
+    public ObservableCollection<TEntity> RemovedItems { get; protected internal set; }
 
     /// <summary>
     /// While the parent is being mapped, only entities already in the Delete state are recorded.

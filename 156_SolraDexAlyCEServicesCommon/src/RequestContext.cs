@@ -35,24 +35,26 @@ namespace SolraDex.AlyCE.Services.Common
         Other = 1 << 7,
 
         // The request kinds of the controllers and managers built on this framework; each is its own
-        // bit, so each can stand as its own case and be combined in Capabilities.
+        // bit, so each can stand as its own case and be combined in Capabilities. Get and Detail (read
+        // one resource), List (the list of a search) and Insert (create) are the names under which
+        // controllers and managers name the routes above, so they carry the same bits.
         Search = 1L << 8,
 
         Read = 1L << 9,
 
-        Get = 1L << 10,
+        Get = GetById,
 
-        Detail = 1L << 11,
+        Detail = GetById,
 
         Details = 1L << 12,
 
-        List = 1L << 13,
+        List = Search,
 
         Item = 1L << 14,
 
         Keys = 1L << 15,
 
-        Insert = 1L << 16,
+        Insert = Create,
 
         Add = 1L << 17,
 

@@ -28,6 +28,15 @@ namespace Swagger.ObjectModel.Builders
         public OperationBuilder Parameters(params Parameter[] parameters) { return Parameters((IEnumerable<Parameter>)parameters); }
         public OperationBuilder Parameter(Parameter parameter) { _data.Parameters.Add(parameter); return this; }
 
+        /// <summary>A parameter described by the builder.</summary>
+        public OperationBuilder Parameter(Action<ParameterBuilder> parameter)
+        {
+            var builder = new ParameterBuilder();
+            parameter(builder);
+            _data.Parameters.Add(builder.Data);
+            return this;
+        }
+
         /// <summary>The request body, described by the builder.</summary>
         public OperationBuilder BodyParameter(Action<BodyParameterBuilder> parameter)
         {
@@ -42,6 +51,26 @@ namespace Swagger.ObjectModel.Builders
             var builder = new ResponseBuilder();
             response(builder);
             _data.Responses[statusCode] = builder.Data;
+            return this;
+        }
+    }
+
+    public class ParameterBuilder
+    {
+        internal readonly Parameter Data = new Parameter();
+
+        public ParameterBuilder In(ParameterIn place) { Data.In = place; return this; }
+        public ParameterBuilder Name(string name) { Data.Name = name; return this; }
+        public ParameterBuilder Description(string description) { Data.Description = description; return this; }
+        public ParameterBuilder Required(bool required) { Data.Required = required; return this; }
+        public ParameterBuilder Enum(params object[] values) { Data.Enum = values; return this; }
+
+        /// <summary>The Swagger type and format of a primitive .NET type.</summary>
+        public ParameterBuilder Type(Type type)
+        {
+            var primitive = Primitive.FromType(type);
+            Data.Type = primitive == null ? "object" : primitive.Type;
+            Data.Format = primitive == null ? null : primitive.Format;
             return this;
         }
     }

@@ -8,6 +8,10 @@ using SolraDex.Alyante.PD_TabelleModulo;
 
 namespace SolraDex.Alyante.PD_TabelleModulo
 {
+#if VALIDATIONS_INTERFACE
+	// CostiRiferimentoPDSetGenerated.cs declares CostiRiferimentoPD_Validations as the
+	// metadata class of the generated pattern; this interface of the same name, which repeats the
+	// attributes of the entity's own properties, stays out of the build.
     /// <summary>
     /// Represent the aspect of an <see cref="EntityCollection{CostiRiferimentoPD}"/> that can be validated. 
     /// This class is intended to be used as a metadata container for <see cref="CostiRiferimentoPD"/> 
@@ -178,6 +182,7 @@ namespace SolraDex.Alyante.PD_TabelleModulo
 			set;
 		}
 	}
+#endif
 
 	/// <summary>
 	/// Entità Costo di riferimento
@@ -315,7 +320,7 @@ namespace SolraDex.Alyante.PD_TabelleModulo
 
 		/// <summary>
 		/// Runs once, before the first instance or static member is used. It registers the
-		/// _Validations interface as the metadata type with TypeDescriptor, so code reading
+		/// _Validations class as the metadata type with TypeDescriptor, so code reading
 		/// attributes through TypeDescriptor also sees the Mandatory, MaxTextLength and
 		/// WellFormedNumber rules declared there; plain reflection on this class does not.
 		/// </summary>

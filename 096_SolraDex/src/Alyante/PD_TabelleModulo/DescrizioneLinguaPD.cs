@@ -9,6 +9,10 @@ using SolraDex.Alyante.PD_TabelleModulo;
 
 namespace SolraDex.Alyante.PD_TabelleModulo
 {
+#if VALIDATIONS_INTERFACE
+	// DescrizioneLinguaPDSetGenerated.cs declares DescrizioneLinguaPD_Validations as the
+	// metadata class of the generated pattern; this interface of the same name, which repeats the
+	// attributes of the entity's own properties, stays out of the build.
     /// <summary>
     /// Represent the aspect of an <see cref="EntityCollection{DescrizioneLinguaPD}"/> that can be validated. 
     /// This class is intended to be used as a metadata container for <see cref="DescrizioneLinguaPD"/> 
@@ -73,6 +77,7 @@ namespace SolraDex.Alyante.PD_TabelleModulo
 			set;
 		}
 	}
+#endif
 
 	/// <summary>
 	/// Entità DescrizioneLinguaPD
@@ -160,7 +165,7 @@ namespace SolraDex.Alyante.PD_TabelleModulo
 
 		static DescrizioneLinguaPD()
 		{
-			// Runs once before first use. It registers the _Validations interface with
+			// Runs once before first use. It registers the _Validations class with
 			// TypeDescriptor so its attributes are seen through TypeDescriptor, though not through
 			// plain reflection.
 			TypeDescriptor.AddProviderTransparent(

@@ -1,4 +1,4 @@
-using SolraDex.Alyante.CO_TabelleModulo.LinguaCO;
+using static SolraDex.Alyante.CO_TabelleModulo.LinguaCO;
 using System.Linq;
 
 namespace SolraDex.Alyante.PD_TabelleModulo

@@ -1,11 +1,11 @@
 using System.Collections.Generic;
 using System.ComponentModel.DataAnnotations;
 using System.Runtime.Serialization;
-using SolraDex.Belnerix.CO_TabelleModulo;
-using SolraDex.Belnerix.CO_TabelleModulo.Aspect;
+using SolraDex.Alyante.CO_TabelleModulo;
+using SolraDex.Alyante.CO_TabelleModulo.Aspect;
 using SolraDex.AlyCE.DomainModel;
 using SolraDex.AlyCE.DomainModel.Validation;
-namespace SolraDex.Belnerix.PD_TabelleModulo
+namespace SolraDex.Alyante.PD_TabelleModulo
 {
     #region Classe: AttivitaProgettoPDSet
     /// <summary>

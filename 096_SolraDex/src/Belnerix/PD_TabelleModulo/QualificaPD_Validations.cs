@@ -2,7 +2,7 @@ using SolraDex.AlyCE.DomainModel;
 using System.ComponentModel.DataAnnotations;
 using SolraDex.AlyCE.Shared.Contracts.Services;
 
-namespace SolraDex.Belnerix.PD_TabelleModulo
+namespace SolraDex.Alyante.PD_TabelleModulo
 {
     /// <summary>
     /// Holds no rules yet; QualificaPD validation logic would be added here.

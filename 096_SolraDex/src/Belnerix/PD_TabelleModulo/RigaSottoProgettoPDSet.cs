@@ -5,7 +5,7 @@ using SolraDex.AlyCE.Services;
 using System.ComponentModel.DataAnnotations;
 using SolraDex.AlyCE.Shared.Contracts.Services;
 
-namespace SolraDex.Belnerix.PD_TabelleModulo
+namespace SolraDex.Alyante.PD_TabelleModulo
 {
     #region RigaSottoProgettoPDSet
 

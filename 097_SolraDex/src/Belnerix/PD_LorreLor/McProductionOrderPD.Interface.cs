@@ -10,7 +10,7 @@ using System.ServiceModel;
 using System.ServiceModel.Channels;
 
 
-namespace SolraDex.Belnerix.PD_LorreLor
+namespace SolraDex.Alyante.PD_LorreLor
 {
   #region McProductionOrderPD
 

@@ -6,7 +6,7 @@ using SolraDex.AlyCE.DomainModel;
 using SolraDex.AlyCE.DomainModel.Validations;
 
 
-namespace SolraDex.Belnerix.PD_LorreLor { 
+namespace SolraDex.Alyante.PD_LorreLor { 
     /// <summary>
     /// Serialized as a data contract with reference tracking. An instance reached twice in one
     /// object graph is written once and read back as a single shared object, and cycles through it

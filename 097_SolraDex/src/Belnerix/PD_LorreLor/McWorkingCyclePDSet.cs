@@ -3,7 +3,7 @@ using System.Runtime.Serialization;
 using SolraDex.AlyCE.DomainModel;
 
 
-namespace SolraDex.Belnerix.PD_LorreLor { 
+namespace SolraDex.Alyante.PD_LorreLor { 
     /// <summary>
     /// Typed collection of McWorkingCyclePD; all three constructors only forward to
     /// EntityCollection.

@@ -3,10 +3,10 @@ using SolraDex.AlyCE.Biz;
 using SolraDex.AlyCE.DomainModel;
 using SolraDex.AlyCE.DomainModel.Validations;
 
-namespace SolraDex.Belnerix.PD_LorreLor 
+namespace SolraDex.Alyante.PD_LorreLor 
 {
 	/// <summary>
-	/// This class defines the validations of the class SolraDex.Belnerix.PD_LorreLor.McWorkingCyclePD.
+	/// This class defines the validations of the class SolraDex.Alyante.PD_LorreLor.McWorkingCyclePD.
 	/// </summary>
 	public class McWorkingCyclePD_Validations {
     

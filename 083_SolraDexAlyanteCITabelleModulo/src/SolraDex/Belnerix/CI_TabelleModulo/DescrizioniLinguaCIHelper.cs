@@ -1,8 +1,8 @@
 using System.Linq;
 using SolraDex.AlyCE.Services;
-using SolraDex.Belnerix.CO_TabelleModulo;
+using SolraDex.Alyante.CO_TabelleModulo;
 
-namespace SolraDex.Belnerix.CI_TabelleModulo
+namespace SolraDex.Alyante.CI_TabelleModulo
 {
 	public static class DescrizioniLinguaCIHelper
 	{
