@@ -138,7 +138,7 @@ namespace SolraDex.Alyante.Biz.MG_TabelleModulo
             var key = new ArticoloMG.ArticoloMGKey() { Ditta = _codiceDitta, CodiceArticoloMG = codice };
             // A direct match on the item code always takes priority, even when no alternative
             // search is enabled.
-            var result = ArticoloBiz.Read(key, true);
+            IArticoloContract result = ArticoloBiz.Read(key, true);
             if (result != null)
             {
                 return result;

@@ -155,7 +155,7 @@ namespace SolraDex.Alyante.Biz.MG_TabelleModulo
             // consumes it.
             item.CliFor = tabNumBiz.SaveAndGetNextAvailableNumber(
                 new SaveAndGetNextAvailableNumberParams(
-                    (decimal)numMasterfile,
+                    numMasterfile,
                     0,
                     "00",
                     DateTime.Today));

@@ -316,7 +316,7 @@ namespace SolraDex.Alyante.MG_TabelleModulo
 			// Runs before the loop, which then reads Enabled, IsMandatory, TypeIndex and the digit
 			// limits from the same configuration objects. It receives the variant type and the
 			// article code along with the configurations.
-			artSvc.ConfiguraAbilitazioni(_configVariante, this.TipoVariante, CodiceArticoloMG);
+			artSvc.ConfiguraAbilitazioni(_configVariante, this.TipoVariante, CodiceArticoloMG, null);
 
 			string subcode;
 			short size;

@@ -46,7 +46,7 @@ namespace SolraDex.Alyante.MG_TabelleModulo {
         protected sealed override void AttachEntity(SolraDex.Alyante.MG_TabelleModulo.BarCodeArticoloMG item) {
             // ParentEntity can be null or a plain BaseEntity when the set was built without a
             // parent or through the BaseEntity constructor; the safe cast then yields null.
-            global::SolraDex.Alyante.MG_TabelleModulo.ArticoloMG parent = this.ParentEntity as global::SolraDex.Alyante.MG_TabelleModulo.ArticoloMG;
+            global::SolraDex.Alyante.MG_TabelleModulo.ArticoloMG parent = ((global::SolraDex.AlyCE.DomainModel.IEntityCollection)this).ParentEntity as global::SolraDex.Alyante.MG_TabelleModulo.ArticoloMG;
             // With no ArticoloMG parent the item is added unchanged and keeps whatever Parent it
             // already had, so adding to a detached set never clears an existing link.
             if (parent != null) {

@@ -1,5 +1,4 @@
 using System.ComponentModel.DataAnnotations;
-using SolraDex.Alyante.MG_TabelleModulo.Validations;
 using SolraDex.Alyante.MG_TabelleModulo.Contracts;
 using SolraDex.AlyCE.DomainModel;
 using SolraDex.AlyCE.Dal;

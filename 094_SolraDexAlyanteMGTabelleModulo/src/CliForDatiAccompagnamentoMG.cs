@@ -2,7 +2,6 @@ using System;
 using System.ComponentModel;
 using System.ComponentModel.DataAnnotations;
 using System.Runtime.Serialization;
-using SolraDex.Alyante.MG_TabelleModulo.Validations;
 using SolraDex.Alyante.MG_TabelleModulo.Contracts;
 using SolraDex.AlyCE.DomainModel;
 using SolraDex.AlyCE.Dal;

@@ -552,7 +552,7 @@ namespace SolraDex.Alyante.MG_TabelleModulo
     protected sealed override void AttachEntity(CliForNotaMG item)
     {
       CliForClassificazioniMG parent;
-      if ((parent = this.ParentEntity as CliForClassificazioniMG) != null)
+      if ((parent = ((IEntityCollection)this).ParentEntity as CliForClassificazioniMG) != null)
       {
         // Attaching copies the parent's company, account and type key parts into the note. Items
         // stay unlinked when the set has no parent of this type.

@@ -4,8 +4,6 @@ using System.Data.SqlClient;
 using System.Runtime.Serialization;
 using SolraDex.AlyCE.DomainModel;
 using SolraDex.AlyCE.DomainModel.Validations;
-using DatabaseFactory = SolraDex.AlyCE.Dal.DatabaseFactory;
-using Database = SolraDex.AlyCE.Dal.Database;
 using SolraDex.AlyCE.Services.Providers;
 
 

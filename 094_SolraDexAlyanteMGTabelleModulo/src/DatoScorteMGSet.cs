@@ -40,7 +40,7 @@ using System.Runtime.Serialization;
 		}
 	}
 
-		public class DatoScorteMG_Validations
+		public partial class DatoScorteMG_Validations
 	{
 		public DatoScorteMG_Validations() { }
 	}

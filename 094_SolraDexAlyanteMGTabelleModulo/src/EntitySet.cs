@@ -66,6 +66,20 @@ namespace SolraDex.Alyante.MG_TabelleModulo
 		public ClienteFornitoreMGSet(SolraDex.AlyCE.DomainModel.BaseEntity entity ):base(entity)
 		{
 		}
+
+		/// <summary>
+		/// The name of the set in a search request.
+		/// </summary>
+		public const string DataSetName = "ClienteFornitoreMGSet";
+
+		/// <summary>
+		/// The searchable columns of the set, named as the entity's properties.
+		/// </summary>
+		public static class Columns
+		{
+			public static readonly System.Data.DataColumn TipoCf = new System.Data.DataColumn(ClienteFornitoreMG.Informations.TipoCf, typeof(decimal));
+			public static readonly System.Data.DataColumn CodiceCg16 = new System.Data.DataColumn(ClienteFornitoreMG.Informations.CodiceCg16, typeof(int));
+		}
 	}
 	
 	[System.Runtime.Serialization.DataContract()]

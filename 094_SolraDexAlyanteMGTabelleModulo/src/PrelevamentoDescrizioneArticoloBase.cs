@@ -14,5 +14,17 @@ namespace SolraDex.Alyante.MG_TabelleModulo
         /// Il prelevamento viene fatto avendo come mittente una proprietà del caller.
         /// </summary>
         PrelProprieta = 1,
+        /// <summary>
+        /// Dal db: la descrizione dell'articolo (MG87) per opzione e lingua.
+        /// </summary>
+        DaDescrizioneArticolo = PrelDataBase,
+        /// <summary>
+        /// Dalle descrizioni passate dal caller.
+        /// </summary>
+        DaDescrizioni = PrelProprieta,
+        /// <summary>
+        /// Dall'anagrafica articolo: le descrizioni correnti restano come sono.
+        /// </summary>
+        ArticoloMasterAdministrator = 2,
     }
 }

@@ -212,6 +212,16 @@ public interface IVB6ComWrapper : IDisposable
         [NotNull]
         string CollectionKey
     );
+
+    /// <summary>
+    /// Answers the message from inside the COM session (a test of the session).
+    /// </summary>
+    string COMEcho([In] string Message);
+
+    /// <summary>
+    /// Keeps the COM session busy for the given milliseconds (a test of the session).
+    /// </summary>
+    void COMSleep(Int32 Milliseconds);
 }
 
 [ComProgId("FWBO_COMWRAPPER.CLSFW_SBUSACTIONRET")]

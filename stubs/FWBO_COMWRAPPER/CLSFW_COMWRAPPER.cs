@@ -21,6 +21,18 @@ namespace FWBO_COMWRAPPER
         public decimal CodDitta { get; set; }
     }
 
+    /// <summary>
+    /// Stand-in for the licence server's global object Gcls_LICENZE: it always refuses, so no
+    /// special licence is ever "VALIDA" here.
+    /// </summary>
+    public class CLSFW_LICENZE
+    {
+        public string ControllaLicenzeSpeciali(string TipoLicenza)
+        {
+            return "NON VALIDA";
+        }
+    }
+
     [ProgId("FWBO_COMWRAPPER.CLSFW_SBUSACTIONRET")]
     public class CLSFW_SBUSACTIONRET
     {
@@ -82,13 +94,18 @@ namespace FWBO_COMWRAPPER
         }
 
         /// <summary>
-        /// The session's globals: Gcls_DittaCorrente (the company); null for any other name.
+        /// The session's globals: Gcls_DittaCorrente (the company) and Gcls_LICENZE (the licence
+        /// stand-in, which refuses every licence); null for any other name.
         /// </summary>
         public object GetGlobalObject(string GlobalName)
         {
             if (_initialized && String.Equals(GlobalName, "Gcls_DittaCorrente", StringComparison.OrdinalIgnoreCase))
             {
                 return _sessionObjects["ClsDittaCorrente"];
+            }
+            if (_initialized && String.Equals(GlobalName, "Gcls_LICENZE", StringComparison.OrdinalIgnoreCase))
+            {
+                return new CLSFW_LICENZE();
             }
             return null;
         }
@@ -100,6 +117,22 @@ namespace FWBO_COMWRAPPER
                 IsError = true,
                 Message = $"SBUS action {ActionCode} is not available (VB6 business layer not present)",
             };
+        }
+
+        /// <summary>
+        /// Answers the message, as the session's echo test does.
+        /// </summary>
+        public string COMEcho(string Message)
+        {
+            return Message;
+        }
+
+        /// <summary>
+        /// Holds the calling thread for the milliseconds, as the session's sleep test does.
+        /// </summary>
+        public void COMSleep(int Milliseconds)
+        {
+            System.Threading.Thread.Sleep(Math.Max(0, Milliseconds));
         }
 
         public object GetCOMObject(string CollectionKey)

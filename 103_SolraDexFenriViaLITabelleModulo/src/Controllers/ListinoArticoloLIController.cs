@@ -93,7 +93,7 @@ namespace SolraDex.FenriVia.LI_TabelleModulo.Controllers
             {
                 response = ResponseUtils.Serialize(this, dto);
             }
-            response.StatusCode = getByIdResult.StatusCode;
+            response.StatusCode = (HttpStatusCode)getByIdResult.StatusCode;
 
             return response;
         }

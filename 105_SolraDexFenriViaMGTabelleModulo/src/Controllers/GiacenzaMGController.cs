@@ -112,7 +112,7 @@ namespace SolraDex.FenriVia.MG_TabelleModulo.Controllers
 			Debug.Assert(!String.Equals("text/html", response.ContentType, StringComparison.OrdinalIgnoreCase), "!String.Equals('text/html', response.ContentType, Keys.StrComp)");
 
 			// The status code comes from the manager result, not a fixed 200.
-			response.StatusCode = result.StatusCode;
+			response.StatusCode = (Nancy.HttpStatusCode)result.StatusCode;
 
 			return response;
 		}

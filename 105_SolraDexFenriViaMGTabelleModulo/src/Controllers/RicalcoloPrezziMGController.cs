@@ -120,7 +120,7 @@ namespace SolraDex.FenriVia.MG_TabelleModulo.Controllers
 
 			// The status is copied from the result in both branches, so the manager decides the
 			// not-found code.
-			response.StatusCode = result.StatusCode;
+			response.StatusCode = (Nancy.HttpStatusCode)result.StatusCode;
 
 			return response;
 		}

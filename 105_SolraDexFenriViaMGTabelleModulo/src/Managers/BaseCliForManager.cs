@@ -2,7 +2,7 @@ namespace SolraDex.FenriVia.MG_TabelleModulo.Managers
 {
     using System.Collections.Generic;
     using SolraDex.AlyCE.DomainModel;
-    using SolraDex.Alyante.MG_TabelleModulo.ClienteFornitoreMG;
+    using static SolraDex.Alyante.MG_TabelleModulo.ClienteFornitoreMG;
     using SolraDex.AlyCE.Biz;
     using SolraDex.AlyCE.Common;
 

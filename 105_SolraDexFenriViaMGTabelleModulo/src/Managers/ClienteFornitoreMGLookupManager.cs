@@ -2,7 +2,7 @@ namespace SolraDex.FenriVia.MG_TabelleModulo.Managers
 {
     using SolraDex.AlyCE.Services.Managers;
     using SolraDex.Alyante.MG_TabelleModulo;
-    using SolraDex.Alyante.MG_TabelleModulo.ClienteFornitoreMG;
+    using static SolraDex.Alyante.MG_TabelleModulo.ClienteFornitoreMG;
     using SolraDex.FenriVia.MG_TabelleModulo.DTO;
     using SolraDex.AlyCE.DomainModel;
     using SolraDex.AlyCE.Common;

@@ -6,7 +6,7 @@ using SolraDex.AlyCE.Query;
 using SolraDex.AlyCE.Services.Managers;
 using SolraDex.AlyCE.Utilities;
 using SolraDex.Alyante.MG_TabelleModulo;
-using SolraDex.Alyante.MG_TabelleModulo.ClienteFornitoreMG;
+using static SolraDex.Alyante.MG_TabelleModulo.ClienteFornitoreMG;
 using SolraDex.FenriVia.MG_TabelleModulo.DTO;
 namespace SolraDex.FenriVia.MG_TabelleModulo.Managers
 {

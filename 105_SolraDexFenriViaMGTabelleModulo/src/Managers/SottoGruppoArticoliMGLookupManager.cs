@@ -3,7 +3,7 @@ using SolraDex.AlyCE.Query;
 using SolraDex.FenriVia.MG_TabelleModulo.DTO;
 using SolraDex.AlyCE.Query.Parameters;
 using SolraDex.AlyCE.Services.Managers;
-using SolraDex.AlyCE.Services.FrameworkServices;
+using static SolraDex.AlyCE.Services.FrameworkServices;
 using SolraDex.AlyCE.Protocol;
 
 

@@ -15,12 +15,12 @@ namespace SolraDex.FenriVia.MG_TabelleModulo.Profiles
         {
             CreateMap<AnagraficaLottoMG, AnagraficaLottoMGDTO>()
                 .ReverseMap()
-                .BeforeMap((dto, entity) => entity.IsInMapping = true)
+                .BeforeMap((dto, entity) => ((SolraDex.AlyCE.DomainModel.IEntityWithMappingCapabilities)entity).IsInMapping = true)
                 .AfterMap((dto, entity) =>
                 {
                     // The flag is cleared before the relation update, so that step runs outside
                     // the mapping state set in BeforeMap.
-                    entity.IsInMapping = false;
+                    ((SolraDex.AlyCE.DomainModel.IEntityWithMappingCapabilities)entity).IsInMapping = false;
                     UpdateExternalRelations(dto, entity);
                 });
         }

@@ -13,12 +13,12 @@ namespace SolraDex.FenriVia.MG_TabelleModulo.Profiles
             // filled from the transfer object.
             CreateMap<CliForCIGCUPMG, CliForCIGCUPMGDTO>()
                 .ReverseMap()
-                .BeforeMap((dto, entity) => entity.IsInMapping = true)
+                .BeforeMap((dto, entity) => ((SolraDex.AlyCE.DomainModel.IEntityWithMappingCapabilities)entity).IsInMapping = true)
                 .AfterMap((dto, entity) =>
                 {
                     // The flag is reset first, then the external relations are updated from the
                     // transfer object.
-                    entity.IsInMapping = false;
+                    ((SolraDex.AlyCE.DomainModel.IEntityWithMappingCapabilities)entity).IsInMapping = false;
                     UpdateExternalRelations(dto, entity);
                 });
         }

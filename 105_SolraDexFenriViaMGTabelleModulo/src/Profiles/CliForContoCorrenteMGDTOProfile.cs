@@ -13,12 +13,12 @@ namespace SolraDex.FenriVia.MG_TabelleModulo.Profiles
             // entity direction.
             CreateMap<CliForContoCorrenteMG, CliForContoCorrenteMGDTO>()
                 .ReverseMap()
-                .BeforeMap((dto, entity) => entity.IsInMapping = true)
+                .BeforeMap((dto, entity) => ((SolraDex.AlyCE.DomainModel.IEntityWithMappingCapabilities)entity).IsInMapping = true)
                 .AfterMap((dto, entity) =>
                 {
                     // Resetting the flag before UpdateExternalRelations keeps that step outside
                     // the mapping state.
-                    entity.IsInMapping = false;
+                    ((SolraDex.AlyCE.DomainModel.IEntityWithMappingCapabilities)entity).IsInMapping = false;
                     UpdateExternalRelations(dto, entity);
                 });
         }

@@ -13,12 +13,12 @@ namespace SolraDex.FenriVia.MG_TabelleModulo.Profiles
             // object.
             CreateMap<CliForDatiAccompagnamentoMG, CliForDatiAccompagnamentoMGDTO>()
                 .ReverseMap()
-                .BeforeMap((dto, entity) => entity.IsInMapping = true)
+                .BeforeMap((dto, entity) => ((SolraDex.AlyCE.DomainModel.IEntityWithMappingCapabilities)entity).IsInMapping = true)
                 .AfterMap((dto, entity) =>
                 {
                     // The order is required: clear the flag first, then update the external
                     // relations from the transfer object.
-                    entity.IsInMapping = false;
+                    ((SolraDex.AlyCE.DomainModel.IEntityWithMappingCapabilities)entity).IsInMapping = false;
                     UpdateExternalRelations(dto, entity);
                 });
         }

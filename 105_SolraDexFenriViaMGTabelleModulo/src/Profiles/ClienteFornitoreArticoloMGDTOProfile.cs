@@ -13,12 +13,12 @@ namespace SolraDex.FenriVia.MG_TabelleModulo.Profiles
             // entity to a transfer object leaves the flag alone.
             CreateMap<ClienteFornitoreArticoloMG, ClienteFornitoreArticoloMGDTO>()
                 .ReverseMap()
-                .BeforeMap((dto, entity) => entity.IsInMapping = true)
+                .BeforeMap((dto, entity) => ((SolraDex.AlyCE.DomainModel.IEntityWithMappingCapabilities)entity).IsInMapping = true)
                 .AfterMap((dto, entity) =>
                 {
                     // Order matters here. The flag goes false before the external relations are
                     // updated from the transfer object.
-                    entity.IsInMapping = false;
+                    ((SolraDex.AlyCE.DomainModel.IEntityWithMappingCapabilities)entity).IsInMapping = false;
                     UpdateExternalRelations(dto, entity);
                 });
         }

@@ -10,6 +10,8 @@ namespace SolraDex.FenriVia.MG_TabelleModulo.Profiles
     using SolraDex.AlyCE.Services.Common.Profiles;
     using SolraDex.AlyCE.Services.Common.Resolvers;
     using SolraDex.Alyante.MG_TabelleModulo;
+    using SolraDex.Alyante.CO_Extendibility;
+    using AutoMapper;
     using SolraDex.FenriVia.CO_Extendibility.DTO;
     using SolraDex.FenriVia.CO_Extendibility.Resolvers;
     using SolraDex.FenriVia.MG_TabelleModulo.DTO;
@@ -23,6 +25,10 @@ namespace SolraDex.FenriVia.MG_TabelleModulo.Profiles
         private void CustomMappings(AutoMapper.IMappingExpression<ClienteFornitoreMG, ClienteFornitoreMGDTO> expression)
         {
             expression.ForMember(dto => dto.Guid, expr => expr.MapFrom(entity => entity.Guid));
+            // The accounts of the chart of accounts (ContoPdcCG of CG_TabelleModulo) are not in this
+            // build: the two relations stay empty in the DTO.
+            expression.ForMember(dto => dto.ContoMerce, expr => expr.Ignore());
+            expression.ForMember(dto => dto.ContoReso, expr => expr.Ignore());
         }
 
         /// <summary> Configures the custom mappings. </summary>

@@ -13,12 +13,12 @@ namespace SolraDex.FenriVia.MG_TabelleModulo.Profiles
             // IsInMapping.
             CreateMap<CodiceListinoPiuArticoliMG, CodiceListinoPiuArticoliMGDTO>()
                 .ReverseMap()
-                .BeforeMap((dto, entity) => entity.IsInMapping = true)
+                .BeforeMap((dto, entity) => ((SolraDex.AlyCE.DomainModel.IEntityWithMappingCapabilities)entity).IsInMapping = true)
                 .AfterMap((dto, entity) =>
                 {
                     // The flag is cleared before the relation update so that step does not see the
                     // entity as still in mapping.
-                    entity.IsInMapping = false;
+                    ((SolraDex.AlyCE.DomainModel.IEntityWithMappingCapabilities)entity).IsInMapping = false;
                     UpdateExternalRelations(dto, entity);
                 });
         }

@@ -5,6 +5,7 @@ namespace SolraDex.FenriVia.MG_TabelleModulo.Profiles
     using SolraDex.FenriVia.MG_TabelleModulo.DTO;
 	using SolraDex.Alyante.MG_TabelleModulo;
 	using SolraDex.AlyCE.Services.Common.Profiles;
+	using AutoMapper;
 		
 	/// <summary>
 	/// Maps ConfezioneMG entities to ConfezioneMGDTO and back, with the language description set
@@ -20,7 +21,7 @@ namespace SolraDex.FenriVia.MG_TabelleModulo.Profiles
             var dtoToEntityMapping = (ReverseMappingExpression)this.CreateMap<ConfezioneMG, ConfezioneMGDTO>()
             .ReverseMap()
             .BeforeMap((dto, entity) => ((IEntityWithMappingCapabilities)entity).IsInMapping = true)				
-                .ForMember<DescrizioneLinguaMGSet>
+                .ForMember
                     (
                         entity => entity.DescrizioniLingua,
                         expr => expr.ResolveUsing<DescrizioneLinguaMGSetResolver, System.Collections.Generic.IEnumerable<AlyCE.Services.Common.IDTO>>(src => src.DescrizioniLingua)

@@ -4,9 +4,9 @@ using System.Runtime.Serialization;
 using SolraDex.AlyCE;
 using SolraDex.AlyCE.DomainModel;
 using SolraDex.AlyCE.DomainModel.Validations;
-using SolraDex.Belnerix;
+using SolraDex.Alyante;
 
-namespace SolraDex.Belnerix.LI_TabelleModulo
+namespace SolraDex.Alyante.LI_TabelleModulo
 {
 	#region MetadataType authoring class
 	
@@ -950,7 +950,7 @@ namespace SolraDex.Belnerix.LI_TabelleModulo
 		[DataMember]
 		[Mandatory]
 		[ExternalRelation]
-		public SolraDex.Belnerix.MG_TabelleModulo.ArticoloMG ArticoloMG 
+		public SolraDex.Alyante.MG_TabelleModulo.ArticoloMG ArticoloMG 
 		{
 			get { return this._articoloMG; }
 			set {
@@ -986,7 +986,7 @@ namespace SolraDex.Belnerix.LI_TabelleModulo
 		/// <summary>
 		/// Caricamento di ArticoloMG tramite PK
 		/// </summary>
-		public void SetExternal_ArticoloMG_FromKey(SolraDex.Belnerix.MG_TabelleModulo.ArticoloMG.ArticoloMGKey externalKey)
+		public void SetExternal_ArticoloMG_FromKey(SolraDex.Alyante.MG_TabelleModulo.ArticoloMG.ArticoloMGKey externalKey)
 		{
 			// The name passed must stay equal to this property's name and to
 			// Informations.ArticoloMG.
@@ -1402,7 +1402,7 @@ namespace SolraDex.Belnerix.LI_TabelleModulo
 			/// Holds the linked article. Its code and option are copied into the key fields only by
 			/// the ArticoloMG setter.
 			/// </summary>
-			private SolraDex.Belnerix.MG_TabelleModulo.ArticoloMG _articoloMG;
+			private SolraDex.Alyante.MG_TabelleModulo.ArticoloMG _articoloMG;
 		#endregion
 		#endregion
 	}

@@ -3,9 +3,9 @@ using SolraDex.AlyCE.Common;
 using SolraDex.AlyCE.DomainModel;
 using SolraDex.AlyCE.DomainModel.Validations;
 using System.Runtime.Serialization;
-using SolraDex.Belnerix.MG_WMSConnector;
+using SolraDex.Alyante.MG_WMSConnector;
 
-namespace SolraDex.Belnerix.MG_WMSConnector
+namespace SolraDex.Alyante.MG_WMSConnector
 {
 	#region Entity Data Class
 	[DataContract(IsReference = true)]

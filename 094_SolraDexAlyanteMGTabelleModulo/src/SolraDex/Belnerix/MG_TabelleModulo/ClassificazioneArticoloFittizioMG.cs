@@ -3,7 +3,7 @@ using System.ComponentModel.DataAnnotations;
 using System.Runtime.Serialization;
 using SolraDex.AlyCE.DomainModel;
 using SolraDex.AlyCE.DomainModel.Validations;
-namespace SolraDex.Belnerix.MG_TabelleModulo
+namespace SolraDex.Alyante.MG_TabelleModulo
 {
 	/// <summary>
 	/// magazzino magazzino in:classificazioni articolo fittizie

@@ -3,7 +3,7 @@ using System.ComponentModel.DataAnnotations;
 using System.Runtime.Serialization;
 using SolraDex.AlyCE.DomainModel;
 
-namespace SolraDex.Belnerix.MG_TabelleModulo
+namespace SolraDex.Alyante.MG_TabelleModulo
 {
 	/// <summary>
 	/// Serialized as a data contract.

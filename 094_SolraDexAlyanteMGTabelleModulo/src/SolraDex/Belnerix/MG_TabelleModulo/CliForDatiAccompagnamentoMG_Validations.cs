@@ -1,4 +1,4 @@
-namespace SolraDex.Belnerix.MG_TabelleModulo
+namespace SolraDex.Alyante.MG_TabelleModulo
 {
 	/// <summary>
 	/// Holds no rules yet; validation checks belong here.

@@ -8,7 +8,7 @@ using SolraDex.AlyCE.DomainModel.Extensions;
 using System.Runtime.Serialization;
 using SolraDex.AlyCE.DomainModel.Extensions.Serialization;
 
-namespace SolraDex.Belnerix.MG_TabelleModulo
+namespace SolraDex.Alyante.MG_TabelleModulo
 {
   /// <summary>
   /// Entity CliForSaltoPagamentoMG
@@ -323,7 +323,7 @@ namespace SolraDex.Belnerix.MG_TabelleModulo
     public new CliForSaltoPagamentoMGKey CurrentKey { get { return (CliForSaltoPagamentoMGKey)((IEntityWithKey)this).CurrentKey; } }
 
     /// <summary>
-    /// Parent Entity SolraDex.Belnerix.MG_TabelleModulo.CliForClassificazioniMG
+    /// Parent Entity SolraDex.Alyante.MG_TabelleModulo.CliForClassificazioniMG
     /// </summary>
 		[DataMember]
 		public CliForClassificazioniMG Parent 

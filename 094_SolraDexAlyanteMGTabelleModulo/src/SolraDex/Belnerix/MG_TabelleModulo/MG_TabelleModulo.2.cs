@@ -2,18 +2,18 @@ using System.Collections.Generic;
 using System.Runtime.Serialization;
 using SolraDex.AlyCE.DomainModel;
 using SolraDex.AlyCE.MetaData;
-using SolraDex.Belnerix.MG_TabelleModulo;
+using SolraDex.Alyante.MG_TabelleModulo;
 using SolraDex.AlyCE.Biz;
 using SolraDex.AlyCE.Dal.Helpers;
 using SolraDex.AlyCE.Services;
-using SolraDex.Belnerix.CG_TabelleModulo;
-using SolraDex.Belnerix.CO_TabelleModulo;
-using SolraDex.Belnerix.CO_Extendibility;
+using SolraDex.Alyante.CG_TabelleModulo;
+using SolraDex.Alyante.CO_TabelleModulo;
+using SolraDex.Alyante.CO_Extendibility;
 
 
 
 
-namespace SolraDex.Belnerix.MG_TabelleModulo
+namespace SolraDex.Alyante.MG_TabelleModulo
 {
     /// <summary>
     /// The collection of DatoProgressivoMagazzinoPerLottoMG records is marked DataContract so it
@@ -53,7 +53,7 @@ namespace SolraDex.Belnerix.MG_TabelleModulo
 
 
 
-namespace SolraDex.Belnerix.MG_TabelleModulo
+namespace SolraDex.Alyante.MG_TabelleModulo
 {
     /// <summary>
     /// Holds no rules yet; only the parameterless constructor exists.

@@ -1,11 +1,11 @@
-namespace SolraDex.Belnerix.MG_TabelleModulo {
+namespace SolraDex.Alyante.MG_TabelleModulo {
     using SolraDex.AlyCE.DomainModel;
     using System;
     using System.ComponentModel;
     using System.ComponentModel.DataAnnotations;
     using System.Runtime.Serialization;
     using SolraDex.AlyCE.DomainModel.Validations;
-    using SolraDex.Belnerix.CO_Extendibility;
+    using SolraDex.Alyante.CO_Extendibility;
     
     /// <summary>
     /// IsReference preserves object identity during data-contract serialization, so the Parent
@@ -441,15 +441,15 @@ namespace SolraDex.Belnerix.MG_TabelleModulo {
         }
     }
 }
-namespace SolraDex.Belnerix.MG_TabelleModulo {
+namespace SolraDex.Alyante.MG_TabelleModulo {
     using SolraDex.AlyCE.DomainModel;
     using System;
     using System.ComponentModel;
     using System.ComponentModel.DataAnnotations;
     using System.Runtime.Serialization;
     using SolraDex.AlyCE.DomainModel.Validations;
-    using SolraDex.Belnerix.CO_Extendibility;
-    using SolraDex.Belnerix.CO_TabelleModulo;
+    using SolraDex.Alyante.CO_Extendibility;
+    using SolraDex.Alyante.CO_TabelleModulo;
     
     [DataContract(IsReference=true)]
     [MetadataType(typeof(CliForCIGCUPMG_Validations))]

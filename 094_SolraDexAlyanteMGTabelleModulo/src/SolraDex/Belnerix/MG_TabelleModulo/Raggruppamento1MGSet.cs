@@ -1,6 +1,6 @@
 using System.Collections.Generic;
 
-namespace SolraDex.Belnerix.MG_TabelleModulo
+namespace SolraDex.Alyante.MG_TabelleModulo
 {
     //QUESTA CLASSE RAPPRESENTA: Collezione di entità di tipo Raggruppamento1MG
     [System.Runtime.Serialization.DataContractAttribute()]
