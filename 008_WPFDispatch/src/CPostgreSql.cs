@@ -49,6 +49,13 @@ namespace WPF_Dispatch
             }
         }
 
+        /// <summary>Runs a command on the open connection; the number of rows it changed.</summary>
+        public int ExecCommand(string sql)
+        {
+            using (var command = new NpgsqlCommand(sql, Connection))
+                return command.ExecuteNonQuery();
+        }
+
         public void Dispose()
         {
             try

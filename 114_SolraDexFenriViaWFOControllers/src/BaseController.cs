@@ -67,7 +67,7 @@ namespace SolraDex.FenriVia.WFO.Controllers
             }
 
             Response result = (Response)response.Content;
-            result.StatusCode = response.Status;
+            result.StatusCode = (Nancy.HttpStatusCode)response.Status;
             result.ContentType = response.ContentType;
 
             return result;
@@ -103,7 +103,7 @@ namespace SolraDex.FenriVia.WFO.Controllers
             }
 
             Response result = (Response)response.Content;
-            result.StatusCode = response.Status;
+            result.StatusCode = (Nancy.HttpStatusCode)response.Status;
             result.ContentType = response.ContentType;
 
             return result;

@@ -1,4 +1,5 @@
 using Nancy;
+using Nancy.Extensions;
 using Newtonsoft.Json;
 using Newtonsoft.Json.Linq;
 using System;

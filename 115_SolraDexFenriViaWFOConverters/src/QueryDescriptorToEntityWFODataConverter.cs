@@ -97,7 +97,7 @@ namespace SolraDex.FenriVia.WFO.Converters
                 xField = new XElement(currentKey, currentValue);
                 xValues.Add(xField);
             }
-            var addedEntities = new RelationDescriptorCollection();
+            IRelationDescriptorCollection addedEntities = new RelationDescriptorCollection();
             var rootEntityDescr = query.Root.EntityDescriptor;
             foreach (var select in query.SelectList)
             {
@@ -302,9 +302,9 @@ namespace SolraDex.FenriVia.WFO.Converters
 
         private void CreateRowsSection(XElement xEntity, QueryDescriptor query, QueryResult result, BaseKey key, EntityWFOConvertionInformations entityInfos)
         {
-            var relationDescrCollection = new RelationDescriptorCollection();
-            var relExternalManaged1 = new RelationDescriptorCollection();
-            var relExternalManaged2 = new RelationDescriptorCollection();
+            IRelationDescriptorCollection relationDescrCollection = new RelationDescriptorCollection();
+            IRelationDescriptorCollection relExternalManaged1 = new RelationDescriptorCollection();
+            IRelationDescriptorCollection relExternalManaged2 = new RelationDescriptorCollection();
             //PRIMO CICLO: cerco le relazioni figlie, multiple, in modo da poter trovare l'entità da inserire nei nodi ROWS
             var entity = query.Root.EntityDescriptor;
             foreach (var column in query.SelectList)

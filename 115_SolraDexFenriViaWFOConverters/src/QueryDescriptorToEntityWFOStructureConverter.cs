@@ -346,8 +346,8 @@ namespace SolraDex.FenriVia.WFO.Converters
         {
             // rels tracks the to-many relations that already have a block, and relExternals tracks
             // the referenced entities already emitted as columns.
-            var rels = new RelationDescriptorCollection();
-            var relExternals = new RelationDescriptorCollection();
+            IRelationDescriptorCollection rels = new RelationDescriptorCollection();
+            IRelationDescriptorCollection relExternals = new RelationDescriptorCollection();
             var principalEntityDescriptor = query.Root.EntityDescriptor;
 
             var xRows = new XElement("ROWS");

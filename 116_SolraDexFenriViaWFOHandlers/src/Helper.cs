@@ -190,10 +190,10 @@ namespace SolraDex.FenriVia.WFO.Handlers
                 throw new ArgumentNullException("request", "request.Params null");
             }
 
-            string jsonData = Helpers.TakeParam(request, "chiaveEntitaPadre", throwIfNotFound: false);
+            string jsonData = Helpers.TakeParam(request, "chiaveEntitaPadre", mandatory: false);
             if (string.IsNullOrEmpty(jsonData))
             {
-                jsonData = Helpers.TakeParam(request, "chiaveEntita", throwIfNotFound: false);
+                jsonData = Helpers.TakeParam(request, "chiaveEntita", mandatory: false);
             }
 
             if (string.IsNullOrEmpty(jsonData))
@@ -248,7 +248,7 @@ namespace SolraDex.FenriVia.WFO.Handlers
                 throw new ArgumentNullException("request", "request.Params null");
             }
 
-            string xml = Helpers.TakeParam(request, "xmlEntita", throwIfNotFound: false);
+            string xml = Helpers.TakeParam(request, "xmlEntita", mandatory: false);
             if (string.IsNullOrEmpty(xml))
             {
                 string msg = string.Format("xml '{0}' found, but value 'null'", "xmlEntita");

@@ -25,6 +25,7 @@ namespace SolraDex.AlyCE.Presentation.SmartClient.Metadata.Properties { }
 namespace SolraDex.AlyCE.Presentation.SmartClient.UIApplication { }
 namespace SolraDex.AlyCE.Presentation.SmartFramework { }
 namespace SolraDex.AlyCE.Presentation.SmartFramework.MVP { }
+namespace SolraDex.AlyCE.Presentation.WPF.Support { }
 namespace SolraDex.AlyCE.Presentation.ViewTemplates { }
 namespace SolraDex.AlyCE.Services.Contracts.DTO { }
 namespace SolraDex.AlyCE.Tools.Containers { }

@@ -14,22 +14,26 @@ namespace SolraDex.FenriVia.WFO.Shared
     }
 
     /// <summary>
-    /// What a WFO handler answers: the HTTP status, the content (a Nancy Response) and its content type.
+    /// What a WFO handler answers: the HTTP status, the content (the text of the body, which the
+    /// controllers turn into a Nancy Response) and its content type.
     /// </summary>
     public interface IResponse
     {
         System.Net.HttpStatusCode Status { get; }
 
-        object Content { get; }
+        string Content { get; }
 
         string ContentType { get; }
     }
 
     /// <summary>
-    /// Handles an application event in the background, after the HTTP call has been answered.
+    /// Handles an application event in the background, after the HTTP call has been answered;
+    /// CanHandleEvent checks the request first and gives the answer of the HTTP call.
     /// </summary>
     public interface IAsyncHandleEvent
     {
+        IResponse CanHandleEvent(IRequest request);
+
         Task HandleEventAsync(IRequest request);
     }
 

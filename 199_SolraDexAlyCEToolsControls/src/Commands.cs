@@ -54,5 +54,10 @@ namespace SolraDex.AlyCE.Presentation.Commands
             : base(execute, canExecute)
         {
         }
+
+        public OldDelegateCommand(Action execute, Func<bool> canExecute = null)
+            : base(execute, canExecute)
+        {
+        }
     }
 }

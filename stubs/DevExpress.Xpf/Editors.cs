@@ -55,4 +55,10 @@ namespace DevExpress.Xpf.LayoutControl
     {
         public object Label { get; set; }
     }
+
+    /// <summary>A group of layout items, stacked vertically or horizontally, with an optional header.</summary>
+    public class LayoutGroup : StackPanel
+    {
+        public object Header { get; set; }
+    }
 }

@@ -146,6 +146,7 @@ namespace DevExpress.Xpf.Grid
         public bool IsSynchronizedWithCurrentItem { get; set; }
         public bool AllowEditing { get; set; } = true;
         public int FocusedRowHandle { get; set; }
+        public object FocusedRow { get; set; }
         public event CancelRoutedEventHandler BeforeLayoutRefresh;
     }
 

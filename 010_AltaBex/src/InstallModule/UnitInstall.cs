@@ -1,4 +1,5 @@
-using static CSettaggi;
+using static WPF_Dispatch.CSettaggi;
+using WPF_Dispatch;
 using Microsoft.Win32;
 
 using Newtonsoft.Json;

@@ -11,6 +11,7 @@ using WPFSpark;
 using AltaBex.Dispatcher;
 using AltaBex.rpt;
 using AltaBex.Utilities;
+using WPF_Dispatch;
 
 namespace AltaBex.TestModule
 {
@@ -150,7 +151,7 @@ namespace AltaBex.TestModule
         /// </summary>
         public static Exception StartSession()
         {
-            string[] credentials = CSettaggi.Settaggi.rdpPWD.Split('@');
+            string[] credentials = CSettaggi.Settaggi.RdpPWD.Split('@');
             Process p = new Process
             {
                 StartInfo =
@@ -183,7 +184,7 @@ namespace AltaBex.TestModule
                     PingTimeout = TimeSpan.FromMilliseconds(30000),
                     SubProtocols = new[] { "websocket" }
                 };
-                using (var listener = new ApdProxyListener(ipEndPoint, options))
+                using (var listener = new ApdProxyListener(ipEndPoint, options, null))
                 {
                     listener.OnConnect += async skc =>
                     {

@@ -1,3 +1,5 @@
+using WPF_Dispatch;
+
 namespace AltaBex.rpt
 {
     

@@ -38,6 +38,12 @@ namespace SolraDex.AlyCE.MetaData.Descriptors
         TablePerClass = TPT,
         Vertical = TPT,
         Table = TPT,
+
+        // The names the descriptor editor (130) uses: an entity outside any hierarchy, which can
+        // be the base of derived entities, and the root of a table-per-hierarchy family.
+        Base = None,
+        Derived = None,
+        WithFather = TPH,
     }
 
     /// <summary>

@@ -7,6 +7,8 @@ using System.Windows;
 using SolraDex.AlyCE.DescriptorsConfigurator.Helpers;
 using SolraDex.AlyCE.DescriptorsConfigurator.Localizations;
 using SolraDex.AlyCE.MetaData.Descriptors;
+using PropertyDescriptor = SolraDex.AlyCE.MetaData.Descriptors.PropertyDescriptor;
+using PropertyDescriptorCollection = SolraDex.AlyCE.MetaData.Descriptors.PropertyDescriptorCollection;
 using SolraDex.AlyCE.Presentation.Commands;
 using SolraDex.AlyCE.Tools.Controls.ViewModels;
 using SolraDex.AlyCE.MetaData;
@@ -539,7 +541,7 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.ViewModels
                 // Parent key properties are copied in Order sequence as keys of the new dependent,
                 // mapped to a table named after it. CopyProperty with isKey true makes them
                 // non-nullable DB keys.
-                foreach (PropertyDescriptor parentKeyProp in _entityDescriptor.Properties.Where(P => P.IsKey).OrderBy(P => P.Order))
+                foreach (PropertyDescriptor parentKeyProp in _entityDescriptor.Properties.Where<PropertyDescriptor>(P => P.IsKey).OrderBy(P => P.Order))
                 {
                     PropertyDescriptor newProp = new PropertyDescriptor();
                     CopyProperty(parentKeyProp, newProp, dependentEntityName, true);
@@ -569,7 +571,7 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.ViewModels
             // entity is reused. The name match ignores case and surrounding spaces. When none
             // exists, a non-key, nullable copy mapped to this entity's table is added. keyPropColl
             // keeps the dependent's key order.
-            foreach (PropertyDescriptor localKeyProp in dependentEntity.Properties.Where(P => P.IsKey).OrderBy(P => P.Order))
+            foreach (PropertyDescriptor localKeyProp in dependentEntity.Properties.Where<PropertyDescriptor>(P => P.IsKey).OrderBy(P => P.Order))
             {
                 var tempProp = FindPropertyByName(localKeyProp.PropertyName);
                 if (tempProp == null)

@@ -11,6 +11,8 @@ using SolraDex.AlyCE.DescriptorsConfigurator.Localizations;
 using SolraDex.AlyCE.DescriptorsConfigurator.Views;
 using SolraDex.AlyCE.MetaData;
 using SolraDex.AlyCE.MetaData.Descriptors;
+using PropertyDescriptor = SolraDex.AlyCE.MetaData.Descriptors.PropertyDescriptor;
+using PropertyDescriptorCollection = SolraDex.AlyCE.MetaData.Descriptors.PropertyDescriptorCollection;
 using SolraDex.AlyCE.MetaData.DescriptorsProvider;
 using SolraDex.AlyCE.Presentation.Commands;
 using SolraDex.AlyCE.Shared.Utils;
@@ -453,8 +455,8 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.ViewModels
         /// Rebuilds the whole tree from the descriptors, so every node object is replaced and
         /// earlier node references no longer belong to BizPropertiesTree. The biz node gets ID 1
         /// with parent 0, and the root entity gets ID 2. The TreeSelectedItem setter relies on
-        /// parent 0 marking the first level. Derived entities are not walked, only dependents of
-        /// internal relations. Example: a root entity with two properties and no relations gives
+        /// parent 0 marking the first level. Dependents of internal relations and derived entities
+        /// are walked. Example: a root entity with two properties and no relations gives
         /// IDs 1 to 7, with the properties at 6 and 7. BizDescriptor and EntityRoot must be
         /// non-null.
         /// </summary>
@@ -472,7 +474,8 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.ViewModels
         }
         /// <summary>
         /// Adds the three group nodes of an entity, then its properties, its internal relations
-        /// (each followed by its dependent entity's subtree) and its external relations. IDs come
+        /// (each followed by its dependent entity's subtree), its external relations and its derived
+        /// entities (each with its own subtree). IDs come
         /// from the shared counter, so they are unique and follow insertion order. Properties and
         /// ExternalRelations are read without a null check and must be non-null; InternalRelations
         /// may be null.
@@ -521,6 +524,14 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.ViewModels
             {
                 _bizPropertiesTree.Add(new EntitiesTreeNode(index++, externalRelation, precFather, relation.PrincipalNavigationPropertyName, relation, EntityTreeNodeType.EntityExternalRelation));
             }
+            if (entity.DerivedEntities != null)
+            {
+                foreach (EntityDescriptor derivedEntity in entity.DerivedEntities)
+                {
+                    _bizPropertiesTree.Add(new EntitiesTreeNode(index++, precFather, index - 1, derivedEntity.EntityName, derivedEntity, EntityTreeNodeType.Entity));
+                    InsertRecursiveEntitiesInTree(ref index, index - 1, derivedEntity);
+                }
+            }
         }
         /// <summary>
         /// Deletion matches by entity name, so the first entity with that name found below
@@ -568,7 +579,7 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.ViewModels
             }
             if (entityStart.InternalRelations != null)
             {
-                var relToDelete = entityStart.InternalRelations.FirstOrDefault(X => X.DependentEntityDescriptor.EntityName == entityNameToFind);
+                var relToDelete = entityStart.InternalRelations.FirstOrDefault<RelationDescriptor>(X => X.DependentEntityDescriptor.EntityName == entityNameToFind);
                 if (relToDelete != null)
                 {
                     entityStart.InternalRelations.Remove(relToDelete);
@@ -724,7 +735,7 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.ViewModels
                     Type = RelationPropertyInfoViewModel.Relation_Type.Internal
                 });
                 //Create the principal properties
-                foreach (PropertyDescriptor prop in principalEntity.Properties.Where(P => P.IsKey).OrderBy(P => P.Order))
+                foreach (PropertyDescriptor prop in principalEntity.Properties.Where<PropertyDescriptor>(P => P.IsKey).OrderBy(P => P.Order))
                 {
                     // Each key of the principal, in Order, becomes a key column of the dependent's
                     // table, which is named after the dependent entity.
@@ -1002,7 +1013,7 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.ViewModels
             EntityDescriptor principalEntity = _selectedEntityNode.Entity as EntityDescriptor;
             PropertyDescriptorCollection propertyCollection = new PropertyDescriptorCollection();
 
-            foreach (PropertyDescriptor prop in dependentEntity.Properties.Where(P => P.IsKey).OrderBy(P => P.Order))
+            foreach (PropertyDescriptor prop in dependentEntity.Properties.Where<PropertyDescriptor>(P => P.IsKey).OrderBy(P => P.Order))
             {
                 PropertyDescriptor principalProperty = FindPropertyByName(prop.PropertyName, principalEntity);
                 if (principalProperty == null)

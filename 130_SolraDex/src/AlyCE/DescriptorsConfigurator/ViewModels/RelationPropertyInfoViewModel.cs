@@ -343,7 +343,7 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.ViewModels
         _relationDescriptor = value;
         // A new descriptor reloads its levels at once. Clearing the descriptor clears the level
         // list.
-        if (value == null) AvailableDLevels = null; else AsyncHelpers.RunSync(() => LoadRelatedDLevels());
+        if (value == null) AvailableDLevels = null; else AsyncHelper.RunSync(() => LoadRelatedDLevels());
         OnPropertyChanged("SelectedDependantEntityName");
         OnPropertyChanged("PrincipalNavigationPropertyName");
         OnPropertyChanged("RelationDescriptor");

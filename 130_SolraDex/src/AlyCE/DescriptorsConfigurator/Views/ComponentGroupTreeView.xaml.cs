@@ -1,4 +1,5 @@
 using DevExpress.Xpf.Core;
+using DevExpress.Xpf.Grid;
 using System.Windows;
 using System.Windows.Controls;
 using System;

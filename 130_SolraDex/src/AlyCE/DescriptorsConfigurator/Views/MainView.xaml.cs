@@ -1,5 +1,6 @@
 using System;
 using System.Windows;
+using SolraDex.AlyCE.DescriptorsConfigurator.Helpers;
 using SolraDex.AlyCE.DescriptorsConfigurator.Localizations;
 using SolraDex.AlyCE.DescriptorsConfigurator.ViewModels;
 using SolraDex.AlyCE.DescriptorsConfigurator.Views.Dialogs;
