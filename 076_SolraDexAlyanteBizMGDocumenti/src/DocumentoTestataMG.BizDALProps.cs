@@ -276,9 +276,7 @@ and DATAINIZIOVALIDITA <= @data and DATAFINEVALIDITA >= @data";
 
                 var par2 = cmd.CreateParameter();
                 par2.ParameterName = "@tipocf";
-                // The type parameter takes the same CliFor value as the customer/supplier code
-                // parameter below.
-                par2.Value = doc.ClienteFornitoreMG.CliFor;
+                par2.Value = doc.ClienteFornitoreMG.TipoCf;
                 cmd.Parameters.Add(par2);
 
                 var par3 = cmd.CreateParameter();

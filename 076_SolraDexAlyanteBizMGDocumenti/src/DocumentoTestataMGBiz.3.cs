@@ -211,7 +211,7 @@ namespace SolraDex.Alyante.Biz.MG_Documenti
                 }
                 if (modifiedProperties.Contains("Vettore2Mg14"))
                 {
-                    boDoc.CambiaDocDatiAccVettore1(datiAccompagnamento.Vettore2Mg14);
+                    boDoc.CambiaDocDatiAccVettore2(datiAccompagnamento.Vettore2Mg14);
                 }
                 if (modifiedProperties.Contains("CodAspettoMg99"))
                 {

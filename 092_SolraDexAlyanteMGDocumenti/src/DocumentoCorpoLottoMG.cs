@@ -17,7 +17,7 @@ namespace SolraDex.Alyante.MG_Documenti
 	/// UM: Lotto che movimenta il magazzino, discende da righe documenti aventi articolo gestito a lotti
 	/// </summary>
 	[DataContract(IsReference=true), MetadataType(typeof(DocumentoCorpoLottoMG_Validations))]
-	public class DocumentoCorpoLottoMG : BaseEntity, IEntityWithTypedKey<DocumentoCorpoLottoMG.DocumentoCorpoLottoMGKey>
+	public partial class DocumentoCorpoLottoMG : BaseEntity, IEntityWithTypedKey<DocumentoCorpoLottoMG.DocumentoCorpoLottoMGKey>
 	{
 
 

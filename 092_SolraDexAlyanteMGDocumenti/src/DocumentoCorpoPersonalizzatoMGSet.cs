@@ -49,7 +49,7 @@ namespace SolraDex.Alyante.MG_Documenti
 		{
 			// The cast yields null when the set has no parent or was built from a BaseEntity that
 			// is not a DocumentoCorpoMG.
-			DocumentoCorpoMG parentEntityTyped = this.ParentEntity as DocumentoCorpoMG;
+			DocumentoCorpoMG parentEntityTyped = ((IEntityCollection)this).ParentEntity as DocumentoCorpoMG;
 
 			// Without a typed parent, the item keeps whatever Parent it already had rather than
 			// being cleared.

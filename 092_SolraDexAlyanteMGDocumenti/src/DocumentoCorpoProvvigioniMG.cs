@@ -19,7 +19,7 @@ namespace SolraDex.Alyante.MG_Documenti
 	/// </summary>
 	[DataContract(IsReference=true)]
 	[MetadataType(typeof(DocumentoCorpoProvvigioniMG_Validations))]	
-	public class DocumentoCorpoProvvigioniMG : BaseEntity, IEntityWithTypedKey<DocumentoCorpoProvvigioniMG.DocumentoCorpoProvvigioniMGKey>
+	public partial class DocumentoCorpoProvvigioniMG : BaseEntity, IEntityWithTypedKey<DocumentoCorpoProvvigioniMG.DocumentoCorpoProvvigioniMGKey>
 	{
 		#region Entity Metadata
 		/// <summary>

@@ -13,7 +13,7 @@ namespace SolraDex.Alyante.MG_Documenti
 	/// </summary>
 	[System.Runtime.Serialization.DataContractAttribute(IsReference=true)]
 	[MetadataType(typeof(DocumentoCorpoRiferimentoMG_Validations))]
-	public class DocumentoCorpoRiferimentoMG : BaseEntity, IEntityWithTypedKey<DocumentoCorpoRiferimentoMG.DocumentoCorpoRiferimentoMGKey>
+	public partial class DocumentoCorpoRiferimentoMG : BaseEntity, IEntityWithTypedKey<DocumentoCorpoRiferimentoMG.DocumentoCorpoRiferimentoMGKey>
 	{
 		/// <summary>
 		/// Property names passed to OnPropertyChanging and OnPropertyChanged. Each must match its

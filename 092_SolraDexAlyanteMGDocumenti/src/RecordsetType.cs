@@ -71,6 +71,33 @@ namespace SolraDex.Alyante.MG_Documenti
         RstDocTotaliVert = 55,
         RstArticoliConGiacenzaNegativa = 56,
         RstArticoliConBloccoStatiArt = 57,
-        RstImpDocOrigine = 58
+        RstImpDocOrigine = 58,
+
+        // The names the document biz (076) and web module (104) use for the same recordsets: each
+        // stands for the recordset of the table whose fields it is used with.
+        Testata = RstDocTestata,
+        DocDO11 = RstDocTestata,
+        DO12_DOCTESTARIF = RstDocTestaRif,
+        Totali = RstDocTotali,
+        DatiAccomp = RstDocDatiAcc,
+        DO17_DOCTESTA_AGG036 = RstDocTestaPers,
+        TestataOrdini = RstDocTesOrd,
+        DO20_DOCTESTAEST = RstDocTestaEst,
+        TestataProvvigioni = RstDocTestaProv,
+        DatiRateiRiscontiVariazioni = RstDocTestaRatei,
+        DatiProgetto = RstDocTestaProge,
+        DocAgenti = RstDocTesAgenti,
+        DocumentoCorpo = RstDocCorpo,
+        CorpoDocumento = RstDocCorpo,
+        RigaRivalsaInailCasPre = RstDocCorpo,
+        DocCorpo = RstDocCorpoOrd,
+        RecordsetkeyDocumentoCorpoProv = RstDocCorpoProv,
+        DocumentoCorpoRif = RstDocCorpoRif,
+        RigaPersonalizzata = RstDocCorpoPers,
+        RigaEstesa = RstDocCorpoEst,
+        DocCorpoProge = RstDocCorpoProge,
+        DocCorpoRatei = RstDocCorpoRatei,
+        DocumentoCorpoLot = RstDocCorpoLot,
+        DocCorpoCoin = RstDocCorpoCoin
     }
 }

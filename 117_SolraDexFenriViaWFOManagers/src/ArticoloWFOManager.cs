@@ -116,7 +116,7 @@ namespace SolraDex.FenriVia.WFO.Managers
             }
 
             var codiceArticoloMG = entity.XPathSelectElement(XpathCodArt).Value;
-            var company = this.PublicSession.UserConfiguration.CompanyCode;
+            var company = this.Session.UserConfiguration.CompanyCode;
             // The company code must parse as a decimal; the item code is used as text, unlike the
             // integer customer code.
             var key = new ArticoloMG.ArticoloMGKey { Ditta = decimal.Parse(company), CodiceArticoloMG = codiceArticoloMG };

@@ -107,9 +107,9 @@ namespace SolraDex.FenriVia.WFO.Managers
             var biz = new SolraDex.AlyCE.Biz.BizFactory().CreateBiz<IClienteFornitoreMGBiz>();
             // The business object's own setting is overwritten only when this manager has a value,
             // so a null here leaves the default in place.
-            if (this.CheckExternalTransaction.HasValue)
+            if (((SolraDex.AlyCE.Biz.IWithTransactionManagement)this).CheckExternalTransaction.HasValue)
             {
-                biz.CheckExternalTransaction = this.CheckExternalTransaction;
+                biz.CheckExternalTransaction = ((SolraDex.AlyCE.Biz.IWithTransactionManagement)this).CheckExternalTransaction;
             }
 
             // A literal JSON null deserializes to null and is rejected below, while an empty
@@ -129,7 +129,7 @@ namespace SolraDex.FenriVia.WFO.Managers
             // The code must parse as a 32-bit integer; a missing key element throws a null
             // reference and non-numeric text throws a format error.
             var clienteCodice = Convert.ToInt32(entity.XPathSelectElement(XpathClienteCodice).Value);
-            var company = this.PublicSession.UserConfiguration.CompanyCode;
+            var company = this.Session.UserConfiguration.CompanyCode;
             // The company code must be a decimal string. For example, company "1", code 42 and
             // TipoCF 0 read customer 42 of company 1.
             var key = new ClienteFornitoreMG.ClienteFornitoreMGKey { DittaCg18 = decimal.Parse(company), CliFor = clienteCodice, TipoCf = this.TipoCF };
@@ -287,8 +287,8 @@ namespace SolraDex.FenriVia.WFO.Managers
                     // marker.
                     this.SaveResponse(
                         entity: entity,
-                        azione: azione,
-                        response: string.Format("{{\"servicename\":\"{0}\", \"idknos\": \"{1}\", \"xmlEntita\":\"<![CDATA[{2}]]>\", \"errorMessage\": \"{3}\"}}", ServicePublishDMS, idknos, HttpUtility.HtmlEncode(entity.ToStringWithDeclaration()), errorMsg));
+                        actionName: azione,
+                        serializedData: string.Format("{{\"servicename\":\"{0}\", \"idknos\": \"{1}\", \"xmlEntita\":\"<![CDATA[{2}]]>\", \"errorMessage\": \"{3}\"}}", ServicePublishDMS, idknos, HttpUtility.HtmlEncode(entity.ToStringWithDeclaration()), errorMsg));
                     break;
                 // Unknown actions are logged and ignored rather than rejected.
                 default:
@@ -369,7 +369,7 @@ namespace SolraDex.FenriVia.WFO.Managers
             this.HandleAggiorna(entity, jsonModifiedProperties);
 
             var clienteCodice = Convert.ToInt32(entity.XPathSelectElement(XpathClienteCodice).Value);
-            var company = this.PublicSession.UserConfiguration.CompanyCode;
+            var company = this.Session.UserConfiguration.CompanyCode;
             var key = new ClienteFornitoreMG.ClienteFornitoreMGKey { DittaCg18 = decimal.Parse(company), CliFor = clienteCodice, TipoCf = this.TipoCF };
 
 
@@ -383,8 +383,8 @@ namespace SolraDex.FenriVia.WFO.Managers
 
             SaveResponse(
                 entity: entity,
-                azione: ServiceSetStato,
-                response: string.Format("{{\"servicename\":\"{0}\", \"idstatoupdated\": \"{1}\", \"xmlEntita\":\"<![CDATA[{2}]]>\"}}", ServiceSetStato, newLocalStatus, HttpUtility.HtmlEncode(entity.ToStringWithDeclaration())));
+                actionName: ServiceSetStato,
+                serializedData: string.Format("{{\"servicename\":\"{0}\", \"idstatoupdated\": \"{1}\", \"xmlEntita\":\"<![CDATA[{2}]]>\"}}", ServiceSetStato, newLocalStatus, HttpUtility.HtmlEncode(entity.ToStringWithDeclaration())));
         }
         #endregion
     }

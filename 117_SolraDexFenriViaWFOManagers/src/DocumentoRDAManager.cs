@@ -1,6 +1,4 @@
 using System.Security.Claims;
-using SolraDex.Alyante.MG_Documenti.BizFacade;
-using SolraDex.FenriVia.WFO.Common.Application;
 using SolraDex.FenriVia.WFO.Converters;
 using SolraDex.AlyCE.Biz.Query;
 using SolraDex.AlyCE.Common.Authentication;
@@ -13,7 +11,6 @@ using SolraDex.AlyCE.MetaData.Descriptors;
 using SolraDex.AlyCE.MetaData.DescriptorsProvider;
 using SolraDex.AlyCE.Query;
 using SolraDex.AlyCE.Query.Descriptor;
-using SolraDex.AlyCE.Query.Translators;
 using SolraDex.AlyCE.Services;
 using SolraDex.AlyCE.Shared.Contracts.DomainModel;
 using SolraDex.AlyCE.Shared.Environments;

@@ -40,8 +40,8 @@ namespace SolraDex.FenriVia.MG_Documenti.Controllers
                     NotifyResult result = pms.Manager.CheckLicense();
                     return (Response)result.Content;
                 },
-                routeSpec:string.Format("{{._op={0}?}}",CheckLicense),
-                predicate: ctx =>
+                pattern:string.Format("{{._op={0}?}}",CheckLicense),
+                condition: ctx =>
                     {
                         dynamic urlVariables = ctx.Request.Query;
                         var op = RequestUtils.TryGetDynamicValue<string>(urlVariables, "_op");

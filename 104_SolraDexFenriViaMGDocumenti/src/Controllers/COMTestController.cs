@@ -6,7 +6,7 @@ namespace SolraDex.FenriVia.MG_Documenti.Controllers
     using AlyCE.Services.Common.Exceptions;
     using AlyCE.Services.Controllers;
     using AlyCE.Services.Extensibility;
-    using Biz;
+    using AlyCE.Biz;
     using Nancy;
 
     /// <summary>
@@ -124,7 +124,7 @@ namespace SolraDex.FenriVia.MG_Documenti.Controllers
                         biz.Initialize(new Alyante.MG_Documenti.DocumentoServiceConfigurations(1, "CLI-DDT"));
                         // The steps run in the order the document service expects: header,
                         // customer, row type, article, price, quantity, then save.
-                        biz.AddNewDocTestata(richiediConferma: false, salvaImmediatamente: true, attivaClienti: true);
+                        biz.AddNewDocTestata(false, true, true);
                         // ReSharper disable once RedundantCast
                         biz.CambiaDocTestataCliFor((object)1, true, false, true, true);
                         biz.SetFieldValue(Alyante.MG_Documenti.RecordsetType.RigaRivalsaInailCasPre, "DO30_INDTIPORIGA", 0);

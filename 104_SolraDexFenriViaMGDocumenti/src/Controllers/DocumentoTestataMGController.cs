@@ -71,7 +71,7 @@ namespace SolraDex.FenriVia.MG_Documenti.Controllers
                 {
                     // The id is taken from the URL first and only looked up in the posted form
                     // when the URL gives none or an empty one.
-                    var id = (string)pms.UrlVariables[key];
+                    var id = (string)((dynamic)pms.UrlVariables)[key];
                     if (string.IsNullOrEmpty(id))
                     {
                         var form = (IDictionary<string, object>)this.Request.Form;
@@ -100,11 +100,11 @@ namespace SolraDex.FenriVia.MG_Documenti.Controllers
                     // decides the HTTP outcome.
                     Response response = (Response)r.Content;
                     response.ContentType = r.ContentType;
-                    response.StatusCode = r.StatusCode;
+                    response.StatusCode = (HttpStatusCode)r.StatusCode;
                     return response;
                 },
-                routeSpec: string.Format("{{{0}?}}", key),
-                predicate: ctx =>
+                pattern: string.Format("{{{0}?}}", key),
+                condition: ctx =>
                     {
                         dynamic urlVariables = ctx.Request.Query;
                         var urlOp = RequestUtils.TryGetDynamicValue<string>(urlVariables, "_op");

@@ -19,6 +19,7 @@ using SolraDex.AlyCE.Services.Common.Logging;
 using SolraDex.AlyCE.Query.Table;
 using SolraDex.AlyCE.Services;
 using SolraDex.AlyCE.Common.Authentication;
+using SolraDex.AlyCE.Protocol;
 
 namespace SolraDex.FenriVia.MG_Documenti.Managers
 {

@@ -88,7 +88,7 @@ namespace SolraDex.AlyCE.Query
 
         public QueryDescriptorParams Parameters { get; set; }
 
-        StringBuilder IQueryDescriptorCustom.SqlSelect
+        public StringBuilder SqlSelect
         {
             get { return _sqlSelect; }
             set

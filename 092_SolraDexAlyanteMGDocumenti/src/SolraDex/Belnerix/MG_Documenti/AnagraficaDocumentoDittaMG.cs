@@ -4,9 +4,9 @@ using System.ComponentModel.DataAnnotations;
 using System.Runtime.Serialization;
 using SolraDex.AlyCE.DomainModel;
 using SolraDex.AlyCE.DomainModel.Validations;
-using SolraDex.Belnerix.MG_Documenti.Contracts;
+using SolraDex.Alyante.MG_Documenti.Contracts;
 
-namespace SolraDex.Belnerix.MG_Documenti
+namespace SolraDex.Alyante.MG_Documenti
 {
 
     /// <summary>

@@ -4,7 +4,7 @@ using System.ComponentModel.DataAnnotations;
 using SolraDex.AlyCE.DomainModel;
 using SolraDex.AlyCE.DomainModel.Validations;
 
-namespace SolraDex.Belnerix.MG_Documenti
+namespace SolraDex.Alyante.MG_Documenti
 {
 	/// <summary>
 	/// Class represents a DocumentoCorpoEsteso entity.
