@@ -4,6 +4,7 @@ using System.Linq;
 using FWBO_LibSrv;
 using QUARINIA;
 using SolraDex.Interceptor.BaseLibrary;
+using Wfo.Tests;
 using Xunit;
 
 [assembly: CollectionBehavior(DisableTestParallelization = true)]

@@ -1,6 +1,7 @@
 Imports System.Reflection
 Imports System.Threading
 Imports Monitor.Tests
+Imports Wfo.Tests
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 

@@ -1,4 +1,5 @@
 Imports Monitor.Tests
+Imports Wfo.Tests
 Imports JalvotroMonitorEvent
 
 ''' <summary>The monitor console (050, JalvotroMonitorEvent.exe), on the settings of its services.</summary>

@@ -1,4 +1,5 @@
 Imports Monitor.Tests
+Imports Wfo.Tests
 
 ''' <summary>
 ''' The monitor service (051, JalvotroMonitorEventService.exe) and the Dramelia service (038,

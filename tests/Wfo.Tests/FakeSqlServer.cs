@@ -300,6 +300,7 @@ namespace Wfo.Tests
             else if (type == typeof(double)) { w.Byte(0x6D); w.Byte(8); }
             else if (type == typeof(DateTime)) { w.Byte(0x6F); w.Byte(8); }
             else if (type == typeof(decimal)) { w.Byte(0x6A); w.Byte(17); w.Byte(38); w.Byte((byte)Scale(values)); }
+            else if (type == typeof(Guid)) { w.Byte(0x24); w.Byte(16); }
             else throw new NotSupportedException(type.Name);
         }
 
@@ -319,6 +320,7 @@ namespace Wfo.Tests
             else if (type == typeof(long)) { w.Byte(8); w.Long((long)value); }
             else if (type == typeof(bool)) { w.Byte(1); w.Byte((byte)((bool)value ? 1 : 0)); }
             else if (type == typeof(double)) { w.Byte(8); w.Bytes(BitConverter.GetBytes((double)value)); }
+            else if (type == typeof(Guid)) { w.Byte(16); w.Bytes(((Guid)value).ToByteArray()); }
             else if (type == typeof(DateTime))
             {
                 var d = (DateTime)value;
