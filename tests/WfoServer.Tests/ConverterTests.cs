@@ -174,7 +174,7 @@ namespace WfoServer.Tests
 
             var command = FakeDatabase.CommandsOn("FROM [DOC_TESTATA]").Last();
             Assert.Contains("[Documento].[DOC_CLIENTE] LIKE @v_1", command.CommandText);
-            Assert.StartsWith("ros", (string)command.Parameters.Cast<System.Data.IDataParameter>().Single(p => p.ParameterName.TrimStart('@') == "v_1").Value);
+            Assert.Equal("ros%", (string)command.Parameters.Cast<System.Data.IDataParameter>().Single(p => p.ParameterName.TrimStart('@') == "v_1").Value);
             Assert.Contains("FETCH NEXT 10 ROWS ONLY", command.CommandText);
 
             Assert.Equal("DocumentoElenco", (string)lista.Attribute("tipo"));

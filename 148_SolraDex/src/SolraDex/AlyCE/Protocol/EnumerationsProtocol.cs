@@ -135,8 +135,8 @@ namespace SolraDex.AlyCE.Protocol
         [EnumMember] IsTrue = 19,
         [EnumMember] IsFalse = 20,
         [EnumMember] AddEsatly = 21,
-        [EnumMember] StartLike = 22,
-        [EnumMember] EndsLike = 23
+        [EnumMember] StartLike = StartWith,
+        [EnumMember] EndsLike = EndWith
 	}
 
 	/// <summary>
