@@ -19,6 +19,15 @@ namespace SolraDex.AlyCE.Services.Common.DTO
 		[DataMember]
 		public ExtensionInfo ExtensionData { get; private set; }
 
+		/// <summary>
+		/// Set by the contracts of a vertical extension, with the vertical's name.
+		/// </summary>
+		[DataMember(EmitDefaultValue = false)]
+		public bool Verticale { get; set; }
+
+		[DataMember(EmitDefaultValue = false)]
+		public string VerticaleName { get; set; }
+
 		public object Clone()
 		{
 			// Shallow copy, so the clone shares the original's ExtensionInfo instance, and changes

@@ -56,6 +56,7 @@ namespace SolraDex.AlyCE.Services.Common.Helpers
                 config.AddGlobalIgnore(IgnoreJobName);
                 config.AddGlobalIgnore(IgnoreJobType);
                 config.AddGlobalIgnore(IgnoreParent);
+                config.AddGlobalIgnore("Verticale");
 
                 Stopwatch watch = Stopwatch.StartNew();
 
