@@ -29,25 +29,25 @@ namespace OBRILOR
         }
 
         [ComVisible(false)]
-        public delegate void BeforePubblicaHandler(bool Cancel);
+        public delegate void BeforePubblicaHandler_v2(bool Cancel);
 
         [ComVisible(false)]
-        public delegate void ChangeFormCaptionHandler(string Title);
+        public delegate void ChangeFormCaptionHandler_v2(string Title);
 
         [ComVisible(false)]
         public delegate void ErroreCCTHandler(string Message, int code);
 
         [ComVisible(false)]
-        public delegate void FirmaHandler(string fPath, ref string fSigned);
+        public delegate void FirmaHandler_v2(string fPath, ref string fSigned);
 
         [ComVisible(false)]
-        public delegate void GetDocumentoArchiviatoHandler(ref string fPath);
+        public delegate void GetDocumentoArchiviatoHandler_v2(ref string fPath);
 
         [ComVisible(false)]
-        public delegate void ImportazioneEseguitaHandler(int Nuovi, int Esistenti);
+        public delegate void ImportazioneEseguitaHandler_v2(int Nuovi, int Esistenti);
 
         [ComVisible(false)]
-        public delegate void PubblicazioneTerminataHandler();
+        public delegate void PubblicazioneTerminataHandler_v2();
     }
     internal class CustomHTTPBinding : Binding
     {

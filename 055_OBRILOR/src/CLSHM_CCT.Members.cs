@@ -79,12 +79,13 @@ namespace OBRILOR
 
         /// <summary>
         /// Publishes one document. oConfigurazione is the caller's configuration of the document:
-        /// Classe (the typed PdI, e.g. "PdI2014DC"), GUID (its HM38_GAMMADOCMAN row) and Ditta
-        /// (RagSoc, CodiceFiscale, PartitaIva). The metadata fill the typed PdI through
-        /// SetObjectProperty. With no fPath the file is asked for through GetDocumentoArchiviato.
+        /// Classe (the typed PdI, e.g. "PdI2014DC"), GUID (its HM38_GAMMADOCMAN row), DocId (the
+        /// caller's id of the document, which the events carry) and Ditta (RagSoc, CodiceFiscale,
+        /// PartitaIva). The metadata fill the typed PdI through SetObjectProperty. With no file at
+        /// fPath the caller is asked to write the archived document there (GetDocumentoArchiviato).
         /// With TipoFirma 0 the document is signed on the signing hub, which sends it on to the
-        /// service (the outcome comes through ErroreCCT); otherwise the caller signs it (Firma) and
-        /// it is uploaded here, its id recorded, and PubblicazioneTerminata raised.
+        /// service (the outcome comes through ErroreCCT); otherwise the caller signs the file at
+        /// fPath (Firma) and it is uploaded here, its id recorded, and PubblicazioneTerminata raised.
         /// </summary>
         public bool Pubblica(object oConfigurazione, string CompanyCode, string fPath, string[] NomiMetadati, object[] ValoriMetadati, object DataIni, object DataFin, string AnnoFisc, string Titolo)
         {
@@ -93,6 +94,7 @@ namespace OBRILOR
                 dynamic configurazione = oConfigurazione;
                 this.CompanyCode = CompanyCode;
                 string guid = "" + configurazione.GUID;
+                int docId = Convert.ToInt32(configurazione.DocId);
                 string classe = (string)configurazione.Classe;
                 Type tipoPdI = typeof(PdIBase).Assembly.GetType(typeof(PdIBase).Namespace + "." + classe);
                 if (tipoPdI == null || !tipoPdI.IsSubclassOf(typeof(PdIBase)))
@@ -103,12 +105,12 @@ namespace OBRILOR
                 for (int i = 0; NomiMetadati != null && i < NomiMetadati.Length; i++)
                     SetObjectProperty(pdi, NomiMetadati[i], ValoriMetadati[i]);
 
-                if (String.IsNullOrEmpty(fPath))
-                    GetDocumentoArchiviato?.Invoke(ref fPath);
+                if (!String.IsNullOrEmpty(fPath) && !File.Exists(fPath))
+                    GetDocumentoArchiviato?.Invoke(docId);
                 if (String.IsNullOrEmpty(fPath) || !File.Exists(fPath))
                     throw new FileNotFoundException("Documento da pubblicare non trovato: " + fPath);
 
-                BeforePubblica?.Invoke(false);
+                BeforePubblica?.Invoke(docId);
 
                 if ((enTipoFirma)TipoFirma == enTipoFirma.LorbeZoSign)
                 {
@@ -119,11 +121,10 @@ namespace OBRILOR
                     return true;
                 }
 
-                string fSigned = fPath;
-                Firma?.Invoke(fPath, ref fSigned);
+                Firma?.Invoke(docId);
 
-                byte[] content = File.ReadAllBytes(fSigned);
-                pdi.FileName = Path.GetFileName(fSigned);
+                byte[] content = File.ReadAllBytes(fPath);
+                pdi.FileName = Path.GetFileName(fPath);
                 pdi.FileContent = content;
                 pdi.FileSize = content.Length;
                 pdi.HashType = HashType.SHA256;
@@ -164,7 +165,7 @@ namespace OBRILOR
 
         /// <summary>
         /// Downloads the preserved file of each PdI into DefaultPath: a file not there yet is written
-        /// (new), one already there is left as it is (existing). ImportazioneEseguita gives the counts.
+        /// and ImportazioneEseguita raised with its id, one already there is left as it is.
         /// </summary>
         public bool Importa(string[] IdPdI)
         {
@@ -174,10 +175,9 @@ namespace OBRILOR
                 var UserInput = new ServizioCS.UserIdentityInputDC();
                 UserInput.SecurityToken = UserIdentity.SecurityToken;
                 UserInput.Username = UserName;
-                int nuovi = 0, esistenti = 0;
                 for (int i = 0; i < IdPdI.Length; i++)
                 {
-                    ChangeFormCaption?.Invoke("Importazione " + (i + 1) + " di " + IdPdI.Length);
+                    ChangeFormCaption?.Invoke("Importa", "Importazione " + (i + 1) + " di " + IdPdI.Length);
                     ServizioCS.GetTypedPdIOutputDC_v2 result = ServizioCS.GetTypedPdI_v2(UserInput, IdPdI[i], true);
                     if (result.InfoTypedPdI == null)
                     {
@@ -186,14 +186,10 @@ namespace OBRILOR
                     }
                     string filePath = Path.Combine(DefaultPath, Path.GetFileName(result.InfoTypedPdI.FileInfo.FileName));
                     if (File.Exists(filePath))
-                    {
-                        esistenti++;
                         continue;
-                    }
                     File.WriteAllBytes(filePath, result.InfoTypedPdI.FileInfo.FileContent);
-                    nuovi++;
+                    ImportazioneEseguita?.Invoke(Convert.ToInt32(IdPdI[i]));
                 }
-                ImportazioneEseguita?.Invoke(nuovi, esistenti);
                 return true;
             }
             catch (Exception ex)

@@ -40,15 +40,27 @@ namespace OBRILOR
 
         #region events
 
+        public delegate void GetDocumentoArchiviatoHandler(int pDocId);
+
         public event GetDocumentoArchiviatoHandler GetDocumentoArchiviato;
+
+        public delegate void PubblicazioneTerminataHandler();
 
         public event PubblicazioneTerminataHandler PubblicazioneTerminata;
 
+        public delegate void ChangeFormCaptionHandler(string pForm, string pCaption);
+
         public event ChangeFormCaptionHandler ChangeFormCaption;
+
+        public delegate void ImportazioneEseguitaHandler(int ADocId);
 
         public event ImportazioneEseguitaHandler ImportazioneEseguita;
 
+        public delegate void BeforePubblicaHandler(int ADocID);
+
         public event BeforePubblicaHandler BeforePubblica;
+
+        public delegate void FirmaHandler(int pDocid);
 
         public event FirmaHandler Firma;
 

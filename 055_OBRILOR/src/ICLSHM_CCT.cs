@@ -36,22 +36,22 @@ namespace OBRILOR
     public interface ICLSHM_CCT_Events
     {
         [DispId(1)]
-        void BeforePubblica(bool Cancel);
+        void BeforePubblica(int ADocID);
 
         [DispId(2)]
-        void ChangeFormCaption(string Title);
+        void ChangeFormCaption(string pForm, string pCaption);
 
         [DispId(3)]
         void ErroreCCT(string Message, int code);
 
         [DispId(4)]
-        void Firma(string fPath, ref string fSigned);
+        void Firma(int pDocid);
 
         [DispId(5)]
-        void GetDocumentoArchiviato(ref string fPath);
+        void GetDocumentoArchiviato(int pDocId);
 
         [DispId(6)]
-        void ImportazioneEseguita(int Nuovi, int Esistenti);
+        void ImportazioneEseguita(int ADocId);
 
         [DispId(7)]
         void PubblicazioneTerminata();

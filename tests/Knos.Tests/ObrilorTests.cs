@@ -65,6 +65,7 @@ namespace Knos.Tests
             dynamic configurazione = new ExpandoObject();
             configurazione.Classe = "PdI2014DC";
             configurazione.GUID = guid;
+            configurazione.DocId = 7;
             configurazione.Ditta = ditta;
             return configurazione;
         }
@@ -91,10 +92,11 @@ namespace Knos.Tests
         [Fact]
         public void PubblicaUploadsTheTypedPdISignedByTheCaller()
         {
-            string file = Path.Combine(Path.GetTempPath(), "registro-" + Guid.NewGuid().ToString("N") + ".pdf");
-            File.WriteAllText(file, "%PDF registro");
+            string file = Path.Combine(Path.GetTempPath(), "registro-" + Guid.NewGuid().ToString("N") + ".pdf.p7m");
             CLSHM_CCT cct = Cct();
-            cct.Firma += (string fPath, ref string fSigned) => { fSigned = fPath + ".p7m"; File.WriteAllText(fSigned, "p7m " + File.ReadAllText(fPath)); };
+            // The caller writes the archived document of its id where it is asked, then signs it there.
+            cct.GetDocumentoArchiviato += docId => File.WriteAllText(file, "%PDF registro " + docId);
+            cct.Firma += docId => File.WriteAllText(file, "p7m " + File.ReadAllText(file));
             bool terminata = false;
             cct.PubblicazioneTerminata += () => terminata = true;
 
@@ -107,9 +109,9 @@ namespace Knos.Tests
             Assert.Equal("IPA1", pdi.CodiceIPA);
             Assert.Equal(new DateTime(2024, 1, 2), pdi.DataPrimaRegistrazione);
             Assert.Equal("obbera1", pdi.Obbera1.Name);
-            Assert.Equal(Path.GetFileName(file) + ".p7m", pdi.FileName);
+            Assert.Equal(Path.GetFileName(file), pdi.FileName);
             Assert.Equal(PdIFileType.pdf_p7m, pdi.FileType);
-            Assert.Equal("p7m %PDF registro", Encoding.UTF8.GetString(pdi.FileContent));
+            Assert.Equal("p7m %PDF registro 7", Encoding.UTF8.GetString(pdi.FileContent));
             Assert.Equal(HashType.SHA256, pdi.HashType);
             Assert.Equal(64, pdi.HashValue.Length);
             // The id is then recorded in HM38_GAMMADOCMAN on SQL Server (joined, not run here).
@@ -124,7 +126,7 @@ namespace Knos.Tests
             string file = Path.GetTempFileName();
             CLSHM_CCT cct = Cct(tipoFirma: 0);
             bool firma = false;
-            cct.Firma += (string fPath, ref string fSigned) => firma = true;
+            cct.Firma += docId => firma = true;
             knos.Cs.Calls.Clear();
 
             Assert.False(cct.Pubblica(Configurazione("G-2"), "1", file, null, null, null, null, null, null));
@@ -156,13 +158,12 @@ namespace Knos.Tests
             File.WriteAllText(Path.Combine(folder, "Registro-1.pdf.p7m"), "local");
             CLSHM_CCT cct = Cct();
             cct.DefaultPath = folder;
-            int nuovi = -1, esistenti = -1;
-            cct.ImportazioneEseguita += (n, e) => { nuovi = n; esistenti = e; };
+            List<int> importati = new List<int>();
+            cct.ImportazioneEseguita += docId => importati.Add(docId);
 
             Assert.True(cct.Importa(new[] { "1", "2", "0" }));
 
-            Assert.Equal(1, nuovi);
-            Assert.Equal(1, esistenti);
+            Assert.Equal(new[] { 2 }, importati);
             Assert.Equal("local", File.ReadAllText(Path.Combine(folder, "Registro-1.pdf.p7m")));
             Assert.Equal("signed 2", File.ReadAllText(Path.Combine(folder, "Registro-2.pdf.p7m")));
             Assert.Equal(new[] { "5 Errore: File CCT 0 non disponibile" }, errors);
