@@ -12,12 +12,13 @@ class Program
     {
         int port = args.Length > 0 ? int.Parse(args[0]) : 8733;
         int discoveryPort = new Uri(ConfigurationManager.AppSettings["LicenceDiscoveryAddress"]).Port;
-        using (new LicenceServerHost(port, discoveryPort))
+        using (var licenceServer = new LicenceServerHost(port, discoveryPort))
         {
             string server = "127.0.0.1:" + port;
 
             DiscoveryResponse found = new LicenceServiceDiscovery().Discover(1, TimeSpan.FromSeconds(3));
             Console.WriteLine("Discovery: {0} endpoint(s) {1}", found.EndpointsCount, found.ComunicationException);
+            Console.WriteLine("Probes for the licence service answered by the stand-in: {0}", licenceServer.ProbesReceived);
 
             var test = new ServiceConnectionTest();
             Console.WriteLine("Ping {0}: {1} {2}", server, test.Ping(server), test.ConnectionError);

@@ -88,18 +88,20 @@ namespace Gdpr.Tests
         {
             DiscoveryResponse rv = new LicenceServiceDiscovery().Discover(1, TimeSpan.FromSeconds(3));
 
+            // the probe for the licence service contract reached the stand-in at the setting's address
             Assert.True(_server.ProbesReceived > 0);
-            if (rv.EndpointsCount > 0)
+            if (Type.GetType("Mono.Runtime") != null)
             {
-                Assert.Equal("127.0.0.1", rv.Endpoints[0].Host);
-                Assert.Equal(_server.ServiceAddress.Port, rv.Endpoints[0].Port);
-                Assert.Equal(Environment.MachineName, rv.CurrentMachineName);
+                // Mono's discovery client reads no answer (README): the search ends in its time-out, reported
+                Assert.Equal(0, rv.EndpointsCount);
+                Assert.Contains("could not receive Find operation response", rv.ComunicationException);
+                return;
             }
-            else
-            {
-                // Mono's discovery client does not take in the answer: the run ends with its time-out message
-                Assert.True(rv.HasComunicationException());
-            }
+            Assert.False(rv.HasComunicationException(), rv.ComunicationException);
+            Assert.Equal(1, rv.EndpointsCount);
+            Assert.Equal("127.0.0.1", rv.Endpoints[0].Host);
+            Assert.Equal(_server.ServiceAddress.Port, rv.Endpoints[0].Port);
+            Assert.Equal(Environment.MachineName, rv.CurrentMachineName);
         }
     }
 }
