@@ -130,8 +130,12 @@ namespace Wms.Tests
         public void ExecuteSynchRunsWMSSynchAndReportsAMissingProgram()
         {
             _caller.SynchronizerPath = AppDomain.CurrentDomain.BaseDirectory;
-            _caller.ExecuteSynch("ENV1", null);
+            string ini = "tse-" + Guid.NewGuid().ToString("N") + ".ini";
+            _caller.ExecuteSynch("ENV1", ini);
             Assert.Equal(0, _caller.ErrorCode);
+            // /WriteLog:false, sent last, keeps WMSSynch from logging the arguments before it too
+            string log = Path.Combine(_caller.SynchronizerPath, "WMSSynch.log");
+            Assert.DoesNotContain(ini, File.Exists(log) ? File.ReadAllText(log) : "");
 
             _caller.SynchronizerPath = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString());
             _caller.ExecuteSynch("ENV1", null);

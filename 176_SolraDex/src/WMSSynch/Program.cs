@@ -11,6 +11,7 @@ namespace WMSSynch
 		{
 			var settings = SynchSettings.FromConfig();
 			bool writeLog = true;
+			string environments = null;
 			foreach (string arg in args)
 			{
 				int colon = arg.IndexOf(':');
@@ -19,12 +20,15 @@ namespace WMSSynch
 				if (name.Equals("/ambiente", StringComparison.OrdinalIgnoreCase) && value.Length > 0)
 					settings.WmsEnvironment = value;
 				else if (name.Equals("/environments", StringComparison.OrdinalIgnoreCase))
-					Logger.Log.Info("environments file: " + value);
+					environments = value;
 				else if (name.Equals("/WriteLog", StringComparison.OrdinalIgnoreCase))
 					writeLog = !value.Equals("false", StringComparison.OrdinalIgnoreCase);
 			}
 			if (!writeLog)
 				NLog.LogManager.GlobalThreshold = NLog.LogLevel.Off;
+			// logged once all the arguments are read, so that /WriteLog:false holds whatever its place
+			if (environments != null)
+				Logger.Log.Info("environments file: " + environments);
 
 			var engine = new SynchEngine(settings);
 			Console.WriteLine("WMSSynch: {0} plugs, session {1}", engine.LoadPlugs().Count, engine.SyncSessionID);
