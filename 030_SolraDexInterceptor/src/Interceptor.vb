@@ -148,7 +148,12 @@ Public Class Interceptor
         OnCreated(Me, eNew)
     End Sub
 
+    ' Mono raises the watcher's events on several threads at once: the files are handled one at a
+    ' time, as the handlers (and the log file they share) expect.
+    Private ReadOnly gestioneFile As New Object
+
     Private Sub OnCreated(ByVal source As Object, ByVal e As System.IO.FileSystemEventArgs)
+        SyncLock gestioneFile
         For Each c As Controllore In Me._configurazione.ElencoControllori
             If Verifica(c, e.FullPath) Then
                 AlzaEventoFileIntercettato(New FileIntercettatoEventArgs(c, e.FullPath))
@@ -163,6 +168,7 @@ Public Class Interceptor
                 Exit For
             End If
         Next
+        End SyncLock
     End Sub
 
     Public Function Verifica(ByVal c As Controllore, ByVal fullpath As String) As Boolean

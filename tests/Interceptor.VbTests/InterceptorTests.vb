@@ -71,6 +71,27 @@ Public Class InterceptorTests
     End Sub
 
     <Fact>
+    Public Sub FileArrivatiInsiemeVengonoGestitiTutti()
+        Configura(Regola(EnumStrutturaFile.SenzaIntestazione))
+        Dim engine As Motore = Avvia()
+        Dim nomi As String() = {"ordine1.txt", "ordine2.txt", "ordine3.txt"}
+        Try
+            Threading.Tasks.Parallel.ForEach(nomi, Sub(n) File.WriteAllText(Path.Combine(Origine, n), n))
+            ' Well before the engine's own rescan of the folder (every 30 seconds).
+            Assert.True(Attendi(Function() Directory.GetFiles(Temporaneo, "*.xml").Length = 3, 20))
+        Finally
+            engine.Arresta()
+        End Try
+
+        Assert.Empty(Directory.GetFiles(Origine))
+        Assert.Equal(nomi, Intercettati.Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f))
+        For Each n As String In nomi
+            Dim spostato As String = Directory.GetFiles(Destinazione, Path.GetFileNameWithoutExtension(n) & " *.txt").Single()
+            Assert.Equal(n, File.ReadAllText(spostato))
+        Next
+    End Sub
+
+    <Fact>
     Public Sub FileConIntestazioneCedeLIntestazioneAllaVoceEConservaIlResto()
         Configura(Regola(EnumStrutturaFile.ConIntestazione))
         File.WriteAllText(Path.Combine(Origine, "import.txt"),

@@ -42,10 +42,26 @@ Namespace PropertyCodes
         End Sub
 
         Friend Shared Function Leggi(Of T As New)(ByVal nomeFile As String, ByVal vuotoSeMancante As Boolean) As T
-            If vuotoSeMancante AndAlso Not File.Exists(nomeFile) Then Return New T
+            If vuotoSeMancante AndAlso Not Esiste(nomeFile) Then Return New T
             Using reader As New StreamReader(nomeFile)
                 Return CType(New XmlSerializer(GetType(T)).Deserialize(reader), T)
             End Using
+        End Function
+
+        ''' <summary>
+        ''' True when the file opens. With MONO_IOMAP Mono remaps the opening of "Interceptor\x.xml" as it
+        ''' remaps the writing, but not File.Exists: so the check opens the file, under either setting.
+        ''' </summary>
+        Friend Shared Function Esiste(ByVal nomeFile As String) As Boolean
+            Try
+                Using New FileStream(nomeFile, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
+                End Using
+                Return True
+            Catch ex As FileNotFoundException
+                Return False
+            Catch ex As DirectoryNotFoundException
+                Return False
+            End Try
         End Function
 
         Friend Shared Sub Scrivi(ByVal nomeFile As String, ByVal dati As Object)

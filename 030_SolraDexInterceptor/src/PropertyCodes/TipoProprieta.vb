@@ -46,7 +46,7 @@ Namespace PropertyCodes
 
         Public Function Load() As TipiProprieta
             Dim fornito As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Interceptor", _nome)
-            If Not File.Exists(_nomeFile) AndAlso File.Exists(fornito) Then
+            If Not FileXml.Esiste(_nomeFile) AndAlso File.Exists(fornito) Then
                 Return FileXml.Leggi(Of TipiProprieta)(fornito, False)
             End If
             Return FileXml.Leggi(Of TipiProprieta)(_nomeFile, True)
