@@ -137,8 +137,8 @@ Partial Public Class MainForm
         Me.Label13 = New System.Windows.Forms.Label()
         Me.txtTestDest = New System.Windows.Forms.TextBox()
         Me.lblTestDest = New System.Windows.Forms.Label()
-        Me.ShapeContainer1 = New System.Windows.Forms.Panel()
-        Me.ovlTestShape = New System.Windows.Forms.Panel()
+        Me.ShapeContainer1 = New Microsoft.VisualBasic.PowerPacks.ShapeContainer()
+        Me.ovlTestShape = New Microsoft.VisualBasic.PowerPacks.OvalShape()
         Me.txtTPUrlEndPoint = New System.Windows.Forms.TextBox()
         Me.Label12 = New System.Windows.Forms.Label()
         Me.cbxTPAbilitaNotifiche = New System.Windows.Forms.CheckBox()
@@ -1576,7 +1576,7 @@ Partial Public Class MainForm
         Me.ShapeContainer1.Location = New System.Drawing.Point(3, 18)
         Me.ShapeContainer1.Margin = New System.Windows.Forms.Padding(0)
         Me.ShapeContainer1.Name = "ShapeContainer1"
-        Me.ShapeContainer1.Controls.Add(Me.ovlTestShape)
+        Me.ShapeContainer1.Shapes.AddRange(New Microsoft.VisualBasic.PowerPacks.Shape() {Me.ovlTestShape})
         Me.ShapeContainer1.Size = New System.Drawing.Size(500, 209)
         Me.ShapeContainer1.TabIndex = 12
         Me.ShapeContainer1.TabStop = False
@@ -1584,6 +1584,7 @@ Partial Public Class MainForm
         'ovlTestShape
         '
         Me.ovlTestShape.BackColor = System.Drawing.Color.Silver
+        Me.ovlTestShape.BackStyle = Microsoft.VisualBasic.PowerPacks.BackStyle.Opaque
         Me.ovlTestShape.Location = New System.Drawing.Point(391, 118)
         Me.ovlTestShape.Name = "ovlTestShape"
         Me.ovlTestShape.Size = New System.Drawing.Size(21, 21)

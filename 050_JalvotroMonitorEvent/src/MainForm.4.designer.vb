@@ -59,7 +59,7 @@ Partial Class MainForm
     Friend WithEvents txtTestReply As System.Windows.Forms.TextBox
     Friend WithEvents Label15 As System.Windows.Forms.Label
     Friend WithEvents btnTestDoTest As System.Windows.Forms.Button
-    Private WithEvents ShapeContainer1 As System.Windows.Forms.Panel
-    Private WithEvents ovlTestShape As System.Windows.Forms.Panel
+    Private WithEvents ShapeContainer1 As Microsoft.VisualBasic.PowerPacks.ShapeContainer
+    Private WithEvents ovlTestShape As Microsoft.VisualBasic.PowerPacks.OvalShape
     Friend WithEvents TabDramelia As System.Windows.Forms.TabPage
 End Class
