@@ -409,6 +409,12 @@ Partial Public Class MainForm
         End Try
     End Sub
 
+    ''' <summary>An error that no handler caught, reported as the handlers above report theirs.</summary>
+    Friend Sub SegnalaErroreInaspettato(ByVal ex As Exception)
+        MessageBox.Show("Errore inaspettato: consultare il file log", "Errore", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        writeErrorLog("Errore inaspettato: " & vbLf & ex.ToString)
+    End Sub
+
     Private Sub btnStart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnStart.Click
         StartService()
     End Sub

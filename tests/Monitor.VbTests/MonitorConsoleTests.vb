@@ -113,4 +113,33 @@ Public Class MonitorConsoleTests
         Assert.Contains("arresto del servizio DrameliaService", errors)
         Directory.Delete(logs, True)
     End Sub
+
+    <Fact>
+    Public Sub AServiceSectionWhoseServiceCannotBeReadReportsTheErrorAndTheConsoleGoesOn()
+        Dim logs As String = Monitor.TempFolder()
+        Dim messages As New List(Of String)
+        Dim clickError As Exception
+        Using db As New FakeSqlServer()
+            Monitor.WriteServiceConfig(db, Settings(logs), "DITTA1")
+            Using frm As MainForm = OpenConsole()
+                ' The Interceptor tab reads its service's state from the Windows service manager,
+                ' which Mono does not implement: the click's error reaches the application.
+                Dim tabs As TabControl = Monitor.Find(Of TabControl)(frm, "TabControl1")
+                tabs.SelectedIndex = 3
+                clickError = Assert.ThrowsAny(Of Exception)(Sub() Monitor.Click(frm, "TabControl1")).InnerException
+                Dim app As Object = Activator.CreateInstance(GetType(MainForm).Assembly.GetType("JalvotroMonitorEvent.My.MyApplication", True), True)
+                app.GetType().GetProperty("MainForm", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).SetValue(app, frm)
+                Dim args As New Microsoft.VisualBasic.ApplicationServices.UnhandledExceptionEventArgs(True, clickError)
+                Using Monitor.AnswerMessageBoxes(messages)
+                    Monitor.Call(app, "MyApplication_UnhandledException", app, args)
+                End Using
+                Assert.False(args.ExitApplication)
+                Assert.Equal("TabInterceptor", tabs.SelectedTab.Name)
+            End Using
+        End Using
+        Assert.Equal({"Errore inaspettato: consultare il file log"}, messages.ToArray())
+        Dim errors As String = File.ReadAllText(logs & "Error_LogMonitorEventi_" & Date.Now.ToString("yyyyMMdd") & ".txt")
+        Assert.Contains(clickError.GetType().FullName, errors)
+        Directory.Delete(logs, True)
+    End Sub
 End Class
