@@ -67,8 +67,22 @@ namespace ADODB
             {
                 throw new COMException("Operation is not allowed when the object is closed.", unchecked((int)0x800A0E78));
             }
-            var recordset = new Recordset();
             using (var command = new SqlCommand(CommandText, _connection) { CommandTimeout = CommandTimeout })
+            {
+                return Run(command, out _);
+            }
+        }
+
+        /// <summary>Runs a command on the open connection: its rows as a recordset, and the rows it changed.</summary>
+        internal Recordset Run(SqlCommand command, out int recordsAffected)
+        {
+            if (_connection == null)
+            {
+                throw new COMException("Operation is not allowed when the object is closed.", unchecked((int)0x800A0E78));
+            }
+            command.Connection = _connection;
+            command.CommandTimeout = CommandTimeout;
+            var recordset = new Recordset();
             using (var reader = command.ExecuteReader())
             {
                 for (var i = 0; i < reader.FieldCount; i++)
@@ -83,6 +97,8 @@ namespace ADODB
                         recordset.Fields[i].Value = reader.GetValue(i);
                     }
                 }
+                reader.Close();
+                recordsAffected = reader.RecordsAffected;
             }
             recordset.Open();
             return recordset;

@@ -1,7 +1,11 @@
 // Stand-in for the VB6 COM server IEBO_ELABORA (ProgId IEBO_ELABORA.CLSIE_ELABORA), the ERP's import/export
-// processor that 051 runs on each database with an open ADO connection. The processor is not rebuilt: it
-// checks the connection and the database it is handed and processes nothing (0); without them it reports
-// the error as the processor does (-1, Stato, DescrizioneErrore).
+// processor that 051 runs on each database with an open ADO connection. The processor runs the jobs of the
+// queue IE49_TODO that are due (IE49_INDSTATO 0, 1, 32: "Da elaborare" in 050's list). The import/export
+// layouts that it would apply are not rebuilt: each due job is closed as processed with an error (state 90,
+// "Errore in elaborazione", with the reason in IE49_DESCRERR), and Elabora returns how many jobs it took.
+// Without an open connection or a database, or on a database error, it reports the error as the processor
+// does (-1, Stato, DescrizioneErrore).
+using System;
 using System.Runtime.InteropServices;
 
 namespace IEBO_ELABORA
@@ -9,6 +13,8 @@ namespace IEBO_ELABORA
     [ProgId("IEBO_ELABORA.CLSIE_ELABORA")]
     public class CLSIE_ELABORA
     {
+        private const string NonEseguito = "Elaborazione non eseguita: i tracciati di import/export non sono disponibili";
+
         public object ConnectionADO { get; set; }
         public string NomeServer { get; set; }
         public string UtenteSQL { get; set; }
@@ -27,9 +33,26 @@ namespace IEBO_ELABORA
                 DescrizioneErrore = "Elabora: connessione al database non aperta";
                 return -1;
             }
-            Stato = 0;
-            DescrizioneErrore = "";
-            return 0;
+            try
+            {
+                var command = new ADODB.Command
+                {
+                    ActiveConnection = connection,
+                    CommandText = "UPDATE IE49_TODO SET IE49_INDSTATO = 90, IE49_DATAELAB = GETDATE(), IE49_DESCRERR = ? " +
+                                  "OUTPUT INSERTED.IE49_ID WHERE IE49_INDSTATO IN (0, 1, 32)",
+                };
+                command.Parameters.Append(command.CreateParameter("DESCRERR", ADODB.DataTypeEnum.adVarChar, ADODB.ParameterDirectionEnum.adParamInput, 255, NonEseguito));
+                long taken = command.Execute().RecordCount;
+                Stato = 0;
+                DescrizioneErrore = "";
+                return taken;
+            }
+            catch (Exception ex)
+            {
+                Stato = 1;
+                DescrizioneErrore = "Elabora: " + ex.Message;
+                return -1;
+            }
         }
     }
 }

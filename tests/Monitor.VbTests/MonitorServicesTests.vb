@@ -46,10 +46,12 @@ Public Class MonitorServicesTests
     Public Sub MonitorServiceSkipsTheEngineWhileTheDatabaseIsUpgrading()
         Dim logs As String = Monitor.TempFolder()
         Using db As New FakeSqlServer()
-            AnswerMonitorQueries(db, True)
+            AnswerMonitorQueries(db, False)
             Monitor.WriteServiceConfig(db, MonitorSettings(logs), "DITTA1")
             Using service As New ServiceDomain("JalvotroMonitorEventService.exe", "JalvotroMonitorEventService.JalvotroMonitorEventService", "JalvotroMonitorEventService.exe.config")
                 service.Start()
+                ' The upgrade begins once the service runs.
+                AnswerMonitorQueries(db, True)
                 Dim errors As String = ServiceDomain.WaitForText(logs & "Error_LogMonitorEventi_" & Today() & ".txt", "Database in aggiornamento")
                 service.Stop()
                 Assert.Contains("Database in aggiornamento", errors)
@@ -62,8 +64,9 @@ Public Class MonitorServicesTests
     Public Sub DrameliaServiceChecksEachDatabaseThroughTheProviderComponent()
         Dim logs As String = Monitor.TempFolder()
         Using db As New FakeSqlServer()
-            Monitor.WriteServiceConfig(db, Monitor.Setting("drameliaMode", "1") & Monitor.Setting("drameliaTimer", "0") &
-                                           Monitor.Setting("drameliaLastExec", "") & Monitor.Setting("drameliaLog", logs), "DITTA1")
+            AnswerDrameliaTables(db)
+            db.Answer("FROM LE01_AZIENDESERVIZI", New Object() {"LE01_DITTA_CG18:Int32"})
+            Monitor.WriteServiceConfig(db, DrameliaSettings(logs), "DITTA1")
             Using service As New ServiceDomain("DrameliaService.exe", "DrameliaService.DrameliaService", "JalvotroMonitorEventService.exe.config")
                 service.Start()
                 ' The one-minute tick, run now.
@@ -77,6 +80,83 @@ Public Class MonitorServicesTests
         Assert.Contains("DITTA1: Servizio Dramelia di acquisto prodotti non attivo per nessuna azienda di lavoro", log)
         Assert.Contains("DITTA1: Servizio Dramelia di verifica prodotti acquistati non attivo per nessuna azienda di lavoro", log)
         Assert.DoesNotContain("errori", log)
+        Directory.Delete(logs, True)
+    End Sub
+
+    Private Shared Sub AnswerDrameliaTables(ByVal db As FakeSqlServer)
+        db.Answer("OBJECT_ID('LE01_AZIENDESERVIZI'", New Object() {"TABELLE:Int32"}, New Object() {1})
+    End Sub
+
+    Private Shared Function DrameliaSettings(ByVal logs As String) As String
+        Return Monitor.Setting("drameliaMode", "1") & Monitor.Setting("drameliaTimer", "0") &
+               Monitor.Setting("drameliaLastExec", "") & Monitor.Setting("drameliaLog", logs)
+    End Function
+
+    <Fact>
+    Public Sub DrameliaServiceReadsTheRequestsOfTheEnrolledCompanies()
+        Dim logs As String = Monitor.TempFolder()
+        Using db As New FakeSqlServer()
+            AnswerDrameliaTables(db)
+            db.Answer("FROM LE01_AZIENDESERVIZI", New Object() {"LE01_DITTA_CG18:Int32"}, New Object() {5})
+            db.Answer("FROM LE02_RICHIESTE", New Object() {"LE02_TICKET"}, New Object() {"T1"}, New Object() {"T2"})
+            Monitor.WriteServiceConfig(db, DrameliaSettings(logs), "DITTA1")
+            Using service As New ServiceDomain("DrameliaService.exe", "DrameliaService.DrameliaService", "JalvotroMonitorEventService.exe.config")
+                service.Start()
+                service.Call("TimeChecker", Nothing, Nothing)
+                service.Stop()
+            End Using
+            Assert.Equal({"ACQCERVED", "DWLCERVED"}, db.Executed("FROM LE01_AZIENDESERVIZI").Select(Function(s) CStr(s("p0"))).ToArray())
+            ' The requests of company 5 to buy (state 3), then the bought ones (state 2).
+            Dim richieste As FakeSqlServer.Statement() = db.Executed("FROM LE02_RICHIESTE")
+            Assert.Equal({5, 5}, richieste.Select(Function(s) CInt(s("p0"))).ToArray())
+            Assert.Equal({3, 2}, richieste.Select(Function(s) CInt(s("p1"))).ToArray())
+        End Using
+        Dim log As String = File.ReadAllText(logs & "LogDramelia_" & Today() & ".txt")
+        Assert.Contains("DITTA1: Si è verificato un errore in VerificaAcquistoProdottiPerStato: Fornitore non raggiungibile: 2 richieste della ditta 5 non inviate (T1, T2)", log)
+        ' The two bought requests are listed; the provider gives no state, so none is downloaded.
+        Assert.DoesNotContain("non attivo", log)
+        Assert.DoesNotContain("Non ci sono prodotti da scaricare", log)
+        Assert.DoesNotContain("Download del prodotto", log)
+        Directory.Delete(logs, True)
+    End Sub
+
+    <Fact>
+    Public Sub MonitorServiceCountsTheEventsAndJobsItProcesses()
+        Dim logs As String = Monitor.TempFolder()
+        Using db As New FakeSqlServer()
+            AnswerMonitorQueries(db, False)
+            db.Answer("UPDATE w SET FW8I_FLGELABORATA", New Object() {"FW8I_ID:Int32"}, New Object() {11}, New Object() {12}, New Object() {13})
+            db.Answer("UPDATE IE49_TODO", New Object() {"IE49_ID:Int32"}, New Object() {7}, New Object() {8})
+            Monitor.WriteServiceConfig(db, MonitorSettings(logs), "DITTA1")
+            Using service As New ServiceDomain("JalvotroMonitorEventService.exe", "JalvotroMonitorEventService.JalvotroMonitorEventService", "JalvotroMonitorEventService.exe.config")
+                service.Start()
+                Dim log As String = ServiceDomain.WaitForText(logs & "LogMonitorEventi_" & Today() & ".txt", "Notifica Singola Elaborate")
+                service.Stop()
+                Assert.Contains("* Importazione/Esportazione elaborate 3 Righe sul database. ConnectionId= DITTA1", log)
+                Assert.Contains("* Notifica Singola Elaborate 2 Righe sul database. ConnectonId=DITTA1", log)
+                Assert.DoesNotContain("Nessuna riga da elaborare", log)
+            End Using
+            Assert.StartsWith("Elaborazione non eseguita", CStr(db.Executed("UPDATE IE49_TODO")(0)("p0")))
+        End Using
+        Directory.Delete(logs, True)
+    End Sub
+
+    <Fact>
+    Public Sub MonitorServiceDoesNotStartWhileTheErpIsBeingUpdated()
+        Dim logs As String = Monitor.TempFolder()
+        Using db As New FakeSqlServer()
+            AnswerMonitorQueries(db, True)
+            Monitor.WriteServiceConfig(db, MonitorSettings(logs), "DITTA1")
+            Using service As New ServiceDomain("JalvotroMonitorEventService.exe", "JalvotroMonitorEventService.JalvotroMonitorEventService", "JalvotroMonitorEventService.exe.config")
+                service.Start()
+                Threading.Thread.Sleep(2000)
+                service.Stop()
+            End Using
+            ' Asked once, at the start: no tick ran.
+            Assert.Single(db.Executed("FNFW_INUPGRADE"))
+        End Using
+        Dim errors As String = File.ReadAllText(logs & "Error_LogMonitorEventi_" & Today() & ".txt")
+        Assert.Contains("Attenzione: servizio non avviato, aggiornamento in corso", errors)
         Directory.Delete(logs, True)
     End Sub
 End Class
