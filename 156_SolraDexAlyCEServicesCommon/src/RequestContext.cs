@@ -37,7 +37,8 @@ namespace SolraDex.AlyCE.Services.Common
         // The request kinds of the controllers and managers built on this framework; each is its own
         // bit, so each can stand as its own case and be combined in Capabilities. Get and Detail (read
         // one resource), List (the list of a search) and Insert (create) are the names under which
-        // controllers and managers name the routes above, so they carry the same bits.
+        // controllers and managers name the routes above, so they carry the same bits; so does Active
+        // (read one active resource), so that a controller that offers it registers the GetById route.
         Search = 1L << 8,
 
         Read = 1L << 9,
@@ -100,7 +101,7 @@ namespace SolraDex.AlyCE.Services.Common
 
         Inferiti = 1L << 38,
 
-        Active = 1L << 39,
+        Active = GetById,
 
         Deleted = 1L << 40,
 

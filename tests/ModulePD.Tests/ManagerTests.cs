@@ -3,6 +3,7 @@ using System.Collections.Generic;
 using System.Data.SqlClient;
 using System.Linq;
 using System.Net;
+using System.Reflection;
 using ModuleCO.Tests;
 using SolraDex.AlyCE.IoC;
 using SolraDex.AlyCE.IoC.Utils;
@@ -13,6 +14,7 @@ using SolraDex.AlyCE.Services.Managers.Testing;
 using SolraDex.AlyCE.Shared.IoC;
 using SolraDex.FenriVia.PD_LorreLor.DTO;
 using SolraDex.FenriVia.PD_LorreLor.Managers;
+using SolraDex.FenriVia.PD_TabelleModulo.Controllers;
 using SolraDex.FenriVia.PD_TabelleModulo.DTO;
 using SolraDex.FenriVia.PD_TabelleModulo.Managers;
 using Xunit;
@@ -154,14 +156,19 @@ namespace ModulePD.Tests
         }
 
         [Fact]
-        public void Nodo_GetById_ReadsTheNodeByItsCodeInTheProjectGiven()
+        public void Nodo_GetById_ReadsTheNodeByItsCodeInTheProjectOfTheRoute()
         {
             FakeSql.Answer("PD0C_NODO", new object[] { "DittaCg18:Decimal", "CodProgPd68", "CodNodo", "Descr", "Pd0cGuid:Guid" },
                 new object[] { 1m, "P01", "N2", "MONTAGGIO", Guid.NewGuid() });
+            // The route ProgettoPD/{codProg}/Nodo/{id} moves the project code into the query and hands
+            // the request on to the node's GetById route, which takes its parameters from the controller.
+            var controller = new NodoController { Context = new Nancy.NancyContext { Request = new Nancy.Request("GET", new Nancy.Url { Path = "/v1/DITTA1/Nodo/N2" }) } };
+            controller.Request.Query.CodProgPd68 = "P01";
+            var parameters = (IDictionary<string, string>)typeof(NodoController)
+                .GetMethod("GetAdditionalParameters", BindingFlags.Instance | BindingFlags.NonPublic)
+                .Invoke(controller, new object[] { RequestContext.GetById });
 
-            // What the route ProgettoPD/{codProg}/Nodo/{id} hands on: the project code beside the id.
-            var result = Manager<NodoManager>("Nodo", RequestContext.GetById)
-                .GetById(new GetByIdParams("N2", new Dictionary<string, string> { { "CodProgPd68", "P01" } }));
+            var result = Manager<NodoManager>("Nodo", RequestContext.GetById).GetById(new GetByIdParams("N2", parameters));
 
             Assert.Equal("MONTAGGIO", Assert.IsType<NodoPDDTO>(result.DTO).Descr);
             var select = FakeSql.CommandsOn("FROM [PD0C_NODO]").First();

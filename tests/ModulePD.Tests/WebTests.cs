@@ -79,8 +79,9 @@ namespace ModulePD.Tests
                 Assert.True(paths["/v1/{ambiente}/{verticale?}/" + resource]?["post"] != null, resource);
                 Assert.True(paths["/v1/{ambiente}/{verticale?}/" + resource + "{._op=search?}"]?["post"] != null, resource);
             }
-            // The node of a project.
+            // The node of a project, and the node route that it hands on to.
             Assert.NotNull(paths["/v1/{ambiente}/{verticale?}/ProgettoPD/{codProg}/Nodo/{id}"]?["get"]);
+            Assert.NotNull(paths["/v1/{ambiente}/{verticale?}/Nodo/{id}"]?["get"]);
             // The MES views are searched only.
             foreach (var resource in new[] { "McItemPD", "McOperatorPD", "McMachinePD", "McBillMaterialPD", "McDepartmentPD" })
             {
@@ -106,6 +107,22 @@ namespace ModulePD.Tests
 
             // The session was opened for the claims' user, then the licence 5070 was read.
             Assert.Contains(_db.Executed("FW07_APPUSER"), s => "mario".Equals(Parameter(s, "userName")));
+            Assert.Equal(5070L, Convert.ToInt64(Parameter(_db.Executed("FW63_LICENZE").First(), "pCodLicenza")));
+        }
+
+        [Fact]
+        public void NodeOfAProject_IsHandedOnToTheNodeResource_BehindTheLicenceCheck()
+        {
+            _db.Answer("FW63_LICENZE", new object[] { "R0:Int32", "R1", "R2", "R3:DateTime" },
+                new object[] { 0, "0000000001", "NON-VALIDA", new DateTime(2020, 1, 1) },
+                new object[] { 1, "01234567890", null, null },
+                new object[] { 2, "RSSMRA80A01H501U", null, null });
+
+            var nodo = Send(HttpMethod.Get, "/api/v1/" + Scope + "/ProgettoPD/P01/Nodo/N2");
+
+            // The node's GetById route opened the session and ran the licence check.
+            Assert.Equal(HttpStatusCode.Forbidden, nodo.StatusCode);
+            Assert.Equal("invalid license", nodo.Text());
             Assert.Equal(5070L, Convert.ToInt64(Parameter(_db.Executed("FW63_LICENZE").First(), "pCodLicenza")));
         }
 
