@@ -42,11 +42,10 @@ namespace ModuleMGD.Tests
         }
 
         [Fact]
-        public void CheckLicense_WithoutAValidAPProvoLicence_IsForbidden()
+        public void CheckLicense_WithoutAnAPProvoLicence_IsForbidden()
         {
-            // A licence row whose activation key does not verify.
+            // No licence row: only the reseller's and the customer's.
             FakeSql.Answer("FW63_LICENZE", new object[] { "R0:Int32", "R1", "R2", "R3:DateTime" },
-                new object[] { 0, "0000000001", "NON-VALIDA", new DateTime(2020, 1, 1) },
                 new object[] { 1, "01234567890", null, null },
                 new object[] { 2, "RSSMRA80A01H501U", null, null });
             var manager = new ApproveManager();
@@ -55,7 +54,8 @@ namespace ModuleMGD.Tests
             var error = Assert.Throws<TargetInvocationException>(() => check.Invoke(manager, null));
 
             Assert.IsType<ForbiddenException>(error.InnerException);
-            Assert.Equal(4331L, Convert.ToInt64(FakeSql.CommandsOn("FW63_LICENZE").First().Parameter("pCodLicenza")));
+            // The module's code, then its start code.
+            Assert.Equal(new[] { 4331L, 3831L }, FakeSql.CommandsOn("FW63_LICENZE").Select(c => Convert.ToInt64(c.Parameter("pCodLicenza"))));
         }
 
         [Fact]

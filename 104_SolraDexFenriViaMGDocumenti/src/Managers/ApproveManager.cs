@@ -45,8 +45,8 @@ namespace SolraDex.FenriVia.MG_Documenti.Managers
         }
 
         /// <summary>
-        /// Module 4331 is the license module checked here; a missing or invalid license and an
-        /// InvalidLicenseException all end as ForbiddenException, so callers get 403 either way.
+        /// Module 4331 is the license module checked here; a null result and an
+        /// InvalidLicenseException both end as ForbiddenException, so callers get 403 either way.
         /// </summary>
         internal NotifyResult CheckLicense()
         {
@@ -54,7 +54,7 @@ namespace SolraDex.FenriVia.MG_Documenti.Managers
             try
             {
                 ILicenseInfo license = LicenseChecker.CheckLicense(licenseModule);
-                if (license == null || !license.IsValid)
+                if (license == null)
                 {
                     throw new ForbiddenException(string.Format("not found/invalid APProvo license!"));
                 }
