@@ -1,13 +1,17 @@
 using System;
 using System.Collections.Generic;
+using System.Linq;
 using System.Net;
+using System.Reflection;
 using SolraDex.AlyCE.IoC;
 using SolraDex.AlyCE.IoC.Utils;
 using SolraDex.AlyCE.Services.Common;
+using SolraDex.AlyCE.Services.Common.DTO;
 using SolraDex.AlyCE.Services.Common.Exceptions;
 using SolraDex.AlyCE.Services.Common.Params;
 using SolraDex.AlyCE.Services.Common.Results;
 using SolraDex.AlyCE.Shared.IoC;
+using SolraDex.FenriVia.FW_TabelleModulo.Controllers;
 using SolraDex.FenriVia.FW_TabelleModulo.DTO;
 using SolraDex.FenriVia.FW_TabelleModulo.Managers;
 using ModuleCO.Tests;
@@ -16,9 +20,9 @@ using Xunit;
 namespace ModuleFW.Tests
 {
     /// <summary>
-    /// The licence resource (LicenseFWManager): it shows what the licence table (FW63_LICENZE with
-    /// the reseller's and the customer's VAT numbers) says about a licence code, and with
-    /// ?info=true also whether the licence verifies, which it does not here. It grants nothing.
+    /// The licence resource (LicenseFWManager, searched by its code): it shows what the licence table
+    /// (FW63_LICENZE with the reseller's and the customer's VAT numbers) says about a licence code,
+    /// and with ?info=true also whether the licence verifies, which it does not here. It grants nothing.
     /// </summary>
     [Collection("Session")]
     public class LicenseTests : IDisposable
@@ -57,14 +61,21 @@ namespace ModuleFW.Tests
         }
 
         [Fact]
-        public void GetById_ShowsTheLicenceRowAndTheVatNumbers()
+        public void Search_ShowsTheLicenceRowOfTheCodeAndTheVatNumbers()
         {
             LicenceTable();
+            // POST License?_op=search&info=true: the controller hands the info switch on with the search.
+            var controller = new LicenseFWController { Context = new Nancy.NancyContext { Request = new Nancy.Request("POST", new Nancy.Url { Path = "/v1/DITTA1/License", Query = "?_op=search&info=true" }) } };
+            var parameters = (IDictionary<string, string>)typeof(LicenseFWController)
+                .GetMethod("GetAdditionalParameters", BindingFlags.Instance | BindingFlags.NonPublic)
+                .Invoke(controller, new object[] { RequestContext.Search });
+            var search = new SearchGroupDTO { Items = { new SearchElementDTO("CodLicenza", "5070") } };
 
-            var result = GetById("5070");
+            var result = Assert.IsType<LicenseFWManager>(IoCContainer.Instance.Resolve<IManager>("License")).Search(new SearchParams(search, parameters));
 
+            Assert.Equal("true", parameters["info"]);
             Assert.Equal(HttpStatusCode.OK, result.StatusCode);
-            var dto = Assert.IsType<LicenseFWDTO>(result.DTO);
+            var dto = Assert.IsType<SearchResultDTO<LicenseFWDTO>>(result.DTO).Data.Single();
             Assert.Equal(5070L, dto.CodLicenza);
             Assert.Equal("0000000001", dto.NumLicenza);
             Assert.Equal("NON-VALIDA", dto.KeyAttivazione);

@@ -70,11 +70,9 @@ namespace ModuleFW.Tests
             var document = JObject.Parse(_host.Send(HttpMethod.Get, "/api/api-docs").Text());
             var paths = (JObject)document["paths"];
 
-            // The licence is only read by its code (with ?info=true for the full check).
-            var license = paths["/v1/{ambiente}/{verticale?}/License/{id}"];
-            Assert.NotNull(license["get"]);
-            Assert.Null(license["delete"]);
-            Assert.Null(paths["/v1/{ambiente}/{verticale?}/License{._op=search?}"]);
+            // The licence is only searched by its code (with ?info=true for the full check).
+            Assert.NotNull(paths["/v1/{ambiente}/{verticale?}/License{._op=search?}"]["post"]);
+            Assert.Null(paths["/v1/{ambiente}/{verticale?}/License/{id}"]);
             // The portal operations are POSTs on the resource, chosen by _op.
             Assert.NotNull(paths["/v1/{ambiente}/{verticale?}/polyedroservice"]["post"]);
             Assert.NotNull(paths["/v1/{ambiente}/{verticale?}/polyedroservice/{id}"]["get"]);
@@ -88,7 +86,7 @@ namespace ModuleFW.Tests
                 new object[] { 1, "01234567890", null, null },
                 new object[] { 2, "RSSMRA80A01H501U", null, null });
 
-            var license = Send(HttpMethod.Get, "/api/v1/" + Scope + "/License/5070?info=true");
+            var license = Send(HttpMethod.Post, "/api/v1/" + Scope + "/License?_op=search&info=true", "{\"Items\":[{\"PropertyName\":\"CodLicenza\",\"Value\":\"5070\"}]}");
             Assert.Equal(HttpStatusCode.Forbidden, license.StatusCode);
             Assert.Equal("invalid license", license.Text());
             var companies = Send(HttpMethod.Post, "/api/v1/" + Scope + "/polyedroservice?_op=get_portal_companies", "{}");

@@ -58,7 +58,7 @@ namespace SolraDex.FenriVia.FW_TabelleModulo.Controllers
         public override string ResourceName => Name;
 
         /// <inheritdoc/>
-        public override RequestContext Capabilities => RequestContext.GetById;
+        public override RequestContext Capabilities => RequestContext.Search;
 
         /// <summary>
         /// Gets the additional parameters for requests performed since Nancy doesn't automatically parse all the QueryString.
@@ -71,11 +71,11 @@ namespace SolraDex.FenriVia.FW_TabelleModulo.Controllers
             // receive a writable set of parameters.
             IDictionary<string, string> traits = base.GetAdditionalParameters(context) ?? new Dictionary<string, string>();
 
-            // Only GetById requests carry the extra parameter; any other context returns the base
+            // Only search requests carry the extra parameter; any other context returns the base
             // parameters unchanged.
             switch (context)
             {
-                case RequestContext.GetById:
+                case RequestContext.Search:
                     // Nancy exposes the query string as a dynamic dictionary; the cast lets it be
                     // read as plain key/value pairs.
                     var queries = (IDictionary<string, object>)this.Request.Query;

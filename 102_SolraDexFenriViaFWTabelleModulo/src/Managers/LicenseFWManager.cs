@@ -1,9 +1,11 @@
 using System;
 using System.Collections.Generic;
+using System.Linq;
 using SolraDex.AlyCE.Biz;
 using SolraDex.AlyCE.Common.Authentication;
 using SolraDex.AlyCE.DomainModel;
 using SolraDex.AlyCE.Services.Common;
+using SolraDex.AlyCE.Services.Common.DTO;
 using SolraDex.AlyCE.Services.Common.Exceptions;
 using SolraDex.AlyCE.Services.Common.Params;
 using SolraDex.AlyCE.Services.Common.Results;
@@ -14,8 +16,8 @@ using SolraDex.FenriVia.FW_TabelleModulo.Params;
 namespace SolraDex.FenriVia.FW_TabelleModulo.Managers
 {
     /// <summary>
-    /// Read-only licence resource: only GetById is served, every other IManager operation throws
-    /// NotSupportedException.
+    /// Read-only licence resource: only Search (the controller's route) and the GetById read it rests
+    /// on are served, every other IManager operation throws NotSupportedException.
     /// </summary>
     public class LicenseFWManager : BaseManagerWithSession, IManager, IWithTransactionManagement
     {
@@ -142,9 +144,20 @@ namespace SolraDex.FenriVia.FW_TabelleModulo.Managers
             throw new NotSupportedException();
         }
 
+        /// <summary>
+        /// The licence whose code is the search's CodLicenza, read as GetById reads it (with info=true
+        /// also fully validated): the one hit of the result, none for an unknown code.
+        /// </summary>
         public SearchResult Search(SearchParams @params)
         {
-            throw new NotSupportedException();
+            var code = @params.SearchDTO.Items
+                .Where(i => string.Equals(i.PropertyName, "CodLicenza", StringComparison.OrdinalIgnoreCase))
+                .Select(i => Convert.ToString(i.Value)).FirstOrDefault();
+            GetByIdResult license = GetById(new GetByIdParams(code ?? string.Empty, @params.AdditionalParams));
+
+            var found = new SearchResultDTO<LicenseFWDTO>();
+            if (license.DTO != null) { found.Data.Add((LicenseFWDTO)license.DTO); }
+            return new SearchResult(found);
         }
 
         public UpdateResult Update(UpdateParams @params)
