@@ -9,6 +9,7 @@ namespace SolraDex.Alyante.MG_TabelleModulo
 	using System.Linq;
 	using SolraDex.Alyante.CO_Extendibility;
 	using SolraDex.Alyante.CO_TabelleModulo;
+	using SolraDex.Alyante.CG_TabelleModulo;
 	using SolraDex.AlyCE.Shared.Contracts.DomainModel;
 
 	/// <summary>
@@ -757,6 +758,44 @@ namespace SolraDex.Alyante.MG_TabelleModulo
 			}
 		}
 		private ValutaCO _valutaCO;
+
+		/// <summary>
+		/// The goods account and the returns account of the chart of accounts (CG_TabelleModulo),
+		/// mapped to the DTO's ContoMerce and ContoReso.
+		/// </summary>
+		[DataMember]
+		[ExternalRelation()]
+		public ContoPdcCG ContoMerce
+		{
+			get { return _contoMerce; }
+			set
+			{
+				if (!object.Equals(value, _contoMerce))
+				{
+					OnPropertyChanging("ContoMerce");
+					_contoMerce = value;
+					OnPropertyChanged("ContoMerce");
+				}
+			}
+		}
+		private ContoPdcCG _contoMerce;
+
+		[DataMember]
+		[ExternalRelation()]
+		public ContoPdcCG ContoReso
+		{
+			get { return _contoReso; }
+			set
+			{
+				if (!object.Equals(value, _contoReso))
+				{
+					OnPropertyChanging("ContoReso");
+					_contoReso = value;
+					OnPropertyChanged("ContoReso");
+				}
+			}
+		}
+		private ContoPdcCG _contoReso;
 
 		[DataMember]
 		[ExternalRelation()]

@@ -92,6 +92,22 @@ namespace ModuleMG.Tests
         }
 
         [Fact]
+        public void Cliente_IsSentWithItsGoodsAndReturnsAccounts()
+        {
+            var cliente = new ClienteFornitoreMG
+            {
+                DittaCg18 = 1, TipoCf = 0, CliFor = 57,
+                ContoMerce = new SolraDex.Alyante.CG_TabelleModulo.ContoPdcCG { Conto = "4001000000", Descr = "MERCI C/VENDITE" },
+                ContoReso = new SolraDex.Alyante.CG_TabelleModulo.ContoPdcCG { Conto = "4005000000", Descr = "RESI SU VENDITE" }
+            };
+
+            var dto = Assert.IsType<ClienteFornitoreMGDTO>(Manager("Cliente", RequestContext.GetById).MapDTO(cliente));
+
+            Assert.Equal(new[] { "4001000000", "MERCI C/VENDITE" }, new[] { dto.ContoMerce.Conto, dto.ContoMerce.Descr });
+            Assert.Equal("4005000000", dto.ContoReso.Conto);
+        }
+
+        [Fact]
         public void RicalcoloPrezzi_GivesThePriceOfTheProcedureAsItsDTO()
         {
             FakeSql.Procedure("SPMG_PRIORPRSC", cmd =>

@@ -25,10 +25,6 @@ namespace SolraDex.FenriVia.MG_TabelleModulo.Profiles
         private void CustomMappings(AutoMapper.IMappingExpression<ClienteFornitoreMG, ClienteFornitoreMGDTO> expression)
         {
             expression.ForMember(dto => dto.Guid, expr => expr.MapFrom(entity => entity.Guid));
-            // The accounts of the chart of accounts (ContoPdcCG of CG_TabelleModulo) are not in this
-            // build: the two relations stay empty in the DTO.
-            expression.ForMember(dto => dto.ContoMerce, expr => expr.Ignore());
-            expression.ForMember(dto => dto.ContoReso, expr => expr.Ignore());
         }
 
         /// <summary> Configures the custom mappings. </summary>
