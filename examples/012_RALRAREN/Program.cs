@@ -1,44 +1,83 @@
-// Example: the VB6 caller's part of RALRAREN.CLS_BILANCIWS (login, statement upload, analyses)
-// against a local stand-in of the financial-statements services.
+// Example: the VB6 caller's part of RALRAREN.CLS_BILANCIWS (login, statement upload, analyses) against a local
+// stand-in of the financial-statements services (stubs/LocalServices: HubLogin for the sign-in and registry; the
+// statements and their analyses are kept here, the analysis period read from the XBRL posted).
+// Usage: BilanciExample.exe [taxId] [closingDate yyyy-MM-dd]
 using System;
+using System.Collections.Generic;
+using System.Linq;
+using System.Text;
+using System.Text.RegularExpressions;
+using LocalServices;
+using Newtonsoft.Json.Linq;
 using RALRAREN;
-using Rest.Tests;
 
 class Program
 {
-    static void Main()
+    static void Main(string[] args)
     {
+        string taxId = args.Length > 0 ? args[0] : "01234567890";
+        DateTime closing = args.Length > 1 ? DateTime.Parse(args[1]) : new DateTime(2023, 12, 31);
+        var hub = new HubLogin("user", "password");
+        var statements = new List<JObject>();
         using (var service = new LocalServer(r =>
         {
+            Reply login = hub.Answer(r);
+            if (login != null) return login;
+            if (!hub.Authorized(r)) return HubLogin.Refused();
             switch (r.Key)
             {
-                case "POST /v2/nonces": return Reply.Json("{\"nonce\":\"n\"}");
-                case "POST /v2/tokens": return Reply.Json("{\"accessToken\":\"v2\"}");
-                case "POST /v3/tokens": return Reply.Json("{\"accessToken\":\"v3\",\"refreshToken\":\"r\"}");
-                case "GET /v3/items/": return Reply.Json("{\"items\":[{\"item\":{\"base\":{\"id\":\"COMPANY-1\"}}}]}");
-                case "POST /statements": return Reply.Json("{\"id\":\"STATEMENT-1\"}", 201);
-                case "GET /analyses": return Reply.Json("{\"analyses\":[{\"id\":\"AN-1\",\"closingDate\":\"2023-12-31\",\"monthsNumber\":12,\"dataSource\":\"XBRL\"}]}");
+                case "POST /statements":
+                    var st = JObject.Parse(r.Body);
+                    st["id"] = "STATEMENT-" + (statements.Count + 1);
+                    statements.Add(st);
+                    return Reply.Json(new JObject { ["id"] = st["id"] }.ToString(), 201);
+                case "GET /analyses":
+                    var analyses = new JArray();
+                    foreach (JObject s in statements.Where(s => (string)s["itemId"] == r.Query["itemId"]))
+                    {
+                        string xbrl = Encoding.UTF8.GetString(Convert.FromBase64String((string)s["document"]));
+                        DateTime start = DateTime.Parse(Regex.Match(xbrl, "<xbrli:startDate>([^<]+)<").Groups[1].Value);
+                        DateTime end = DateTime.Parse(Regex.Match(xbrl, "<xbrli:endDate>([^<]+)<").Groups[1].Value);
+                        analyses.Add(new JObject
+                        {
+                            ["id"] = "AN-" + s["id"], ["closingDate"] = end.ToString("yyyy-MM-dd"),
+                            ["monthsNumber"] = (end.Year - start.Year) * 12 + end.Month - start.Month + 1, ["dataSource"] = "XBRL"
+                        });
+                    }
+                    return Reply.Json(new JObject { ["analyses"] = analyses }.ToString());
             }
             return Reply.Code(404);
         }))
         {
-            var ws = new CLS_BILANCIWS
-            {
-                Username = "user", Password = "password", Endpoint_login = service.BaseUrl, Endpoint_regV3 = service.BaseUrl,
-                Endpoint_upload = service.BaseUrl + "/statements", Endpoint_analyses = service.BaseUrl + "/analyses"
-            };
-            var login = new LoginRequestDTO { aziendaId = "01234567890" };
+            var ws = Client(service, "password");
+            var login = new LoginRequestDTO { aziendaId = taxId };
             var session = new LoginResponseDTO();
             string error = "";
             ws.Login(ref login, ref session, ref error);
             Console.WriteLine("Login: " + session.albenixId + " " + error);
-            var ins = new FinStatInsRequestDTO { itemId = session.albenixId, transmitterId = "T1", document = "PHhicmwvPg==" };
+            string xbrl = "<xbrli:xbrl><xbrli:period><xbrli:startDate>" + closing.AddYears(-1).AddDays(1).ToString("yyyy-MM-dd") + "</xbrli:startDate><xbrli:endDate>"
+                + closing.ToString("yyyy-MM-dd") + "</xbrli:endDate></xbrli:period></xbrli:xbrl>";
+            var ins = new FinStatInsRequestDTO { itemId = session.albenixId, transmitterId = "T1", document = Convert.ToBase64String(Encoding.UTF8.GetBytes(xbrl)) };
             var insResp = new FinStatInsResponseDTO();
             ws.FinStatementInsert(ref ins, ref insResp, ref error);
             Console.WriteLine("Statement: " + insResp.id + " " + error);
             var req = new AnalysesRequestDTO { itemId = session.albenixId };
             foreach (AnalysesResponse a in ws.Analyses(ref req, ref error).OutData)
                 Console.WriteLine("Analysis " + a.id + " closed " + a.closingDate + " (" + a.monthsNumber + " months)");
+
+            var refused = new LoginResponseDTO();
+            error = "";
+            Client(service, "wrong").Login(ref login, ref refused, ref error);
+            Console.WriteLine("Wrong password: " + error);
         }
+    }
+
+    static CLS_BILANCIWS Client(LocalServer service, string password)
+    {
+        return new CLS_BILANCIWS
+        {
+            Username = "user", Password = password, Endpoint_login = service.BaseUrl, Endpoint_regV3 = service.BaseUrl,
+            Endpoint_upload = service.BaseUrl + "/statements", Endpoint_analyses = service.BaseUrl + "/analyses"
+        };
     }
 }

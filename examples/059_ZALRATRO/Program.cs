@@ -2,7 +2,7 @@
 // conversion service.
 using System;
 using Newtonsoft.Json.Linq;
-using Rest.Tests;
+using LocalServices;
 using ZALRATRO;
 
 class Program

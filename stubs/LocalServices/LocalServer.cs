@@ -1,5 +1,6 @@
-// Test helper: an HttpListener on 127.0.0.1 (free port) that records each request and answers it
-// through the test's handler.
+// Stand-in plumbing (not a product): an HttpListener on 127.0.0.1 (a free port, or the one given) that records
+// each request and answers it through the handler of the stand-in or test that starts it. Linked by the REST
+// tests (Rest.Tests) and the examples of 012, 013, 014, 015, 018, 042, 059, 062, 063, 064.
 using System;
 using System.Collections.Generic;
 using System.Collections.Specialized;
@@ -10,7 +11,7 @@ using System.Net.Sockets;
 using System.Text;
 using System.Threading;
 
-namespace Rest.Tests
+namespace LocalServices
 {
     public class Recorded
     {
@@ -42,13 +43,16 @@ namespace Rest.Tests
 
         public string BaseUrl { get; private set; }
 
-        public LocalServer(Func<Recorded, Reply> handler)
+        public LocalServer(Func<Recorded, Reply> handler, int port = 0)
         {
             this.handler = handler;
-            var probe = new TcpListener(IPAddress.Loopback, 0);
-            probe.Start();
-            int port = ((IPEndPoint)probe.LocalEndpoint).Port;
-            probe.Stop();
+            if (port == 0)
+            {
+                var probe = new TcpListener(IPAddress.Loopback, 0);
+                probe.Start();
+                port = ((IPEndPoint)probe.LocalEndpoint).Port;
+                probe.Stop();
+            }
             BaseUrl = "http://127.0.0.1:" + port;
             listener.Prefixes.Add(BaseUrl + "/");
             listener.Start();
