@@ -2,57 +2,14 @@ using System;
 using System.IO;
 using System.Linq;
 using System.Security.Cryptography;
-using System.ServiceModel;
 using System.Text;
-using System.Threading.Tasks;
-using ArchiviaWS.V1;
+using System.Collections.Generic;
 using DRAROLIX;
 using ValroVex.EDM;
 using Xunit;
 
 namespace Soap.Tests
 {
-    [ServiceBehavior(InstanceContextMode = InstanceContextMode.Single)]
-    public class FakeArchiviaAuth : IAuth
-    {
-        public string ExpectedDigest;
-        public AuthLoginRequest LastLogin;
-
-        public AuthCryptoInitResponse CryptoInit(AuthCryptoInitRequest data) =>
-            new AuthCryptoInitResponse { SID = "S1", IPAddress = "10.1.1.1", PublicKey = "K" + data.CryptoType, Error = "" };
-        public AuthLoginResponse Login(AuthLoginRequest data)
-        {
-            LastLogin = data;
-            if (data.Digest != ExpectedDigest)
-                throw new FaultException("bad digest");
-            return new AuthLoginResponse { Token = "TOK", TokenExpireTime = new DateTime(2030, 1, 2), Error = "" };
-        }
-        public OperationResponse Logout(AuthLogoutRequest data) => new OperationResponse();
-        public OperationResponse ThreadStop(ThreadEndRequest data) => new OperationResponse();
-        public Task<AuthCryptoInitResponse> CryptoInitAsync(AuthCryptoInitRequest data) => throw new NotSupportedException();
-        public Task<AuthLoginResponse> LoginAsync(AuthLoginRequest data) => throw new NotSupportedException();
-        public Task<OperationResponse> LogoutAsync(AuthLogoutRequest data) => throw new NotSupportedException();
-        public Task<OperationResponse> ThreadStopAsync(ThreadEndRequest data) => throw new NotSupportedException();
-    }
-
-    /// <summary>The document service answers MTOM, which Mono's ServiceHost can't read, so it is an HttpListener.</summary>
-    public static class FakeArchiviaDocs
-    {
-        private const string Ns = "http://solradex.com/ArchiviaWS/V1";
-
-        public static SoapListener Start(string path = "docs") => new SoapListener((action, body) =>
-        {
-            var req = System.Xml.Linq.XElement.Parse(body.Substring(body.IndexOf("<s:Envelope"), body.IndexOf("</s:Envelope>") - body.IndexOf("<s:Envelope") + 13));
-            System.Xml.Linq.XNamespace ns = Ns;
-            var dr = req.Descendants(ns + "DownloadRequest").Single();
-            if ((string)dr.Element(ns + "Token") != "TOK")
-                return SoapListener.Fault("invalid token");
-            var bytes = Encoding.UTF8.GetBytes("document " + (string)dr.Element(ns + "SysRecord") + "/" + (string)dr.Element(ns + "SysSeriale"));
-            var h = $"<h:FileName xmlns:h=\"{Ns}\">../server/doc.pdf</h:FileName><h:FileSize xmlns:h=\"{Ns}\">{bytes.Length}</h:FileSize><h:SHA1 xmlns:h=\"{Ns}\">x</h:SHA1>";
-            return SoapListener.Mtom($"<DownloadResponse xmlns=\"{Ns}\"><FileContent>{SoapListener.XopInclude}</FileContent></DownloadResponse>", h, bytes);
-        }, path);
-    }
-
     public class ArchiviaTests
     {
         private static string Sha1(string s) =>
@@ -62,14 +19,27 @@ namespace Soap.Tests
         private static string Digest(string user, string pwd, string ip, string sid) =>
             Sha1(user.ToLower() + ip + Sha1(user.ToLower() + Sha1(pwd)).ToUpper() + sid);
 
-        private static BasicHttpBinding AuthBinding() => new BasicHttpBinding { TransferMode = TransferMode.Streamed };
+        private static ArchiviaServices Archive()
+        {
+            var archive = new ArchiviaServices("Mario", "PwD") { ClientAddress = "10.1.1.1" };
+            archive.Documents[42] = new KeyValuePair<string, byte[]>("../server/doc.pdf", Encoding.UTF8.GetBytes("document 42"));
+            return archive;
+        }
+
+        private static LoginResponseDTO Login(CGCLS_ARCHPLUSWS c, string user, string sid)
+        {
+            var req = new LoginRequestDTO { userID = user, sid = sid, dbSerial = "DB9" };
+            var resp = new LoginResponseDTO();
+            c.Login(ref req, ref resp);
+            return resp;
+        }
 
         [Fact]
         public void CryptoInit_ReadsSidIpAndKey()
         {
-            using (var host = new SoapHost(new FakeArchiviaAuth(), typeof(IAuth), AuthBinding()))
+            using (var archive = Archive())
             {
-                var c = new CGCLS_ARCHPLUSWS { EndPointAuth = host.Address };
+                var c = new CGCLS_ARCHPLUSWS { EndPointAuth = archive.AuthAddress };
                 var req = new CryptoInitRequestDTO { cryptoType = 3 };
                 var resp = new CryptoInitResponseDTO();
                 c.CryptoInit(ref req, ref resp);
@@ -83,31 +53,31 @@ namespace Soap.Tests
         [Fact]
         public void Login_SendsDigestChainAndReturnsToken()
         {
-            var auth = new FakeArchiviaAuth { ExpectedDigest = Digest("Mario", "PwD", "10.1.1.1", "S1") };
-            using (var host = new SoapHost(auth, typeof(IAuth), AuthBinding()))
+            using (var archive = Archive())
             {
-                var c = new CGCLS_ARCHPLUSWS { EndPointAuth = host.Address, Password = "PwD", Ip = "10.1.1.1" };
-                var req = new LoginRequestDTO { userID = "Mario", sid = "S1", dbSerial = "DB9" };
-                var resp = new LoginResponseDTO();
-                c.Login(ref req, ref resp);
+                var c = new CGCLS_ARCHPLUSWS { EndPointAuth = archive.AuthAddress, Password = "PwD", Ip = "10.1.1.1" };
+                var init = new CryptoInitRequestDTO();
+                var session = new CryptoInitResponseDTO();
+                c.CryptoInit(ref init, ref session);
+                var resp = Login(c, "Mario", session.sid);
                 Assert.Equal("", resp.error);
-                Assert.Equal("TOK", resp.token);
-                Assert.Equal(new DateTime(2030, 1, 2), resp.tokenExpireTime);
-                Assert.Equal("DB9", auth.LastLogin.DbSerial);
-                Assert.Equal(auth.ExpectedDigest, req.digest);
+                Assert.Equal(32, resp.token.Length);
+                Assert.Equal(DateTime.Today.AddDays(1), resp.tokenExpireTime);
+                Assert.Equal("DB9", archive.LastLogin.DbSerial);
+                Assert.Equal(Digest("Mario", "PwD", "10.1.1.1", session.sid), archive.LastLogin.Digest);
             }
         }
 
         [Fact]
         public void Login_FaultAnswerEndsAsErrorText()
         {
-            var auth = new FakeArchiviaAuth { ExpectedDigest = Digest("Mario", "right", "", "S1") };
-            using (var host = new SoapHost(auth, typeof(IAuth), AuthBinding()))
+            using (var archive = Archive())
             {
-                var c = new CGCLS_ARCHPLUSWS { EndPointAuth = host.Address, Password = "wrong" };
-                var req = new LoginRequestDTO { userID = "Mario", sid = "S1" };
-                var resp = new LoginResponseDTO();
-                c.Login(ref req, ref resp);
+                var c = new CGCLS_ARCHPLUSWS { EndPointAuth = archive.AuthAddress, Password = "wrong", Ip = "10.1.1.1" };
+                var init = new CryptoInitRequestDTO();
+                var session = new CryptoInitResponseDTO();
+                c.CryptoInit(ref init, ref session);
+                var resp = Login(c, "Mario", session.sid);
                 Assert.Contains("FaultException", resp.error);
                 Assert.Null(resp.token);
             }
@@ -118,50 +88,49 @@ namespace Soap.Tests
         {
             var dir = Path.Combine(Path.GetTempPath(), "arch" + Guid.NewGuid().ToString("N")) + Path.DirectorySeparatorChar;
             Directory.CreateDirectory(dir);
-            using (var host = FakeArchiviaDocs.Start())
+            using (var archive = Archive())
             {
-                var c = new CGCLS_ARCHPLUSWS { EndPointDocs = host.Address, FileDestPath = dir };
-                var req = new DownloadDocRequestDTO { sid = "S1", token = "TOK", sysRecord = 42, sysSeriale = "A7", fileIndex = "x", fileType = "y" };
+                var c = new CGCLS_ARCHPLUSWS { EndPointAuth = archive.AuthAddress, EndPointDocs = archive.DocsAddress, FileDestPath = dir, Password = "PwD", Ip = "10.1.1.1" };
+                var init = new CryptoInitRequestDTO();
+                var session = new CryptoInitResponseDTO();
+                c.CryptoInit(ref init, ref session);
+                var req = new DownloadDocRequestDTO { sid = session.sid, token = Login(c, "Mario", session.sid).token, sysRecord = 42, sysSeriale = "A7", fileIndex = "x", fileType = "y" };
                 var resp = new DownloadDocResponseDTO();
                 c.DownloadDoc(ref req, ref resp);
                 Assert.Equal("", resp.error);
                 Assert.Equal("doc.pdf", resp.fileName);
-                Assert.Equal("document 42/A7", File.ReadAllText(dir + "doc.pdf"));
-                Assert.Contains("<FileIndex>File</FileIndex><FileType>Main</FileType><SID>S1</SID><SysRecord>42</SysRecord>", host.LastRequest);
+                Assert.Equal("document 42", File.ReadAllText(dir + "doc.pdf"));
+                Assert.Contains("<FileIndex>File</FileIndex><FileType>Main</FileType><SID>S1</SID><SysRecord>42</SysRecord>", archive.LastDocsRequest);
             }
         }
 
         [Fact]
         public void LoginAndDownload_RunsAllThreeSteps()
         {
-            var auth = new FakeArchiviaAuth { ExpectedDigest = Digest("u", "p", "10.1.1.1", "S1") };
             var dir = Path.Combine(Path.GetTempPath(), "arch" + Guid.NewGuid().ToString("N")) + Path.DirectorySeparatorChar;
             Directory.CreateDirectory(dir);
-            using (var ha = new SoapHost(auth, typeof(IAuth), AuthBinding(), "auth"))
-            using (var hd = FakeArchiviaDocs.Start())
+            using (var archive = Archive())
             {
                 var req = new LoginAndDownloadRequestDTO
                 {
-                    username = "u", password = "p", dbSerial = "D", fileDestPath = dir,
-                    sysRecord = 5, sysSeriale = "Z", endPointAuth = ha.Address, endPointDocs = hd.Address
+                    username = "Mario", password = "PwD", dbSerial = "D", fileDestPath = dir,
+                    sysRecord = 42, sysSeriale = "Z", endPointAuth = archive.AuthAddress, endPointDocs = archive.DocsAddress
                 };
                 var resp = new LoginAndDownloadResponseDTO();
                 new CGCLS_ARCHPLUSWS().LoginAndDownload(ref req, ref resp);
                 Assert.Equal("", resp.error);
                 Assert.Equal("doc.pdf", resp.fileName);
-                Assert.Contains("<SID>S1</SID>", hd.LastRequest);
-                Assert.Equal("document 5/Z", File.ReadAllText(dir + "doc.pdf"));
+                Assert.Contains("<SID>S1</SID>", archive.LastDocsRequest);
+                Assert.Equal("document 42", File.ReadAllText(dir + "doc.pdf"));
             }
         }
 
         [Fact]
         public void LoginAndDownload_FailedDownloadGivesGenericError()
         {
-            var auth = new FakeArchiviaAuth { ExpectedDigest = "never" };
-            using (var ha = new SoapHost(auth, typeof(IAuth), AuthBinding(), "auth"))
-            using (var hd = FakeArchiviaDocs.Start())
+            using (var archive = Archive())
             {
-                var req = new LoginAndDownloadRequestDTO { username = "u", password = "p", fileDestPath = Path.GetTempPath(), endPointAuth = ha.Address, endPointDocs = hd.Address };
+                var req = new LoginAndDownloadRequestDTO { username = "Mario", password = "wrong", sysRecord = 42, fileDestPath = Path.GetTempPath(), endPointAuth = archive.AuthAddress, endPointDocs = archive.DocsAddress };
                 var resp = new LoginAndDownloadResponseDTO();
                 new CGCLS_ARCHPLUSWS().LoginAndDownload(ref req, ref resp);
                 Assert.Contains("Download Doc Error", resp.error);

@@ -1,3 +1,5 @@
+// Stand-in plumbing (not a product): an HttpListener on 127.0.0.1 answering SOAP posts, for the service stand-ins
+// of the SOAP tests (Soap.Tests) and examples (002, 047, 054).
 using System;
 using System.Collections.Generic;
 using System.IO;
@@ -5,7 +7,7 @@ using System.Net;
 using System.Text;
 using System.Threading;
 
-namespace Soap.Tests
+namespace LocalServices
 {
     /// <summary>
     /// An HttpListener on 127.0.0.1 that answers each POST with the reply the test builds from the request

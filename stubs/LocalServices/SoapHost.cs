@@ -1,10 +1,12 @@
+// Stand-in plumbing (not a product): a WCF ServiceHost on 127.0.0.1 for the service stand-ins of the SOAP tests
+// (Soap.Tests) and examples (054's document archive).
 using System;
 using System.Net;
 using System.Net.Sockets;
 using System.ServiceModel;
 using System.ServiceModel.Channels;
 
-namespace Soap.Tests
+namespace LocalServices
 {
     /// <summary>A WCF ServiceHost on 127.0.0.1 and a free port, closed on Dispose.</summary>
     public sealed class SoapHost : IDisposable
