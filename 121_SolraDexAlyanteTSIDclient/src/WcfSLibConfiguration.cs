@@ -34,11 +34,24 @@ namespace SolraDex.Alyante.TSIDclient
         }
         public string SignValidationServiceType { get; set; }
 
-        /// <summary>Address of the enterprise bus TsInterface service for stage signing.</summary>
-        public string StageBusAddress { get; set; } = "https://con-stage.bus.example/TsInterface.svc";
+        /// <summary>Address of the enterprise bus TsInterface service for stage signing: the StageBusAddress setting of
+        /// this library's SolraDexAlyanteTSIDclient.dll.config, else the stage host.</summary>
+        public string StageBusAddress { get; set; } = Setting("StageBusAddress") ?? "https://con-stage.bus.example/TsInterface.svc";
 
-        /// <summary>Address of the enterprise bus TsInterface service for production signing.</summary>
-        public string ProductionBusAddress { get; set; } = "https://connector.bus.example/TsInterface.svc";
+        /// <summary>Address of the enterprise bus TsInterface service for production signing: the ProductionBusAddress
+        /// setting of this library's .dll.config, else the production host.</summary>
+        public string ProductionBusAddress { get; set; } = Setting("ProductionBusAddress") ?? "https://connector.bus.example/TsInterface.svc";
+
+        /// <summary>
+        /// Reads appSettings from this library's own .dll.config (a COM host's configuration is not ours); null when the
+        /// file or the key is missing.
+        /// </summary>
+        private static string Setting(string key)
+        {
+            var config = System.Configuration.ConfigurationManager.OpenExeConfiguration(typeof(WcfSLibConfiguration).Assembly.Location);
+            var value = config.AppSettings.Settings[key]?.Value;
+            return string.IsNullOrWhiteSpace(value) ? null : value;
+        }
 
         [XmlIgnore]
         public LicenceSignValidationType SignServiceType

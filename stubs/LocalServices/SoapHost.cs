@@ -15,9 +15,15 @@ namespace LocalServices
         public string Address { get; }
 
         public SoapHost(object singleton, Type contract, Binding binding, string path = "svc")
+            : this(singleton, contract, binding, new Uri($"http://127.0.0.1:{FreePort()}/{path}"))
         {
-            Address = $"http://127.0.0.1:{FreePort()}/{path}";
-            _host = new ServiceHost(singleton, new Uri(Address));
+        }
+
+        /// <summary>A host at the given address (a stand-in started where a setting points).</summary>
+        public SoapHost(object singleton, Type contract, Binding binding, Uri address)
+        {
+            Address = address.ToString();
+            _host = new ServiceHost(singleton, address);
             _host.AddServiceEndpoint(contract, binding, "");
             _host.Open();
         }

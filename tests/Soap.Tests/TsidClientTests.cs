@@ -1,20 +1,11 @@
 using System;
 using System.ServiceModel;
-using System.Threading.Tasks;
 using SolraDex.Alyante.TSIDclient;
 using TSSProdEnterpriseBusRef = SolraDex.Alyante.TSIDclient.TSSProdEnterpriseBusRef;
 using Xunit;
 
 namespace Soap.Tests
 {
-    [ServiceBehavior(InstanceContextMode = InstanceContextMode.Single)]
-    public class FakeTsBus : TSSProdEnterpriseBusRef.ITsInterface
-    {
-        public int Calls;
-        public string SendMessage(string headMessage, string bodyMessage, string MAC) { Calls++; return ""; }
-        public Task<string> SendMessageAsync(string headMessage, string bodyMessage, string MAC) => throw new NotSupportedException();
-    }
-
     public class TsidClientTests
     {
         /// <summary>The bus messages are AES-encrypted with the product's key, which the sources carry only as a
@@ -22,7 +13,7 @@ namespace Soap.Tests
         [Fact]
         public void BusSend_WithTheRedactedKey_FailsBeforeTheCall()
         {
-            var bus = new FakeTsBus();
+            var bus = new TsBusService();
             using (var host = new SoapHost(bus, typeof(TSSProdEnterpriseBusRef.ITsInterface), new BasicHttpBinding()))
             {
                 Singleton<Env>.Instance.Configuration.ProductionBusAddress = host.Address;
@@ -33,6 +24,16 @@ namespace Soap.Tests
                 Assert.IsAssignableFrom<System.Security.Cryptography.CryptographicException>(ex.InnerException);
                 Assert.Equal(0, bus.Calls);
             }
+        }
+
+        /// <summary>The bus addresses come from the library's own SolraDexAlyanteTSIDclient.dll.config (copied beside it by
+        /// the build), not from the remote hosts that are the defaults.</summary>
+        [Fact]
+        public void BusAddresses_AreReadFromTheLibrarysDllConfig()
+        {
+            var configuration = new WcfSLibConfiguration();
+            Assert.Equal("http://127.0.0.1:8084/TsInterface.svc", configuration.ProductionBusAddress);
+            Assert.Equal("http://127.0.0.1:8084/TsInterface.svc", configuration.StageBusAddress);
         }
 
         [Fact]
