@@ -9,111 +9,56 @@ using com.solradex.informative;
 using com.solradex.upload.thrift;
 using com.solradex.xlsupload.thrift;
 using DORBERIA;
+using LocalServices;
 using Thrift.Protocol;
 using Xunit;
 
 namespace Thrift.Tests
 {
-    /// <summary>The registry side of the hub, served through AnagrafeSec.Processor.</summary>
-    internal sealed class Registry : AnagrafeSec.Iface
-    {
-        public readonly Dictionary<string, com.solradex.anagrafe.thrift.Azienda> Aziende = new Dictionary<string, com.solradex.anagrafe.thrift.Azienda>();
-        public CFAzienda LastCrea;
-
-        private com.solradex.anagrafe.thrift.Azienda Find(SecurityToken token, CFSia param)
-        {
-            HubFixture.CheckToken(token);
-            com.solradex.anagrafe.thrift.Azienda a;
-            if (param.CodiceFiscaleOPIva != HubFixture.Professionista || !Aziende.TryGetValue(param.Sia, out a))
-                throw new com.solradex.anagrafe.thrift.ValidationException { Code = "E01", Message = "SIA " + param.Sia + " sconosciuto" };
-            return a;
-        }
-
-        public Professionista leggi(SecurityToken token, string cf)
-        {
-            HubFixture.CheckToken(token);
-            return new Professionista
-            {
-                CodiceFiscaleOPiva = cf, Ragsoc = "Studio Rossi", EMail = "studio@rossi.it", SubId = HubFixture.Nonce,
-                AggiornatoIl = 86400000L, AttivoTS = true, MaxLicenze = 5, LibereLicenze = 4,
-                Licenze = new List<Licenza> { new Licenza { Pacchetto = "BANKLINK", PacchettoAttivatoIl = 0L, PacchettoScadenzaIl = 86400000L } },
-                Aziende = Aziende.Values.ToList()
-            };
-        }
-
-        public com.solradex.anagrafe.thrift.Azienda creaAzienda(SecurityToken token, CFAzienda param)
-        {
-            HubFixture.CheckToken(token);
-            LastCrea = param;
-            var a = new com.solradex.anagrafe.thrift.Azienda
-            {
-                CodiceFiscaleOPIva = param.Azienda.CodiceFiscaleOPIva, RagioneSociale = param.Azienda.RagioneSociale,
-                Sia = param.Azienda.Sia, TipoSia = param.Azienda.TipoSia, AggiornatoIl = 0L, UltimaLettura = 0L,
-                Iban = new List<string> { "IT60X0542811101000000123456" }
-            };
-            Aziende[a.Sia] = a;
-            return a;
-        }
-
-        public com.solradex.anagrafe.thrift.Azienda leggiAzienda(SecurityToken token, CFSia param)
-        {
-            return Find(token, param);
-        }
-
-        public com.solradex.anagrafe.thrift.Azienda eliminaAzienda(SecurityToken token, CFSia param)
-        {
-            var a = Find(token, param);
-            Aziende.Remove(param.Sia);
-            return a;
-        }
-
-        public com.solradex.anagrafe.thrift.Azienda attivaLicenza(SecurityToken token, CFSia param)
-        {
-            Find(token, param);
-            throw new com.solradex.anagrafe.thrift.GenericError { Code = "L01", Message = "nessuna licenza disponibile" };
-        }
-
-        public com.solradex.anagrafe.thrift.Azienda disattivaLicenza(SecurityToken token, CFSia param)
-        {
-            Find(token, param);
-            throw new com.solradex.anagrafe.thrift.GenericError { Code = "L02", Message = "licenza non attiva" };
-        }
-
-        public string crea(SecurityToken token, CreaProfessionista elemento) { throw new NotSupportedException(); }
-        public string elimina(SecurityToken token, string cf) { throw new NotSupportedException(); }
-        public Professionista aggiungiLicenza(SecurityToken token, string cf, Licenza licenza) { throw new NotSupportedException(); }
-        public string valida(SecurityToken token, string cf, string sia) { throw new NotSupportedException(); }
-        public List<Professionista> elencoSoggetti(SecurityToken token, long scadenzaIl) { throw new NotSupportedException(); }
-        public List<Professionista> elencoSoggettiAttiviSolbero(SecurityToken token) { throw new NotSupportedException(); }
-        public List<Professionista> elencoSoggettiNonAttiviSolbero(SecurityToken token) { throw new NotSupportedException(); }
-        public string asXML(SecurityToken token, string xml) { throw new NotSupportedException(); }
-        public List<string> findAllActive(SecurityToken token) { throw new NotSupportedException(); }
-        public void updateLastRead(SecurityToken token, string sia) { throw new NotSupportedException(); }
-    }
-
     public class HubClientTests
     {
-        private static ServiceListener Anagrafe(Registry registry)
+        private const string Professionista = "RSSMRA80A01H501U";
+        private const string Nonce = "SUB01";
+
+        /// <summary>The hub with its registry: the professional's profile as the registry holds it.</summary>
+        private static BankLinkHub Hub(out Registry registry)
         {
-            var processor = new AnagrafeSec.Processor(registry);
-            return new ServiceListener(processor.Process);
+            var hub = new BankLinkHub(Professionista, Nonce);
+            registry = new Registry(hub)
+            {
+                Profile = new Professionista
+                {
+                    Ragsoc = "Studio Rossi", EMail = "studio@rossi.it", AggiornatoIl = 86400000L, AttivoTS = true, MaxLicenze = 5, LibereLicenze = 4,
+                    Licenze = new List<Licenza> { new Licenza { Pacchetto = "BANKLINK", PacchettoAttivatoIl = 0L, PacchettoScadenzaIl = 86400000L } }
+                }
+            };
+            hub.AddRegistry(registry);
+            return hub;
+        }
+
+        private static HUBClient Connect(BankLinkHub hub)
+        {
+            var client = new HUBClient();
+            var init = client.Initialize(hub.WriteConfig(), Professionista, Nonce);
+            Assert.True(init.Status, init.Message);
+            return client;
         }
 
         [Fact]
         public void Initialize_AuthenticatesAndRefusesAWrongNonce()
         {
-            using (var hub = new HubFixture())
+            using (var hub = new BankLinkHub(Professionista, Nonce))
             {
                 string config = hub.WriteConfig();
 
                 var refused = new HUBClient();
-                IBaseOutput no = refused.Initialize(config, HubFixture.Professionista, "ALTRO");
+                IBaseOutput no = refused.Initialize(config, Professionista, "ALTRO");
                 Assert.False(no.Status);
-                Assert.Equal("nonce non valido per " + HubFixture.Professionista, no.Message);
+                Assert.Equal("nonce non valido per " + Professionista, no.Message);
                 // a client whose authentication failed calls nothing on the hub
                 Assert.Equal("HUBClient non inizializzato", refused.LeggiProfessionista().Message);
 
-                IBaseOutput ok = new HUBClient().Initialize(config, HubFixture.Professionista, HubFixture.Nonce);
+                IBaseOutput ok = new HUBClient().Initialize(config, Professionista, Nonce);
                 Assert.True(ok.Status, ok.Message);
             }
         }
@@ -121,16 +66,17 @@ namespace Thrift.Tests
         [Fact]
         public void Anagrafe_CreateReadAndDeleteACompanyThroughTheGeneratedProcessor()
         {
-            var registry = new Registry();
-            using (var hub = new HubFixture().Add("anagrafe", Anagrafe(registry)))
+            Registry registry;
+            using (var hub = Hub(out registry))
             {
-                HUBClient client = hub.Connect();
+                HUBClient client = Connect(hub);
 
                 IHUBAziendaOut created = client.CreaAzienda("SIA01", "Rossi srl", "N", "01234567890");
                 Assert.True(created.Status, created.Message);
-                Assert.Equal(HubFixture.Professionista, registry.LastCrea.CodiceFiscaleOPIva);
+                Assert.Equal(Professionista, registry.LastCrea.CodiceFiscaleOPIva);
                 Assert.Equal("01234567890", registry.LastCrea.Azienda.CodiceFiscaleOPIva);
                 Assert.Equal("Rossi srl", created.Azienda.RagioneSociale);
+                registry.Aziende["SIA01"].Iban = new List<string> { "IT60X0542811101000000123456" };
 
                 IHUBAziendaOut read = client.LeggiAzienda("SIA01");
                 Assert.True(read.Status, read.Message);
@@ -156,10 +102,11 @@ namespace Thrift.Tests
         [Fact]
         public void Licenza_ActivationAndDeactivationReportTheHubsRefusal()
         {
-            var registry = new Registry();
-            using (var hub = new HubFixture().Add("anagrafe", Anagrafe(registry)))
+            Registry registry;
+            using (var hub = Hub(out registry))
             {
-                HUBClient client = hub.Connect();
+                registry.Profile.LibereLicenze = 0;
+                HUBClient client = Connect(hub);
                 client.CreaAzienda("SIA02", "Bianchi spa", "N", "09876543210");
 
                 IHUBAziendaOut on = client.AttivaLicenza("SIA02");
@@ -174,13 +121,14 @@ namespace Thrift.Tests
         [Fact]
         public void Upload_CbiAndXlsFilesReachTheHubAndItsOutcomeComesBack()
         {
+            var hub = new BankLinkHub(Professionista, Nonce);
             com.solradex.upload.thrift.Upload.uploadCbi_args cbi = null;
             com.solradex.xlsupload.thrift.XlsUpload.uploadXls_args xls = null;
             var upload = ServiceListener.Replying(new Dictionary<string, Func<TProtocol, TBase>>
             {
                 ["uploadCbi"] = ServiceListener.On<com.solradex.upload.thrift.Upload.uploadCbi_args>(a =>
                 {
-                    HubFixture.CheckToken(a.SecurityToken);
+                    hub.CheckToken(a.SecurityToken);
                     cbi = a;
                     return new com.solradex.upload.thrift.Upload.uploadCbi_result
                     {
@@ -192,7 +140,7 @@ namespace Thrift.Tests
             {
                 ["uploadXls"] = ServiceListener.On<com.solradex.xlsupload.thrift.XlsUpload.uploadXls_args>(a =>
                 {
-                    HubFixture.CheckToken(a.SecurityToken);
+                    hub.CheckToken(a.SecurityToken);
                     xls = a;
                     return new com.solradex.xlsupload.thrift.XlsUpload.uploadXls_result
                     {
@@ -200,9 +148,9 @@ namespace Thrift.Tests
                     };
                 })
             });
-            using (var hub = new HubFixture().Add("upload", upload).Add("xlsupload", xlsUpload))
+            using (hub.Add("upload", upload).Add("xlsupload", xlsUpload))
             {
-                HUBClient client = hub.Connect();
+                HUBClient client = Connect(hub);
                 byte[] cbiBytes = Encoding.ASCII.GetBytes(" RH0123456789\r\n EF0123456789\r\n");
                 byte[] xlsBytes = { 0xD0, 0xCF, 0x11, 0xE0, 0x00, 0xFF };
 
@@ -229,13 +177,14 @@ namespace Thrift.Tests
         [Fact]
         public void DownloadMovimenti_DecodesTheRecordsAndComunicaElaborazioneAcknowledgesThem()
         {
+            var hub = new BankLinkHub(Professionista, Nonce);
             DownloadRequest asked = null;
             AckRequest acked = null;
             var informative = ServiceListener.Replying(new Dictionary<string, Func<TProtocol, TBase>>
             {
                 ["download"] = ServiceListener.On<Informative.download_args>(a =>
                 {
-                    HubFixture.CheckToken(a.SecurityToken);
+                    hub.CheckToken(a.SecurityToken);
                     asked = a.Request;
                     var records = new List<com.solradex.informative.Record>
                     {
@@ -258,19 +207,19 @@ namespace Thrift.Tests
             {
                 ["comunicaElaborazione"] = ServiceListener.On<com.solradex.upload.thrift.Upload.comunicaElaborazione_args>(a =>
                 {
-                    HubFixture.CheckToken(a.SecurityToken);
+                    hub.CheckToken(a.SecurityToken);
                     acked = a.Request;
                     return new com.solradex.upload.thrift.Upload.comunicaElaborazione_result { Success = new AckResponse() };
                 })
             });
-            using (var hub = new HubFixture().Add("informative", informative).Add("upload", upload))
+            using (hub.Add("informative", informative).Add("upload", upload))
             {
-                HUBClient client = hub.Connect();
+                HUBClient client = Connect(hub);
 
                 IHUBDownloadMovimentidOut output = client.DownloadMovimenti("SIA01", "IT02A", "20160601", "20160630", 1);
                 Assert.True(output.Status, output.Message);
                 Assert.Equal("Download di 2 movimenti eseguito con successo.", output.Message);
-                Assert.Equal(HubFixture.Professionista, asked.Utente.Id);
+                Assert.Equal(Professionista, asked.Utente.Id);
                 Assert.Equal(TipoSupporto.CBI, asked.TipoSupporto);
                 Assert.Equal(1, (int)asked.TipoDownload);
                 Assert.Equal("SIA01", asked.Aziende.Azienda.Single().Sia);
@@ -296,9 +245,10 @@ namespace Thrift.Tests
         {
             // The upload port reaches a server that only knows the registry: its generated Processor
             // skips the call's arguments and answers with an exception message.
-            using (var hub = new HubFixture().Add("upload", Anagrafe(new Registry())))
+            using (var hub = new BankLinkHub(Professionista, Nonce))
             {
-                HUBClient client = hub.Connect();
+                hub.Add("upload", new ServiceListener(new AnagrafeSec.Processor(new Registry(hub)).Process));
+                HUBClient client = Connect(hub);
                 IHUBEsitoUploadOut esito = client.UploadCBI(hub.WriteFile("movimenti.cbi", new byte[] { 1, 2, 3 }));
                 Assert.False(esito.Status);
                 Assert.Equal("Invalid method name: 'uploadCbi'", esito.Message);
