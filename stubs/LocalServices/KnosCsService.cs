@@ -1,5 +1,13 @@
+// Stand-in (not the product's services) of the Knos CS preservation services, on the contracts of 055_OBRILOR (also
+// used by 060_BRALAZA as CSC_*), for the Knos tests and 060's example (hosted on 127.0.0.1 by the caller). It knows the
+// account "utente"/"pwd": BasicAuthentication checks the password; GetTicket gives the ticket T1 and the caller's
+// address; DigestAuthentication checks SHA1(lower(user) + address + SHA1(lower(user) + lower(password)) + ticket)
+// (uppercase hex, ISO-8859-1) and gives the security token, which every other call must carry. Uploaded PdIs are kept
+// (ids from 501 on) and their state is read back; a preserved file is "Registro-{id}.pdf.p7m".
 using System;
 using System.Collections.Generic;
+using System.Linq;
+using System.Security.Cryptography;
 using System.ServiceModel;
 using System.Text;
 using OBRILOR.FileTransfer;
@@ -8,7 +16,7 @@ using OBRILOR.UserAuthentication;
 using CsFile = OBRILOR.FileTransfer;
 using CsServizio = OBRILOR.ServizioCS;
 
-namespace Knos.Tests
+namespace LocalServices
 {
     /// <summary>The Knos CS (preservation) services on this machine, on the contracts of 055 (also used by 060).</summary>
     [ServiceBehavior(InstanceContextMode = InstanceContextMode.Single, IncludeExceptionDetailInFaults = true)]
@@ -19,6 +27,21 @@ namespace Knos.Tests
         public UploadTypedPdIInputDC LastTypedPdI;
         public string LastToken;
         public string LastLanguage;
+        private const string User = "utente", Password = "pwd", Ticket = "T1", Token = "cs-token", ClientAddress = "127.0.0.1";
+        /// <summary>The PdIs uploaded, by id: document name and time of upload.</summary>
+        public readonly Dictionary<int, KeyValuePair<string, DateTime>> Uploaded = new Dictionary<int, KeyValuePair<string, DateTime>>();
+
+        private static string Sha1(string s)
+        {
+            using (SHA1 sha1 = SHA1.Create())
+                return string.Concat(sha1.ComputeHash(Encoding.GetEncoding("ISO-8859-1").GetBytes(s)).Select(b => b.ToString("X2")));
+        }
+
+        private static void CheckToken(string token)
+        {
+            if (token != Token)
+                throw new FaultException("Security token non valido");
+        }
 
         private void ReadLanguage()
         {
@@ -30,24 +53,27 @@ namespace Knos.Tests
         {
             ReadLanguage();
             Calls.Add("CS basic " + input.UserName);
-            if (input.Password != "pwd")
+            if (input.UserName != User || input.Password != Password)
                 throw new FaultException("Credenziali errate");
             return new AuthenticationOutputDC { UserIdentity = new UserIdentityDC { Username = input.UserName, SecurityToken = "cs-token" } };
         }
 
         public TicketOutputDC GetTicket(OBRILOR.UserAuthentication.BaseUserIdentityInputDC identity)
         {
-            if (identity.Username != "utente")
+            if (identity.Username != User)
                 throw new FaultException("Utente sconosciuto");
-            return new TicketOutputDC { Ticket = "T1", ClientIPAddress = "127.0.0.1" };
+            return new TicketOutputDC { Ticket = Ticket, ClientIPAddress = ClientAddress };
         }
 
         public AuthenticationOutputDC DigestAuthentication(DigestAuthenticationInputDC input)
         {
             Calls.Add("CS digest " + input.Ticket + " " + input.Digest.Length);
+            if (input.UserName != User || input.Ticket != Ticket
+                || input.Digest != Sha1(User.ToLower() + ClientAddress + Sha1(User.ToLower() + Password.ToLower()) + Ticket))
+                throw new FaultException("Autenticazione fallita per " + input.UserName);
             return new AuthenticationOutputDC
             {
-                UserIdentity = new UserIdentityDC { SecurityToken = "cs-token" },
+                UserIdentity = new UserIdentityDC { SecurityToken = Token },
                 ServiceInfo = new ServiceInfoDC { ServiceVersion = "2.1" }
             };
         }
@@ -55,27 +81,35 @@ namespace Knos.Tests
         public UploadPdIOutputDC UploadPdI(CsFile.UserIdentityInputDC identity, UploadPdIInputDC input)
         {
             LastToken = identity.SecurityToken;
+            CheckToken(identity.SecurityToken);
             LastPdI = input;
-            return new UploadPdIOutputDC { IdPdI = 501 };
+            int id = 501 + Uploaded.Count;
+            Uploaded[id] = new KeyValuePair<string, DateTime>(input.DatiDocumento.FileName, DateTime.Now);
+            return new UploadPdIOutputDC { IdPdI = id };
         }
 
         public UploadPdIOutputDC_v2 UploadPdI_v2(CsFile.UserIdentityInputDC identity, UploadTypedPdIInputDC input)
         {
             ReadLanguage();
             LastToken = identity.SecurityToken;
+            CheckToken(identity.SecurityToken);
             LastTypedPdI = input;
             return new UploadPdIOutputDC_v2 { IdPdI = "PDI-77" };
         }
 
         public GetPdIOutputDC GetPdI(CsServizio.UserIdentityInputDC identity, int idPdI, bool downloadFile)
         {
-            return new GetPdIOutputDC { InfoPdI = new InfoPdIDC { IdPdI = idPdI, IdStatus = 3, StatusName = "Conservato", DateChangeStatus = new DateTime(2024, 3, 1) } };
+            CheckToken(identity.SecurityToken);
+            KeyValuePair<string, DateTime> uploaded;
+            DateTime changed = Uploaded.TryGetValue(idPdI, out uploaded) ? uploaded.Value : new DateTime(2024, 3, 1);
+            return new GetPdIOutputDC { InfoPdI = new InfoPdIDC { IdPdI = idPdI, IdStatus = 3, StatusName = "Conservato", DateChangeStatus = changed } };
         }
 
         /// <summary>The preserved file of a PdI: "Registro-{id}.pdf.p7m"; "0" is a PdI with no file.</summary>
         public GetTypedPdIOutputDC_v2 GetTypedPdI_v2(CsServizio.UserIdentityInputDC identity, string idPdI, bool downloadFile)
         {
             LastToken = identity.SecurityToken;
+            CheckToken(identity.SecurityToken);
             Calls.Add("GetTypedPdI_v2 " + idPdI + " " + downloadFile);
             if (idPdI == "0")
                 return new GetTypedPdIOutputDC_v2();
