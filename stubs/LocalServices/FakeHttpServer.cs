@@ -1,3 +1,5 @@
+// Stand-in plumbing (not a product): an HttpListener on 127.0.0.1 answering through a handler, for the web-API tests
+// of Misc.Tests (043, 046) and 043's CRM stand-in (EasyCrmService.cs).
 using System;
 using System.Collections.Concurrent;
 using System.Collections.Generic;
@@ -7,7 +9,7 @@ using System.Net.Sockets;
 using System.Text;
 using System.Threading;
 
-namespace Misc.Tests
+namespace LocalServices
 {
     /// <summary>
     /// An HttpListener on 127.0.0.1 (free port) that records each request and answers with the
@@ -38,12 +40,15 @@ namespace Misc.Tests
         public Func<Request, Reply> Handler = r => new Reply(200, "{}");
         public Uri BaseAddress { get; }
 
-        public FakeHttpServer()
+        public FakeHttpServer(int port = 0)
         {
-            var probe = new TcpListener(IPAddress.Loopback, 0);
-            probe.Start();
-            var port = ((IPEndPoint)probe.LocalEndpoint).Port;
-            probe.Stop();
+            if (port == 0)
+            {
+                var probe = new TcpListener(IPAddress.Loopback, 0);
+                probe.Start();
+                port = ((IPEndPoint)probe.LocalEndpoint).Port;
+                probe.Stop();
+            }
             BaseAddress = new Uri($"http://127.0.0.1:{port}/");
             _listener.Prefixes.Add(BaseAddress.ToString());
             _listener.Start();
