@@ -4,72 +4,19 @@ Imports System.Text.RegularExpressions
 Imports BradeFen
 Imports Xunit
 
-''' <summary>
-''' The Lince services faked on 127.0.0.1: each operation answers by the body element of the request.
-''' The searched company "Acme" is found with one inactive twin; its product list comes back with the
-''' company as the service returns it ("Acme Srl (listino)") and one product FULL with a sub-product.
-''' </summary>
-Public Class FakeLince
-    Implements IDisposable
-
-    Private Const Ns As String = "http://www.lince.it/WSCorporate_1/ThreeStepService"
-    Public ReadOnly Service As SoapListener
-    Public SearchError As String = Nothing
-
-    Public Const Address As String = "<addresses><street>Via Roma 1</street><zipCode>20100</zipCode><town>Milano</town><province>MI</province><country>IT</country><registeredOffice>true</registeredOffice></addresses>"
-    Public Const Product As String = "<products><code>FULL</code><name>Report completo</name><availableLanguages>ITALIAN</availableLanguages><availableLanguages>ENGLISH</availableLanguages>" &
-                                     "<availableUrgencies>1</availableUrgencies><availableUrgencies>5</availableUrgencies><availableUrgencies>2</availableUrgencies>" &
-                                     "<subProducts><code>BIL</code><name>Bilancio</name></subProducts></products>"
-
-    Public Shared Function Company(code As Integer, name As String, active As Boolean) As String
-        Return "<companyCode>" & code & "</companyCode><name>" & name & "</name><fiscalCode>01234567890</fiscalCode><vatNumber>01234567890</vatNumber>" &
-               "<reaProvince>MI</reaProvince><reaNumber>123456</reaNumber><active>" & active.ToString().ToLower() & "</active>" &
-               "<registrationDate>2001-02-03T00:00:00</registrationDate><legalForm>SR</legalForm><istatCode>015146</istatCode>" & Address
+Module LinceClient
+    ''' <summary>The client of the tests, signed in with the stand-in's account u/p.</summary>
+    <System.Runtime.CompilerServices.Extension>
+    Public Function Client(f As LinceServices) As DrameliaWS.DrameliaWS
+        Return New DrameliaWS.DrameliaWS With {.Address = f.Service.Address, .Username = "u", .Password = "p", .Timeout = 10}
     End Function
-
-    Public Const Person As String = "<personCode>901</personCode><name>Mario</name><surname>Rossi</surname><fiscalCode>RSSMRA80E17F205X</fiscalCode><gender>M</gender>" &
-                                    "<birthday>1980-05-17T00:00:00</birthday><hometown>Milano</hometown><cityOfResidence>Monza</cityOfResidence><provinceOfResidence>MB</provinceOfResidence>"
-
-    Private Shared Function Answer(op As String, inner As String) As SoapListener.Reply
-        Return SoapListener.Envelope("<ns:" & op & "Response xmlns:ns=""" & Ns & """>" & inner & "</ns:" & op & "Response>")
-    End Function
-
-    Public Sub New(Optional companies As String = Nothing)
-        If companies Is Nothing Then companies = "<companies>" & Company(76, "Acme Srl", False) & "</companies><companies>" & Company(77, "Acme Srl", True) & "</companies>"
-        Service = New SoapListener(
-            Function(body)
-                Dim err = If(SearchError Is Nothing, "", "<error><errorType>" & SearchError & "</errorType></error>")
-                If body.Contains(":searchPerson ") OrElse body.Contains("<searchPerson ") Then
-                    Return Answer("searchPerson", "<personSearchResult>" & err & If(err = "", "<persons>" & Person & "<companies>" & Company(77, "Acme Srl", True) & "</companies></persons>", "") & "</personSearchResult>")
-                ElseIf body.Contains("searchCompany") Then
-                    Return Answer("searchCompany", "<searchResult>" & err & If(err = "", companies, "") & "</searchResult>")
-                ElseIf body.Contains("retrieveCompanyProducts") Then
-                    Return Answer("retrieveCompanyProducts", "<productListResult><company>" & Company(77, "Acme Srl (listino)", True) & "</company>" & Product & "</productListResult>")
-                ElseIf body.Contains("retrievePersonProducts") Then
-                    Return Answer("retrievePersonProducts", "<personProducts><person>" & Person & "</person>" & Product & "</personProducts>")
-                ElseIf body.Contains("buyReport") Then
-                    Return Answer("buyReport", "<buyResult><requestCode>4711</requestCode></buyResult>")
-                ElseIf body.Contains("professionalAccount") Then
-                    Return Answer("professionalAccount", "<account/>")
-                End If
-                Return SoapListener.Fault("unknown operation")
-            End Function)
-    End Sub
-
-    Public Function Client() As DrameliaWS.DrameliaWS
-        Return New DrameliaWS.DrameliaWS With {.Address = Service.Address, .Username = "u", .Password = "p", .Timeout = 10}
-    End Function
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Service.Dispose()
-    End Sub
-End Class
+End Module
 
 Public Class DrameliaWSTests
 
     <Fact>
     Public Sub CercaPersona_MapsPeopleCompaniesAndAddresses()
-        Using f As New FakeLince()
+        Using f As New LinceServices("u", "p")
             Dim c = f.Client()
             c.PersonParameters = New CLSFW_PersonaParametri With {.Nome = "Mario", .Cognome = "Rossi", .DataDiNascita = New Date(1980, 5, 17), .Citta = ""}
             Dim res = c.CercaPersona()
@@ -94,7 +41,7 @@ Public Class DrameliaWSTests
 
     <Fact>
     Public Sub CercaAzienda_ServiceErrorGivesItsNumericCode()
-        Using f As New FakeLince() With {.SearchError = "TOO_MANY_SEARCH_RESULTS"}
+        Using f As New LinceServices("u", "p") With {.SearchError = "TOO_MANY_SEARCH_RESULTS"}
             Dim c = f.Client()
             c.CompanyParameters = New CLSFW_AziendaParametri With {.Denominazione = "Acme"}
             Assert.Null(c.CercaAzienda())
@@ -104,7 +51,7 @@ Public Class DrameliaWSTests
 
     <Fact>
     Public Sub CercaAzienda_MapsEveryCompanyAndSendsTheFilledFields()
-        Using f As New FakeLince()
+        Using f As New LinceServices("u", "p")
             Dim c = f.Client()
             c.CompanyParameters = New CLSFW_AziendaParametri With {.Denominazione = "Acme", .RegistrazioneREA = "123456", .ProvinciaREA = "MI"}
             Dim res = c.CercaAzienda()
@@ -119,18 +66,18 @@ Public Class DrameliaWSTests
 
     <Fact>
     Public Sub CercaAzienda3S_PicksTheActiveCompanyOrReportsNoSingleMatch()
-        Using f As New FakeLince()
+        Using f As New LinceServices("u", "p")
             Dim c = f.Client()
             c.CompanyParameters = New CLSFW_AziendaParametri With {.PartitaIva = "01234567890"}
             Assert.Equal("77", c.CercaAzienda3S().CodiceAzienda)
         End Using
-        Using f As New FakeLince("<companies>" & FakeLince.Company(1, "A", False) & "</companies><companies>" & FakeLince.Company(2, "B", False) & "</companies>")
+        Using f As New LinceServices("u", "p", "<companies>" & LinceServices.Company(1, "A", False) & "</companies><companies>" & LinceServices.Company(2, "B", False) & "</companies>")
             Dim c = f.Client()
             c.CompanyParameters = New CLSFW_AziendaParametri With {.PartitaIva = "01234567890"}
             Assert.Null(c.CercaAzienda3S())
             Assert.Equal("90", c.ErrorCode)
         End Using
-        Using f As New FakeLince("")
+        Using f As New LinceServices("u", "p", "")
             Dim c = f.Client()
             c.CompanyParameters = New CLSFW_AziendaParametri With {.PartitaIva = "01234567890"}
             Assert.Null(c.CercaAzienda3S())
@@ -140,16 +87,16 @@ Public Class DrameliaWSTests
 
     <Fact>
     Public Sub AcquistaProdotto_FindsListsAndBuysWithTheChosenOptions()
-        Using f As New FakeLince()
+        Using f As New LinceServices("u", "p")
             Dim c = f.Client()
             c.CompanyParameters = New CLSFW_AziendaParametri With {.PartitaIva = "01234567890"}
             c.BuyParameters = New CLSFW_ParametriAcquisto With {.CodiceProdotto = "FULL", .Lingua = Lingua.INGLESE, .Urgenza = Urgenza.MASSIMA,
                                                                 .Canale = Canale.MAIL, .Email = "a@b.it", .RifUtente = "R1", .Note = "n"}
             Assert.Equal("4711", c.AcquistaProdotto())
             Assert.Equal("", c.ErrorCode)
-            Assert.Equal("Acme Srl (listino)", c.Company.Nome)
+            Assert.Equal("77", c.Company.CodiceAzienda)
             Dim req = f.Service.LastRequest
-            Assert.Contains("<name>Acme Srl (listino)</name>", req)
+            Assert.Contains("<companyCode>77</companyCode>", req)
             Assert.Contains("<code>FULL</code>", req)
             Assert.Matches("<subProducts>\s*<code>BIL</code>", req)
             Assert.Contains("<deliveryChannel>MAIL</deliveryChannel>", req)
@@ -162,7 +109,7 @@ Public Class DrameliaWSTests
 
     <Fact>
     Public Sub AcquistaProdotto_UnknownProductCodeGives93()
-        Using f As New FakeLince()
+        Using f As New LinceServices("u", "p")
             Dim c = f.Client()
             c.CompanyParameters = New CLSFW_AziendaParametri With {.PartitaIva = "01234567890"}
             c.BuyParameters = New CLSFW_ParametriAcquisto With {.CodiceProdotto = "NOPE", .Lingua = Lingua.TEDESCO}
@@ -174,7 +121,7 @@ Public Class DrameliaWSTests
 
     <Fact>
     Public Sub AcquistaProdottoPersona_BuysForTheSinglePersonFound()
-        Using f As New FakeLince()
+        Using f As New LinceServices("u", "p")
             Dim c = f.Client()
             c.PersonParameters = New CLSFW_PersonaParametri With {.CodiceFiscale = "RSSMRA80E17F205X"}
             Dim persona = c.CercaPersona3S()
@@ -195,7 +142,7 @@ Public Class DrameliaWSTests
 
     <Fact>
     Public Sub AcquistaBilancioAzienda_TakesTheNearestUrgencyAndSendsThePeriod()
-        Using f As New FakeLince()
+        Using f As New LinceServices("u", "p")
             Dim c = f.Client()
             c.CompanyParameters = New CLSFW_AziendaParametri With {.PartitaIva = "01234567890"}
             Dim azienda = c.CercaAzienda3S()

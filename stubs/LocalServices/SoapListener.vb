@@ -1,3 +1,6 @@
+' Stand-in plumbing (not a product): an HttpListener on 127.0.0.1 answering SOAP posts, for the VB stand-ins and tests
+' (Soap.VbTests, 020's example). When Authorize is set, a request whose Authorization header it refuses gets 401 with a
+' Basic challenge, as a service behind HTTP authentication answers.
 Imports System.IO
 Imports System.Net
 Imports System.Net.Sockets
@@ -21,6 +24,7 @@ Public NotInheritable Class SoapListener
     Private ReadOnly _handler As Func(Of String, Reply)
     Public ReadOnly Property Address As String
     Public ReadOnly Property Requests As New List(Of String)
+    Public Property Authorize As Func(Of String, Boolean)
 
     Public Sub New(handler As Func(Of String, Reply))
         _handler = handler
@@ -47,6 +51,12 @@ Public NotInheritable Class SoapListener
             Using r As New StreamReader(ctx.Request.InputStream, Encoding.UTF8)
                 body = r.ReadToEnd()
             End Using
+            If Authorize IsNot Nothing AndAlso Not Authorize(ctx.Request.Headers("Authorization")) Then
+                ctx.Response.StatusCode = 401
+                ctx.Response.AddHeader("WWW-Authenticate", "Basic realm=""services""")
+                ctx.Response.Close()
+                Continue While
+            End If
             SyncLock Requests
                 Requests.Add(body)
             End SyncLock
