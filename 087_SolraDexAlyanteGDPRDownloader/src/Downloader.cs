@@ -42,6 +42,7 @@ namespace SolraDex.Alyante.GDPR.Downloader
         private long _lastLog;
         string _connstring = "";
         bool _isProductionMode = true;
+        string _testUrl = "";
         private Configuration _apiConfiguration;
 
         #endregion
@@ -93,7 +94,13 @@ namespace SolraDex.Alyante.GDPR.Downloader
                     }
                     else
                     {
-                        _apiConfiguration = new Configuration();
+                        // The log-storage address of the company database (FW95 AGYOLOG_URL), as LogPrivacy (088) reads it.
+                        _apiConfiguration = new Configuration(
+                                                new System.Collections.Concurrent.ConcurrentDictionary<string, string>(),
+                                                new System.Collections.Concurrent.ConcurrentDictionary<string, string>(),
+                                                new System.Collections.Concurrent.ConcurrentDictionary<string, string>(),
+                                                _testUrl
+                        );
                     }
                 }
                 catch (Exception ex)
@@ -170,6 +177,31 @@ namespace SolraDex.Alyante.GDPR.Downloader
         }
 
 
+        /// <summary>
+        /// The log-storage address setting of the company database, read as LogPrivacy (088) reads it: an AGYOLOG_URL
+        /// row in FW95_SETTINGS points the download at that address instead of the production one.
+        /// </summary>
+        private void CheckProductionMode()
+        {
+            try
+            {
+                using (var command = new SqlCommand(" SELECT FW95_VALORE FROM FW95_SETTINGS WHERE FW95_CODICE = 'AGYOLOG_URL' ", _conn))
+                using (SqlDataReader reader = command.ExecuteReader())
+                {
+                    if (reader.Read())
+                    {
+                        _testUrl = GetDBString(reader, "FW95_VALORE");
+                        _isProductionMode = false;
+                    }
+                }
+            }
+            catch (Exception ex)
+            {
+                LogFileMessage(string.Format("Errore in CheckProductionMode: {0}", ex.Message));
+            }
+        }
+
+
         #region Public Method
         /// <summary>
         /// Create connection to the db.
@@ -197,6 +229,8 @@ namespace SolraDex.Alyante.GDPR.Downloader
                     LogFileMessage("Argomenti da riga di comando mancanti o dati di connessione non corretti.");
                     throw new Exception();
                 }
+
+                CheckProductionMode();
             }
             catch (Exception ex)
             {

@@ -5,6 +5,7 @@ using System.Linq;
 using SolraDex.Alyante.GDPR.Downloader;
 using SolraDex.Alyante.GDPR.IO.Swagger.Api;
 using SolraDex.Alyante.GDPR.IO.Swagger.Client;
+using Wfo.Tests;
 using Xunit;
 
 namespace Gdpr.Tests
@@ -54,6 +55,30 @@ namespace Gdpr.Tests
         {
             var ex = Assert.Throws<ApiException>(() => new DownloadApi(new Configuration()).GetLogByUUIDWithHttpInfo(null, "2024-3-5", "xml", ""));
             Assert.Equal(400, ex.ErrorCode);
+        }
+
+        [Fact]
+        public void LogDownload_ReadsTheSentLogFromTheLogStorageAddressOfTheCompanyDatabase()
+        {
+            var path = Path.Combine(Path.GetTempPath(), "gdpr-download-" + Guid.NewGuid() + ".xml");
+            using (var db = new FakeSqlServer())
+            using (var srv = new LocalServer(r => r.Path == "/api/v1/log/U-7"
+                ? LocalServer.Reply(200, "application/xml", "<LogPrivacy><Date>" + r.Query["date"] + "</Date></LogPrivacy>")
+                : LocalServer.Reply(404, "text/plain", "no")))
+            {
+                // FW95 AGYOLOG_URL points the download at this machine, as it points LogPrivacy (088)
+                db.Answer("AGYOLOG_URL", new object[] { "FW95_VALORE" }, new object[] { srv.BaseUrl });
+                db.Answer("FW62_CLIENTI", new object[] { "FW62_RAGSOC", "FW62_PIVACODFISC" }, new object[] { "Rossi srl", "IT01234567890" });
+                db.Answer("FW5Z_LPSENT", new object[] { "FW5Z_END:DateTime" }, new object[] { new DateTime(2024, 3, 5, 10, 0, 0) });
+                var download = new LogDownload();
+                download.Init(db.ConnectionString, "LogDownload", "127.0.0.1", "DITTA1");
+
+                Assert.True(download.Execute("U-7", path), download.ErrDesc);
+                Assert.Equal("<LogPrivacy><Date>2024-3-5</Date></LogPrivacy>", File.ReadAllText(path));
+                Assert.Equal("IT01234567890", srv.Requests.Single().Headers["X-Private-Key"]);
+                Assert.Equal("U-7", db.Executed("FW5Z_LPSENT").Single()["Uuid"]);
+            }
+            File.Delete(path);
         }
 
         [Fact]
