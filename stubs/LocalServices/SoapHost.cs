@@ -1,10 +1,12 @@
+// Stand-in plumbing (not a product): a WCF ServiceHost on 127.0.0.1 for the service stand-ins of the SOAP tests
+// (Soap.Tests) and examples (054's document archive).
 using System;
 using System.Net;
 using System.Net.Sockets;
 using System.ServiceModel;
 using System.ServiceModel.Channels;
 
-namespace Soap.Tests
+namespace LocalServices
 {
     /// <summary>A WCF ServiceHost on 127.0.0.1 and a free port, closed on Dispose.</summary>
     public sealed class SoapHost : IDisposable
@@ -13,9 +15,15 @@ namespace Soap.Tests
         public string Address { get; }
 
         public SoapHost(object singleton, Type contract, Binding binding, string path = "svc")
+            : this(singleton, contract, binding, new Uri($"http://127.0.0.1:{FreePort()}/{path}"))
         {
-            Address = $"http://127.0.0.1:{FreePort()}/{path}";
-            _host = new ServiceHost(singleton, new Uri(Address));
+        }
+
+        /// <summary>A host at the given address (a stand-in started where a setting points).</summary>
+        public SoapHost(object singleton, Type contract, Binding binding, Uri address)
+        {
+            Address = address.ToString();
+            _host = new ServiceHost(singleton, address);
             _host.AddServiceEndpoint(contract, binding, "");
             _host.Open();
         }
