@@ -92,11 +92,6 @@ namespace SolraDex.AlyCE.Dal
                 string whereClaus = CreateWhereClause(wheres);
                 select = string.Format("{0} WHERE {1}", select, whereClaus);
             }
-            // Without paging, the ordering of the request orders the rows of the statement itself.
-            if (!count && (queryInfo.Paging == null || queryInfo.Paging.PageSize <= 0) && queryInfo.Ordering != null && queryInfo.Ordering.Count > 0)
-            {
-                select += CreateOrderClause(queryInfo);
-            }
             Logger.Debug("generated SQL: {0}", select);
             return select;
         }
@@ -187,8 +182,6 @@ namespace SolraDex.AlyCE.Dal
                     return " LIKE ";
                 case SearchComparer.NotContains:
                     return " NOT LIKE ";
-                case SearchComparer.NotNull:
-                    return " IS NOT NULL ";
                 default:
                     string error = string.Format("comparer not supported: {0}", comp);
                     throw new ArgumentOutOfRangeException(error);
@@ -198,10 +191,10 @@ namespace SolraDex.AlyCE.Dal
         {
             if (elem == null) throw new ArgumentNullException("elem");
             var comp = elem.Comparer;
-            if (comp == SearchComparer.Equal || comp == SearchComparer.NotEqual || comp == SearchComparer.NotNull)
+            if (comp == SearchComparer.Equal || comp == SearchComparer.NotEqual)
             {
                 // An Equal or NotEqual condition with a null value becomes IS NULL or IS NOT NULL
-                // with no placeholder, as NotNull always does. AddQueryParams skips null values in the same way, so no
+                // with no placeholder. AddQueryParams skips null values in the same way, so no
                 // unused parameter is produced.
                 if (elem.Value == null) return string.Empty;
             }
@@ -231,9 +224,9 @@ namespace SolraDex.AlyCE.Dal
                     order = keys.ToDictionary(key => key, key => SearchResultOrderMode.Asc);
                 }
             }
-            // The order mode is written as the SQL keyword ASC or DESC (the enum has other names
-            // for the same values).
-            string orders = string.Join(", ", order.Select(p => string.Format("[{0}] {1}", p.Key.PropertyDBMapDescriptor.FieldName, p.Value == SearchResultOrderMode.DESC ? "DESC" : "ASC")));
+            // The order mode is written via ToString, so the enum names must be valid SQL keywords
+            // such as Asc.
+            string orders = string.Join(", ", order.Select(p => string.Format("[{0}] {1}", p.Key.PropertyDBMapDescriptor.FieldName, p.Value)));
             return string.Format(" ORDER BY {0}", orders);
         }
 
@@ -257,7 +250,7 @@ namespace SolraDex.AlyCE.Dal
             if (@params == null) throw new ArgumentNullException("params");
 
             object value = GetParamValue(elem);
-            // Only Equal, NotEqual and NotNull can return null here, because every other comparer
+            // Only Equal and NotEqual can return null here, because every other comparer
             // substitutes an empty string. This skip matches the empty placeholder emitted by
             // CreateParameter.
             if (value == null) return;
@@ -650,10 +643,6 @@ namespace SolraDex.AlyCE.Dal
                 case SearchComparer.Equal:
                 case SearchComparer.NotEqual:
                     return elem.Value;
-
-                case SearchComparer.NotNull:
-                    // IS NOT NULL takes no value.
-                    return null;
 
                 case SearchComparer.LessThan:
                 case SearchComparer.LessThanOrEqual:

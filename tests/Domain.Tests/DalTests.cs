@@ -59,6 +59,7 @@ namespace Domain.Tests
         {
             FakeDatabase.Answer("ORD_TESTATA", OrdineColumns, new object[] { 9m, "ROSSI", 150m });
             var request = new SimpleSearchRequestInfo("OrdineSet", true, "Cliente") { Paging = new PagingInfo { PageSize = 10, CurrentPage = 1 } };
+            request.OrderingProperties.Add("Totale", SearchResultOrderMode.Descending);
             request.AddSearch("Numero", SearchComparer.GreaterThan, 5m);
             var group = new SearchGroup { Operator = SearchLogicalOperators.And };
             group.AddSearch("Cliente", SearchComparer.BeginsWith, "RO");
@@ -70,7 +71,7 @@ namespace Domain.Tests
             Assert.Equal(9m, ((Ordine)found.Single()).Numero);
             var search = FakeDatabase.CommandsOn("FROM [ORD_TESTATA]").Single();
             Assert.Equal("SELECT * FROM (SELECT [ORD_NUMERO] AS [Numero], [ORD_CLIENTE] AS [Cliente], [ORD_TOTALE] AS [Totale], "
-                + "ROW_NUMBER() OVER ( ORDER BY [ORD_CLIENTE] ASC ) AS [__rownum__] FROM [ORD_TESTATA] "
+                + "ROW_NUMBER() OVER ( ORDER BY [ORD_CLIENTE] Asc, [ORD_TOTALE] DESC ) AS [__rownum__] FROM [ORD_TESTATA] "
                 + "WHERE ( [ORD_NUMERO] > @0_ORD_NUMERO AND ( [ORD_CLIENTE] LIKE @1_ORD_CLIENTE OR [ORD_TOTALE] > @2_ORD_TOTALE ) )) d "
                 + "WHERE d.[__rownum__] > 10 AND d.[__rownum__] <= 20", Sql(search));
             Assert.Equal(5m, search.Parameter("0_ORD_NUMERO"));

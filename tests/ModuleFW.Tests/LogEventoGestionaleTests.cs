@@ -79,6 +79,8 @@ namespace ModuleFW.Tests
             // The activation of log 11 was looked up by its key, and the log was not marked handled.
             Assert.Contains(FakeSql.CommandsOn("FROM [FW8H_MONREGISTRAZ]"), c => Equals(c.Parameter("0_FW8H_ID"), 5));
             Assert.Empty(FakeSql.CommandsOn("UPDATE FW8I_MONLOGATT"));
+            // The final pass asks for the actions that name a final class.
+            Assert.Contains(FakeSql.CommandsOn("FROM [FW8U_REGAZIONI]"), c => c.CommandText.Contains("[FW8U_CLSAZIONEFINALE] IS NOT NULL"));
         }
     }
 }

@@ -89,9 +89,10 @@ namespace ModulePD.Tests
             Assert.Equal(31m, dipendente.CostoRiferimento.Idcosto);
             Assert.Equal("OPER", dipendente.CodCostPd05);
             Assert.Equal(State.Unchanged, dipendente.State);
-            // Only the costs of its own code and of provenance 1, in currency order.
+            // Only the costs of its own code and of provenance 1 (unpaged: the data layer leaves the
+            // row order to the server).
             var search = FakeSql.CommandsOn("FROM [PD05_COSTIRIF]").Single();
-            Assert.EndsWith("ORDER BY [PD05_VALUTA_CG08] ASC", FakeSql.Sql(search));
+            Assert.EndsWith("= @0_PD05_PROV AND [PD05_CODCOST] = @1_PD05_CODCOST )", FakeSql.Sql(search));
             Assert.Equal(new object[] { 1, "OPER" }, search.Parameters.Cast<SqlParameter>().Select(p => p.Value));
         }
 

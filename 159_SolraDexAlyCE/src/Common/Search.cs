@@ -77,8 +77,11 @@ namespace SolraDex.AlyCE.Common
   {
     [EnumMember]ASC,
     [EnumMember]DESC,
-    [EnumMember]Asc = ASC,
+    // The data layer writes the mode into ORDER BY with ToString, which takes the name that a
+    // binary search of the runtime's name table (sorted by value, then by declaration) lands on:
+    // in this order Asc for 0 and DESC for 1, both SQL keywords.
     [EnumMember]Ascending = ASC,
-    [EnumMember]Descending = DESC
+    [EnumMember]Descending = DESC,
+    [EnumMember]Asc = ASC
   }
 }

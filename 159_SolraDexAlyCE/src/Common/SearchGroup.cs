@@ -102,14 +102,18 @@ namespace SolraDex.AlyCE.Common
             AddSearch(logicalOperator, propertyName, comparer, value);
         }
 
+        /// <summary>
+        /// NotNull is added as NotEqual to null, which the data layer writes as IS NOT NULL.
+        /// </summary>
         public void AddSearch(SearchLogicalOperators logicalOperator, string propertyName, SearchComparer comparer, object value)
         {
+            bool notNull = comparer == SearchComparer.NotNull;
             Add(new SearchElement
             {
                 Operator = logicalOperator,
                 PropertyName = propertyName,
-                Comparer = comparer,
-                Value = value
+                Comparer = notNull ? SearchComparer.NotEqual : comparer,
+                Value = notNull ? null : value
             });
         }
 
