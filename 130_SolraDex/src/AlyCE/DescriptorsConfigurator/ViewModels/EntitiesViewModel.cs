@@ -455,8 +455,8 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.ViewModels
         /// Rebuilds the whole tree from the descriptors, so every node object is replaced and
         /// earlier node references no longer belong to BizPropertiesTree. The biz node gets ID 1
         /// with parent 0, and the root entity gets ID 2. The TreeSelectedItem setter relies on
-        /// parent 0 marking the first level. Dependents of internal relations and derived entities
-        /// are walked. Example: a root entity with two properties and no relations gives
+        /// parent 0 marking the first level. Derived entities are walked, like dependents of
+        /// internal relations. Example: a root entity with two properties and no relations gives
         /// IDs 1 to 7, with the properties at 6 and 7. BizDescriptor and EntityRoot must be
         /// non-null.
         /// </summary>
@@ -474,8 +474,7 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.ViewModels
         }
         /// <summary>
         /// Adds the three group nodes of an entity, then its properties, its internal relations
-        /// (each followed by its dependent entity's subtree), its external relations and its derived
-        /// entities (each with its own subtree). IDs come
+        /// (each followed by its dependent entity's subtree), its external relations and derived entities. IDs come
         /// from the shared counter, so they are unique and follow insertion order. Properties and
         /// ExternalRelations are read without a null check and must be non-null; InternalRelations
         /// may be null.
@@ -524,6 +523,8 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.ViewModels
             {
                 _bizPropertiesTree.Add(new EntitiesTreeNode(index++, externalRelation, precFather, relation.PrincipalNavigationPropertyName, relation, EntityTreeNodeType.EntityExternalRelation));
             }
+            // NewDerivedEntity selects the new derived entity's node, and the delete command removes
+            // a derived entity through its node.
             if (entity.DerivedEntities != null)
             {
                 foreach (EntityDescriptor derivedEntity in entity.DerivedEntities)
