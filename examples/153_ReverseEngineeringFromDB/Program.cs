@@ -1,5 +1,5 @@
-// Example: the reverse engineering tool's part. It reads the mapping file given (Vendite.map by
-// default), shows what it describes, then imports it into the metadata database of the "AlyCE"
+// Example: the reverse engineering tool's part. It reads the mapping file given (Vendite.map beside
+// the exe by default), shows what it describes, then imports it into the metadata database of the "AlyCE"
 // connection of App.config (SQL Server; the address is 127.0.0.1 here).
 using System;
 using System.Linq;
@@ -9,7 +9,7 @@ internal static class Program
 {
     private static int Main(string[] args)
     {
-        var file = args.Length > 0 ? args[0] : "Vendite.map";
+        var file = args.Length > 0 ? args[0] : System.IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Vendite.map");
         var mapping = new TablesAndRelations();
         mapping.Load(file);
         foreach (var pair in mapping.TableEntityPairs)
