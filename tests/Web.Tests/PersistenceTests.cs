@@ -1,5 +1,8 @@
+using System;
+using System.IO;
 using System.Net;
 using System.Net.Http;
+using SolnoVio.Core.Authentication.Infrastructure.DataBase;
 using Xunit;
 
 namespace Web.Tests
@@ -20,6 +23,21 @@ namespace Web.Tests
                 Assert.Equal(HttpStatusCode.OK, host.AsAdmin(HttpMethod.Get, "/api/auth/environments/keptenv").StatusCode);
                 Assert.Equal(HttpStatusCode.OK, host.Send(HttpMethod.Get, "/api/nancy/authenticated", "kept", "pw").StatusCode);
             }
+        }
+
+        [Fact]
+        public void Storage_load_answers_true_when_it_failed()
+        {
+            var folder = Path.Combine(Path.GetTempPath(), "auth-" + Guid.NewGuid().ToString("n"));
+            var storage = new FileAuthStorage(folder, folder);
+            Assert.True(storage.LoadData());
+
+            Directory.CreateDirectory(folder);
+            foreach (var file in Directory.GetFiles(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Authentication", "master")))
+                File.Copy(file, Path.Combine(folder, Path.GetFileName(file)));
+            Assert.False(storage.LoadData());
+            Assert.Equal("webapi_admin", Assert.Single(storage.Environments).Scope);
+            Directory.Delete(folder, true);
         }
     }
 }

@@ -60,9 +60,9 @@ namespace SolnoVio.Core.Authentication.Infrastructure.DataBase
             if (storage == null) throw new ArgumentNullException("storage");
             _storage = storage;
 
-            // A failed load is logged as an error, yet construction goes on with whatever data was
-            // loaded.
-            if (!_storage.LoadData())
+            // A true result from LoadData is logged as an error, yet construction goes on with
+            // whatever data was loaded.
+            if (_storage.LoadData())
                 if (HostLog.IsErrorEnabled())
                     HostLog.Error("AuthStorageInMemory errore caricamento dati");
 

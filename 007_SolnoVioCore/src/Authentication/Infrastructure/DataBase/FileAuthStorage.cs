@@ -52,7 +52,7 @@ namespace SolnoVio.Core.Authentication.Infrastructure.DataBase
             File.Move(temporary, file);
         }
 
-        /// <summary>True when every file was read.</summary>
+        /// <summary>True when the load failed (a file could not be read), as AuthStorageInMemory reads it.</summary>
         public override bool LoadData()
         {
             lock (_lock)
@@ -66,9 +66,9 @@ namespace SolnoVio.Core.Authentication.Infrastructure.DataBase
                 catch (Exception ex)
                 {
                     if (HostLog.IsErrorEnabled()) HostLog.Error(string.Format("FileAuthStorage: cannot read the auth data in '{0}'", _authPath), ex);
-                    return false;
+                    return true;
                 }
-                return LoadEnvironments();
+                return !LoadEnvironments();
             }
         }
 
