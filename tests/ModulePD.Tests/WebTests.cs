@@ -31,7 +31,7 @@ namespace ModulePD.Tests
             // An environment DITTA1 on the fake database and a user of the web API, mario, who works
             // in it as the application user mario of company 1.
             var master = Path.Combine(_host.Folder, "Authentication", "master");
-            Append(master, "environments.json", new JObject { ["id"] = 2, ["scope"] = Scope, ["description"] = "Ditta 1", ["connectionstring"] = _db.ConnectionString, ["isproduction"] = true });
+            _host.PublishEnvironment(Scope, "Ditta 1", _db.ConnectionString);
             Append(master, "users.json", new JObject { ["id"] = 2, ["name"] = "mario", ["password_hash"] = "pw", ["enable_duo"] = false });
             Append(master, "userclaims.json",
                 new JObject { ["id"] = 10, ["user_id"] = 2, ["env_id"] = 0, ["claim_id"] = 5, ["value"] = "user" },

@@ -8,6 +8,7 @@ using System.Net.Http.Headers;
 using System.Net.Sockets;
 using System.Text;
 using System.Threading;
+using SolraDex.AlyCE.IO.Environments;
 
 namespace Web.Tests
 {
@@ -121,6 +122,18 @@ namespace Web.Tests
             }
             _process.Dispose();
             _process = null;
+        }
+
+        /// <summary>
+        /// Publishes an environment into the host's environments.ini through the IO.Environments
+        /// repository, as the configurator does; returns its id (the first one gets 2).
+        /// </summary>
+        public int PublishEnvironment(string scope, string description, string connectionString)
+        {
+            var model = new EnvironmentModel { Scope = scope, Description = description, ConnectionString = connectionString };
+            var repository = new EnvironmentFactory().CreateRepository(Path.Combine(Folder, EnvironmentFactory.EnvironmentsFileName));
+            if (!repository.Publish(model)) throw new InvalidOperationException("environment " + scope + " not published");
+            return model.Id;
         }
 
         public HttpResponseMessage Send(HttpMethod method, string path, string user = null, string password = null,

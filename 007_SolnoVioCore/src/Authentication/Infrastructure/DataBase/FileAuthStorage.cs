@@ -6,6 +6,7 @@ using System.Linq;
 using Newtonsoft.Json;
 using SolnoVio.Core.Authentication.Infrastructure.DataBase.Environments;
 using SolnoVio.Core.Authentication.Infrastructure.DataBase.Model;
+using SolraDex.AlyCE.IO.Environments;
 using SolraDex.AlyCE.Shared;
 using WebApi.Shared;
 
@@ -13,7 +14,9 @@ namespace SolnoVio.Core.Authentication.Infrastructure.DataBase
 {
     /// <summary>
     /// Keeps the auth data as JSON files: users.json, claims.json and userclaims.json in the auth
-    /// folder, environments.json in the environments folder (the auth folder when none is set).
+    /// folder. The environments are those of the IO.Environments repository (environments.ini in the
+    /// environments folder, the application folder when none is set), the one the configurator
+    /// edits; environment 1, the host's own administration scope, is kept by the host.
     /// Relative folders are taken from the application folder.
     /// </summary>
     public class FileAuthStorage : BaseAuthStorage
@@ -29,7 +32,7 @@ namespace SolnoVio.Core.Authentication.Infrastructure.DataBase
         public FileAuthStorage(string dbAuthPath, string dbEnvPath)
         {
             _authPath = ToFullPath(dbAuthPath);
-            _environments = new EnvironmentsFile(string.IsNullOrEmpty(dbEnvPath) ? _authPath : ToFullPath(dbEnvPath));
+            _environments = new EnvironmentsFile(string.IsNullOrEmpty(dbEnvPath) ? null : ToFullPath(dbEnvPath));
         }
 
         private static string ToFullPath(string path)
@@ -162,35 +165,67 @@ namespace SolnoVio.Core.Authentication.Infrastructure.DataBase
 namespace SolnoVio.Core.Authentication.Infrastructure.DataBase.Environments
 {
     /// <summary>
-    /// The environments file. Saving drops the environments marked as removed and gives each new
-    /// environment (id 0) the next free id.
+    /// The host's environments: environment 1 (the administration scope, for internal use) and the
+    /// environments of the IO.Environments repository, whose new ids start at 2. Saving publishes
+    /// the new and changed environments there and removes those marked as removed.
     /// </summary>
     public class EnvironmentsFile
     {
-        private const string FileName = "environments.json";
-        private readonly string _path;
+        private const int AdminEnvironmentId = 1;
+        private readonly IEnvironmentRepository _repository;
 
+        /// <param name="folder">The folder of environments.ini; null: the repository's own (the application folder).</param>
         public EnvironmentsFile(string folder)
         {
-            _path = Path.Combine(folder, FileName);
+            _repository = new EnvironmentFactory().CreateRepository(folder == null ? null : Path.Combine(folder, EnvironmentFactory.EnvironmentsFileName));
+        }
+
+        private static AuthEnv AdminEnvironment()
+        {
+            return new AuthEnv { Id = AdminEnvironmentId, Scope = "webapi_admin", Description = "Amministrazione WebApi" };
         }
 
         public IList<AuthEnv> Load()
         {
-            return JsonConvert.DeserializeObject<List<AuthEnv>>(File.ReadAllText(_path)) ?? new List<AuthEnv>();
+            var environments = new List<AuthEnv> { AdminEnvironment() };
+            environments.AddRange(_repository.ReadAll(false).OfType<IEnvironmentModel>().Select(e => new AuthEnv
+            {
+                Id = e.Id,
+                Scope = e.Scope,
+                Description = e.Description,
+                ConnectionString = e.ConnectionString,
+                DatabaseName = e.Database,
+                IsProduction = e.IsProduction
+            }));
+            return environments;
         }
 
         public void Save(IEnumerable<AuthEnv> environments)
         {
-            var kept = environments.Where(e => !e.MarkToRemoved).ToList();
-            var next = kept.Count == 0 ? 1 : Math.Max(1, kept.Max(e => e.Id) + 1);
-            foreach (var env in kept.Where(e => e.Id <= 0))
-                env.Id = next++;
-            Directory.CreateDirectory(Path.GetDirectoryName(_path));
-            var temporary = _path + ".tmp";
-            File.WriteAllText(temporary, JsonConvert.SerializeObject(kept.OrderBy(e => e.Id), Formatting.Indented));
-            if (File.Exists(_path)) File.Delete(_path);
-            File.Move(temporary, _path);
+            var stored = _repository.ReadAll(false).OfType<IEnvironmentModel>().ToList();
+            foreach (var env in environments.Where(e => e.Id != AdminEnvironmentId))
+            {
+                var record = stored.FirstOrDefault(e => e.Id == env.Id);
+                if (env.MarkToRemoved)
+                {
+                    if (record != null && !_repository.Delete(env.Id))
+                        throw new InvalidOperationException(string.Format("Environment {0} not removed", env.Id));
+                    continue;
+                }
+                if (record != null && record.Scope == env.Scope && record.Description == env.Description
+                    && record.ConnectionString == env.ConnectionString && record.IsProduction == env.IsProduction)
+                    continue;
+                var model = new EnvironmentModel
+                {
+                    Id = record == null ? 0 : env.Id,
+                    Scope = env.Scope,
+                    Description = env.Description,
+                    IsProduction = env.IsProduction,
+                    ConnectionString = env.ConnectionString ?? string.Empty
+                };
+                if (!_repository.Publish(model))
+                    throw new InvalidOperationException(string.Format("Environment '{0}' not saved", env.Scope));
+            }
         }
     }
 }
