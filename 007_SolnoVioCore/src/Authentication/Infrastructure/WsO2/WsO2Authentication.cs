@@ -1,10 +1,15 @@
 using System;
+using System.Configuration;
+using System.IO;
 using System.Security.Claims;
+using System.Security.Cryptography;
+using System.Security.Cryptography.X509Certificates;
 using System.Text;
 using System.Threading.Tasks;
 using Microsoft.Owin;
 using Newtonsoft.Json.Linq;
 using SolnoVio.Core.Authentication.Service;
+using SolraDex.AlyCE.Shared;
 using WebApi.Shared;
 
 namespace SolnoVio.Core.Authentication.Infrastructure.WsO2
@@ -17,13 +22,38 @@ namespace SolnoVio.Core.Authentication.Infrastructure.WsO2
             Provider = provider;
             AuthenticationType = "WsO2";
             TokenHeader = CServerConfig.Config.WsO2TokenHeader;
+            Certificate = LoadCertificate(ConfigurationManager.AppSettings[CertificateSetting]);
         }
+
+        /// <summary>The app setting naming the API manager's signing certificate file (DER or PEM; relative: the program folder).</summary>
+        public const string CertificateSetting = "WsO2_Certificate";
 
         public WsO2AuthenticationServerProvider Provider { get; private set; }
         public string AuthenticationType { get; set; }
         public string TokenHeader { get; set; }
         public bool ValidateIssuer { get; set; }
         public string ValidIssuer { get; set; }
+
+        /// <summary>Verifies the tokens' signatures; null (not set or not readable): every token is refused.</summary>
+        public X509Certificate2 Certificate { get; set; }
+
+        private static X509Certificate2 LoadCertificate(string file)
+        {
+            if (string.IsNullOrEmpty(file))
+            {
+                HostLog.Error("WsO2 JWT: no '" + CertificateSetting + "' setting, every token is refused");
+                return null;
+            }
+            try
+            {
+                return new X509Certificate2(Path.IsPathRooted(file) ? file : Path.Combine(PathHelper.RootDir, file));
+            }
+            catch (Exception ex)
+            {
+                HostLog.Error("WsO2 JWT: cannot read the certificate '" + file + "', every token is refused", ex);
+                return null;
+            }
+        }
     }
 
     /// <summary>Maps the end user named in the API manager's JWT to the local account of that name.</summary>
@@ -51,9 +81,9 @@ namespace SolnoVio.Core.Authentication.Infrastructure.WsO2
     }
 
     /// <summary>
-    /// Reads the JWT that the API manager in front of the host adds to each call (X-JWT-Assertion).
-    /// The API manager is trusted: the token's issuer and expiry are checked, its signature is not,
-    /// as no key of the API manager is configured here.
+    /// Reads the JWT that the API manager in front of the host adds to each call (X-JWT-Assertion):
+    /// its RSA SHA-256 signature is verified with the API manager's certificate, then its issuer and
+    /// expiry are checked.
     /// </summary>
     public class WsO2AuthenticationMiddleware : OwinMiddleware
     {
@@ -68,7 +98,7 @@ namespace SolnoVio.Core.Authentication.Infrastructure.WsO2
         public override Task Invoke(IOwinContext context)
         {
             var token = context.Request.Headers.Get(_options.TokenHeader);
-            var payload = string.IsNullOrEmpty(token) ? null : ReadPayload(token);
+            var payload = string.IsNullOrEmpty(token) || !IsSigned(token) ? null : ReadPayload(token);
             if (payload != null && IsValid(payload))
             {
                 var identity = _options.Provider.Authenticate(payload, _options.AuthenticationType);
@@ -90,15 +120,41 @@ namespace SolnoVio.Core.Authentication.Infrastructure.WsO2
             return true;
         }
 
-        private static JObject ReadPayload(string token)
+        /// <summary>
+        /// The header names RS256 (older API managers write it "SHA256withRSA") and the signature of
+        /// "header.payload" verifies with the certificate's public key.
+        /// </summary>
+        private bool IsSigned(string token)
         {
             var parts = token.Split('.');
-            if (parts.Length < 2) return null;
+            if (parts.Length != 3 || _options.Certificate == null) return false;
             try
             {
-                var s = parts[1].Replace('-', '+').Replace('_', '/');
-                s += new string('=', (4 - s.Length % 4) % 4);
-                return JObject.Parse(Encoding.UTF8.GetString(Convert.FromBase64String(s)));
+                var alg = (string)JObject.Parse(Encoding.UTF8.GetString(FromBase64Url(parts[0])))["alg"];
+                if (alg != "RS256" && alg != "SHA256withRSA") return false;
+                using (var rsa = _options.Certificate.GetRSAPublicKey())
+                {
+                    return rsa != null && rsa.VerifyData(Encoding.ASCII.GetBytes(parts[0] + "." + parts[1]), FromBase64Url(parts[2]),
+                        HashAlgorithmName.SHA256, RSASignaturePadding.Pkcs1);
+                }
+            }
+            catch (Exception)
+            {
+                return false;
+            }
+        }
+
+        private static byte[] FromBase64Url(string part)
+        {
+            var s = part.Replace('-', '+').Replace('_', '/');
+            return Convert.FromBase64String(s + new string('=', (4 - s.Length % 4) % 4));
+        }
+
+        private static JObject ReadPayload(string token)
+        {
+            try
+            {
+                return JObject.Parse(Encoding.UTF8.GetString(FromBase64Url(token.Split('.')[1])));
             }
             catch (Exception)
             {
