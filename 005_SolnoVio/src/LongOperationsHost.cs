@@ -34,7 +34,7 @@ namespace SolnoVio
         }
         catch (Exception ex)
         {
-          HostLog.Error("Long operations engine start failed", ex);
+          HostLog.Error("Long operations engine not started: " + ex.Message, ex);
         }
       });
     }
@@ -60,6 +60,13 @@ namespace SolnoVio
       SessionProviderManager.Current.CreateSession(new UserAccount { UserName = userName }, configuration);
       try
       {
+        // The engine's timer checks the licence and the version at each round and throws a refusal
+        // on its thread, which ends the process: the same checks run here first, so that a refusal
+        // leaves the engine stopped and the host serving.
+        var license = LicenseChecker.CheckLicense(LicenseChecker.AlyanteEnterpriseCodeLicense);
+        if (license != null && !license.IsValid)
+          throw new InvalidLicenseException(string.Format("license '{0}' not valid", LicenseChecker.AlyanteEnterpriseCodeLicense));
+        VersionChecker.CheckVersion();
         Manager.Current.StartManager();
         _started = true;
         HostLog.Info(string.Format("Long operations engine started as '{0}'", userName));
