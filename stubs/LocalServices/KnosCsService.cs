@@ -1,8 +1,8 @@
 // Stand-in (not the product's services) of the Knos CS preservation services, on the contracts of 055_OBRILOR (also
 // used by 060_BRALAZA as CSC_*), for the Knos tests and 060's example (hosted on 127.0.0.1 by the caller). It knows the
-// account "utente"/"pwd": BasicAuthentication checks the password; GetTicket gives the ticket T1 and the caller's
+// account "utente"/"pwd": BasicAuthentication checks the password; GetTicket gives a fresh ticket and the caller's
 // address; DigestAuthentication checks SHA1(lower(user) + address + SHA1(lower(user) + lower(password)) + ticket)
-// (uppercase hex, ISO-8859-1) and gives the security token, which every other call must carry. Uploaded PdIs are kept
+// (uppercase hex, ISO-8859-1) and gives the security token it issued, which every other call must carry. Uploaded PdIs are kept
 // (ids from 501 on) and their state is read back; a preserved file is "Registro-{id}.pdf.p7m".
 using System;
 using System.Collections.Generic;
@@ -27,7 +27,9 @@ namespace LocalServices
         public UploadTypedPdIInputDC LastTypedPdI;
         public string LastToken;
         public string LastLanguage;
-        private const string User = "utente", Password = "pwd", Ticket = "T1", Token = "cs-token", ClientAddress = "127.0.0.1";
+        private const string User = "utente", Password = "pwd", ClientAddress = "127.0.0.1";
+        /// <summary>The ticket handed out and the security token issued by this instance.</summary>
+        public readonly string Ticket = Guid.NewGuid().ToString("N"), Token = Guid.NewGuid().ToString("N");
         /// <summary>The PdIs uploaded, by id: document name and time of upload.</summary>
         public readonly Dictionary<int, KeyValuePair<string, DateTime>> Uploaded = new Dictionary<int, KeyValuePair<string, DateTime>>();
 
@@ -37,7 +39,7 @@ namespace LocalServices
                 return string.Concat(sha1.ComputeHash(Encoding.GetEncoding("ISO-8859-1").GetBytes(s)).Select(b => b.ToString("X2")));
         }
 
-        private static void CheckToken(string token)
+        private void CheckToken(string token)
         {
             if (token != Token)
                 throw new FaultException("Security token non valido");
@@ -55,7 +57,7 @@ namespace LocalServices
             Calls.Add("CS basic " + input.UserName);
             if (input.UserName != User || input.Password != Password)
                 throw new FaultException("Credenziali errate");
-            return new AuthenticationOutputDC { UserIdentity = new UserIdentityDC { Username = input.UserName, SecurityToken = "cs-token" } };
+            return new AuthenticationOutputDC { UserIdentity = new UserIdentityDC { Username = input.UserName, SecurityToken = Token } };
         }
 
         public TicketOutputDC GetTicket(OBRILOR.UserAuthentication.BaseUserIdentityInputDC identity)

@@ -153,9 +153,9 @@ namespace Knos.Tests
             string version = null, token = null, error = null;
             csc.Login(ref version, ref token, ref error);
             Assert.Null(error);
-            Assert.Equal("cs-token", token);
+            Assert.Equal(knos.Cs.Token, token);
             Assert.Equal("2.1", version);
-            Assert.Contains("CS digest T1 40", knos.Cs.Calls);
+            Assert.Contains("CS digest " + knos.Cs.Ticket + " 40", knos.Cs.Calls);
         }
 
         [Fact]
@@ -181,7 +181,7 @@ namespace Knos.Tests
                 "IT", "222", "222", "Cliente", "", "", "D", ref id, ref error);
             Assert.Null(error);
             Assert.Equal(501, id);
-            Assert.Equal("cs-token", knos.Cs.LastToken);
+            Assert.Equal(knos.Cs.Token, knos.Cs.LastToken);
             Assert.Equal(1001, knos.Cs.LastPdI.DatiDocumento.IdTipoDocumento);
             Assert.Equal("7", knos.Cs.LastPdI.DatiDocumento.AdditionalStringParameters["NumeroDocumento"]);
             Assert.Equal(64, knos.Cs.LastPdI.DatiDocumento.HashValue.Length);

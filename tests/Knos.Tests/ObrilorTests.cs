@@ -75,7 +75,7 @@ namespace Knos.Tests
         {
             CLSHM_CCT cct = Cct();
             Assert.True(cct.Login());
-            Assert.Equal("cs-token", cct.UserIdentity.SecurityToken);
+            Assert.Equal(knos.Cs.Token, cct.UserIdentity.SecurityToken);
             Assert.Contains("CS basic utente", knos.Cs.Calls);
             Assert.Equal("it", knos.Cs.LastLanguage);
             Assert.Empty(errors);
@@ -104,7 +104,7 @@ namespace Knos.Tests
                 new object[] { 2024, "IPA1", new DateTime(2024, 1, 2), "libro giornale" }, null, null, "2024", "Libro giornale 2024");
 
             PdI2014DC pdi = Assert.IsType<PdI2014DC>(knos.Cs.LastTypedPdI.PdIBase);
-            Assert.Equal("cs-token", knos.Cs.LastToken);
+            Assert.Equal(knos.Cs.Token, knos.Cs.LastToken);
             Assert.Equal(2024, pdi.AnnoRegistro);
             Assert.Equal("IPA1", pdi.CodiceIPA);
             Assert.Equal(new DateTime(2024, 1, 2), pdi.DataPrimaRegistrazione);
