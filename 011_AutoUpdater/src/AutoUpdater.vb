@@ -33,8 +33,6 @@ Public Class AutoUpdater
         InitializeComponent()
 
         ' Add any initialization after the InitializeComponent() call.
-        ipserv = Configuration.ConfigurationManager.AppSettings("ipserv")
-        portserv = CInt(Configuration.ConfigurationManager.AppSettings("portserv"))
 
     End Sub
 
@@ -50,7 +48,7 @@ Public Class AutoUpdater
 
             If clientTcp Is Nothing Then
                 clientTcp = New TcpClient
-                clientTcp.Connect(ipserv, portserv)
+                clientTcp.Connect("127.0.0.1", 8000)
                 netStream = clientTcp.GetStream
             End If
 
