@@ -25,6 +25,8 @@ Public Class FrmConfigurazione
         If File.Exists(settingsFile) Then
             Try
                 settings.ReadConfig()
+                ' ReadConfig also loads FileSettingsXml from the file (empty as shipped): save to the file read.
+                settings.FileSettingsXml = settingsFile
                 registerAll = (ConfigHelper.ReadConfigFromFile(settingsFile, "RegisterAll") = "1")
             Catch ex As Exception
                 lblMessage.Text = "Errore lettura configurazione: " & ex.Message

@@ -9,28 +9,29 @@ Public Class ConfigurazioneTests
     End Function
 
     <Fact>
-    Public Sub ConfigurationIsReadAndSaved()
+    Public Sub ShippedConfigurationIsSavedAndReadAgain()
         Using bed As New UpdateTestbed()
-            Dim s As New Global.Updater.MySettigns(bed.SettingsFile)
-            s.JalvotroServerPath = "\\srv\Jalvotro\"
-            s.PortClient = "8100"
-            s.WriteConfig()
+            ' 053's App.config as shipped beside Configurazione.exe (FileSettingsXml="").
+            File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "JalvotroUpdaterService.exe.config"), bed.SettingsFile, True)
 
             Using frm As New Configurazione.FrmConfigurazione(bed.SettingsFile)
                 UpdateTestbed.ShowUntil(frm, Function() True)
-                Assert.Equal("\\srv\Jalvotro\", UpdateTestbed.Find(Of TextBox)(frm, "txbServerPath").Text)
+                Assert.Equal("\FRAMEWORK\EXE\landatia.ini", UpdateTestbed.Find(Of TextBox)(frm, "txbIniFile").Text)
                 UpdateTestbed.Find(Of TextBox)(frm, "txbClientPath").Text = "C:\Jalvotro"
                 UpdateTestbed.Find(Of TextBox)(frm, "txbLogPath").Text = "C:\Jalvotro\Log"
+                UpdateTestbed.Find(Of TextBox)(frm, "txbServerPath").Text = "\\srv\Jalvotro"
                 UpdateTestbed.Find(Of TextBox)(frm, "txbUpdaterPath").Text = "\\srv\Updater"
-                UpdateTestbed.Find(Of TextBox)(frm, "txbIniFile").Text = "\FRAMEWORK\EXE\landatia.ini"
                 UpdateTestbed.Find(Of Button)(frm, "btnSave").PerformClick()
                 Assert.Equal("Configurazione salvata", UpdateTestbed.Find(Of Label)(frm, "lblMessage").Text)
             End Using
 
+            Using frm As New Configurazione.FrmConfigurazione(bed.SettingsFile)
+                UpdateTestbed.ShowUntil(frm, Function() True)
+                Assert.Equal("\\srv\Jalvotro\", UpdateTestbed.Find(Of TextBox)(frm, "txbServerPath").Text)
+                Assert.Equal("C:\Jalvotro\", UpdateTestbed.Find(Of TextBox)(frm, "txbClientPath").Text)
+            End Using
             Assert.Equal("True", Read(bed.SettingsFile, "IsConfigured"))
-            Assert.Equal("C:\Jalvotro\", Read(bed.SettingsFile, "JalvotroClientPath"))
-            Assert.Equal("\\srv\Updater\", Read(bed.SettingsFile, "UpdtaterUpdatePath"))
-            Assert.Equal("8100", Read(bed.SettingsFile, "PortClient"))
+            Assert.Equal("8000", Read(bed.SettingsFile, "PortClient"))
             Assert.Equal("0", Read(bed.SettingsFile, "RegisterAll"))
         End Using
     End Sub
