@@ -9,13 +9,22 @@ Public Class WizardTests
 
     <Fact>
     Public Sub UpgradeWizardOpensOnTheWelcomePanel()
-        Using frm As Form = CType(Wizard.Create(UpgradeProgram, "UPGRADE.FRM_SETUP"), Form)
-            frm.Show()
-            ' Without a window manager under Xvfb the form is never activated by the system.
-            Wizard.Call(frm, "OnActivated", EventArgs.Empty)
-            Wizard.PumpUntil(Function() frm.Text.EndsWith("Upgrade "))
-            Assert.Equal("Jalvotro Enterprise Upgrade ", frm.Text)
-            Assert.Equal(0, CInt(Wizard.Field(frm, "PannelloCorrente")))
+        ' As the README starts it: a window manager (openbox) activates the shown form, and the
+        ' form's Activated handler opens the welcome panel.
+        Dim ready As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        Using wm As Process = Process.Start(New ProcessStartInfo("openbox", "--sm-disable --startup ""touch " & ready & """") With {.UseShellExecute = False})
+            Try
+                Wizard.PumpUntil(Function() File.Exists(ready))
+                Using frm As Form = CType(Wizard.Create(UpgradeProgram, "UPGRADE.FRM_SETUP"), Form)
+                    frm.Show()
+                    Wizard.PumpUntil(Function() frm.Text.EndsWith("Upgrade "))
+                    Assert.Equal("Jalvotro Enterprise Upgrade ", frm.Text)
+                    Assert.Equal(0, CInt(Wizard.Field(frm, "PannelloCorrente")))
+                End Using
+            Finally
+                wm.Kill()
+                File.Delete(ready)
+            End Try
         End Using
     End Sub
 
@@ -33,11 +42,13 @@ Public Class WizardTests
             Wizard.Find(Of TextBox)(frm, "Txt_DirLocale").Text = missing
             Using Wizard.AnswerMessageBoxes(messages)
                 Wizard.Find(Of Button)(frm, "Cmd_Avanti").PerformClick()
-            End Using
-            Assert.Equal("La directory " & missing & " non esiste. " & vbCrLf & "Impossibile procedere.", Assert.Single(messages))
-            Assert.Equal(1, CInt(Wizard.Field(frm, "PannelloCorrente")))
+                Assert.Equal("La directory " & missing & " non esiste. " & vbCrLf & "Impossibile procedere.", Assert.Single(messages))
+                Assert.Equal(1, CInt(Wizard.Field(frm, "PannelloCorrente")))
 
-            Wizard.Find(Of Button)(frm, "Cmd_Indietro").PerformClick()
+                ' Panel 8 lists the running programs: under Mono a process that ends meanwhile
+                ' gives an error box, which is answered too.
+                Wizard.Find(Of Button)(frm, "Cmd_Indietro").PerformClick()
+            End Using
             Assert.Equal(8, CInt(Wizard.Field(frm, "PannelloCorrente")))
         End Using
     End Sub
