@@ -76,25 +76,26 @@ Public MustInherit Class CLSFW_BASE
 #Region "Modes"
     Public Overridable ReadOnly Property WebMode() As Boolean
         Get
-            Return Environment.GetEnvironmentVariable("WEBRender") = "1"
+            Return Web
         End Get
     End Property
 
     Public Overridable ReadOnly Property CloudMode() As Boolean
         Get
-            Return CloudCustomerPath() <> ""
+            Return Cloud
         End Get
     End Property
 
+    ''' <summary>The base's own values, which overrides of WebMode and CloudMode return (CLSFW_TCPSOCKET).</summary>
     Protected ReadOnly Property Web() As Boolean
         Get
-            Return WebMode
+            Return Environment.GetEnvironmentVariable("WEBRender") = "1"
         End Get
     End Property
 
     Protected ReadOnly Property Cloud() As Boolean
         Get
-            Return CloudMode
+            Return CloudCustomerPath() <> ""
         End Get
     End Property
 

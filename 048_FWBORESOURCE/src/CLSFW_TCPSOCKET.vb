@@ -17,6 +17,7 @@ Public Class CLSFW_TCPSOCKET
     ''' Starts CLOSE; the shown code changes it only through the ConnectionState setter.
     ''' </summary>
     Private pConnectionState As TCPConnectionState = TCPConnectionState.CLOSE
+    Private pClient As System.Net.Sockets.TcpClient
 
     Public Overrides ReadOnly Property WebMode() As Boolean
         Get
@@ -70,16 +71,49 @@ Public Class CLSFW_TCPSOCKET
 
     Public Sub Connect()
 
+        Try
+            ResetStatus()
+            pClient = New System.Net.Sockets.TcpClient()
+            pClient.Connect(Host, Port)
+            ConnectionState = TCPConnectionState.OPEN
+        Catch ex As Exception
+            ConnectionState = TCPConnectionState.CLOSE
+            SetStatus(EnumStatusType.ERRORE_SCONOSCIUTO, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name & " : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " : " & ex.Message)
+            If RaiseException Then Throw ex
+        End Try
 
     End Sub
 
     Public Sub Disconnect()
 
+        Try
+            ResetStatus()
+            If pClient IsNot Nothing Then pClient.Close()
+            pClient = Nothing
+            ConnectionState = TCPConnectionState.CLOSE
+        Catch ex As Exception
+            SetStatus(EnumStatusType.ERRORE_DISCONNESSIONE, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name & " : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " : " & ex.Message)
+            If RaiseException Then Throw ex
+        End Try
 
     End Sub
 
+    ''' <summary>
+    ''' Sends the text as it is, in ASCII as CLSFW_VBRSOCKET does.
+    ''' </summary>
     Public Sub SendData(Value As String)
 
+        Try
+            ResetStatus()
+            If ConnectionState <> TCPConnectionState.OPEN Then
+                Throw New Exception("Connessione chiusa, impossibile inviare i dati")
+            End If
+            Dim data() As Byte = System.Text.Encoding.ASCII.GetBytes(Value)
+            pClient.GetStream().Write(data, 0, data.Length)
+        Catch ex As Exception
+            SetStatus(EnumStatusType.ERRORE_SCONOSCIUTO, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name & " : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " : " & ex.Message)
+            If RaiseException Then Throw ex
+        End Try
 
     End Sub
 
