@@ -18,6 +18,9 @@ Namespace My
         <Global.System.Diagnostics.DebuggerStepThroughAttribute()> _
         Protected Overrides Sub OnCreateMainForm()
             Me.MainForm = Global.UPGRADE.FRM_SETUP
+            ' Under a window manager Mono leaves the client area short of the designed one by its own title bar:
+            ' once shown, the form is given room down to its button bar (Avanti, Esci).
+            AddHandler Me.MainForm.Shown, Sub() FRM_SETUP.ClientSize = New Global.System.Drawing.Size(FRM_SETUP.ClientSize.Width, FRM_SETUP.Fme_Pulsantiera.Bottom)
         End Sub
     End Class
 End Namespace
