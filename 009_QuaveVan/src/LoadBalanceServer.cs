@@ -7,8 +7,9 @@ namespace QuaveVan
 {
     /// <summary>
     /// The load-balancer master as the dispatcher starts it: the settings of VBRPath are loaded (QuaveVan),
-    /// the web server listens on BaseUri, the socket for the servers on ServerIp:ServerPort, and the servers
-    /// that connect there are served one LoadBalancerServer each.
+    /// the web server listens on BaseUri, the socket for the servers on port 9001 (WebsocketUri, from
+    /// ServerIp:ServerPort, is only logged), and the servers that connect there are served one
+    /// LoadBalancerServer each. The listeners keep running after StopLoadBalancer: one start per process.
     /// </summary>
     public class LoadBalanceServer : IDisposable
     {
@@ -27,6 +28,7 @@ namespace QuaveVan
         {
             Global.BaseUri = new[] { new Uri(_configuration.BaseUri) };
             Global.WebsocketUri = new Uri($"ws://{_configuration.ServerIp}:{_configuration.ServerPort}/");
+            Global.LoadBalancerServer.GetRemoteServer().Loaddati();
             Global.LoadBalancerServer.Start();
             var period = Math.Max(1, Global.ClientPollTimer);
             _clientPoll = new Timer(OnClientPoll, null, period, period);
@@ -53,7 +55,8 @@ namespace QuaveVan
             {
                 var server = new LoadBalancerServer(client.EndPoint) { IpClient = client };
                 var ipclient = client;
-                Task.Run(() => server.Start(ipclient));
+                // When the connection ends, so does the server's association.
+                Task.Run(() => server.Start(ipclient)).ContinueWith(t => SocketModule.Release(ipclient));
             }
         }
 

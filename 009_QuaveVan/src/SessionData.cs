@@ -45,7 +45,14 @@ namespace QuaveVan
         internal HostRemoteSession Host { get; set; }
 
         [DataMember] public ServerIdentification Server { get; set; }
+        /// <summary>The client sessions, and the association of a connected server (Host) as one more.</summary>
         [DataMember] public int ClientCount { get; set; }
+
+        /// <summary>The client sessions alone.</summary>
+        internal int Sessions
+        {
+            get { return Host == null ? ClientCount : ClientCount - 1; }
+        }
         [DataMember] public bool Authenticated { get; set; }
     }
 

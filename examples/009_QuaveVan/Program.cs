@@ -1,6 +1,7 @@
 // Starts the load-balancer master (009) the way the dispatcher (008) does with load balancing on:
-// web routes on http://127.0.0.1:9090/ (master/admin...), socket for the servers on 127.0.0.1:9990.
-// VBRPath defaults to the vbr folder shipped next to the program; Ctrl+C stops the master.
+// web routes on the URL given (http://127.0.0.1:9090/: master/admin...), socket for the servers on
+// 0.0.0.0:9001 (fixed in 009). VBRPath defaults to the vbr folder shipped next to the program;
+// Ctrl+C stops the master.
 using System;
 using System.IO;
 using System.Threading;
@@ -19,8 +20,8 @@ namespace QuaveVanMaster
 
             var configuration = new LbConfiguration
             {
-                ServerIp = "127.0.0.1",
-                ServerPort = args.Length > 1 ? int.Parse(args[1]) : 9990,
+                ServerIp = "0.0.0.0",
+                ServerPort = 9001,
                 BaseUri = args.Length > 0 ? args[0] : "http://127.0.0.1:9090/",
                 Logger = LogManager.GetLogger("QuaveVan")
             };

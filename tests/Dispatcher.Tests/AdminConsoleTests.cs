@@ -19,7 +19,7 @@ namespace Dispatcher.Tests
     [Collection("Master")]
     public class AdminConsoleTests
     {
-        private const string RdpList =
+        internal const string RdpList =
             "{\"rdplist\":[{\"Rdpgui\":\"g1\",\"Tpsessionid\":\"s1\",\"Tplogin\":\"mario\",\"Numwa\":2,\"Desktop\":[{\"Name\":\"D1\"},{\"Name\":\"D2\"}]}," +
             "{\"Rdpgui\":\"g2\",\"Tpsessionid\":\"s2\",\"Tplogin\":\"anna\",\"Numwa\":1,\"Desktop\":[{\"Name\":\"D3\"}]}]}";
 
@@ -44,50 +44,41 @@ namespace Dispatcher.Tests
         [Fact]
         public void Console_ConnectsToTheMaster_ListsServersAndSessions_AndFindsAUserByLetter()
         {
-            using (var dispatcher = new FakeDispatcher(new Dictionary<string, string> { { "getrdplist", RdpList } }))
+            // The master lists the dispatcher of its VBRPath (the fixture's, which answers getrdplist).
+            // The console keeps it beside itself (the test host's base directory may lack its final separator).
+            var history = AppDomain.CurrentDomain.BaseDirectory + "app.local.cfg";
+            File.Delete(history);
+
+            var master = _vbr.Master;
+            var host = master.HttpBase.Substring("http://".Length).TrimEnd('/');
+            CServerConfig.Server = host;
+            Assert.False(CServerConfig.getcfg(), "the master answers");
+
+            UiThread.Run(() =>
             {
-                // The master lists the dispatcher of its VBRPath.
-                var autorun = Path.Combine(_vbr.Root, "autorun_applications.json");
-                var servers = JObject.Parse(File.ReadAllText(autorun));
-                servers["Servers"][0]["BaseUri"] = dispatcher.BaseUri;
-                File.WriteAllText(autorun, servers.ToString());
-                // The console keeps it beside itself (the test host's base directory may lack its final separator).
-                var history = AppDomain.CurrentDomain.BaseDirectory + "app.local.cfg";
-                File.Delete(history);
-
-                using (var master = new RunningMaster())
+                using (var form = new frmMain())
                 {
-                    var host = master.HttpBase.Substring("http://".Length).TrimEnd('/');
-                    CServerConfig.Server = host;
-                    Assert.False(CServerConfig.getcfg(), "the master answers");
+                    form.Show();
+                    Application.DoEvents();
+                    Field<ComboBox>(form, "cmbServer").Text = host;
+                    Click(Field<Button>(form, "cmdConnect"));
 
-                    UiThread.Run(() =>
-                    {
-                        using (var form = new frmMain())
-                        {
-                            form.Show();
-                            Application.DoEvents();
-                            Field<ComboBox>(form, "cmbServer").Text = host;
-                            Click(Field<Button>(form, "cmdConnect"));
+                    var tree = Field<TreeView>(form, "treeView1");
+                    Assert.Equal("Server: " + host, tree.Nodes[0].Text);
+                    var server = tree.Nodes[0].Nodes.Cast<TreeNode>().Single();
+                    Assert.Equal("Autorun server - (online, 2 sessioni)", server.Text);
+                    // Sorted by the length of the text first.
+                    Assert.Equal(new[] { "User: anna", "User: mario" }, server.Nodes.Cast<TreeNode>().Select(n => n.Text).ToArray());
+                    Assert.Equal("Workarea: 2", server.Nodes[1].Nodes[0].Text);
+                    Assert.Contains(host, File.ReadAllText(history));
 
-                            var tree = Field<TreeView>(form, "treeView1");
-                            Assert.Equal("Server: " + host, tree.Nodes[0].Text);
-                            var server = tree.Nodes[0].Nodes.Cast<TreeNode>().Single();
-                            Assert.Equal("Autorun server - (online, 2 sessioni)", server.Text);
-                            // Sorted by the length of the text first.
-                            Assert.Equal(new[] { "User: anna", "User: mario" }, server.Nodes.Cast<TreeNode>().Select(n => n.Text).ToArray());
-                            Assert.Equal("Workarea: 2", server.Nodes[1].Nodes[0].Text);
-                            Assert.Contains(host, File.ReadAllText(history));
-
-                            var keyboard = Field<keyboard>(form, "keyboard1");
-                            Click(keyboard.Controls.Find("keyM", true)[0]);
-                            Assert.Equal("User: mario", tree.SelectedNode.Text);
-                            Assert.True(tree.SelectedNode.IsExpanded);
-                            Assert.False(server.Nodes[0].IsExpanded);
-                        }
-                    });
+                    var keyboard = Field<keyboard>(form, "keyboard1");
+                    Click(keyboard.Controls.Find("keyM", true)[0]);
+                    Assert.Equal("User: mario", tree.SelectedNode.Text);
+                    Assert.True(tree.SelectedNode.IsExpanded);
+                    Assert.False(server.Nodes[0].IsExpanded);
                 }
-            }
+            });
         }
 
         [Fact]

@@ -38,7 +38,7 @@ namespace Dispatcher.Tests
         [Fact]
         public void GetRemoteServerList_ListsTheServersOfTheVbrPath()
         {
-            using (var master = new RunningMaster())
+            var master = _vbr.Master;
             {
                 var response = master.Http.GetAsync(master.HttpBase + "master/admin?getremoteserverlist").Result;
                 Assert.Equal(HttpStatusCode.OK, response.StatusCode);
@@ -54,7 +54,7 @@ namespace Dispatcher.Tests
         [Fact]
         public void SlaveRoutes_AddUpdateAndReportSlaves()
         {
-            using (var master = new RunningMaster())
+            var master = _vbr.Master;
             {
                 var file = Path.Combine(_vbr.Root, "Dispatcher", "rdpservers.ini");
                 Assert.Equal(HttpStatusCode.OK, Send(master, HttpMethod.Post, "master/admin/addslave",
@@ -83,7 +83,7 @@ namespace Dispatcher.Tests
         [Fact]
         public void Slave_AssociatesOverTheSocket_AndRequestsOfItsSessionsAreRedirected()
         {
-            using (var master = new RunningMaster())
+            var master = _vbr.Master;
             using (var slave = new SlaveConnection(master.SocketPort))
             {
                 Assert.Equal(HttpStatusCode.NotFound, SessionRequest(master, "keyassoc").StatusCode);
@@ -102,7 +102,7 @@ namespace Dispatcher.Tests
         [Fact]
         public void SocketRequests_FaultsAreAnswered()
         {
-            using (var master = new RunningMaster())
+            var master = _vbr.Master;
             using (var slave = new SlaveConnection(master.SocketPort))
             {
                 // A whole JSON object is not a request: the master wraps what it reads in braces.
@@ -113,40 +113,43 @@ namespace Dispatcher.Tests
         }
 
         [Fact]
-        public void ExpiredSessions_ArePurged()
+        public void SessionsOfADisconnectedServerWithNoClients_ArePurged()
         {
-            using (var master = new RunningMaster())
+            var master = _vbr.Master;
             using (var slave = new SlaveConnection(master.SocketPort))
             {
                 Assert.NotNull(slave.Associate("keypurge", "inst-purge", 0, 0));
                 Assert.Equal(HttpStatusCode.SeeOther, SessionRequest(master, "keypurge").StatusCode);
-
-                // The clean-up timer runs 5 s after the start and then every 10 s.
-                var deadline = DateTime.Now.AddSeconds(20);
-                while (SessionRequest(master, "keypurge").StatusCode == HttpStatusCode.SeeOther && DateTime.Now < deadline)
-                    Thread.Sleep(250);
-                Assert.Equal(HttpStatusCode.NotFound, SessionRequest(master, "keypurge").StatusCode);
             }
+
+            // The clean-up timer runs 5 s after the start and then every 10 s.
+            var deadline = DateTime.Now.AddSeconds(20);
+            while (SessionRequest(master, "keypurge").StatusCode == HttpStatusCode.SeeOther && DateTime.Now < deadline)
+                Thread.Sleep(250);
+            Assert.Equal(HttpStatusCode.NotFound, SessionRequest(master, "keypurge").StatusCode);
         }
 
         [Fact]
-        public void RebalanceTimer_MovesTheExcessToTheServerWithRoom()
+        public void RebalanceTimer_MovesTheExcessToAConnectedServerWithNoClients()
         {
-            using (var master = new RunningMaster())
+            var master = _vbr.Master;
             using (var busy = new SlaveConnection(master.SocketPort))
             using (var idle = new SlaveConnection(master.SocketPort))
             {
                 Assert.NotNull(busy.Associate("keybusy", "inst-busy", 6, 2));
-                Assert.NotNull(idle.Associate("keyidle", "inst-idle", 1, 10, "http://idle.test:9090/"));
+                Assert.NotNull(idle.Associate("keyidle", "inst-idle", 0, 10, "http://idle.test:9090/"));
 
-                // The rebalance timer runs 5 s after the start; the busy server is told where its sessions go.
-                var order = busy.Receive(20);
+                // The rebalance timer runs 5 s after the start and then every 60 s; the clean-up runs
+                // meanwhile and keeps the idle server, whose connection lasts. The busy server is told
+                // where its sessions go.
+                var order = busy.Receive(75);
                 Assert.NotNull(order);
                 var move = order["result"]["rebalance"];
                 Assert.Equal("keybusy", (string)move["From"]);
                 Assert.Equal("keyidle", (string)move["To"]);
                 Assert.Equal("http://idle.test:9090/", (string)move["BaseUri"]);
                 Assert.Equal(4, (int)move["Sessions"]);
+                Assert.Equal(HttpStatusCode.SeeOther, SessionRequest(master, "keyidle").StatusCode);
             }
         }
     }

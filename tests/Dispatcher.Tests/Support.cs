@@ -26,24 +26,37 @@ namespace Dispatcher.Tests
 
     /// <summary>
     /// A VBRPath of its own for the master: settings and a server list whose server takes no sessions,
-    /// so that only the servers of a test take part in a rebalance.
+    /// so that only the servers of a test take part in a rebalance; that server is a dispatcher's web
+    /// side on 127.0.0.1 (Dispatcher). The master starts once: its listeners run until the process ends.
     /// </summary>
     public sealed class VbrPathFixture : IDisposable
     {
+        private RunningMaster _master;
+
         public VbrPathFixture()
         {
             Root = Path.Combine(Path.GetTempPath(), "dispatcher-tests-" + Guid.NewGuid().ToString("N"));
             Directory.CreateDirectory(Path.Combine(Root, "config"));
+            Dispatcher = new FakeDispatcher(new System.Collections.Generic.Dictionary<string, string> { { "getrdplist", AdminConsoleTests.RdpList } });
             File.WriteAllText(Path.Combine(Root, "config", "settings.json"), "{\"listeneraddress\":\"127.0.0.1\",\"clientpolltimer\":100}");
             File.WriteAllText(Path.Combine(Root, "autorun_applications.json"),
-                "{\"Servers\":[{\"Guidkey\":\"autorun-key\",\"InstanceID\":\"autorun-1\",\"Description\":\"Autorun server\",\"BaseUri\":\"http://autorun.test:9090/\",\"MaximumInstances\":0}]}");
+                "{\"Servers\":[{\"Guidkey\":\"autorun-key\",\"InstanceID\":\"autorun-1\",\"Description\":\"Autorun server\",\"BaseUri\":\"" + Dispatcher.BaseUri + "\",\"MaximumInstances\":0}]}");
             Environment.SetEnvironmentVariable("VBRPath", Root);
         }
 
         public string Root { get; private set; }
 
+        public FakeDispatcher Dispatcher { get; private set; }
+
+        internal RunningMaster Master
+        {
+            get { return _master ?? (_master = new RunningMaster()); }
+        }
+
         public void Dispose()
         {
+            _master?.Dispose();
+            Dispatcher.Dispose();
             try { Directory.Delete(Root, true); } catch (Exception) { }
         }
     }
@@ -53,15 +66,17 @@ namespace Dispatcher.Tests
     {
     }
 
-    /// <summary>The master started as the dispatcher starts it, on free ports of 127.0.0.1.</summary>
+    /// <summary>The master started as the dispatcher starts it, web routes on a free port of 127.0.0.1.</summary>
     internal sealed class RunningMaster : IDisposable
     {
         public RunningMaster()
         {
             HttpBase = $"http://127.0.0.1:{Net.FreePort()}/";
-            SocketPort = Net.FreePort();
+            // 009 listens for the servers on port 9001.
+            SocketPort = 9001;
             Server = new LoadBalanceServer(new LbConfiguration { ServerIp = "127.0.0.1", ServerPort = SocketPort, BaseUri = HttpBase });
-            Server.StartLoadBalancer();
+            // Off the test's synchronization context, which would wait for the listeners' loops to end.
+            System.Threading.Tasks.Task.Run(() => Server.StartLoadBalancer()).Wait();
             Http = new HttpClient(new HttpClientHandler { AllowAutoRedirect = false }) { Timeout = TimeSpan.FromSeconds(10) };
             // The web host comes up on a thread of its own.
             for (int i = 0; i < 100; i++)

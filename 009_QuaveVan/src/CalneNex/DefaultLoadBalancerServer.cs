@@ -36,10 +36,9 @@ namespace QuaveVan.CalneNex
         private DataContractJsonSerializer _serverIdentificationDataIn;
         private readonly ServerIdentificationDataOut _serverIdentificationDataOut = new ServerIdentificationDataOut { Servers = new List<ServerIdentification>() };
         private readonly CRemoteServerFactory _remoteServer = new CRemoteServerFactory();
-        private DefaultSocket _listener;
 
         /// <summary>
-        /// The slaves registered with the master (rdpservers.ini), read again by Start.
+        /// The slaves registered with the master (Dispatcher\rdpservers.ini under VBRPath).
         /// </summary>
         public CRemoteServerFactory GetRemoteServer()
         {
@@ -48,9 +47,6 @@ namespace QuaveVan.CalneNex
 
         public void Start()
         {
-            _remoteServer.Loaddati();
-            // A later Start reads the server list again instead of adding it a second time.
-            _serverIdentificationDataOut.Servers.Clear();
             #region Enumerate all servers in the cluster
             // Never assigned, so the Close call below does nothing.
             var fs = (FileStream)null;
@@ -187,10 +183,8 @@ namespace QuaveVan.CalneNex
 
         public void Stop()
         {
-            // Timers are stopped but not disposed, so a later Start can use them again; the web
-            // host and the socket listener are closed.
-            _cancellationToken?.Cancel();
-            _listener?.Close();
+            // Timers are stopped but not disposed, and the web host and socket listener keep
+            // running.
             if (_timerWorkerSeverList != null)
             {
                 //*** stop timers
@@ -260,28 +254,19 @@ namespace QuaveVan.CalneNex
         {
             HostLog.Info($"{DateTime.Now} Client managment server started on: {Global.WebsocketUri.ToString()}...");
             var server = new DefaultSocket();
-            _listener = server;
             server.ReceiveBufferSize = 1024 * 64;
-            try
-            {
-            // Listens on the address and port of WebsocketUri (LbConfiguration ServerIp and
-            // ServerPort), separate from the web server's URIs.
-            server.Listen(IPAddress.Parse(Global.WebsocketUri.Host), Global.WebsocketUri.Port, ReuseAddress:false);
+            // Listens on all interfaces on fixed port 9001, separate from the web server's URIs.
+            server.Listen(IPAddress.Any, 9001, ReuseAddress:false);
             while (true)
             {
-                // Accepts connections one after another until Stop closes the listener, which
-                // faults the pending accept.
+                // Accepts connections one after another forever; a faulted accept makes t.Result
+                // throw inside the continuation.
                 await server.AcceptAsync().Unwrap().ContinueWith(t =>
                 {
                     HostLog.Info($"{DateTime.Now} Websocket server started, accepting client connections from remote IP: {t.Result.RemoteEndpoint}");
-                    // Accepted clients are only queued; LoadBalanceServer dequeues and serves them.
+                    // Accepted clients are only queued; whatever dequeues IpClients serves them.
                     Global.IpClients.Enqueue(new IPClient(t.Result));
                 }).ConfigureAwait(false);
-            }
-            }
-            catch (Exception ex)
-            {
-                HostLog.Info($"{DateTime.Now} Client managment server stopped: {ex.Message}");
             }
         }
 

@@ -33,7 +33,8 @@ namespace QuaveVan.CalneNex
 
         /// <summary>
         /// A server associates its connection: it becomes the remote host of the master and its
-        /// session data (client count) is added or replaced, as authenticated.
+        /// session data (client count) is added or replaced, as authenticated. The association counts
+        /// as one live client while the connection lasts, so an idle server is not purged as expired.
         /// </summary>
         private static string Associate(JObject request, IPClient client)
         {
@@ -42,7 +43,7 @@ namespace QuaveVan.CalneNex
             var server = args?.ToObject<ServerIdentification>();
             if (client == null || server == null || string.IsNullOrEmpty(server.Guidkey) || string.IsNullOrEmpty(server.InstanceID))
                 return Response("error", new JObject { { "code", -1002 }, { "message", "associate needs Guidkey and InstanceID" } }, id);
-            var clients = args.Value<int?>("ClientCount") ?? 0;
+            var clients = (args.Value<int?>("ClientCount") ?? 0) + 1;
 
             var host = new HostRemoteSession(client, server);
             client.Host = host;
@@ -57,13 +58,25 @@ namespace QuaveVan.CalneNex
                     old.Authenticated = true;
                     return old;
                 });
-            HostLog.Info($"{DateTime.Now} Server {server.Guidkey} ({server.Description}) associated from {client.RemoteEndPoint}, {clients} client(s)");
+            HostLog.Info($"{DateTime.Now} Server {server.Guidkey} ({server.Description}) associated from {client.RemoteEndPoint}, {session.Sessions} session(s)");
             return Response(LbCommands.Associate, new JObject
             {
                 { "Guidkey", session.Server.Guidkey },
-                { "ClientCount", session.ClientCount },
+                { "ClientCount", session.Sessions },
                 { "Authenticated", session.Authenticated }
             }, id);
+        }
+
+        /// <summary>The connection of an associated server ended: its association no longer counts.</summary>
+        internal static void Release(IPClient client)
+        {
+            foreach (var session in Global.GlobalSessionDataDictionary.Values)
+            {
+                if (client.Host == null || session.Host != client.Host) continue;
+                session.Host = null;
+                session.ClientCount--;
+                HostLog.Info($"{DateTime.Now} Server {session.Server.Guidkey} disconnected, {session.ClientCount} client(s)");
+            }
         }
 
         /// <summary>{"jsonrpc":"2.0","result":{name:value,"id":id}}, the shape of the socket's error replies.</summary>

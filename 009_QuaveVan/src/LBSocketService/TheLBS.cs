@@ -33,7 +33,7 @@ namespace LoadBalancer.LBSocketService
                 var loads = entries.Select(e => new ServerLoad
                 {
                     Key = e.Key,
-                    ClientCount = e.Value.ClientCount,
+                    ClientCount = e.Value.Sessions,
                     MaximumInstances = e.Value.Server.MaximumInstances,
                     Available = !authenticatedOnly || e.Value.Authenticated
                 }).ToList();
