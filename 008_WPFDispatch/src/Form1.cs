@@ -15,6 +15,7 @@ using WPF_Dispatch.NancyWebServer;
 using WPF_Dispatch.Properties;
 using AltaBex;
 using AltaBex.Utilities;
+using Settings = WPF_Dispatch.Properties.Settings;
 
 namespace WPF_Dispatch
 {

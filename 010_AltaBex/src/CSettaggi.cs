@@ -17,6 +17,8 @@ using System.Windows.Input;
 using System.Windows.Media.Effects;
 using AltaBex.Utilities;
 using Common = AltaBex.Utilities.Common;
+using PellaLor;
+using WPF_Dispatch;
 
 namespace AltaBex
 {

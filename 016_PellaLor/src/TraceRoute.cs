@@ -6,7 +6,7 @@ namespace PellaLor
     using System.Net;
     using System.Net.Sockets;
 
-    internal static class TraceRoute
+    public static class TraceRoute
     {
         /// <summary>
         /// The local address that the routing table uses towards the host (no packet is sent), or

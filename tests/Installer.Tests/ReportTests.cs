@@ -1,10 +1,11 @@
+using AltaBex;
 using AltaBex.rpt;
-using PellaLor;
 using Xunit;
 
 namespace Installer.Tests
 {
     /// <summary>The installer's pages: the configuration summary and the connection test page.</summary>
+    [Collection("Settaggi")]
     public class ReportTests
     {
         private static Settings Slave()
@@ -17,7 +18,7 @@ namespace Installer.Tests
                 TpdbServerUser = "postgres",
                 TpdbServerPwd = "secret",
                 RdpServerIp = "localhost",
-                RdpPWD = "rdpuser@rdppwd",
+                rdpPWD = "rdpuser@rdppwd",
                 ServerIp = "127.0.0.1",
                 WebServer = "127.0.0.1@8080"
             };
@@ -51,7 +52,7 @@ namespace Installer.Tests
             string html = new testhtml().TransformText();
 
             Assert.Contains("TEST CONNESSIONE ALYANTE", html);
-            // The dispatcher's settings start as a fresh Settings until a configuration is loaded.
+            // The installer's settings start as a fresh Settings until a configuration is loaded.
             Assert.Contains("href=\"" + new Settings().UriHttpMasterTp + "\"", html);
         }
     }

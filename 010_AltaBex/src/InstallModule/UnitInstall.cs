@@ -1,5 +1,4 @@
-using static WPF_Dispatch.CSettaggi;
-using WPF_Dispatch;
+using static AltaBex.CSettaggi;
 using Microsoft.Win32;
 
 using Newtonsoft.Json;

@@ -151,7 +151,7 @@ namespace AltaBex.TestModule
         /// </summary>
         public static Exception StartSession()
         {
-            string[] credentials = CSettaggi.Settaggi.RdpPWD.Split('@');
+            string[] credentials = CSettaggi.Settaggi.rdpPWD.Split('@');
             Process p = new Process
             {
                 StartInfo =

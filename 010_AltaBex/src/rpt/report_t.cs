@@ -1,5 +1,4 @@
 using System.Text;
-using PellaLor;
 
 namespace AltaBex.rpt
 {

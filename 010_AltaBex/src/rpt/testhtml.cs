@@ -1,5 +1,3 @@
-using WPF_Dispatch;
-
 namespace AltaBex.rpt
 {
     
