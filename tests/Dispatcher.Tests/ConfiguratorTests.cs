@@ -53,5 +53,29 @@ namespace Dispatcher.Tests
                 Assert.Equal("http://127.0.0.1:9090/", (string)saved[1]["baseUri"]);
             });
         }
+
+        [Fact]
+        public void ConfigForm_WithAnEmptyRdpserversIni_AddsAndSavesThisServer()
+        {
+            UiThread.Run(() =>
+            {
+                var file = Path.Combine(_vbr.Root, "Dispatcher", "rdpservers.ini");
+                Directory.CreateDirectory(Path.GetDirectoryName(file));
+                File.WriteAllText(file, "");
+
+                var assembly = Assembly.Load("Configurator");
+                using (var form = (Form)Activator.CreateInstance(assembly.GetType("PellaLor.ConfigForm")))
+                {
+                    form.Show();
+                    Application.DoEvents();
+                    Field<Button>(form, "btnAddLocal").PerformClick();
+                    Application.DoEvents();
+                    Field<Button>(form, "btnSave").PerformClick();
+                    Assert.StartsWith("1 ", Field<Label>(form, "lblStatus").Text);
+                }
+
+                Assert.Equal(Environment.MachineName, (string)JArray.Parse(File.ReadAllText(file)).Single()["description"]);
+            });
+        }
     }
 }
