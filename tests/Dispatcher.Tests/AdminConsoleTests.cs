@@ -105,6 +105,15 @@ namespace Dispatcher.Tests
                         Click(config.Controls.Find("btnApply", true)[0]);
                         Assert.Equal("OK - New configuration loaded", config.Controls.Find("lblStatus", true)[0].Text);
                         Assert.Contains("setconfig={\"serverPORT\":9991}", dispatcher.Queries);
+
+                        // A wrong edit is not sent; its error is shown whole inside the window.
+                        text.Text = "{\"serverPORT\": ";
+                        Click(config.Controls.Find("btnApply", true)[0]);
+                        var status = config.Controls.Find("lblStatus", true)[0];
+                        Assert.StartsWith("JSON non valido: ", status.Text);
+                        var shown = config.RectangleToClient(status.RectangleToScreen(status.ClientRectangle));
+                        Assert.True(config.ClientRectangle.Contains(shown), "the message lies in the window");
+                        Assert.True(TextRenderer.MeasureText(status.Text, status.Font, new System.Drawing.Size(status.Width, int.MaxValue), TextFormatFlags.WordBreak).Height <= status.Height, "the whole message is seen");
                     }
 
                     Constants.LogViewerPort = Net.FreePort();

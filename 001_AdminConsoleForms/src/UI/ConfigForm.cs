@@ -12,7 +12,9 @@ namespace AdminConsole.UI
     public class ConfigForm : Form
     {
         private readonly TextBox _config = new TextBox { Multiline = true, ScrollBars = ScrollBars.Both, Dock = DockStyle.Fill, WordWrap = false, Name = "txtConfig" };
-        private readonly Label _status = new Label { AutoSize = true, Name = "lblStatus", Padding = new Padding(0, 6, 0, 0) };
+        // A strip of its own above the buttons, wide as the window and three lines high, so that a
+        // long message (a JSON error) wraps inside it.
+        private readonly Label _status = new Label { Dock = DockStyle.Bottom, Height = 48, Name = "lblStatus", Padding = new Padding(4, 2, 4, 2) };
 
         public ConfigForm()
         {
@@ -26,8 +28,9 @@ namespace AdminConsole.UI
             save.Click += (s, e) => Command("saveconfig", "false");
             var apply = new Button { Text = "Applica", Name = "btnApply" };
             apply.Click += (s, e) => Apply();
-            buttons.Controls.AddRange(new Control[] { close, save, apply, _status });
+            buttons.Controls.AddRange(new Control[] { close, save, apply });
             Controls.Add(_config);
+            Controls.Add(_status);
             Controls.Add(buttons);
             Load += (s, e) => Reload();
         }
