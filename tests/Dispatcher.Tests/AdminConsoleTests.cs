@@ -82,6 +82,40 @@ namespace Dispatcher.Tests
         }
 
         [Fact]
+        public void Console_StartedAsTheProgram_ReloadsTheListOfTheSameMasterAnyNumberOfTimes()
+        {
+            var answers = new Dictionary<string, string> { { "getrdplist", RdpList } };
+            using (var master = new FakeDispatcher(answers))
+            {
+                answers["getremoteserverlist"] = "{\"Servers\":[{\"Guidkey\":\"k1\",\"InstanceID\":\"i1\",\"Description\":\"Srv\",\"BaseUri\":\"" + master.BaseUri + "\",\"MaximumInstances\":2}]}";
+                CServerConfig.Server = "127.0.0.1:" + master.Port;
+                var failed = new List<int>();
+                UiThread.Run(() =>
+                {
+                    var driver = new Thread(() =>
+                    {
+                        var deadline = DateTime.Now.AddSeconds(20);
+                        frmMain form;
+                        while ((form = Application.OpenForms.OfType<frmMain>().FirstOrDefault()) == null && DateTime.Now < deadline)
+                            Thread.Sleep(50);
+                        var load = typeof(frmMain).GetMethod("LoadRdpList", BindingFlags.Instance | BindingFlags.NonPublic);
+                        form.Invoke((Action)(() =>
+                        {
+                            // LoadRdpList answers true when the master could not be asked.
+                            for (var i = 1; i <= 4; i++)
+                                if ((bool)load.Invoke(form, null)) failed.Add(i);
+                            form.Close();
+                        }));
+                    }) { IsBackground = true };
+                    driver.Start();
+                    typeof(frmMain).Assembly.EntryPoint.Invoke(null, null);
+                }, 90);
+                Assert.Empty(failed);
+                Assert.Equal(4, master.Queries.Count(q => q == "getremoteserverlist"));
+            }
+        }
+
+        [Fact]
         public void ConfigForm_AndLogViewer_UseTheDispatchersAdminCommands()
         {
             UiThread.Run(() =>
