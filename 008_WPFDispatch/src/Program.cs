@@ -34,7 +34,9 @@ namespace WPF_Dispatch
 
             Application.EnableVisualStyles();
             Application.SetCompatibleTextRenderingDefault(false);
-            Application.Run(new Form1());
+            var form = new Form1();
+            Application.Run(form);
+            form.CloseServers();
         }
     }
 }

@@ -16,11 +16,16 @@ namespace Dispatcher.Tests
     /// The dispatcher (008) as its own process, started as the README says: from a folder of its own
     /// that holds its test settings (config.test), with a stand-in master that records what it is told.
     /// </summary>
-    public sealed class DispatcherProcess : IDisposable
+    public class DispatcherProcess : IDisposable
     {
         private readonly Process _process;
 
-        public DispatcherProcess()
+        public DispatcherProcess() : this("WPFDispatch.exe")
+        {
+        }
+
+        /// <summary>Started by another program of its folder that runs the dispatcher (DispatcherExitHarness.exe).</summary>
+        protected DispatcherProcess(string program)
         {
             Master = new FakeDispatcher(new Dictionary<string, string>());
             Folder = Path.Combine(Path.GetTempPath(), "dispatcher-008-" + Guid.NewGuid().ToString("N"));
@@ -36,10 +41,14 @@ namespace Dispatcher.Tests
             config["UriHttpMasterTp"] = Master.BaseUri;
             File.WriteAllText(Path.Combine(Folder, "config.test"), config.ToString());
 
-            var start = new ProcessStartInfo("mono", "WPFDispatch.exe")
+            // The program reads the dispatcher's application settings (TraceRouteHost).
+            if (program != "WPFDispatch.exe")
+                File.Copy(Path.Combine(Folder, "WPFDispatch.exe.config"), Path.Combine(Folder, program + ".config"), true);
+            var start = new ProcessStartInfo("mono", program)
             {
                 WorkingDirectory = Folder,
                 UseShellExecute = false,
+                RedirectStandardInput = true,
                 RedirectStandardOutput = true,
                 RedirectStandardError = true
             };
@@ -79,6 +88,11 @@ namespace Dispatcher.Tests
                 Thread.Sleep(250);
             }
             throw new TimeoutException("The dispatcher's web server did not answer on " + BaseUri);
+        }
+
+        public Process Process
+        {
+            get { return _process; }
         }
 
         public string Admin(string command)
@@ -290,15 +304,9 @@ namespace Dispatcher.Tests
         [Fact]
         public void RestartCommand_StopsAndStartsTheServers()
         {
-            // The answer is written after the restart, by the web server that the restart stopped,
-            // so it may not arrive; the servers that come back show that it ran.
-            try
-            {
-                _dispatcher.Admin("restart");
-            }
-            catch (AggregateException)
-            {
-            }
+            // The answer comes before the restart; the servers that come back show that it ran.
+            Assert.Equal("OK - Server restart....", _dispatcher.Admin("restart"));
+            Thread.Sleep(1000);
             _dispatcher.WaitForWebServer();
             Assert.Single((JArray)JObject.Parse(_dispatcher.Admin("getrdplist"))["rdplist"]);
             // Stopping marks the dispatcher Inactive with the master, starting marks it Normal again.
@@ -306,6 +314,39 @@ namespace Dispatcher.Tests
             while (_dispatcher.Master.Requests.Count(r => r.Contains("status=Normal")) < 2 && DateTime.Now < deadline) Thread.Sleep(200);
             Assert.Contains(_dispatcher.Master.Requests, r => r.Contains("status=Inactive"));
             Assert.Equal(2, _dispatcher.Master.Requests.Count(r => r.Contains("status=Normal")));
+        }
+    }
+
+    /// <summary>008 started through its Program.Main by DispatcherExitHarness, which chooses File -> Exit.</summary>
+    public sealed class DispatcherExitProcess : DispatcherProcess
+    {
+        public DispatcherExitProcess() : base("DispatcherExitHarness.exe")
+        {
+        }
+    }
+
+    /// <summary>008: File -> Exit.</summary>
+    public class DispatcherExitTests : IClassFixture<DispatcherExitProcess>
+    {
+        private readonly DispatcherExitProcess _dispatcher;
+
+        public DispatcherExitTests(DispatcherExitProcess dispatcher)
+        {
+            _dispatcher = dispatcher;
+        }
+
+        [Fact]
+        public void FileExit_StopsTheServers_AndTellsTheMaster()
+        {
+            _dispatcher.Process.StandardInput.WriteLine("exit");
+
+            // The web server and the client socket close, and the master hears that this dispatcher is inactive.
+            var deadline = DateTime.Now.AddSeconds(30);
+            while (!_dispatcher.Master.Requests.Any(r => r.Contains("status=Inactive")) && DateTime.Now < deadline) Thread.Sleep(200);
+            Assert.Contains(_dispatcher.Master.Requests, r => r.StartsWith("POST /master/admin/slavestatus", StringComparison.Ordinal) && r.Contains("status=Inactive"));
+            Assert.ThrowsAny<Exception>(() => _dispatcher.Admin("getconfig"));
+            using (var client = new System.Net.Sockets.TcpClient())
+                Assert.ThrowsAny<Exception>(() => client.Connect("127.0.0.1", _dispatcher.SocketPort));
         }
     }
 }

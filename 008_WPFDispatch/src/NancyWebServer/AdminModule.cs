@@ -1,4 +1,6 @@
+using System;
 using System.Text;
+using System.Threading.Tasks;
 using Nancy;
 
 namespace WPF_Dispatch.NancyWebServer
@@ -20,6 +22,18 @@ namespace WPF_Dispatch.NancyWebServer
                     Contents = s => s.Write(bytes, 0, bytes.Length)
                 };
             };
+        }
+    }
+
+    /// <summary>
+    /// The restart of the dispatcher's servers (?restart): Nancy disposes the items of a request's
+    /// context once its answer is written, and then the servers restart.
+    /// </summary>
+    internal sealed class RestartAfterAnswer : IDisposable
+    {
+        public void Dispose()
+        {
+            Task.Run(() => WpfGlobal.RestartServer?.Invoke());
         }
     }
 }

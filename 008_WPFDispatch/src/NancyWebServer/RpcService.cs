@@ -83,7 +83,8 @@ namespace WPF_Dispatch.NancyWebServer
                             case 7:
                                 CGlobalLog.Globallog.Log(NLog.LogLevel.Debug, "Execute RPC command Restart");
                                 retval = "OK - Server restart....";
-                                WpfGlobal.RestartServer();
+                                // The restart stops this web server, so it runs once the answer is written.
+                                context.Items["restart"] = new RestartAfterAnswer();
                                 break;
                             case 8:
                                 CGlobalLog.Globallog.Log(NLog.LogLevel.Debug, "Execute RPC command GetCounters");
