@@ -55,8 +55,8 @@ namespace Dispatcher.Tests
             start.EnvironmentVariables["MONO_IOMAP"] = "all";
             start.EnvironmentVariables["VBRPath"] = Folder + "/";
             _process = Process.Start(start);
-            _process.StandardOutput.ReadToEndAsync();
-            _process.StandardError.ReadToEndAsync();
+            Net.Drain(_process.StandardOutput);
+            Net.Drain(_process.StandardError);
             Http = new HttpClient { Timeout = TimeSpan.FromSeconds(20) };
             WaitForWebServer();
         }

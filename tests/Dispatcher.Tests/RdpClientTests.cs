@@ -21,8 +21,8 @@ namespace Dispatcher.Tests
             };
             using (var process = Process.Start(start))
             {
-                process.StandardOutput.ReadToEndAsync();
-                process.StandardError.ReadToEndAsync();
+                Net.Drain(process.StandardOutput);
+                Net.Drain(process.StandardError);
                 if (!process.WaitForExit(60000))
                 {
                     process.Kill();

@@ -22,6 +22,15 @@ namespace Dispatcher.Tests
             listener.Stop();
             return port;
         }
+
+        /// <summary>
+        /// Reads a program's output to its end on a thread of its own: a pool thread blocked on it would
+        /// be missing to the tests that run beside it.
+        /// </summary>
+        public static void Drain(StreamReader output)
+        {
+            new Thread(() => output.ReadToEnd()) { IsBackground = true }.Start();
+        }
     }
 
     /// <summary>
@@ -75,8 +84,17 @@ namespace Dispatcher.Tests
             // 009 listens for the servers on port 9001.
             SocketPort = 9001;
             Server = new LoadBalanceServer(new LbConfiguration { ServerIp = "127.0.0.1", ServerPort = SocketPort, BaseUri = HttpBase });
-            // Off the test's synchronization context, which would wait for the listeners' loops to end.
-            System.Threading.Tasks.Task.Run(() => Server.StartLoadBalancer()).Wait();
+            // Without the test's synchronization context, which would wait for the listeners' loops to end.
+            var context = SynchronizationContext.Current;
+            SynchronizationContext.SetSynchronizationContext(null);
+            try
+            {
+                Server.StartLoadBalancer();
+            }
+            finally
+            {
+                SynchronizationContext.SetSynchronizationContext(context);
+            }
             Http = new HttpClient(new HttpClientHandler { AllowAutoRedirect = false }) { Timeout = TimeSpan.FromSeconds(10) };
             // The web host comes up on a thread of its own.
             for (int i = 0; i < 100; i++)
@@ -173,7 +191,7 @@ namespace Dispatcher.Tests
             BaseUri = $"http://127.0.0.1:{Port}/";
             _listener.Prefixes.Add(BaseUri);
             _listener.Start();
-            Task.Run(() => Serve());
+            new Thread(Serve) { IsBackground = true }.Start();
         }
 
         public int Port { get; private set; }
