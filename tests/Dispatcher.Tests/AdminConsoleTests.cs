@@ -19,7 +19,7 @@ namespace Dispatcher.Tests
     [Collection("Master")]
     public class AdminConsoleTests
     {
-        private const string RdpList =
+        internal const string RdpList =
             "{\"rdplist\":[{\"Rdpgui\":\"g1\",\"Tpsessionid\":\"s1\",\"Tplogin\":\"mario\",\"Numwa\":2,\"Desktop\":[{\"Name\":\"D1\"},{\"Name\":\"D2\"}]}," +
             "{\"Rdpgui\":\"g2\",\"Tpsessionid\":\"s2\",\"Tplogin\":\"anna\",\"Numwa\":1,\"Desktop\":[{\"Name\":\"D3\"}]}]}";
 
@@ -44,49 +44,74 @@ namespace Dispatcher.Tests
         [Fact]
         public void Console_ConnectsToTheMaster_ListsServersAndSessions_AndFindsAUserByLetter()
         {
-            using (var dispatcher = new FakeDispatcher(new Dictionary<string, string> { { "getrdplist", RdpList } }))
+            // The master lists the dispatcher of its VBRPath (the fixture's, which answers getrdplist).
+            // The console keeps it beside itself (the test host's base directory may lack its final separator).
+            var history = AppDomain.CurrentDomain.BaseDirectory + "app.local.cfg";
+            File.Delete(history);
+
+            var master = _vbr.Master;
+            var host = master.HttpBase.Substring("http://".Length).TrimEnd('/');
+            CServerConfig.Server = host;
+            Assert.False(CServerConfig.getcfg(), "the master answers");
+
+            UiThread.Run(() =>
             {
-                // The master lists the dispatcher of its VBRPath.
-                var autorun = Path.Combine(_vbr.Root, "autorun_applications.json");
-                var servers = JObject.Parse(File.ReadAllText(autorun));
-                servers["Servers"][0]["BaseUri"] = dispatcher.BaseUri;
-                File.WriteAllText(autorun, servers.ToString());
-                // The console keeps it beside itself (the test host's base directory may lack its final separator).
-                var history = AppDomain.CurrentDomain.BaseDirectory + "app.local.cfg";
-                File.Delete(history);
-
-                using (var master = new RunningMaster())
+                using (var form = new frmMain())
                 {
-                    var host = master.HttpBase.Substring("http://".Length).TrimEnd('/');
-                    CServerConfig.Server = host;
-                    Assert.False(CServerConfig.getcfg(), "the master answers");
+                    form.Show();
+                    Application.DoEvents();
+                    Field<ComboBox>(form, "cmbServer").Text = host;
+                    Click(Field<Button>(form, "cmdConnect"));
 
-                    UiThread.Run(() =>
-                    {
-                        using (var form = new frmMain())
-                        {
-                            form.Show();
-                            Application.DoEvents();
-                            Field<ComboBox>(form, "cmbServer").Text = host;
-                            Click(Field<Button>(form, "cmdConnect"));
+                    var tree = Field<TreeView>(form, "treeView1");
+                    Assert.Equal("Server: " + host, tree.Nodes[0].Text);
+                    var server = tree.Nodes[0].Nodes.Cast<TreeNode>().Single();
+                    Assert.Equal("Autorun server - (online, 2 sessioni)", server.Text);
+                    // Sorted by the length of the text first.
+                    Assert.Equal(new[] { "User: anna", "User: mario" }, server.Nodes.Cast<TreeNode>().Select(n => n.Text).ToArray());
+                    Assert.Equal("Workarea: 2", server.Nodes[1].Nodes[0].Text);
+                    Assert.Contains(host, File.ReadAllText(history));
 
-                            var tree = Field<TreeView>(form, "treeView1");
-                            Assert.Equal("Server: " + host, tree.Nodes[0].Text);
-                            var server = tree.Nodes[0].Nodes.Cast<TreeNode>().Single();
-                            Assert.Equal("Autorun server - (online, 2 sessioni)", server.Text);
-                            // Sorted by the length of the text first.
-                            Assert.Equal(new[] { "User: anna", "User: mario" }, server.Nodes.Cast<TreeNode>().Select(n => n.Text).ToArray());
-                            Assert.Equal("Workarea: 2", server.Nodes[1].Nodes[0].Text);
-                            Assert.Contains(host, File.ReadAllText(history));
-
-                            var keyboard = Field<keyboard>(form, "keyboard1");
-                            Click(keyboard.Controls.Find("keyM", true)[0]);
-                            Assert.Equal("User: mario", tree.SelectedNode.Text);
-                            Assert.True(tree.SelectedNode.IsExpanded);
-                            Assert.False(server.Nodes[0].IsExpanded);
-                        }
-                    });
+                    var keyboard = Field<keyboard>(form, "keyboard1");
+                    Click(keyboard.Controls.Find("keyM", true)[0]);
+                    Assert.Equal("User: mario", tree.SelectedNode.Text);
+                    Assert.True(tree.SelectedNode.IsExpanded);
+                    Assert.False(server.Nodes[0].IsExpanded);
                 }
+            });
+        }
+
+        [Fact]
+        public void Console_StartedAsTheProgram_ReloadsTheListOfTheSameMasterAnyNumberOfTimes()
+        {
+            var answers = new Dictionary<string, string> { { "getrdplist", RdpList } };
+            using (var master = new FakeDispatcher(answers))
+            {
+                answers["getremoteserverlist"] = "{\"Servers\":[{\"Guidkey\":\"k1\",\"InstanceID\":\"i1\",\"Description\":\"Srv\",\"BaseUri\":\"" + master.BaseUri + "\",\"MaximumInstances\":2}]}";
+                CServerConfig.Server = "127.0.0.1:" + master.Port;
+                var failed = new List<int>();
+                UiThread.Run(() =>
+                {
+                    var driver = new Thread(() =>
+                    {
+                        var deadline = DateTime.Now.AddSeconds(20);
+                        frmMain form;
+                        while ((form = Application.OpenForms.OfType<frmMain>().FirstOrDefault()) == null && DateTime.Now < deadline)
+                            Thread.Sleep(50);
+                        var load = typeof(frmMain).GetMethod("LoadRdpList", BindingFlags.Instance | BindingFlags.NonPublic);
+                        form.Invoke((Action)(() =>
+                        {
+                            // LoadRdpList answers true when the master could not be asked.
+                            for (var i = 1; i <= 4; i++)
+                                if ((bool)load.Invoke(form, null)) failed.Add(i);
+                            form.Close();
+                        }));
+                    }) { IsBackground = true };
+                    driver.Start();
+                    typeof(frmMain).Assembly.EntryPoint.Invoke(null, null);
+                }, 90);
+                Assert.Empty(failed);
+                Assert.Equal(4, master.Queries.Count(q => q == "getremoteserverlist"));
             }
         }
 
@@ -114,6 +139,15 @@ namespace Dispatcher.Tests
                         Click(config.Controls.Find("btnApply", true)[0]);
                         Assert.Equal("OK - New configuration loaded", config.Controls.Find("lblStatus", true)[0].Text);
                         Assert.Contains("setconfig={\"serverPORT\":9991}", dispatcher.Queries);
+
+                        // A wrong edit is not sent; its error is shown whole inside the window.
+                        text.Text = "{\"serverPORT\": ";
+                        Click(config.Controls.Find("btnApply", true)[0]);
+                        var status = config.Controls.Find("lblStatus", true)[0];
+                        Assert.StartsWith("JSON non valido: ", status.Text);
+                        var shown = config.RectangleToClient(status.RectangleToScreen(status.ClientRectangle));
+                        Assert.True(config.ClientRectangle.Contains(shown), "the message lies in the window");
+                        Assert.True(TextRenderer.MeasureText(status.Text, status.Font, new System.Drawing.Size(status.Width, int.MaxValue), TextFormatFlags.WordBreak).Height <= status.Height, "the whole message is seen");
                     }
 
                     Constants.LogViewerPort = Net.FreePort();
