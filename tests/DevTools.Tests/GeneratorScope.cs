@@ -1,6 +1,5 @@
-// Test helpers: the options a generation run is started with (all in one object, as the tool's
-// window hands them in), an output manager that keeps the messages, and calls of the generator's
-// internal classes by name.
+// Test helpers: an output manager that keeps the messages, and calls of the generator's internal
+// classes by name.
 using System;
 using System.Collections.Generic;
 using System.Linq;
@@ -11,31 +10,6 @@ using SolraDex.AlyCE.ProjectGenerator.Output;
 
 namespace DevTools.Tests
 {
-    public sealed class GeneratorOptions : IAggregateOptions
-    {
-        public bool GenerateContext { get; set; }
-        public bool GenerateCode { get; set; }
-        public ProjectType ProjectType { get; set; }
-        public string ComponentName { get; set; }
-        public bool ShouldGenerateViews { get; set; }
-        public bool DisableTfsIntegration { get; set; }
-        public bool GetApplication { get; set; }
-        public string GetApplicationMode { get; set; }
-        public bool PerformCheckin { get; set; }
-        public bool DisableSolutionMerge { get; set; }
-        public bool DisableProjectMerge { get; set; }
-        public bool ExecutePreGenerationLabel { get; set; }
-        public bool ExecutePostGenerationLabel { get; set; }
-        public bool TryOnly { get; set; }
-        public CheckInPolicy CheckInPolicy { get; set; }
-        public bool IsScheduledWorkflow { get; set; }
-        public bool Build { get; set; }
-        public bool IncludeTestProjectInBuild { get; set; }
-        public bool VerifyCircularDependency { get; set; }
-        public bool Debug { get; set; }
-        public bool ExecuteUnitTests { get; set; }
-    }
-
     public sealed class RecordingOutputManager : IOutputManager
     {
         public readonly List<Tuple<PriorityLevel, string>> Messages = new List<Tuple<PriorityLevel, string>>();

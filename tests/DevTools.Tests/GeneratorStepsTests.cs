@@ -7,6 +7,7 @@ using System.Net.Sockets;
 using System.Text;
 using System.Threading;
 using System.Threading.Tasks;
+using SolraDex.AlyCE.ProjectGenerator.CodeGeneration.GenerationOptions;
 using SolraDex.AlyCE.ProjectGenerator.Config;
 using SolraDex.AlyCE.ProjectGenerator.Model;
 using QuikGraph;
@@ -106,7 +107,7 @@ namespace DevTools.Tests
         public void ReportMail_IsComposedAndSentToTheSmtpServerOfTheSettings()
         {
             using (var server = new SmtpRecorder())
-            using (GenerationContextScopeBuilder.CreateScope(new GeneratorOptions { GenerateCode = true, DisableTfsIntegration = true }, new RecordingOutputManager()))
+            using (GenerationContextScopeBuilder.CreateScope(new AggregateOptions { GenerateCode = true, DisableTfsIntegration = true }, new RecordingOutputManager()))
             {
                 ApplicationOptions.Messaging.ServerPort = server.Port;
                 var context = Generator.Type("SolraDex.AlyCE.ProjectGenerator.Model.Context.GenerationContext").GetProperty("Current").GetValue(null);
@@ -155,6 +156,16 @@ namespace DevTools.Tests
             var request = new TfsConnectionRequest { ConnectionMode = TfsConnectionMode.None, Server = "http://127.0.0.1:" + FreePort(), ProjectCollection = "Collection" };
 
             Assert.ThrowsAny<Exception>(() => TfsService.GetTeamProjectCollection(request));
+        }
+
+        [Fact]
+        public void BuildConfiguration_OfARunStartedWithOneOptionsObject_FollowsItsDebugFlag()
+        {
+            // The settings' build configuration is "Debug"; the run's own options say otherwise.
+            using (GenerationContextScopeBuilder.CreateScope(new AggregateOptions { Build = true, Debug = false, DisableTfsIntegration = true }, new RecordingOutputManager()))
+            {
+                Assert.Equal("Release", Generator.Call(Generator.Type("SolraDex.AlyCE.ProjectGenerator.Tasks.BuildTaskBase"), "GetBuildConfiguration"));
+            }
         }
 
         [Fact]

@@ -2,6 +2,7 @@ using System;
 using System.IO;
 using System.Linq;
 using SolraDex.AlyCE.MetaData.Descriptors;
+using SolraDex.AlyCE.ProjectGenerator.CodeGeneration.GenerationOptions;
 using SolraDex.AlyCE.ProjectGenerator.CodeGeneration.Solution;
 using SolraDex.AlyCE.ProjectGenerator.Model;
 using SolraDex.AlyCE.ProjectGenerator.Model.CodeGeneration.Solutions;
@@ -42,7 +43,7 @@ namespace DevTools.Tests
         {
             var folder = NewFolder();
             using (new MetadataSession(true))
-            using (GenerationContextScopeBuilder.CreateScope(new GeneratorOptions { GenerateCode = true, ProjectType = ProjectType.Server, DisableTfsIntegration = true }, new RecordingOutputManager()))
+            using (GenerationContextScopeBuilder.CreateScope(new AggregateOptions { GenerateCode = true, ProjectType = ProjectType.Server, DisableTfsIntegration = true }, new RecordingOutputManager()))
             {
                 var biz = DescriptorProvider.Instance.FindDescriptorsFromBizName("OrdineBiz");
                 var holder = Generator.New("SolraDex.AlyCE.ProjectGenerator.Model.Dependency.BizHolder", biz);
@@ -73,7 +74,7 @@ namespace DevTools.Tests
         public void Solution_IsWrittenAsPremakeScript()
         {
             var folder = NewFolder();
-            using (GenerationContextScopeBuilder.CreateScope(new GeneratorOptions { GenerateCode = true, ProjectType = ProjectType.Server, DisableTfsIntegration = true }, new RecordingOutputManager()))
+            using (GenerationContextScopeBuilder.CreateScope(new AggregateOptions { GenerateCode = true, ProjectType = ProjectType.Server, DisableTfsIntegration = true }, new RecordingOutputManager()))
             {
                 var generator = Generator.New("SolraDex.AlyCE.ProjectGenerator.CodeGeneration.Solution.ComponentsSolutionGenerator");
                 var script = (string)Generator.Call(generator, "GenerateSolution", ServerStructure(folder), ProjectType.Server,
