@@ -123,6 +123,14 @@ namespace SolraDex.AlyCE.EdmxGenerator
         protected string DependentRole { get { return Name + "_Dependent"; } }
         protected string PrincipalRole { get { return Name + "_Principal"; } }
 
+        /// <summary>
+        /// The multiplicity written on the dependent end.
+        /// </summary>
+        protected virtual string DependentEnd
+        {
+            get { return DependentMultiplicity.ToEdmx(); }
+        }
+
         protected XElement AssociationXml(XNamespace ns, string schemaAlias, string dependentType, string principalType, Func<TMember, string> memberName)
         {
             var principalEnd = new XElement(ns + "End", new XAttribute("Role", PrincipalRole), new XAttribute("Type", schemaAlias + "." + principalType), new XAttribute("Multiplicity", PrincipalMultiplicity.ToEdmx()));
@@ -130,7 +138,7 @@ namespace SolraDex.AlyCE.EdmxGenerator
                 principalEnd.Add(new XElement(ns + "OnDelete", new XAttribute("Action", "Cascade")));
             var association = new XElement(ns + "Association", new XAttribute("Name", Name),
                 principalEnd,
-                new XElement(ns + "End", new XAttribute("Role", DependentRole), new XAttribute("Type", schemaAlias + "." + dependentType), new XAttribute("Multiplicity", DependentMultiplicity.ToEdmx())));
+                new XElement(ns + "End", new XAttribute("Role", DependentRole), new XAttribute("Type", schemaAlias + "." + dependentType), new XAttribute("Multiplicity", DependentEnd)));
             if (Keys.Count > 0)
             {
                 association.Add(new XElement(ns + "ReferentialConstraint",

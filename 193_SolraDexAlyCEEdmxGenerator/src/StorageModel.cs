@@ -186,6 +186,10 @@ namespace SolraDex.AlyCE.EdmxGenerator
         public string DataType { get; set; }
         public bool IsKey { get; set; }
         public bool Nullable { get; set; }
+        /// <summary>
+        /// Kept with the column but not written: a store type fixes it by its name (char against
+        /// varchar), and a store property takes no FixedLength facet.
+        /// </summary>
         public bool FixedLength { get; set; }
         public int MaxLength { get; set; }
         public string DefaultValue { get; set; }
@@ -200,7 +204,6 @@ namespace SolraDex.AlyCE.EdmxGenerator
                 new XAttribute("Type", max ? dataType.Substring(0, dataType.Length - 5) : dataType),
                 Nullable ? null : new XAttribute("Nullable", "false"),
                 max ? new XAttribute("MaxLength", "Max") : MaxLength > 0 ? new XAttribute("MaxLength", MaxLength) : null,
-                FixedLength ? new XAttribute("FixedLength", "true") : null,
                 StoreGeneratedPattern == StoreGeneratedPatternEnum.None ? null : new XAttribute("StoreGeneratedPattern", StoreGeneratedPattern.ToString()),
                 ConcurrencyMode == ConcurrencyModeEnum.None ? null : new XAttribute("ConcurrencyMode", ConcurrencyMode.ToString()),
                 string.IsNullOrEmpty(DefaultValue) ? null : new XAttribute("DefaultValue", DefaultValue));
@@ -212,6 +215,20 @@ namespace SolraDex.AlyCE.EdmxGenerator
         internal StoreAssociationSet(string name, StoreEntitySet dependentSet, StoreEntitySet principalSet, MultiplicityTypeEnum dependentMultiplicity, MultiplicityTypeEnum principalMultiplicity, IEnumerable<Tuple<StoreMemberProperty, StoreMemberProperty>> keys)
             : base(name, dependentSet, principalSet, dependentMultiplicity, principalMultiplicity, keys)
         {
+        }
+
+        /// <summary>
+        /// A table's row need not have a row in the other table: with both ends "1" the dependent
+        /// end is written "0..1", which is what a store takes for a one-to-one foreign key.
+        /// </summary>
+        protected override string DependentEnd
+        {
+            get
+            {
+                return DependentMultiplicity == MultiplicityTypeEnum.One && PrincipalMultiplicity == MultiplicityTypeEnum.One
+                    ? MultiplicityTypeEnum.ZeroOrOne.ToEdmx()
+                    : base.DependentEnd;
+            }
         }
 
         internal XElement Xml(XNamespace ns)
