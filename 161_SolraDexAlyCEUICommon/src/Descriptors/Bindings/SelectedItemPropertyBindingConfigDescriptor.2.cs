@@ -4,7 +4,7 @@ namespace SolraDex.AlyCE.UI.Common.Descriptors.Bindings
 	/// A BindingConfigDescriptorElement designed to be used with ListControl descriptors
     /// to replicate the behavior of the DataSource, DataMember, DisplayMember and ValueMember properties.
 	/// </summary>
-    public class SelectedItemPropertyBindingConfigDescriptor: BasePropertyBindingConfigDescriptor
+    public partial class SelectedItemPropertyBindingConfigDescriptor: BasePropertyBindingConfigDescriptor
     {
         /// <summary>
         /// If true, and the datasource property is a collection, then the first item will be automatically selected.

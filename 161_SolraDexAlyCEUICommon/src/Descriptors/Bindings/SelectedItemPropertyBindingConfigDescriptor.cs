@@ -2,12 +2,7 @@ namespace SolraDex.AlyCE.UI.Common.Descriptors.Bindings {
 	/// <summary>
 	/// 
 	/// </summary>
-	public class SelectedItemPropertyBindingConfigDescriptor : BasePropertyBindingConfigDescriptor {
-		/// <summary>
-		/// Flag per l'aggiornamento dell'item.
-		/// </summary>
-		public bool HandleAsValueType { get; set; }
-
+	public partial class SelectedItemPropertyBindingConfigDescriptor : BasePropertyBindingConfigDescriptor {
 		/// <summary>
 		/// Crea una nuova definizione di binding per la proprietà indicata utilizzando l'eventuale valore di default definito.
 		/// </summary>
