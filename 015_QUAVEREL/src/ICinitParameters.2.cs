@@ -8,7 +8,7 @@ namespace QUAVEREL
     /// </summary>
     [ComVisible(true)]
     [InterfaceType(ComInterfaceType.InterfaceIsDual)]
-    public interface ICinitParameters
+    public partial interface ICinitParameters
     {
         string EndPointAuth { get; set; }
         string EndPointCompanyRegistry { get; set; }

@@ -6,10 +6,8 @@ namespace QUAVEREL
     /// <summary>
     /// Dichiarazione pubblica dei membri dela classe <see cref="CInitParameters"/>.
     /// </summary>
-    [ComVisible(true)]
     [Guid("CCA0E599-E929-4EA9-8C3E-04F7E3C2259E")]
-    [InterfaceType(ComInterfaceType.InterfaceIsDual)]
-    public interface ICinitParameters
+    public partial interface ICinitParameters
     {
     }
 }
