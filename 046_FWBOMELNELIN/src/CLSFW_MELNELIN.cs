@@ -181,7 +181,7 @@ namespace FWBO_MELNELIN
         #region SQL Server
 
         /// <summary>The customer of the company whose e-mail is the login.</summary>
-        protected virtual IUserEntity ReadUser(string login, int ditta)
+        private IUserEntity ReadUser(string login, int ditta)
         {
             IDictionary<string, object> row = QueryRow(
                 "SELECT CG16_RAGSOANAG, CG16_NOME, CG16_COGNOME, CG16_INDIRIZZO, CG16_CAP, CG16_CITTA, CG16_PROV, CG16_TEL1NUM, CG16_PARTIVA, CG16_CODFISCALE " +
@@ -204,7 +204,7 @@ namespace FWBO_MELNELIN
         }
 
         /// <summary>The item with the description of its option.</summary>
-        protected virtual IProductEntity ReadProduct(string codicearticolo, string opzione, int ditta)
+        private IProductEntity ReadProduct(string codicearticolo, string opzione, int ditta)
         {
             IDictionary<string, object> row = QueryRow(
                 "SELECT MG87_DESCART, MG87_DESCARTEST FROM MG66_ANAGRART " +
@@ -220,7 +220,7 @@ namespace FWBO_MELNELIN
         }
 
         /// <summary>The item's classification (family, sub-family, group, sub-group, brand) and its option.</summary>
-        protected virtual ICharacteristicsEntity ReadCharacteristics(string codicearticolo, string opzione, int ditta)
+        private ICharacteristicsEntity ReadCharacteristics(string codicearticolo, string opzione, int ditta)
         {
             IDictionary<string, object> row = QueryRow(
                 "SELECT MG66_FAM_MG53, MG66_SFAM_MG54, MG66_GRUPPO_MG55, MG66_SGRUPPO_MG56, MG66_MARCA_MG64 FROM MG66_ANAGRART " +
@@ -238,7 +238,7 @@ namespace FWBO_MELNELIN
         }
 
         /// <summary>The effective stock of the item's option in the company this year, over all its depots.</summary>
-        protected virtual int ReadQuantityInStock(string codicearticolo, string opzione, int ditta)
+        private int ReadQuantityInStock(string codicearticolo, string opzione, int ditta)
         {
             using (SqlConnection connection = new SqlConnection(ConnectionString))
             {
@@ -251,7 +251,7 @@ namespace FWBO_MELNELIN
         }
 
         /// <summary>Writes the rows of the orders that the table does not hold yet.</summary>
-        protected virtual void WriteOrderRows(int ditta, IList<CLSFW_DuGM54_DECORDINI> rows)
+        private void WriteOrderRows(int ditta, IList<CLSFW_DuGM54_DECORDINI> rows)
         {
             using (SqlConnection connection = new SqlConnection(ConnectionString))
             {

@@ -9,6 +9,7 @@ using Ox.CommonApplicationServices.Contracts;
 using Ox.Framework.Sys.Config;
 using Ox.Framework.Sys.Utils;
 using SolraDex.Alyante.Security;
+using Wfo.Tests;
 using Xunit;
 
 namespace Misc.Tests
@@ -61,69 +62,40 @@ namespace Misc.Tests
     [CollectionDefinition("Shop")]
     public class ShopCollection : ICollectionFixture<ShopServices> { }
 
-    /// <summary>The class with its SQL Server reads and writes given by the test (SQL Server does not run here).</summary>
-    public class MelnelinWithData : CLSFW_MELNELIN
-    {
-        public readonly List<CLSFW_DuGM54_DECORDINI> Written = new List<CLSFW_DuGM54_DECORDINI>();
-
-        public MelnelinWithData()
-        {
-            appID = "app-1";
-            token = new PasswordStorage().XOREncrypt("token-1");
-        }
-
-        protected override IUserEntity ReadUser(string login, int ditta)
-        {
-            IUserEntity user = EntityFactories.UserFactory.NewUserEntity();
-            user.Email = login;
-            user.LastName = "Rossi";
-            return user;
-        }
-
-        protected override IProductEntity ReadProduct(string codicearticolo, string opzione, int ditta)
-        {
-            IProductEntity product = EntityFactories.ProductFactory.NewProductEntity();
-            product.ItemSKU = codicearticolo;
-            product.Name = "Scarpa " + opzione;
-            return product;
-        }
-
-        protected override ICharacteristicsEntity ReadCharacteristics(string codicearticolo, string opzione, int ditta)
-        {
-            ICharacteristicsEntity characteristics = EntityFactories.CharacteristicFactory.NewCharacteristicsEntity();
-            characteristics.ItemSKU = codicearticolo;
-            ICharacteristicEntity brand = EntityFactories.CharacteristicFactory.NewCharacteristicEntity();
-            brand.Name = "Marca";
-            brand.Values = new[] { "ACME" };
-            characteristics.Add(brand);
-            return characteristics;
-        }
-
-        protected override int ReadQuantityInStock(string codicearticolo, string opzione, int ditta)
-        {
-            return 37;
-        }
-
-        protected override void WriteOrderRows(int ditta, IList<CLSFW_DuGM54_DECORDINI> rows)
-        {
-            Written.AddRange(rows);
-        }
-    }
-
+    /// <summary>
+    /// The class as its COM callers set it up (the token stored encrypted), reading and writing the company's
+    /// database through the SQL Server stand-in of the tests.
+    /// </summary>
     [Collection("Shop")]
-    public class MelnelinTests
+    public class MelnelinTests : IDisposable
     {
         private readonly ShopServices shop;
+        private readonly FakeSqlServer sql = new FakeSqlServer();
 
         public MelnelinTests(ShopServices shop)
         {
             this.shop = shop;
         }
 
+        public void Dispose()
+        {
+            sql.Dispose();
+        }
+
+        private CLSFW_MELNELIN Melnelin()
+        {
+            return new CLSFW_MELNELIN { appID = "app-1", token = new PasswordStorage().XOREncrypt("token-1"), ConnectionString = sql.ConnectionString };
+        }
+
+        private void ItemInTheDatabase()
+        {
+            sql.Answer("MG87_DESCART", new object[] { "MG87_DESCART", "MG87_DESCARTEST" }, new object[] { "Scarpa rossa  ", "Scarpa in pelle" });
+        }
+
         [Fact]
         public void TestAuthenticationSignsInWithTheDecryptedToken()
         {
-            MelnelinWithData melnelin = new MelnelinWithData();
+            CLSFW_MELNELIN melnelin = Melnelin();
             Assert.True(melnelin.TestAuthentication(1));
             Assert.Equal(200, melnelin.StatusCode);
             Assert.Equal("token-1", shop.Forms["TokenServices"]["Token"]);
@@ -133,7 +105,7 @@ namespace Misc.Tests
         [Fact]
         public void RefusedTokenIsReportedAndNothingElseIsCalled()
         {
-            MelnelinWithData melnelin = new MelnelinWithData();
+            CLSFW_MELNELIN melnelin = Melnelin();
             string granted = shop.Replies["TokenServices"];
             shop.Replies["TokenServices"] = ShopServices.Result(501, "Invalid token", null);
             try
@@ -157,7 +129,7 @@ namespace Misc.Tests
             shop.Replies["TaxRateGetList"] = ShopServices.Result(200, null,
                 "<Data><TaxRateIDs><TaxRateID><Code>22</Code><Name>IVA 22%</Name><Value>22</Value></TaxRateID>"
                 + "<TaxRateID><Code>4</Code><Name>IVA 4%</Name></TaxRateID></TaxRateIDs></Data>");
-            CLSFW_ITaxRateListEntity list = new MelnelinWithData().TaxRateGetList(1);
+            CLSFW_ITaxRateListEntity list = Melnelin().TaxRateGetList(1);
             Assert.Equal(2, list.countRows());
             Assert.Equal(22, list.GetValue(0).Code);
             Assert.Equal("IVA 22%", list.GetValue(0).Name);
@@ -170,7 +142,7 @@ namespace Misc.Tests
         {
             shop.Replies["ShippingTypeGetList"] = ShopServices.Result(200, null,
                 "<Data><ShippingTypeIDs><ShippingTypeID><OxID>3</OxID><Name>Corriere</Name></ShippingTypeID></ShippingTypeIDs></Data>");
-            CLSFW_IShippingTypeListEntity list = new MelnelinWithData().ShippingTypeGetList(1);
+            CLSFW_IShippingTypeListEntity list = Melnelin().ShippingTypeGetList(1);
             Assert.Equal(1, list.countRows());
             Assert.Equal(3, list.GetValue(0).Code);
             Assert.Equal("Corriere", list.GetValue(0).Name);
@@ -180,21 +152,31 @@ namespace Misc.Tests
         public void UserImportSendsTheCustomerAndReturnsItsId()
         {
             shop.Replies["UserImport"] = ShopServices.Result(200, null, "<Data>77</Data>");
-            MelnelinWithData melnelin = new MelnelinWithData();
+            sql.Answer("FROM CG16_ANAGGEN", new object[] { "CG16_RAGSOANAG", "CG16_NOME", "CG16_COGNOME", "CG16_INDIRIZZO", "CG16_CAP", "CG16_CITTA", "CG16_PROV", "CG16_TEL1NUM", "CG16_PARTIVA", "CG16_CODFISCALE" },
+                new object[] { "Rossi srl", "Mario", "Rossi", "Via Roma 1", "00100", "Roma", "RM", "06123456", "01234567890", null });
+            CLSFW_MELNELIN melnelin = Melnelin();
             Assert.Equal(77, melnelin.UserImport("mario@example.com", 1));
             Assert.Equal(200, melnelin.StatusCode);
-            Assert.Contains("mario@example.com", shop.Forms["UserImport"]["Data"]);
-            Assert.Contains("Rossi", shop.Forms["UserImport"]["Data"]);
+            FakeSqlServer.Statement read = Assert.Single(sql.Executed("FROM CG16_ANAGGEN"));
+            Assert.Equal("mario@example.com", read["login"]);
+            Assert.Equal(1, read["ditta"]);
+            string data = shop.Forms["UserImport"]["Data"];
+            Assert.Contains("mario@example.com", data);
+            Assert.Contains("Rossi srl", data);
+            Assert.Contains("Roma", data);
         }
 
         [Fact]
         public void ProductImportSendsTheItemAndReturnsItsId()
         {
             shop.Replies["ProductImport"] = ShopServices.Result(200, null, "<Data>501</Data>");
-            MelnelinWithData melnelin = new MelnelinWithData();
+            ItemInTheDatabase();
+            CLSFW_MELNELIN melnelin = Melnelin();
             Assert.Equal(501, melnelin.ProductImport("ART01", "ROSSO", 1));
+            Assert.Equal("ROSSO", Assert.Single(sql.Executed("MG87_ARTDESC"))["opzione"]);
             Assert.Contains("ART01", shop.Forms["ProductImport"]["Data"]);
-            Assert.Contains("Scarpa ROSSO", shop.Forms["ProductImport"]["Data"]);
+            Assert.Contains(">Scarpa rossa<", shop.Forms["ProductImport"]["Data"]);
+            Assert.Contains("Scarpa in pelle", shop.Forms["ProductImport"]["Data"]);
             Assert.Contains("/ProductServices.aspx", LastCall("ProductImport"));
         }
 
@@ -202,20 +184,29 @@ namespace Misc.Tests
         public void ProductCharacteristicsUpdateSendsTheCharacteristics()
         {
             shop.Replies["ProductCharacteristicsUpdate"] = ShopServices.Result(200, null, "<Data>1</Data>");
-            MelnelinWithData melnelin = new MelnelinWithData();
+            sql.Answer("MG66_FAM_MG53", new object[] { "MG66_FAM_MG53", "MG66_SFAM_MG54", "MG66_GRUPPO_MG55", "MG66_SGRUPPO_MG56", "MG66_MARCA_MG64" },
+                new object[] { "CALZ", "", null, null, "ACME" });
+            CLSFW_MELNELIN melnelin = Melnelin();
             melnelin.ProductCharacteristicsUpdate("ART01", "", 1);
             Assert.Equal(200, melnelin.StatusCode);
             Assert.Equal("", melnelin.ErrorDetails);
-            Assert.Contains("ACME", shop.Forms["ProductCharacteristicsUpdate"]["Data"]);
+            string data = shop.Forms["ProductCharacteristicsUpdate"]["Data"];
+            Assert.Contains("ACME", data);
+            Assert.Contains("CALZ", data);
+            Assert.DoesNotContain("Sottofamiglia", data);
         }
 
         [Fact]
         public void ProductUpdateQuantityInStockSendsTheStock()
         {
             shop.Replies["ProductUpdateQuantityInStock"] = ShopServices.Result(200, null, "<Data>1</Data>");
-            MelnelinWithData melnelin = new MelnelinWithData();
+            sql.Answer("SUM(MG7I_QGIACEFF)", new object[] { ":Decimal" }, new object[] { 37.5m });
+            CLSFW_MELNELIN melnelin = Melnelin();
             melnelin.ProductUpdateQuantityInStock("ART01", "", 1);
             Assert.Equal(200, melnelin.StatusCode);
+            FakeSqlServer.Statement read = Assert.Single(sql.Executed("SUM(MG7I_QGIACEFF)"));
+            Assert.Equal("ART01", read["codicearticolo"]);
+            Assert.Equal(DateTime.Today.Year, read["anno"]);
             string data = shop.Forms["ProductUpdateQuantityInStock"]["Data"];
             Assert.Contains("ART01", data);
             Assert.Contains(">37<", data);
@@ -229,28 +220,34 @@ namespace Misc.Tests
                 "<Data><OxID>1</OxID><UserEmail>mario@example.com</UserEmail><BillingCity>Roma</BillingCity><VATIncluded>true</VATIncluded>"
                 + "<OrderItems><Item><ItemSKUOriginal>ART01</ItemSKUOriginal><Quantity>2</Quantity></Item>"
                 + "<Item><ItemSKUOriginal>ART02</ItemSKUOriginal><Quantity>1</Quantity></Item></OrderItems></Data>");
-            MelnelinWithData melnelin = new MelnelinWithData { DateRif = "01/02/2024" };
+                        sql.Answer("FROM GM54_DECORDINI", new object[] { ":Int32" }, new object[] { 0 });
+            CLSFW_MELNELIN melnelin = Melnelin();
+            melnelin.DateRif = "01/02/2024";
             melnelin.OrderGetMoreDetails(5);
 
             Assert.True(200 == melnelin.StatusCode, melnelin.ErrorDetails);
             Assert.Contains("2024-02-01", shop.Forms["OrderGetList"]["Data"]);
-            Assert.Equal(4, melnelin.Written.Count);
-            CLSFW_DuGM54_DECORDINI first = melnelin.Written[0];
-            Assert.Equal(5, first.GM54_DITTA_CG18);
-            Assert.Equal(1, first.GM54_OROXID);
-            Assert.Equal("mario@example.com", first.GM54_USEMAIL);
-            Assert.Equal("Roma", first.GM54_BICITY);
-            Assert.Equal((byte)1, first.GM54_ORVATINCLUDED);
-            Assert.Equal("ART01", first.GM54_ITORIGINALCODE);
-            Assert.Equal(2, first.GM54_ITQUANTITY);
-            Assert.Equal("ART02", melnelin.Written[1].GM54_ITORIGINALCODE);
+            FakeSqlServer.Statement held = Assert.Single(sql.Executed("FROM GM54_DECORDINI"));
+            Assert.Equal(1, held["oxid"]);
+            FakeSqlServer.Statement[] written = sql.Executed("INSERT INTO GM54_DECORDINI");
+            Assert.Equal(4, written.Length);
+            FakeSqlServer.Statement first = written[0];
+            Assert.Equal(5, first["GM54_DITTA_CG18"]);
+            Assert.Equal(1, first["GM54_OROXID"]);
+            Assert.Equal("mario@example.com", first["GM54_USEMAIL"]);
+            Assert.Equal("Roma", first["GM54_BICITY"]);
+            Assert.Equal((byte)1, first["GM54_ORVATINCLUDED"]);
+            Assert.Equal("ART01", first["GM54_ITORIGINALCODE"]);
+            Assert.Equal(2, first["GM54_ITQUANTITY"]);
+            Assert.Equal("ART02", written[1]["GM54_ITORIGINALCODE"]);
         }
 
         [Fact]
         public void ServiceErrorComesBackInStatusCodeAndErrorDetails()
         {
             shop.Replies["ProductImport"] = ShopServices.Result(502, "Item refused", null);
-            MelnelinWithData melnelin = new MelnelinWithData();
+            ItemInTheDatabase();
+            CLSFW_MELNELIN melnelin = Melnelin();
             Assert.Equal(0, melnelin.ProductImport("ART01", "", 1));
             Assert.Equal(502, melnelin.StatusCode);
             Assert.Equal("Item refused", melnelin.ErrorDetails);
