@@ -65,7 +65,7 @@ namespace BRANOVIK
         }
 
         /// <summary>Reads the active Knos archive parameters (address, user, password stored encrypted).</summary>
-        protected virtual void CaricaParametri()
+        private void CaricaParametri()
         {
             using (SqlConnection connection = new SqlConnection(connectionStringNET))
             using (SqlCommand command = new SqlCommand("SELECT HM30_URL, HM30_USRKNOS, HM30_PWDKNOS FROM HM30_PARGEN WHERE HM30_TIPOARCH = 3 AND HM30_ATTIVO = 1", connection))

@@ -4,6 +4,8 @@ using System.ServiceModel;
 using BRANOVIK;
 using BRANOVIK.ServizioFEPassiva;
 using BRANOVIK.UserAuthentication;
+using SolraDex.Alyante.Security;
+using Wfo.Tests;
 using Xunit;
 
 namespace Knos.Tests
@@ -51,29 +53,6 @@ namespace Knos.Tests
         }
     }
 
-    /// <summary>The client with its Knos parameters given by the test (they come from SQL Server in the program).</summary>
-    public class BranovikWithParameters : CLSBRANOVIK
-    {
-        private readonly string url;
-        private readonly string password;
-        public readonly List<string> Errors = new List<string>();
-
-        public BranovikWithParameters(string url, string password)
-        {
-            this.url = url;
-            this.password = password;
-            ErroreFEPA += (message, code) => Errors.Add(code + " " + message);
-            ConnectionStringNET = "Data Source=127.0.0.1,1;Initial Catalog=ALYANTE";
-        }
-
-        protected override void CaricaParametri()
-        {
-            Url = url;
-            UserName = "utente";
-            Password = password;
-        }
-    }
-
     public sealed class PassivaFixture : IDisposable
     {
         internal readonly PassivaServices Services = new PassivaServices();
@@ -92,39 +71,62 @@ namespace Knos.Tests
         }
     }
 
-    public class BranovikTests : IClassFixture<PassivaFixture>
+    /// <summary>
+    /// The client as its COM caller sets it up: the company database (the SQL Server stand-in of the tests) gives
+    /// the Knos parameters, read when the connection string is set.
+    /// </summary>
+    public class BranovikTests : IClassFixture<PassivaFixture>, IDisposable
     {
         private readonly PassivaFixture passiva;
+        private readonly FakeSqlServer sql = new FakeSqlServer();
+        private readonly List<string> errors = new List<string>();
 
         public BranovikTests(PassivaFixture passiva)
         {
             this.passiva = passiva;
         }
 
+        public void Dispose()
+        {
+            sql.Dispose();
+        }
+
+        /// <summary>The client of the company whose active Knos archive (type 3) has this address and password (stored encrypted).</summary>
+        private CLSBRANOVIK Client(string password)
+        {
+            sql.Answer("FROM HM30_PARGEN", new object[] { "HM30_URL", "HM30_USRKNOS", "HM30_PWDKNOS" },
+                new object[] { passiva.Url, "utente", new PasswordStorage().XOREncrypt(password) + "   " });
+            CLSBRANOVIK client = new CLSBRANOVIK();
+            client.ErroreFEPA += (message, code) => errors.Add(code + " " + message);
+            client.ConnectionStringNET = sql.ConnectionString;
+            return client;
+        }
+
         [Fact]
         public void LoginSendsTheStoredCredentials()
         {
-            BranovikWithParameters client = new BranovikWithParameters(passiva.Url, "secret");
+            CLSBRANOVIK client = Client("secret");
             Assert.True(client.Login());
             Assert.Contains("BasicAuthentication utente", passiva.Services.Calls);
-            Assert.Empty(client.Errors);
+            Assert.Empty(errors);
+            Assert.Single(sql.Executed("WHERE HM30_TIPOARCH = 3 AND HM30_ATTIVO = 1"));
         }
 
         [Fact]
         public void WrongPasswordRaisesErroreFEPA()
         {
-            BranovikWithParameters client = new BranovikWithParameters(passiva.Url, "wrong");
+            CLSBRANOVIK client = Client("wrong");
             Assert.False(client.Login());
-            Assert.Single(client.Errors);
-            Assert.StartsWith("1 Errore autenticazione", client.Errors[0]);
+            Assert.Single(errors);
+            Assert.StartsWith("1 Errore autenticazione", errors[0]);
         }
 
         [Fact]
         public void GetListReadsInvoicesAndBatchesOfTheState()
         {
-            BranovikWithParameters client = new BranovikWithParameters(passiva.Url, "secret");
+            CLSBRANOVIK client = Client("secret");
             CLSIE_COLLECTIONS list = client.GetList(2, 4601);
-            Assert.Empty(client.Errors);
+            Assert.Empty(errors);
             Assert.Equal("token-9", passiva.Services.LastToken);
             Assert.Equal(2, passiva.Services.LastSearch.PageNumber);
             Assert.Equal(4601, passiva.Services.LastSearch.SearchExpression.SearchClause.Args[1].ArgValue);
@@ -141,7 +143,7 @@ namespace Knos.Tests
         [Fact]
         public void GetPageCountReadsThePagesOfTheState()
         {
-            BranovikWithParameters client = new BranovikWithParameters(passiva.Url, "secret");
+            CLSBRANOVIK client = Client("secret");
             Assert.Equal(3, client.GetPageCount(4602));
             Assert.Equal(1, passiva.Services.LastSearch.PageNumber);
             Assert.Equal(4602, passiva.Services.LastSearch.SearchExpression.SearchClause.Args[1].ArgValue);

@@ -16,6 +16,9 @@ namespace Knos.Tests
             host = new ServiceHost(singleton, new Uri(baseAddress + path));
             host.AddServiceEndpoint(contract, binding, "");
             host.Open();
+            // Mono's ServiceHost.Open leaves an ambient transaction on the thread that opens it, in which the SqlClient of
+            // the parts would then enlist (the tests' SQL Server stand-in takes no distributed transaction).
+            System.Transactions.Transaction.Current = null;
         }
 
         public static string FreeBaseAddress()
