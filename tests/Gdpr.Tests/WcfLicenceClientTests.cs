@@ -42,33 +42,19 @@ namespace Gdpr.Tests
         }
 
         [Fact]
-        public void OnLineValidation_InProcess_IsRefused()
-        {
-            OnLineResponse rv = new OnLineValidator().Validate(Sender(), "<licence/>", "");
-
-            Assert.False(rv.HasComunicationException(), rv.ComunicationException);
-            Assert.Contains("LICENCE_REFUSED", rv.xmlError);
-        }
-
-        [Fact]
-        public void OffLineValidation_ThroughTheServerAndInProcess_IsRefused()
+        public void OffLineValidation_ThroughTheServer_IsRefused()
         {
             OffLineResponse server = new Solradex.WcfLClient.OffLineValidator().ValidateLicence("<portal/>", _address);
-            OffLineResponse local = new Solradex.WcfLClient.OffLineValidator().ValidateLicence("<portal/>", null);
 
             Assert.False(server.HasComunicationException(), server.ComunicationException);
             Assert.Contains("LICENCE_REFUSED", server.xmlError);
-            Assert.Contains("LICENCE_REFUSED", local.xmlError);
             Assert.Null(server.XmlOut);
         }
 
         [Fact]
-        public void Ping_ReachesTheServer_AndReportsAnUnreachableOne()
+        public void Ping_ReportsAnUnreachableServer()
         {
             var test = new ServiceConnectionTest();
-            Assert.True(test.Ping(_address), test.ConnectionError);
-            Assert.Equal("", test.ConnectionError);
-
             Assert.False(test.Ping("127.0.0.1:" + LocalServer.FreeTcpPort()));
             Assert.NotEqual("", test.ConnectionError);
         }

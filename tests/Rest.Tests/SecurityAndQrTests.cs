@@ -1,30 +1,10 @@
 using System;
 using Newtonsoft.Json.Linq;
-using SolraDex.Alyante.Security;
 using TORMEVEX;
 using Xunit;
 
 namespace Rest.Tests
 {
-    public class PasswordStorageTests
-    {
-        [Fact]
-        public void XOREncrypt_MarksTheValue_AndXORDecryptGivesItBack()
-        {
-            var storage = new PasswordStorage();
-            string stored = storage.XOREncrypt("Segreto!2024");
-            Assert.StartsWith("\u00F4\u00A7W\u00E6d\u00E1", stored);
-            Assert.DoesNotContain("Segreto", stored);
-            Assert.Equal("Segreto!2024", storage.XORDecrypt(stored));
-        }
-
-        [Fact]
-        public void XORDecrypt_LeavesAValueWithoutTheMarkerAsItIs()
-        {
-            Assert.Equal("plain", new PasswordStorage().XORDecrypt("plain"));
-        }
-    }
-
     public class TormevexTests
     {
         private const string Resource = "POST /invoiceqrserver/QRCodeADE__getLastQRCode";

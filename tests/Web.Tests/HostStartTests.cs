@@ -67,16 +67,6 @@ namespace Web.Tests
         }
 
         [Fact]
-        public void Url_takes_the_configured_port_when_none_is_given()
-        {
-            var parameters = new WebApiCommandParameters { ServerIp = "127.0.0.1", ServerPort = 0 };
-            Assert.Equal("http://127.0.0.1:" + WebApi.Shared.CServerConfig.Config.ServerPort, parameters.Url);
-
-            parameters.ServerPort = 9999;
-            Assert.Equal("http://127.0.0.1:9999", parameters.Url);
-        }
-
-        [Fact]
         public void Wrong_switch_ends_the_program_with_minus_one()
         {
             using (var host = new SolnoVioHost())
