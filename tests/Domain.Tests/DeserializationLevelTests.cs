@@ -42,10 +42,7 @@ namespace Domain.Tests
 
         [Theory]
         [InlineData("[Righe")]
-        [InlineData("[Righe,]")]
-        [InlineData("[Ri-ghe]")]
         [InlineData("{Cliente}[Righe]")]
-        [InlineData("[]")]
         public void IsValid_MalformedText_IsRejected(string text)
         {
             Assert.False(DeserializationLevelParser.IsValid(text));

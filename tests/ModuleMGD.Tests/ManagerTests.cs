@@ -121,7 +121,10 @@ namespace ModuleMGD.Tests
 
             Assert.Equal(HttpStatusCode.OK, result.StatusCode);
             Assert.Equal("True", result.Content);
-            Assert.Equal((short)30, FakeSql.CommandsOn("SPCO_SETFLUSSOSTATO").Single().Parameter("CODSTATO"));
+            var set = FakeSql.CommandsOn("SPCO_SETFLUSSOSTATO").Single();
+            Assert.Equal((short)30, set.Parameter("CODSTATO"));
+            Assert.Equal((short)4, set.Parameter("CODFLUSSO"));
+            Assert.Equal(1, set.Parameter("INDTIPOSET"));
         }
 
         [Fact]

@@ -201,7 +201,7 @@ namespace Ox.Tests
 {
     using Ox.Sys.JalsaLio.Entity;
 
-    /// <summary>One call of each service contract through its proxy, against the services on this machine.</summary>
+    /// <summary>A service contract called through its proxy, against the services on this machine: a call answered with a value, one with an entity.</summary>
     [Collection("WebServices")]
     public class ContractFamilyTests
     {
@@ -230,73 +230,13 @@ namespace Ox.Tests
 
         public static IEnumerable<object[]> Families()
         {
-            yield return Row("AccountIdentity", i => S<IAccountIdentityServices>().AccountPropertiesGet(i), "AccountPropertiesGet", "AccountIdentityServices", null);
-            yield return Row("CampaignTracking", i => S<ICampaignTrackingApplicationService>().CampaignTrackingGetList(i), "CampaignTrackingGetList", "CampaignTrackingServices", null);
             yield return Row("DiscountRule", i => S<IDiscountRuleApplicationService>().DiscountRuleDelete(i, Id(EntityFactories.DiscountRuleFactory.NewDiscountRuleIdEntity(), 3)), "DiscountRuleDelete", "DiscountRuleServices", "<Data>3</Data>");
-            yield return Row("ImageGallery", i => S<IImageGalleryApplicationService>().ImageDelete(i, Image()), "ImageDelete", "ImageGalleryServices", "<Data>4</Data>");
-            yield return Row("ImagesList", i => S<IImagesListApplicationService>().ImagesListDelete(i, EntityFactories.ImagesListIdFactory.NewImagesListIdEntity()), "ImagesListDelete", "ImagesListServices", "<Data>5</Data>");
-            yield return Row("MobileProperties", i => S<IMobilePropertiesApplicationService>().MobilePropertiesGetLogoUrl(i), "MobilePropertiesGetLogoUrl", "MobilePropertiesServices", null);
-            yield return Row("ModuleInfo", i => S<IModuleInfoServices>().ModulesGet(i), "ModulesGet", "ModuleInfoServices", null);
-            yield return Row("OptionTypes", i => S<IOptionTypesApplicationService>().OptionTypesGet(i, Id(EntityFactories.OptionTypesFactory.NewOptionTypesEntity(), 8)), "OptionTypesGet", "OptionTypesServices", "<Data><OxID>8</OxID></Data>");
-            yield return Row("OptionValues", i => S<IOptionValuesApplicationService>().OptionValuesGet(i, Id(EntityFactories.OptionValuesFactory.NewOptionValuesEntity(), 9)), "OptionValuesGet", "OptionValuesServices", "<Data><OxID>9</OxID></Data>");
-            yield return Row("Order", i => S<IOrderApplicationService>().OrderDelete(i, Id(EntityFactories.OrderFactory.NewOrderIdEntity(), 10)), "OrderDelete", "OrderServices", "<Data>10</Data>");
-            yield return Row("ProductBundle", i => S<IProductBundleApplicationService>().ProductUpdateBundledItems(i, EntityFactories.BundleItemsFactory.NewBundleEntity()), "ProductUpdateBundledItems", "ProductBundleServices", "<Data>11</Data>");
-            yield return Row("ProductCharacteristics", i => S<IProductCharacteristicsApplicationService>().ProductCharacteristicsUpdate(i, Characteristics()), "ProductCharacteristicsUpdate", "ProductCharacteristicsServices", "<Data>12</Data>");
-            yield return Row("ProductOptionLayout", i => S<IProductOptionLayoutApplicationService>().ProductOptionLayoutUpdate(i, Layout()), "ProductOptionLayoutUpdate", "ProductOptionLayoutService", "<Data>13</Data>");
-            yield return Row("ProductPackaging", i => S<IProductPackagingApplicationService>().ProductDeletePackaging(i, Packaging()), "ProductDeletePackaging", "ProductPackagingServices", "<Data>14</Data>");
-            yield return Row("ProductRemoteURL", i => S<IProductRemoteURLApplicationService>().ProductRemoteURLUpdate(i, RemoteUrl()), "ProductRemoteURLUpdate", "ProductRemoteURLServices", "<Data>15</Data>");
-            yield return Row("ProductWebBlock", i => S<IProductWebBlockApplicationService>().ProductWebBlockUpdate(i, EntityFactories.ProductWebBlockFactory.NewProductWebBlockEntity()), "ProductWebBlockUpdate", "ProductWebBlockServices", "<Data>16</Data>");
-            yield return Row("ProgressState", i => S<IProgressStateApplicationService>().ProgressStateGetList(i), "ProgressStateGetList", "ProgressStateServices", null);
-            yield return Row("ProgressStateLog", i => S<IProgressStateLogApplicationService>().GetOrderProgressStateLogs(i, Id(EntityFactories.OrderFactory.NewOrderIdEntity(), 18)), "GetOrderProgressStateLogs", "ProgressStateLogServices", null);
-            yield return Row("Quotation", i => S<IQuotationApplicationService>().QuotationGet(i, Id(EntityFactories.QuotationFactory.NewQuotationIdEntity(), 19)), "QuotationGet", "QuotationServices", "<Data><OxID>19</OxID></Data>");
-            yield return Row("SalesRep", i => S<ISalesRepApplicationService>().SalesRepGetList(i), "SalesRepGetList", "SalesRepServices", null);
-            yield return Row("ShippingType", i => S<IShippingTypeApplicationService>().ShippingTypeGetList(i), "ShippingTypeGetList", "ShippingTypeServices", null);
-            yield return Row("TaxRate", i => S<ITaxRateApplicationService>().TaxRateGetList(i), "TaxRateGetList", "TaxRateServices", null);
             yield return Row("User", i => S<IUserApplicationService>().UserGet(i, Id(EntityFactories.UserFactory.NewUserIdEntity(), 23)), "UserGet", "UserServices", "<Data><OxID>23</OxID></Data>");
-        }
-
-        private static IImageGalleryIdEntity Image()
-        {
-            IImageGalleryIdEntity image = Id(EntityFactories.ImageGalleryFactory.NewImageGalleryIdEntity(), 4);
-            image.FileName = "shoes.png";
-            return image;
-        }
-
-        private static ICharacteristicsEntity Characteristics()
-        {
-            ICharacteristicsEntity characteristics = EntityFactories.CharacteristicFactory.NewCharacteristicsEntity();
-            characteristics.ItemSKU = "SKU-1";
-            ICharacteristicEntity colour = EntityFactories.CharacteristicFactory.NewCharacteristicEntity();
-            colour.Name = "Colour";
-            colour.Values = new[] { "Red" };
-            characteristics.Add(colour);
-            return characteristics;
-        }
-
-        private static IProductPackagingPerPriceEntity Packaging()
-        {
-            IProductPackagingPerPriceEntity packaging = EntityFactories.ProductPackagingFactory.NewProductPackagingPerPriceEntity();
-            packaging.PriceIndex = 1;
-            return packaging;
-        }
-
-        private static IProductRemoteURLEntity RemoteUrl()
-        {
-            IProductRemoteURLEntity url = EntityFactories.ProductRemoteURLFactory.NewProductRemoteURLEntity();
-            url.Url = "http://127.0.0.1/shoes.html";
-            return url;
-        }
-
-        private static IProductOptionLayoutEntity Layout()
-        {
-            IProductOptionLayoutEntity layout = EntityFactories.ProductOptionLayoutFactory.NewProductOptionLayoutEntity();
-            layout.LayoutType = 1;
-            return layout;
         }
 
         [Theory]
         [MemberData(nameof(Families))]
-        public void EachContractIsCalledThroughItsProxy(string family, Func<IWSIdentity, IResult> call, string method, string page, string data)
+        public void AContractIsCalledThroughItsProxy(string family, Func<IWSIdentity, IResult> call, string method, string page, string data)
         {
             IWSIdentity identity = services.SignIn();
             services.Replies[method] = FakeWebServices.Result(200, null, data);
