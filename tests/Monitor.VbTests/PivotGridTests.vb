@@ -45,4 +45,27 @@ Public Class PivotGridTests
             Assert.Equal(5, clicked(1).DrillDownDataSource.RowCount)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub AColourTemplateGivesTheGridItsThemeColours()
+        Dim messages As New List(Of String)
+        Using host As New Form()
+            Dim pivot As New InteropUserControl() With {.Dock = DockStyle.Fill}
+            host.Controls.Add(pivot)
+            Dim grid As PivotGridControl = CType(pivot.Controls.Find("PGRID_NET", True)(0), PivotGridControl)
+            ' As Initialize leaves it (its OLE DB query is not to be had here); then the colour menu's choices.
+            pivot.IsInitialized = True
+            Dim green As Drawing.Color
+            Using Monitor.AnswerMessageBoxes(messages)
+                Monitor.Call(pivot, "GreenTemplateMenuItem_Click", Nothing, EventArgs.Empty)
+                green = grid.Appearance.HeaderArea.BackColor
+                Monitor.Call(pivot, "BlueTemplateMenuItem_Click", Nothing, EventArgs.Empty)
+            End Using
+
+            Assert.Empty(messages)
+            Assert.Equal(InteropUserControl.enm_COLORTEMPLATE.BLUE, pivot.GetColorTheme())
+            Assert.False(green.IsEmpty)
+            Assert.NotEqual(green, grid.Appearance.HeaderArea.BackColor)
+        End Using
+    End Sub
 End Class
