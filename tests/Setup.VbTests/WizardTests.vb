@@ -53,6 +53,43 @@ Public Class WizardTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Opens the connection panel in server mode, answering any message box; gives the login, password and
+    ''' server boxes and the messages.
+    ''' </summary>
+    Private Shared Function ConnectionPanel() As String()
+        Dim messages As New List(Of String)
+        Using frm As Form = CType(Wizard.Create(UpgradeProgram, "UPGRADE.FRM_SETUP"), Form)
+            frm.Show()
+            Wizard.Call(frm, "OnActivated", EventArgs.Empty)
+            Wizard.Call(Wizard.Find(Of Label)(frm, "_Lbl_Install_0"), "OnClick", EventArgs.Empty)
+            Dim activate As Reflection.MethodInfo = frm.GetType().GetMethod("ActivatePanel")
+            Using Wizard.AnswerMessageBoxes(messages)
+                activate.Invoke(frm, New Object() {[Enum].ToObject(activate.GetParameters()(0).ParameterType, 3)})
+            End Using
+            Return New String() {Wizard.Find(Of TextBox)(frm, "Txt_SaLogin").Text, Wizard.Find(Of TextBox)(frm, "Txt_SaPassword").Text,
+                                 Wizard.Find(Of TextBox)(frm, "Txt_SaWorkstation").Text, String.Join("|", messages)}
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub UpgradeConnectionPanelTakesOwnerAndServerFromLandatiaIni()
+        ' The framework's INI file beside the program, as the setup writes it (the password encrypted).
+        Dim ini As String = Path.Combine(Path.GetDirectoryName(UpgradeProgram.Location), "LANDATIA.INI")
+        File.WriteAllText(ini, "[Datasource]" & vbCrLf & "DRIVER_name=Microsoft SQL Server 7/2000" & vbCrLf & "SERVER_name=SQLERP" & vbCrLf &
+                               "[Database]" & vbCrLf & "Owner_name=erpowner" & vbCrLf & "Owner_pwd=Ue4PqZ1sK0w=" & vbCrLf)
+        Try
+            Assert.Equal(New String() {"erpowner", "Ue4PqZ1sK0w=", "SQLERP", ""}, ConnectionPanel())
+        Finally
+            File.Delete(ini)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub UpgradeConnectionPanelFallsBackWithoutLandatiaIni()
+        Assert.Equal(New String() {"sa", "", Environment.MachineName, ""}, ConnectionPanel())
+    End Sub
+
     <Fact>
     Public Sub UpgradeEngineExtractsTheModulePackage()
         Dim root As String = Wizard.TempFolder()
