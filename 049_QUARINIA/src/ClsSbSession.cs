@@ -150,11 +150,10 @@ namespace QUARINIA
                 strClasseDS = DS.ClasseDAL;
                 if (strClasseDS != "")
                 {
-                    // A ProgID is tried first, then a .NET type name. If neither resolves,
-                    // CreateInstance receives null and throws.
-                    Type t = Type.GetTypeFromProgID(strClasseDS);
-                    if (t == null) t = System.Type.GetType(strClasseDS);
-                    strClasseDAL = (IServiceBusDal)Activator.CreateInstance(t);
+                    // A .NET type name is tried first, then a ProgID. If neither resolves,
+                    // CreateObject throws.
+                    Type t = System.Type.GetType(strClasseDS);
+                    strClasseDAL = (IServiceBusDal)(t != null ? Activator.CreateInstance(t) : Interaction.CreateObject(strClasseDS));
                 }
                 if (strClasseDAL != null)
                 {
@@ -196,8 +195,7 @@ namespace QUARINIA
                     {
                         // Unlike SendData, there is no fallback to Type.GetType here. An unknown
                         // ProgID ends in the catch and returns null.
-                        Type t = Type.GetTypeFromProgID(ClasseDALRequest);
-                        strClasseDAL = (IServiceBusDal)Activator.CreateInstance(t);
+                        strClasseDAL = (IServiceBusDal)Interaction.CreateObject(ClasseDALRequest);
                     }
                     if (strClasseDAL == null) return null;
                     strClasseDAL.PropertiesSession = this.PropertiesSession;
@@ -506,8 +504,7 @@ namespace QUARINIA
                         if (this.clsBusinessObject != "")
                         {
                             IServiceBusBo oBO;
-                            Type t = Type.GetTypeFromProgID(this.clsBusinessObject);
-                            oBO = (IServiceBusBo)Activator.CreateInstance(t);
+                            oBO = (IServiceBusBo)Interaction.CreateObject(this.clsBusinessObject);
                             this.CommandLine = JObject.Parse(StrParams == "" ? "{}" : StrParams);
                             oBO.Session = this;
                             // A false StartProcess leaves ServiceRequestStatus at whatever value
@@ -631,12 +628,10 @@ namespace QUARINIA
                 {
                     // Request data is deleted through the DAL by token. The DAL class is needed
                     // because the data may not be in memory.
-                    Type t = Type.GetTypeFromProgID(ClasseDALRequest);
-                    strClasseDAL = (IServiceBusDal)Activator.CreateInstance(t);
+                    strClasseDAL = (IServiceBusDal)Interaction.CreateObject(ClasseDALRequest);
                     strClasseDAL.PropertiesSession = this.PropertiesSession;
                     strClasseDAL.Token = ProcessToken;
                     strClasseDAL.DeleteData();
-                    t = null;
                     strClasseDAL = null;
                 }
 
@@ -645,12 +640,10 @@ namespace QUARINIA
                 {
                     if (DSNameResponse != "" && ClasseDALResponse != "")
                     {
-                        Type t = Type.GetTypeFromProgID(ClasseDALResponse);
-                        strClasseDAL = (IServiceBusDal)Activator.CreateInstance(t);
+                        strClasseDAL = (IServiceBusDal)Interaction.CreateObject(ClasseDALResponse);
                         strClasseDAL.PropertiesSession = this.PropertiesSession;
                         strClasseDAL.Token = ProcessToken;
                         strClasseDAL.DeleteData();
-                        t = null;
                         strClasseDAL = null;
                     }
 
@@ -801,8 +794,7 @@ namespace QUARINIA
                 {
                     if (ClasseDALResponse != "")
                     {
-                        Type t = Type.GetTypeFromProgID(ClasseDALResponse);
-                        strClasseDAL = (IServiceBusDal)Activator.CreateInstance(t);
+                        strClasseDAL = (IServiceBusDal)Interaction.CreateObject(ClasseDALResponse);
                     }
                     if (strClasseDAL == null) return true;
                     strClasseDAL.PropertiesSession = this.PropertiesSession;
@@ -876,16 +868,14 @@ namespace QUARINIA
                         if (!dr.IsDBNull(4))
                         {
                             DSNameRequest = dr.GetString(4);
-                            Type t = Type.GetTypeFromProgID(DSNameRequest);
-                            i = (IServiceBusDs)Activator.CreateInstance(t);
+                            i = (IServiceBusDs)Interaction.CreateObject(DSNameRequest);
                             ClasseDALRequest = i.ClasseDAL;
                         }
                         i = null;
                         if (!dr.IsDBNull(5))
                         {
                             DSNameResponse = dr.GetString(5);
-                            Type t = Type.GetTypeFromProgID(DSNameResponse);
-                            i = (IServiceBusDs)Activator.CreateInstance(t);
+                            i = (IServiceBusDs)Interaction.CreateObject(DSNameResponse);
                             ClasseDALResponse = i.ClasseDAL;
                         }
                         i = null;
@@ -934,8 +924,7 @@ namespace QUARINIA
                     break;
                 case ExecDllType.ExecDll:
                     string[] p = ColParams.GetParams();
-                    Type t = System.Type.GetTypeFromProgID(IdClass);
-                    dynamic oBo = Activator.CreateInstance(t);
+                    dynamic oBo = Interaction.CreateObject(IdClass);
 
                     //Create an event for data transfer
                     OnDataTrasfer DataTrasfert = new OnDataTrasfer(this.CalledProgram_OnDataTransfer);
@@ -966,7 +955,6 @@ namespace QUARINIA
                         Interface = null;
                         oBo = null;
                         p = null;
-                        t = null;
                     }
                     break;
             }
@@ -984,8 +972,7 @@ namespace QUARINIA
             IServiceBusDs h;
             try
             {
-                System.Type tt = System.Type.GetTypeFromProgID(ProgID);
-                h = (IServiceBusDs)Activator.CreateInstance(tt);
+                h = (IServiceBusDs)Interaction.CreateObject(ProgID);
             }
             catch (System.Exception)
             {
@@ -1038,8 +1025,7 @@ namespace QUARINIA
 
                 if (DSNameRequest != "")
                 {
-                    Type t = Type.GetTypeFromProgID(DSNameRequest);
-                    i = (IServiceBusDs)Activator.CreateInstance(t);
+                    i = (IServiceBusDs)Interaction.CreateObject(DSNameRequest);
                 }
 
                 // NotStore = true runs the queued request in process even when RealTime is false,

@@ -1,6 +1,7 @@
 using System;
 using System.IO;
 using System.Linq;
+using System.Runtime.InteropServices;
 using FWBO_LibSrv;
 using QUARINIA;
 using SolraDex.Interceptor.BaseLibrary;
@@ -26,6 +27,18 @@ namespace Monitor.Tests
                 new object[] { (byte)SBServiceRequestType.SBActionTypeInstanceBONet, typeof(SampleBusinessObject).FullName, (byte)0, realTime, null, null, "STAMPA", null });
         }
 
+        /// <summary>The service's settings file (as the console writes it): one database on db, logs in the folder given.</summary>
+        private static void WriteServiceConfig(FakeSqlServer db, string logs)
+        {
+            var crypt = new ShaCrypt("CRYPT_KEY_PLACEHOLDER");
+            File.WriteAllText(ServiceDomain.Folder + "JalvotroSBService.exe.config",
+                "<?xml version=\"1.0\" encoding=\"utf-8\"?><configuration><appSettings>" +
+                "<add key=\"sbMode\" value=\"1\" /><add key=\"sbTimer\" value=\"0\" /><add key=\"sbLastExec\" value=\"01/01/2001\" />" +
+                "<add key=\"fileLogName\" value=\"" + logs + "\" /></appSettings><connectionStrings>" +
+                "<add name=\"ConnectionString0\" connectionString=\"Data Source=127.0.0.1," + db.Port + ";Initial Catalog=DITTA1;Uid=sa;Pwd=" +
+                crypt.EncryptData("sapwd") + ";UserJalvotro=admin;PwdJalvotro=" + crypt.EncryptData("adminpwd") + "\" /></connectionStrings></configuration>");
+        }
+
         [Fact]
         public void ServiceDispatchesAPendingRequestToItsBusinessObject()
         {
@@ -35,13 +48,7 @@ namespace Monitor.Tests
                 using (var db = new FakeSqlServer())
                 {
                     QueueOneRequest(db, 0);
-                    var crypt = new ShaCrypt("CRYPT_KEY_PLACEHOLDER");
-                    File.WriteAllText(ServiceDomain.Folder + "JalvotroSBService.exe.config",
-                        "<?xml version=\"1.0\" encoding=\"utf-8\"?><configuration><appSettings>" +
-                        "<add key=\"sbMode\" value=\"1\" /><add key=\"sbTimer\" value=\"0\" /><add key=\"sbLastExec\" value=\"01/01/2001\" />" +
-                        "<add key=\"fileLogName\" value=\"" + logs + "\" /></appSettings><connectionStrings>" +
-                        "<add name=\"ConnectionString0\" connectionString=\"Data Source=127.0.0.1," + db.Port + ";Initial Catalog=DITTA1;Uid=sa;Pwd=" +
-                        crypt.EncryptData("sapwd") + ";UserJalvotro=admin;PwdJalvotro=" + crypt.EncryptData("adminpwd") + "\" /></connectionStrings></configuration>");
+                    WriteServiceConfig(db, logs);
 
                     using (var service = new ServiceDomain("JalvotroSBService.exe", "JalvotroSBService.SBService", "JalvotroSBService.exe.config"))
                     {
@@ -131,5 +138,59 @@ namespace Monitor.Tests
                 Assert.Equal(7, db.Executed("SELECT SB04_TOKEN")[0]["ActionID"]);
             }
         }
+
+        [Fact]
+        public void ServiceReportsThatTheErpIsBeingUpdated()
+        {
+            var logs = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "sbtest" + Guid.NewGuid().ToString("N"))).FullName;
+            // Written before the settings are read: beside the program.
+            var early = ServiceDomain.Folder + "LogSB_" + DateTime.Now.ToString("yyyyMMdd") + ".txt";
+            try
+            {
+                using (var db = new FakeSqlServer())
+                {
+                    db.Answer("FNFW_INUPGRADE", new object[] { "UPDATING:Boolean" }, new object[] { true });
+                    WriteServiceConfig(db, logs);
+                    using (var service = new ServiceDomain("JalvotroSBService.exe", "JalvotroSBService.SBService", "JalvotroSBService.exe.config"))
+                    {
+                        service.Start();
+                        service.Stop();
+                    }
+                    Assert.Single(db.Executed("FNFW_INUPGRADE"));
+                }
+                Assert.Contains("ERRORE | Attenzione: servizio Service Bus non avviato, aggiornamento in corso", File.ReadAllText(early));
+            }
+            finally
+            {
+                File.Delete(early);
+                Directory.Delete(logs, true);
+            }
+        }
+
+        [Fact]
+        public void ARealTimeActionRunsTheBusinessObjectOfItsProgId()
+        {
+            using (var db = new FakeSqlServer())
+            {
+                db.Answer("SELECT SB01_INDTIPO", new object[] { "SB01_INDTIPO:Byte", "SB01_CLASSEBO", "SB01_FLGAUTODELETEDATA:Byte", "SB06_REALTIME:Byte", "SB01_DS", "SB01_DS_RISPOSTA", "SB01_CODAZIONE", "SB02_CONN" },
+                    new object[] { (byte)SBServiceRequestType.SBActionTypeInstanceBO, "SBSAMPLE.ComBusinessObject", (byte)0, (byte)1, null, null, "STAMPA", null });
+                var session = Bus(db).GetNewSession();
+                try
+                {
+                    Assert.Equal(SBServiceRequestExit.SBActionExecuted, session.ServiceRequest(7, "{\"DOC\":\"42\"}", null, 0));
+                    Assert.Equal(new[] { "{\r\n  \"DOC\": \"42\"\r\n}".Replace("\r\n", Environment.NewLine) }, SampleBusinessObject.Lines);
+                }
+                finally
+                {
+                    lock (SampleBusinessObject.Lines) SampleBusinessObject.Lines.Clear();
+                }
+            }
+        }
+    }
+
+    /// <summary>A business object of the service bus that the action names by its ProgId (SBActionTypeInstanceBO).</summary>
+    [ProgId("SBSAMPLE.ComBusinessObject")]
+    public class SampleComBusinessObject : SampleBusinessObject, IServiceBusBo
+    {
     }
 }

@@ -79,8 +79,7 @@ namespace JalvotroSBService
 
         /// <summary>
         /// Checks first for an update in progress. Any failure in that check is swallowed so the
-        /// service still starts. An unregistered ProgID gives a null type, and CreateInstance then
-        /// throws.
+        /// service still starts. An unregistered ProgID makes CreateObject throw.
         /// </summary>
         protected override void OnStart(string[] args)
         {
@@ -88,8 +87,7 @@ namespace JalvotroSBService
             try
             {
                 //verifico se è in corso un aggiornamento
-                Type objType = Type.GetTypeFromProgID("FWUO_UPDATECHECK.CLSFW_UPDATECHECK");
-                objApp = Activator.CreateInstance(objType);
+                objApp = Microsoft.VisualBasic.Interaction.CreateObject("FWUO_UPDATECHECK.CLSFW_UPDATECHECK");
                 if (objApp.isUpdating())
                 {
                     objApp = null;
