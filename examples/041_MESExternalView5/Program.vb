@@ -1,16 +1,14 @@
 Imports System.IO
 Imports System.Windows.Forms
-Imports DevExpress.ExpressApp.Xpo
-Imports DevExpress.Xpo.DB
 
 ' Example for part 041_MESExternalView5: does the VB6 host's part. It prepares an MES folder with its
-' TSMESBackEnd.cfg (database owner "mes", password stored encrypted), puts the orders of two companies
-' in the stand-in's data store for server 127.0.0.1 / database MES, then creates the interop form,
-' initializes it and opens the order-situation view of company 1.
+' TSMESBackEnd.cfg (database owner "mes", password stored encrypted), then creates the interop form,
+' initializes it for the SQL Server and database given (127.0.0.1 and MES when left out) and opens the
+' order-situation view of company 1, which lists the rows of the database's table SitOrd; an error is printed.
 Module Program
 
     <STAThread()> _
-    Sub Main()
+    Sub Main(ByVal args As String())
         Dim cartellaMes As String = Path.Combine(Path.GetTempPath(), "mes-example")
         Directory.CreateDirectory(cartellaMes)
         Dim cfg As New Global.MES.Configuration.BackEndConfiguration
@@ -19,19 +17,14 @@ Module Program
         cfg.DatabaseSettings.DBPassword = Convert.ToBase64String(Text.Encoding.UTF8.GetBytes(cifrata))
         cfg.SaveToFile(Path.Combine(cartellaMes, "TSMESBackEnd.cfg"))
 
-        Dim db As DataSet = ConnectionStringDataStoreProvider.GetDatabase(MSSqlConnectionProvider.GetConnectionString("127.0.0.1", "mes", "segreta", "MES"))
-        Dim ordini As DataTable = db.Tables.Add("SitOrd")
-        ordini.Columns.Add("Azienda", GetType(Integer))
-        ordini.Columns.Add("Ordine", GetType(String))
-        ordini.Columns.Add("Articolo", GetType(String))
-        ordini.Columns.Add("Quantita", GetType(Decimal))
-        ordini.Rows.Add(1, "ODL-001", "Telaio", 120D)
-        ordini.Rows.Add(1, "ODL-002", "Ruota", 480D)
-        ordini.Rows.Add(2, "ODL-900", "Sella", 60D)
-
         Dim f As New MESExternalView5.MESExternalViewForm5
-        f.Initialize(cartellaMes, "127.0.0.1", "MES", "admin", "")
-        f.OpenView(1, MESExternalView5.ViewTypeEnum5.SitOrd)
+        f.Initialize(cartellaMes, If(args.Length > 0, args(0), "127.0.0.1"), If(args.Length > 1, args(1), "MES"), "admin", "")
+        Try
+            f.OpenView(1, MESExternalView5.ViewTypeEnum5.SitOrd)
+        Catch ex As Exception
+            Console.WriteLine(ex.Message)
+            Return
+        End Try
         Application.Run(f)
     End Sub
 

@@ -1,8 +1,6 @@
-// Stand-in for the DevExpress XPO data layer as XAF uses it (not served by any registry). SQL Server is
-// not reachable here, so a data store is an in-memory DataSet kept per connection string: what a program
-// or a test writes into ConnectionStringDataStoreProvider.GetDatabase(connectionString) is what the object
-// spaces made over that connection string read.
-using System.Collections.Concurrent;
+// Stand-in for the DevExpress XPO data layer as XAF uses it (not served by any registry). A data store is
+// the SQL Server database of the connection string the program sets up (over SqlClient); the object spaces
+// made over it read its tables.
 using System.Data;
 using System.Data.SqlClient;
 using DevExpress.ExpressApp.DC;
@@ -32,27 +30,16 @@ namespace DevExpress.ExpressApp.Xpo
     public interface IXpoDataStoreProvider
     {
         string ConnectionString { get; }
-        DataSet Database { get; }
     }
 
     public class ConnectionStringDataStoreProvider : IXpoDataStoreProvider
     {
-        private static readonly ConcurrentDictionary<string, DataSet> Databases = new ConcurrentDictionary<string, DataSet>();
-
         public ConnectionStringDataStoreProvider(string connectionString)
         {
             ConnectionString = connectionString;
         }
 
         public string ConnectionString { get; }
-
-        public DataSet Database => GetDatabase(ConnectionString);
-
-        /// <summary>The tables stored under a connection string (made empty on first use).</summary>
-        public static DataSet GetDatabase(string connectionString)
-        {
-            return Databases.GetOrAdd(connectionString, k => new DataSet());
-        }
     }
 
     public class XPObjectSpace : IObjectSpace
@@ -66,11 +53,14 @@ namespace DevExpress.ExpressApp.Xpo
         public IXpoDataStoreProvider DataStoreProvider { get; }
         public ITypesInfo TypesInfo { get; }
 
-        /// <summary>The stored table of that name, or Nothing.</summary>
+        /// <summary>The rows of the database table of that name.</summary>
         public DataTable GetTable(string name)
         {
-            var db = DataStoreProvider.Database;
-            return db.Tables.Contains(name) ? db.Tables[name] : null;
+            var table = new DataTable(name);
+            using (var connection = new SqlConnection(DataStoreProvider.ConnectionString))
+            using (var adapter = new SqlDataAdapter("SELECT * FROM " + new SqlCommandBuilder().QuoteIdentifier(name), connection))
+                adapter.Fill(table);
+            return table;
         }
     }
 

@@ -1,6 +1,6 @@
 // Stand-in for the MES product (not in the repository and not served): its back-end configuration file,
 // logon parameters, company setting and the XAF Windows application that builds the MES dashboards.
-// A dashboard "<Name>Filtro_DashBoard" / "<Name>_Dashboard" lists the rows of the stored table <Name>
+// A dashboard "<Name>Filtro_DashBoard" / "<Name>_Dashboard" lists the rows of the database table <Name>
 // (see the XPO stand-in) in a grid; when the table has a column "Azienda" only the rows of the current
 // company are shown (company 0 = the whole group).
 using System;

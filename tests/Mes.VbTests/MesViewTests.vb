@@ -1,5 +1,3 @@
-Imports DevExpress.ExpressApp.Xpo
-Imports DevExpress.Xpo.DB
 Imports SolraDex.Alyante.Security
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
@@ -9,8 +7,11 @@ Public Class MesViewTests
 
     Private ReadOnly CartellaMes As String = Path.Combine(Path.GetTempPath(), "mes-" & Guid.NewGuid().ToString("N"))
     Private ReadOnly NomeDb As String = "MES" & Guid.NewGuid().ToString("N")
+    ''' <summary>The MES database (the SQL Server stand-in of the tests).</summary>
+    Private ReadOnly Sql As New Wfo.Tests.FakeSqlServer()
+    Private ReadOnly Server As String = "127.0.0.1," & Sql.Port.ToString()
 
-    ''' <summary>Writes TSMESBackEnd.cfg and the orders of companies 1 and 2 under server/database/owner.</summary>
+    ''' <summary>Writes TSMESBackEnd.cfg and gives the database the orders of companies 1 and 2.</summary>
     Private Sub PreparaMes(ByVal passwordNelCfg As String)
         Directory.CreateDirectory(CartellaMes)
         Dim cfg As New Global.MES.Configuration.BackEndConfiguration
@@ -18,25 +19,20 @@ Public Class MesViewTests
         cfg.DatabaseSettings.DBPassword = passwordNelCfg
         cfg.SaveToFile(Path.Combine(CartellaMes, "TSMESBackEnd.cfg"))
 
-        Dim ordini As DataTable = ConnectionStringDataStoreProvider.GetDatabase(
-            MSSqlConnectionProvider.GetConnectionString("127.0.0.1", "mes", "segreta", NomeDb)).Tables.Add("SitOrd")
-        ordini.Columns.Add("Azienda", GetType(Integer))
-        ordini.Columns.Add("Ordine", GetType(String))
-        ordini.Rows.Add(1, "ODL-001")
-        ordini.Rows.Add(2, "ODL-900")
-        ordini.Rows.Add(1, "ODL-002")
+        Sql.Answer("[SitOrd]", {"Azienda:Int32", "Ordine"}, {1, "ODL-001"}, {2, "ODL-900"}, {1, "ODL-002"})
     End Sub
 
     Private Shared Function PasswordCifrata() As String
         Return Convert.ToBase64String(Text.Encoding.UTF8.GetBytes(New PasswordStorage().XOREncrypt("segreta")))
     End Function
 
-    ''' <summary>Shows the form and returns the orders listed by the view it holds.</summary>
-    Private Shared Function OrdiniMostrati(ByVal f As Form, ByVal vista As Control) As String()
+    ''' <summary>Shows the form and returns the orders listed by the view it holds, read with the owner of TSMESBackEnd.cfg.</summary>
+    Private Function OrdiniMostrati(ByVal f As Form, ByVal vista As Control) As String()
         f.Show()
         Application.DoEvents()
         Assert.Equal("viewSitePanel", vista.Name)
         Dim grid As DataGridView = CType(vista.Controls.Find("grid", True).Single(), DataGridView)
+        Assert.Equal({"mes", "segreta", NomeDb}, Sql.Logins.Last())
         Return grid.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells("Ordine").Value)).ToArray()
     End Function
 
@@ -44,7 +40,7 @@ Public Class MesViewTests
     Public Sub Vista4MostraGliOrdiniDellAziendaConPasswordCifrata()
         PreparaMes(PasswordCifrata())
         Using f As New MESExternalView4.MESExternalViewForm4
-            f.Initialize(CartellaMes, "127.0.0.1", NomeDb, "admin", "")
+            f.Initialize(CartellaMes, Server, NomeDb, "admin", "")
             f.OpenView(1, MESExternalView4.ViewTypeEnum4.SitOrd)
             Assert.Equal({"ODL-001", "ODL-002"}, OrdiniMostrati(f, f.Controls(0).Controls(0)))
         End Using
@@ -54,7 +50,7 @@ Public Class MesViewTests
     Public Sub Vista2MostraGliOrdiniDellAzienda()
         PreparaMes("segreta")
         Using f As New MESExternalView2.MESExternalViewForm2
-            f.Initialize(CartellaMes, "127.0.0.1", NomeDb, "admin", "")
+            f.Initialize(CartellaMes, Server, NomeDb, "admin", "")
             f.OpenView(2, MESExternalView2.ViewTypeEnum2.SitOrd)
             Assert.Equal({"ODL-900"}, OrdiniMostrati(f, f.Controls(0).Controls(0)))
         End Using
@@ -64,7 +60,7 @@ Public Class MesViewTests
     Public Sub Vista5MostraGliOrdiniDellAziendaConPasswordCifrata()
         PreparaMes(PasswordCifrata())
         Using f As New MESExternalView5.MESExternalViewForm5
-            f.Initialize(CartellaMes, "127.0.0.1", NomeDb, "admin", "")
+            f.Initialize(CartellaMes, Server, NomeDb, "admin", "")
             f.OpenView(1, MESExternalView5.ViewTypeEnum5.SitOrd)
             Assert.Equal({"ODL-001", "ODL-002"}, OrdiniMostrati(f, f.Controls(0).Controls(0)))
         End Using
@@ -89,6 +85,7 @@ Public Class MesViewTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        Sql.Dispose()
         Try
             Directory.Delete(CartellaMes, True)
         Catch

@@ -40,6 +40,9 @@ namespace Wfo.Tests
 
         public int Port { get; }
 
+        /// <summary>The user, password and database of each login, in order.</summary>
+        public readonly List<string[]> Logins = new List<string[]>();
+
         public string ConnectionString =>
             $"Data Source=127.0.0.1,{Port};Initial Catalog=DITTA1;User ID=sa;Password=pwd;Connect Timeout=5;Pooling=false";
 
@@ -109,7 +112,7 @@ namespace Wfo.Tests
                     switch (type)
                     {
                         case 0x12: Send(stream, PreLoginReply()); break;
-                        case 0x10: Send(stream, LoginReply()); break;
+                        case 0x10: lock (Logins) Logins.Add(Login(message)); Send(stream, LoginReply()); break;
                         case 0x01: Send(stream, Run(Batch(message), false)); break;
                         case 0x03: Send(stream, Run(Rpc(message), true)); break;
                         case 0x06: Send(stream, Done(0xFD, 0x0020, 0)); break;
@@ -191,6 +194,15 @@ namespace Wfo.Tests
             w.WriteByte(0xFF);
             foreach (var o in options) w.Write(o, 0, o.Length);
             return w.ToArray();
+        }
+
+        private static string[] Login(byte[] m)
+        {
+            // LOGIN7: (offset, characters) of the user name at 40, the password at 44 (each byte's halves
+            // swapped, then XOR 0xA5) and the database at 68.
+            string Text(int at, bool password) => Encoding.Unicode.GetString(m.Skip(BitConverter.ToUInt16(m, at)).Take(BitConverter.ToUInt16(m, at + 2) * 2)
+                .Select(b => password ? (byte)(((b ^ 0xA5) << 4 | (b ^ 0xA5) >> 4) & 0xFF) : b).ToArray());
+            return new[] { Text(40, false), Text(44, true), Text(68, false) };
         }
 
         private static byte[] LoginReply()
