@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 ' Example for part 172_SOLMEBEX: does the VB6 host's part. It puts the pivot-grid control on a form,
 ' adds its fields (agents on the rows, years on the columns, the sum of the amounts in the cells) and
 ' gives it the rows of the host's query (here a few sample rows: the host's OLE DB provider for SQL
-' Server is not to be had), prints the grouped table and shows it. "/html file" writes the table there.
+' Server is not to be had), prints the grouped table and shows it. "/html file" or "/pdf file" writes the table there.
 Module Program
 
     <STAThread()> _
@@ -37,6 +37,12 @@ Module Program
             Console.WriteLine(line.ToString())
         Next
         If args.Length = 2 AndAlso args(0) = "/html" Then grid.ExportToHtml(args(1))
+        If args.Length = 2 AndAlso args(0) = "/pdf" Then
+            ' The options of the control's Esportazione > PDF.
+            Dim opz As New DevExpress.XtraPrinting.PdfExportOptions
+            opz.DocumentOptions.Title = "Nome report - esportazione dati"
+            grid.ExportToPdf(args(1), opz)
+        End If
         Application.Run(form)
     End Sub
 

@@ -12,6 +12,9 @@ using System.Xml.Linq;
 using DevExpress.Utils;
 using DevExpress.XtraPivotGrid.Localization;
 using DevExpress.XtraPivotGrid.ViewInfo;
+using PdfSharp.Drawing;
+using PdfSharp.Fonts;
+using PdfSharp.Pdf;
 
 namespace DevExpress.XtraPivotGrid
 {
@@ -292,24 +295,38 @@ namespace DevExpress.XtraPivotGrid
 
         // ---- export ----
 
+        /// <summary>The table as shown: the header lines (the row fields' names on the last), then one line per row
+        /// (its values, then its cells); headerLines and rowHeaders count the header lines and the row value columns.</summary>
+        internal List<string[]> TableLines(out int headerLines, out int rowHeaders)
+        {
+            var data = Data;
+            var lines = new List<string[]>();
+            int levels = Math.Max(1, data.ColumnFields.Count) + (data.DataFields.Count > 1 ? 1 : 0);
+            int heads = Math.Max(1, data.RowFields.Count);
+            for (int l = 0; l < levels; l++)
+                lines.Add(Enumerable.Range(0, heads).Select(i => l == levels - 1 && i < data.RowFields.Count ? data.RowFields[i].HeaderDisplayText : "")
+                    .Concat(Enumerable.Range(0, data.ColumnItems.Count).Select(c => ColumnHeaderText(c, l))).ToArray());
+            for (int r = 0; r < data.RowItems.Count; r++)
+                lines.Add(Enumerable.Range(0, heads).Select(i => ValueDisplayText(PivotArea.RowArea, r, data.RowFields.Count == 0 ? -1 : i))
+                    .Concat(Enumerable.Range(0, data.ColumnItems.Count).Select(c => CellDisplayText(c, r))).ToArray());
+            headerLines = levels;
+            rowHeaders = heads;
+            return lines;
+        }
+
         /// <summary>The table as HTML: header lines, row values and cells as they are shown.</summary>
         public string ToHtml()
         {
-            var data = Data;
+            var lines = TableLines(out int headerLines, out int rowHeaders);
             var html = new StringBuilder("<html><head><meta charset=\"utf-8\"></head><body><table border=\"1\">");
-            int levels = Math.Max(1, data.ColumnFields.Count) + (data.DataFields.Count > 1 ? 1 : 0);
-            for (int l = 0; l < levels; l++)
+            for (int l = 0; l < lines.Count; l++)
             {
                 html.Append("<tr>");
-                for (int i = 0; i < Math.Max(1, data.RowFields.Count); i++) html.Append("<th>").Append(l == levels - 1 && i < data.RowFields.Count ? Encode(data.RowFields[i].HeaderDisplayText) : "").Append("</th>");
-                for (int c = 0; c < data.ColumnItems.Count; c++) html.Append("<th>").Append(Encode(ColumnHeaderText(c, l))).Append("</th>");
-                html.Append("</tr>");
-            }
-            for (int r = 0; r < data.RowItems.Count; r++)
-            {
-                html.Append("<tr>");
-                for (int i = 0; i < Math.Max(1, data.RowFields.Count); i++) html.Append("<th>").Append(Encode(ValueDisplayText(PivotArea.RowArea, r, data.RowFields.Count == 0 ? -1 : i))).Append("</th>");
-                for (int c = 0; c < data.ColumnItems.Count; c++) html.Append("<td>").Append(Encode(CellDisplayText(c, r))).Append("</td>");
+                for (int i = 0; i < lines[l].Length; i++)
+                {
+                    var tag = l < headerLines || i < rowHeaders ? "th" : "td";
+                    html.Append('<').Append(tag).Append('>').Append(Encode(lines[l][i])).Append("</").Append(tag).Append('>');
+                }
                 html.Append("</tr>");
             }
             return html.Append("</table></body></html>").ToString();
@@ -329,9 +346,57 @@ namespace DevExpress.XtraPivotGrid
         /// <summary>An HTML table, which Excel opens as a sheet.</summary>
         public void ExportToXls(string filePath) => ExportToHtml(filePath);
 
+        /// <summary>The table of ToHtml on PDF pages (as wide as the table needs), under the options' title.</summary>
         public void ExportToPdf(string filePath, DevExpress.XtraPrinting.PdfExportOptions options)
         {
-            throw new NotSupportedException("PDF export is not available in this installation");
+            const double margin = 36, lineHeight = 16, pad = 3;
+            var lines = TableLines(out int headerLines, out int rowHeaders);
+            if (GlobalFontSettings.FontResolver == null) GlobalFontSettings.FontResolver = new O2S.Components.PDF4NET.SystemFontResolver();
+            var font = new XFont("Arial", 9);
+            var bold = new XFont("Arial", 9, XFontStyleEx.Bold);
+            var info = options.DocumentOptions;
+            var widths = new double[lines.Count == 0 ? 0 : lines[0].Length];
+            using (var measure = XGraphics.CreateMeasureContext(new XSize(1, 1), XGraphicsUnit.Point, XPageDirection.Downwards))
+                for (int l = 0; l < lines.Count; l++)
+                    for (int i = 0; i < widths.Length; i++)
+                        widths[i] = Math.Max(widths[i], measure.MeasureString(lines[l][i], l < headerLines || i < rowHeaders ? bold : font).Width + 2 * pad);
+            using (var document = new PdfDocument())
+            {
+                document.Info.Title = info.Title;
+                document.Info.Author = info.Author;
+                document.Info.Subject = info.Subject;
+                document.Info.Creator = info.Application;
+                PdfPage page = null;
+                XGraphics g = null;
+                double y = 0;
+                for (int l = 0; l < lines.Count; l++)
+                {
+                    if (page == null || y + lineHeight > page.Height.Point - margin)
+                    {
+                        g?.Dispose();
+                        page = document.AddPage();
+                        page.Width = XUnit.FromPoint(Math.Max(page.Width.Point, widths.Sum() + 2 * margin));
+                        g = XGraphics.FromPdfPage(page);
+                        y = margin;
+                        if (document.PageCount == 1 && !string.IsNullOrEmpty(info.Title))
+                        {
+                            g.DrawString(info.Title, new XFont("Arial", 14, XFontStyleEx.Bold), XBrushes.Black, margin, y, XStringFormats.TopLeft);
+                            y += 2 * lineHeight;
+                        }
+                    }
+                    double x = margin;
+                    for (int i = 0; i < widths.Length; i++)
+                    {
+                        g.DrawRectangle(XPens.Silver, x, y, widths[i], lineHeight);
+                        g.DrawString(lines[l][i], l < headerLines || i < rowHeaders ? bold : font, XBrushes.Black, x + pad, y + pad, XStringFormats.TopLeft);
+                        x += widths[i];
+                    }
+                    y += lineHeight;
+                }
+                g?.Dispose();
+                if (document.PageCount == 0) document.AddPage();
+                document.Save(filePath);
+            }
         }
 
         // ---- hit test and view ----

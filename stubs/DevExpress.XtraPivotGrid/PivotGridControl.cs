@@ -3,8 +3,8 @@
 // paints the result as a plain table (headers, cells, totals) from its top-left cell, raises the grid's
 // events (cell click and double click, display text, drawing, filter, width, scroll, menu), keeps the
 // focused cell and the selection, saves and restores its field layout as XML, and exports the table as
-// HTML (also for Excel) or its summary as XML. Skins, in-place editors, drag and drop and PDF rendering are
-// not there.
+// HTML (also for Excel) or PDF (through PDFsharp), or its summary as XML. Skins, in-place editors and drag
+// and drop are not there.
 using System;
 using System.Collections;
 using System.Collections.Generic;
