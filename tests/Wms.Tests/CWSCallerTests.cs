@@ -147,8 +147,22 @@ namespace Wms.Tests
         {
             var utils = new CUtils();
             Assert.Null(utils.DeserializeOpListDTO("not json"));
-            string json = utils.SerializeOperation(new OperationMaster());
-            Assert.StartsWith("{", json);
+
+            // The web service's list of operations becomes the COM objects, and one operation goes back as JSON.
+            var list = utils.DeserializeOpListDTO("{\"WhMovMasterList\":[{\"Company\":7,\"Whopertype\":\"LD\",\"ProcessMasterkey\":\"MK1\","
+                + "\"Refdate\":\"2024-03-05T14:00:00\",\"Refdocnr\":12,\"WhMovDetailList\":[{\"Id\":3,\"Part\":\"ART\",\"Qty1\":2.5,"
+                + "\"Movdate\":\"2024-03-06T10:00:00\"}]},{\"Company\":7,\"ProcessMasterkey\":\"MK2\"}]}");
+            var operation = (OperationMaster)list.Operations[0];
+            Assert.Equal("2024-03-05", operation.Refdate);
+            Assert.Null(list.Operations[1].Details);
+
+            var json = JObject.Parse(utils.SerializeOperation(operation));
+            Assert.Equal("MK1", (string)json["ProcessMasterkey"]);
+            Assert.Equal(12, (int)json["Refdocnr"]);
+            Assert.Equal("2024-03-05", (string)json["Refdate"]);
+            Assert.Equal("ART", (string)json["Details"][0]["Part"]);
+            Assert.Equal(2.5, (double)json["Details"][0]["Qty1"]);
+            Assert.Equal("2024-03-06", (string)json["Details"][0]["Movdate"]);
         }
     }
 }
