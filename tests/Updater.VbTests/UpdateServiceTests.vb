@@ -90,16 +90,29 @@ Public Class UpdateServiceTests
                 bed.ServerFile("GRANDE/EXE/f" & i & ".txt", New String("x"c, 2000))
             Next
             bed.StartServer()
+            Dim messages As New StringBuilder()
             Using client As New TcpClient("127.0.0.1", bed.Port)
                 Dim stream = client.GetStream()
+                stream.ReadTimeout = 20000
                 stream.Write(Encoding.ASCII.GetBytes("A"), 0, 1)
                 Dim buffer(1024) As Byte
-                stream.Read(buffer, 0, buffer.Length)
+                ' "X" once the module list has come, so that the server has read "A" alone.
+                Dim n As Integer = stream.Read(buffer, 0, buffer.Length)
+                messages.Append(Encoding.ASCII.GetString(buffer, 0, n))
                 stream.Write(Encoding.ASCII.GetBytes("X"), 0, 1)
-                stream.ReadTimeout = 20000
-                While stream.Read(buffer, 0, buffer.Length) > 0
+                n = stream.Read(buffer, 0, buffer.Length)
+                While n > 0
+                    messages.Append(Encoding.ASCII.GetString(buffer, 0, n))
+                    n = stream.Read(buffer, 0, buffer.Length)
                 End While
             End Using
+            ' The update ended without its last messages (module updated, update date) and said why.
+            Assert.StartsWith("5GRANDE-", messages.ToString())
+            Assert.DoesNotContain("2GRANDE:", messages.ToString())
+            Assert.DoesNotContain("-6", messages.ToString())
+            Dim log As String = File.ReadAllText(Global.Updater.ConfigHelper.MaxFileName(bed.LogPath))
+            Assert.Contains("Aggiornamento interrotto dall'utente", log)
+            Assert.DoesNotContain("Aggiornamento terminato", log)
             Dim copied As String = Path.Combine(bed.ClientPath, "GRANDE", "EXE")
             Assert.True(Not Directory.Exists(copied) OrElse Directory.GetFiles(copied).Length < 400)
             Assert.False(File.Exists(Path.Combine(bed.ClientPath, "FRAMEWORK", "EXE", "setupincorso")))
