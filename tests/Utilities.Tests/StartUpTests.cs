@@ -1,5 +1,6 @@
 using System;
 using System.Globalization;
+using System.Linq;
 using System.Threading;
 using Kernel.Tests;
 using SolraDex.AlyCE.BuiltinStartUp;
@@ -37,8 +38,11 @@ namespace Utilities.Tests
         {
             OpenSession();
 
+            // The licence 5070 was looked for, then its start licence 5068: with neither row the check
+            // lets the session go on to the version check, with no warning.
+            Assert.Equal(new object[] { 5070L, 5068L }, FakeDatabase.Executed.Where(c => c.CommandText.Contains("FW63_LICENZE")).Select(c => c.Parameter("pCodLicenza")).ToArray());
+            Assert.NotEmpty(FakeDatabase.Executed.Where(c => c.CommandText.Contains("FW95_SETTINGS")));
             Assert.False(Logged("Warn", "CheckLicense"));
-            Assert.NotNull(FrameworkServices.Session);
         }
 
         [Fact]
