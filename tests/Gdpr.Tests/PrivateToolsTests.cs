@@ -13,12 +13,16 @@ namespace Gdpr.Tests
         public void UnlockToken_IsTheCodeOfTheDay_EncryptedWithTheDayKey()
         {
             var utility = new UtilityPrivate();
-            string day = string.Format("{0:yyyyMMdd}", DateTime.Today);
-            string token = utility.CreateUnlockToken("A1B2C3");
-            // the day key as the tool itself makes it
-            var key = (byte[])typeof(UtilityPrivate).GetMethod("MakeUnlockKey", BindingFlags.Instance | BindingFlags.NonPublic).Invoke(utility, null);
-            if (day != string.Format("{0:yyyyMMdd}", DateTime.Today))
-                return;   // midnight passed during the test
+            string day, token;
+            byte[] key;
+            do
+            {
+                // made again when midnight passes in between, so that token and key are of one day
+                day = string.Format("{0:yyyyMMdd}", DateTime.Today);
+                token = utility.CreateUnlockToken("A1B2C3");
+                // the day key as the tool itself makes it
+                key = (byte[])typeof(UtilityPrivate).GetMethod("MakeUnlockKey", BindingFlags.Instance | BindingFlags.NonPublic).Invoke(utility, null);
+            } while (day != string.Format("{0:yyyyMMdd}", DateTime.Today));
 
             Assert.Equal(32, key.Length);
             var aes = new AESEncryption { ModeCBC = false };
