@@ -32,6 +32,13 @@ namespace Soap.Tests
             return db;
         }
 
+        /// <summary>The connection string that the COM caller hands on. Mono's WCF ServiceHost.Open leaves an ambient
+        /// transaction on its thread, which the stand-in hosts of other tests here open: the connection does not enlist.</summary>
+        private static string Connection(FakeSqlServer db)
+        {
+            return db.ConnectionString + ";Enlist=false";
+        }
+
         /// <summary>The tables (or procedure) each statement run on the database named, in order.</summary>
         private static string[] Read(FakeSqlServer db)
         {
@@ -48,7 +55,7 @@ namespace Soap.Tests
         {
             using (var db = LicenceDatabase())
             {
-                Assert.Throws<GenericTsBusSenderExc>(() => new TSIDclient().VerifyStatus("user@example.it", "U1", "tok", db.ConnectionString));
+                Assert.Throws<GenericTsBusSenderExc>(() => new TSIDclient().VerifyStatus("user@example.it", "U1", "tok", Connection(db)));
                 Assert.Equal(new[] { "SPFW_GETSERVERDATABASEUUID", "FW63_LICENZE", "FW62_CLIENTI", "FW61_RIVENDITORI", "FW5X_GDPRSETTINGS" }, Read(db));
             }
         }
@@ -59,7 +66,7 @@ namespace Soap.Tests
         {
             using (var db = LicenceDatabase())
             {
-                Assert.Throws<GenericTsBusSenderExc>(() => new TSIDclient().SendMessage("user@example.it", "U1", db.ConnectionString,
+                Assert.Throws<GenericTsBusSenderExc>(() => new TSIDclient().SendMessage("user@example.it", "U1", Connection(db),
                     TSIDclient.enm_MsgType.Help_desk, TSIDclient.enm_MsgPriority.High, "Richiesta", "Oggetto", "Testo", "help@example.it"));
                 Assert.Equal(new[] { "FW62_CLIENTI", "FW61_RIVENDITORI", "FW5X_GDPRSETTINGS" }, Read(db));
             }
