@@ -1,11 +1,18 @@
 using System;
+using System.Collections.Generic;
+using System.Data.SqlClient;
 using System.IO;
 using System.Linq;
 using System.Net;
 using System.Net.Http;
 using System.Net.Http.Headers;
 using System.Text;
+using ModuleCO.Tests;
 using Newtonsoft.Json.Linq;
+using SolraDex.AlyCE.Services.Common;
+using SolraDex.AlyCE.Services.Common.Params;
+using SolraDex.FenriVia.CG_TabelleModulo.Controllers;
+using SolraDex.FenriVia.CG_TabelleModulo.DTO;
 using Web.Tests;
 using Wfo.Tests;
 using Xunit;
@@ -18,7 +25,9 @@ namespace ModuleCG.Tests
     /// the host loads their controllers by the assembly rules and serves their v1 routes; every
     /// request opens an AlyCE session on the environment's database (the TDS fake) and runs the
     /// licence check, which refuses here.
+    /// Behind that check, one listed route is followed in-process to its manager (RouteToManager).
     /// </summary>
+    [Collection("Session")]
     public class WebTests : IDisposable
     {
         private const string Scope = "DITTA1";
@@ -26,6 +35,11 @@ namespace ModuleCG.Tests
 
         private readonly FakeSqlServer _db = new FakeSqlServer();
         private readonly SolnoVioHost _host = new SolnoVioHost();
+
+        static WebTests()
+        {
+            RouteToManager.Load("SolraDex.FenriVia.CG_TabelleModulo", "SolraDex.FenriVia.LI_TabelleModulo");
+        }
 
         public WebTests()
         {
@@ -86,6 +100,24 @@ namespace ModuleCG.Tests
             }
             // The price list valid on a date.
             Assert.NotNull(paths["/v1/{ambiente}/{verticale?}/ListinoArticoloLI/{._op=searchlistino?}"]?["post"]);
+
+            // Behind the licence check, the account's route reaches the accounts' manager, which reads the account
+            // of the group that the route's query names.
+            using (new CoSession()
+                .Biz("ContoPdcCGBiz", "ContoPdcCG", "CG_TabelleModulo")
+                .Entity("ContoPdcCG", "ContoPdcCGBiz", "CG24_TABPDC",
+                    "*GruppoCg10:System.Decimal:CG24_GRUPPO_CG10", "*Conto:System.String:CG24_CONTO", "Descr:System.String:CG24_DESCR")
+                .Open())
+            {
+                FakeSql.Answer("CG24_TABPDC", new object[] { "GruppoCg10:Decimal", "Conto", "Descr" }, new object[] { 2m, "0100000001", "CASSA (GRUPPO 2)" });
+                IDictionary<string, string> parameters;
+                var manager = RouteToManager.Follow(new ContoPdcCGController(), "GET", "/v1/{ambiente}/{verticale?}/ContoPdcCG/{id}",
+                    "/v1/" + Scope + "/ContoPdcCG/0100000001?GruppoCg10=2", RequestContext.GetById, out parameters);
+
+                Assert.Equal("CASSA (GRUPPO 2)", Assert.IsType<ContoPdcCGDTO>(manager.GetById(new GetByIdParams("0100000001", parameters)).DTO).Descr);
+                var select = FakeSql.CommandsOn("FROM [CG24_TABPDC]").Single();
+                Assert.Equal(new object[] { 2m, "0100000001" }, select.Parameters.Cast<SqlParameter>().Select(p => p.Value));
+            }
         }
 
         [Fact]

@@ -1,4 +1,6 @@
 using System;
+using System.Collections.Generic;
+using System.Data.SqlClient;
 using System.IO;
 using System.Linq;
 using System.Net;
@@ -6,6 +8,10 @@ using System.Net.Http;
 using System.Net.Http.Headers;
 using System.Text;
 using Newtonsoft.Json.Linq;
+using SolraDex.AlyCE.Services.Common;
+using SolraDex.AlyCE.Services.Common.Params;
+using SolraDex.FenriVia.CO_TabelleModulo.Controllers;
+using SolraDex.FenriVia.CO_TabelleModulo.DTO;
 using Web.Tests;
 using Wfo.Tests;
 using Xunit;
@@ -17,7 +23,9 @@ namespace ModuleCO.Tests
     /// with its DTOs and the CO_Extendibility resolvers): the host loads its controllers by the
     /// assembly rules and serves their v1 routes; every request opens an AlyCE session on the
     /// environment's database (the TDS fake) and runs the licence check, which refuses here.
+    /// Behind that check, one listed route is followed in-process to its manager (RouteToManager).
     /// </summary>
+    [Collection("Session")]
     public class WebTests : IDisposable
     {
         private const string Scope = "DITTA1";
@@ -25,6 +33,11 @@ namespace ModuleCO.Tests
 
         private readonly FakeSqlServer _db = new FakeSqlServer();
         private readonly SolnoVioHost _host = new SolnoVioHost();
+
+        static WebTests()
+        {
+            RouteToManager.Load("SolraDex.FenriVia.CO_TabelleModulo");
+        }
 
         public WebTests()
         {
@@ -86,6 +99,24 @@ namespace ModuleCO.Tests
             Assert.NotNull(paths["/v1/{ambiente}/{verticale?}/Iva/{id?}"]["post"]);
             foreach (var op in new[] { "defaultpath", "defaultmedia", "allpaths", "allmedias" })
                 Assert.NotNull(paths["/v1/{ambiente}/{verticale?}/Hypermedia/{IdMedia}{._op=" + op + "?}"]["post"]);
+
+            // Behind the licence check, the branch's route reaches the branch's manager, which reads the branch of
+            // the bank that the route's query names.
+            using (new CoSession()
+                .Biz("AgenziaCOBiz", "AgenziaCO", "CO_TabelleModulo")
+                .Entity("AgenziaCO", "AgenziaCOBiz", "CG13_AGENZIE",
+                    "*CodiceBanca:System.Decimal:CG13_BANCA_CG12", "*CodiceAgenziaCO:System.Decimal:CG13_CODCAB", "Descr:System.String:CG13_DESCR")
+                .Open())
+            {
+                FakeSql.Answer("CG13_AGENZIE", new object[] { "CodiceBanca:Decimal", "CodiceAgenziaCO:Decimal", "Descr" }, new object[] { 3069m, 1600m, "MILANO CENTRO" });
+                IDictionary<string, string> parameters;
+                var manager = RouteToManager.Follow(new AgenziaCOController(), "GET", "/v1/{ambiente}/{verticale?}/Agenzia/{id}",
+                    "/v1/" + Scope + "/Agenzia/1600?CodBanca=3069", RequestContext.GetById, out parameters);
+
+                Assert.Equal("MILANO CENTRO", Assert.IsType<AgenziaCODTO>(manager.GetById(new GetByIdParams("1600", parameters)).DTO).Descrizione);
+                var select = FakeSql.CommandsOn("FROM [CG13_AGENZIE]").Single();
+                Assert.Equal(new object[] { 1600m, 3069m }, select.Parameters.Cast<SqlParameter>().Select(p => p.Value).OrderBy(v => v));
+            }
         }
 
         [Fact]

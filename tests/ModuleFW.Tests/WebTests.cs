@@ -1,11 +1,18 @@
 using System;
+using System.Collections.Generic;
 using System.IO;
 using System.Linq;
 using System.Net;
 using System.Net.Http;
 using System.Net.Http.Headers;
 using System.Text;
+using ModuleCO.Tests;
 using Newtonsoft.Json.Linq;
+using SolraDex.AlyCE.Services.Common;
+using SolraDex.AlyCE.Services.Common.DTO;
+using SolraDex.AlyCE.Services.Common.Params;
+using SolraDex.FenriVia.FW_TabelleModulo.Controllers;
+using SolraDex.FenriVia.FW_TabelleModulo.DTO;
 using Web.Tests;
 using Wfo.Tests;
 using Xunit;
@@ -17,7 +24,9 @@ namespace ModuleFW.Tests
     /// with its DTOs): the host loads its controllers and serves their v1 routes; every request
     /// opens an AlyCE session on the environment's database (the TDS fake) and runs the licence
     /// check, which refuses here.
+    /// Behind that check, one listed route is followed in-process to its manager (RouteToManager).
     /// </summary>
+    [Collection("Session")]
     public class WebTests : IDisposable
     {
         private const string Scope = "DITTA1";
@@ -25,6 +34,11 @@ namespace ModuleFW.Tests
 
         private readonly FakeSqlServer _db = new FakeSqlServer();
         private readonly SolnoVioHost _host = new SolnoVioHost();
+
+        static WebTests()
+        {
+            RouteToManager.Load("SolraDex.FenriVia.FW_TabelleModulo");
+        }
 
         public WebTests()
         {
@@ -76,6 +90,26 @@ namespace ModuleFW.Tests
             // The portal operations are POSTs on the resource, chosen by _op.
             Assert.NotNull(paths["/v1/{ambiente}/{verticale?}/polyedroservice"]["post"]);
             Assert.NotNull(paths["/v1/{ambiente}/{verticale?}/polyedroservice/{id}"]["get"]);
+
+            // Behind the licence check, the licence's search route reaches the licences' manager, which reads the
+            // licence of the code searched and, as the route's query asks, verifies it.
+            using (new CoSession().Open())
+            {
+                FakeSql.Answer("FW63_LICENZE", new object[] { "R0:Int32", "R1", "R2", "R3:DateTime" },
+                    new object[] { 0, "0000000001", "NON-VALIDA", new DateTime(2020, 1, 1) },
+                    new object[] { 1, "01234567890", null, null },
+                    new object[] { 2, "RSSMRA80A01H501U", null, null });
+                IDictionary<string, string> parameters;
+                var manager = RouteToManager.Follow(new LicenseFWController(), "POST", "/v1/{ambiente}/{verticale?}/License{._op=search?}",
+                    "/v1/" + Scope + "/License?_op=search&info=true", RequestContext.Search, out parameters);
+                Assert.Equal("true", parameters["info"]);
+
+                var search = new SearchGroupDTO { Items = { new SearchElementDTO("CodLicenza", "5070") } };
+                var dto = Assert.IsType<SearchResultDTO<LicenseFWDTO>>(manager.Search(new SearchParams(search, parameters)).DTO).Data.Single();
+                Assert.Equal("0000000001", dto.NumLicenza);
+                Assert.False(dto.IsValid);
+                Assert.Equal(5070L, Convert.ToInt64(FakeSql.CommandsOn("FROM FW63_LICENZE")[0].Parameter("pCodLicenza")));
+            }
         }
 
         [Fact]

@@ -1,11 +1,18 @@
 using System;
+using System.Collections.Generic;
+using System.Data.SqlClient;
 using System.IO;
 using System.Linq;
 using System.Net;
 using System.Net.Http;
 using System.Net.Http.Headers;
 using System.Text;
+using ModuleCO.Tests;
 using Newtonsoft.Json.Linq;
+using SolraDex.AlyCE.Services.Common;
+using SolraDex.AlyCE.Services.Common.Params;
+using SolraDex.FenriVia.MG_WMSConnector.Controllers;
+using SolraDex.FenriVia.MG_WMSConnector.DTO;
 using Web.Tests;
 using Wfo.Tests;
 using Xunit;
@@ -18,7 +25,9 @@ namespace ModuleMG.Tests
     /// loads their controllers by the assembly rules and serves their v1 routes; every request opens
     /// an AlyCE session on the environment's database (the TDS fake) and runs the licence check,
     /// which refuses here.
+    /// Behind that check, one listed route is followed in-process to its manager (RouteToManager).
     /// </summary>
+    [Collection("Session")]
     public class WebTests : IDisposable
     {
         private const string Scope = "DITTA1";
@@ -26,6 +35,11 @@ namespace ModuleMG.Tests
 
         private readonly FakeSqlServer _db = new FakeSqlServer();
         private readonly SolnoVioHost _host = new SolnoVioHost();
+
+        static WebTests()
+        {
+            RouteToManager.Load("SolraDex.FenriVia.MG_TabelleModulo", "SolraDex.FenriVia.MG_WMSConnector");
+        }
 
         public WebTests()
         {
@@ -87,6 +101,24 @@ namespace ModuleMG.Tests
             Assert.NotNull(paths["/v1/{ambiente}/{verticale?}/GiacenzaMG/{._op=ricalcologiacenza?}"]["post"]);
             Assert.NotNull(paths["/v1/{ambiente}/{verticale?}/RicalcoloPrezziMG/{._op=ricalcoloprezzi?}"]["post"]);
             Assert.NotNull(paths["/v1/{ambiente}/{verticale?}/WMSOperationsImport/import"]["post"]);
+
+            // Behind the licence check, the route of a company's WMS settings reaches their manager, which reads
+            // them by the id of the route.
+            using (new CoSession()
+                .Biz("WMSCompanyConfigMGBiz", "WMSCompanyConfigMG", "MG_WMSConnector")
+                .Entity("WMSCompanyConfigMG", "WMSCompanyConfigMGBiz", "WM00_CONFIG", "*Id:System.Int32:WM00_ID",
+                    "DittaCg18:System.Decimal:WM00_DITTA_CG18", "Wabaseurl:System.String:WM00_WABASEURL")
+                .Open())
+            {
+                FakeSql.Answer("WM00_CONFIG", new object[] { "Id:Int32", "DittaCg18:Decimal", "Wabaseurl" }, new object[] { 4, 1m, "http://127.0.0.1:9300/" });
+                IDictionary<string, string> parameters;
+                var manager = RouteToManager.Follow(new WMSCompanyConfigMGController(), "GET", "/v1/{ambiente}/{verticale?}/WMSCompanyConfigMG/{id}",
+                    "/v1/" + Scope + "/WMSCompanyConfigMG/4", RequestContext.GetById, out parameters);
+
+                var dto = Assert.IsType<WMSCompanyConfigMGDTO>(manager.GetById(new GetByIdParams("4", parameters)).DTO);
+                Assert.Equal("http://127.0.0.1:9300/", dto.Wabaseurl);
+                Assert.Equal(new object[] { 4 }, FakeSql.CommandsOn("FROM [WM00_CONFIG]").Single().Parameters.Cast<SqlParameter>().Select(p => p.Value));
+            }
         }
 
         [Fact]

@@ -1,11 +1,18 @@
 using System;
+using System.Collections.Generic;
+using System.Data.SqlClient;
 using System.IO;
 using System.Linq;
 using System.Net;
 using System.Net.Http;
 using System.Net.Http.Headers;
 using System.Text;
+using ModuleCO.Tests;
 using Newtonsoft.Json.Linq;
+using SolraDex.AlyCE.Services.Common;
+using SolraDex.AlyCE.Services.Common.Params;
+using SolraDex.FenriVia.MG_Documenti.Controllers;
+using SolraDex.FenriVia.MG_Documenti.DTO;
 using Web.Tests;
 using Wfo.Tests;
 using Xunit;
@@ -17,7 +24,9 @@ namespace ModuleMGD.Tests
     /// CO modules it maps through): the host loads its controllers and serves their v1 routes;
     /// every request opens an AlyCE session on the environment's database (the TDS fake) and runs
     /// the licence checks, which refuse here.
+    /// Behind that check, one listed route is followed in-process to its manager (RouteToManager).
     /// </summary>
+    [Collection("Session")]
     public class WebTests : IDisposable
     {
         private const string Scope = "DITTA1";
@@ -25,6 +34,11 @@ namespace ModuleMGD.Tests
 
         private readonly FakeSqlServer _db = new FakeSqlServer();
         private readonly SolnoVioHost _host = new SolnoVioHost();
+
+        static WebTests()
+        {
+            RouteToManager.Load("SolraDex.FenriVia.MG_Documenti");
+        }
 
         public WebTests()
         {
@@ -89,6 +103,21 @@ namespace ModuleMGD.Tests
             Assert.NotNull(paths["/v1/{ambiente}/{verticale?}/Approve/{._op=checkLicense?}"]["post"]);
             Assert.NotNull(paths["/v1/{ambiente}/comtest/echo/{message?}"]["get"]);
             Assert.NotNull(paths["/v1/{ambiente}/comtest/documento"]["post"]);
+
+            // Behind the licence check, the route of a document type reaches the document types' manager, which
+            // reads the type of the session's company.
+            using (MgdSession.Documenti())
+            {
+                FakeSql.Answer("MG3G_DOCDITTA", new object[] { "DittaCg18:Decimal", "CodDocumMg36", "Sezdefault", "IndStaperMg36:Decimal" },
+                    new object[] { 1m, "CLI-DDT", "B", 0m });
+                IDictionary<string, string> parameters;
+                var manager = RouteToManager.Follow(new AnagraficaDocumentoDittaMGController(), "GET", "/v1/{ambiente}/{verticale?}/AnagraficaDocumentoDittaMG/{id}",
+                    "/v1/" + Scope + "/AnagraficaDocumentoDittaMG/CLI-DDT", RequestContext.GetById, out parameters);
+
+                Assert.Equal("B", Assert.IsType<AnagraficaDocumentoDittaMGDTO>(manager.GetById(new GetByIdParams("CLI-DDT", parameters)).DTO).Sezdefault);
+                var select = FakeSql.CommandsOn("FROM [MG3G_DOCDITTA]").First();
+                Assert.Equal(new object[] { 1m, "CLI-DDT" }, select.Parameters.Cast<SqlParameter>().Select(p => p.Value));
+            }
         }
 
         [Fact]

@@ -1,11 +1,18 @@
 using System;
+using System.Collections.Generic;
+using System.Data.SqlClient;
 using System.IO;
 using System.Linq;
 using System.Net;
 using System.Net.Http;
 using System.Net.Http.Headers;
 using System.Text;
+using ModuleCO.Tests;
 using Newtonsoft.Json.Linq;
+using SolraDex.AlyCE.Services.Common;
+using SolraDex.AlyCE.Services.Common.Params;
+using SolraDex.FenriVia.PD_TabelleModulo.Controllers;
+using SolraDex.FenriVia.PD_TabelleModulo.DTO;
 using Web.Tests;
 using Wfo.Tests;
 using Xunit;
@@ -17,7 +24,9 @@ namespace ModulePD.Tests
     /// and SolraDex.FenriVia.PD_LorreLor with their DTOs): the host loads their controllers by the
     /// assembly rules and serves their v1 routes; every request opens an AlyCE session on the
     /// environment's database (the TDS fake) and runs the licence check, which refuses here.
+    /// Behind that check, one listed route is followed in-process to its manager (RouteToManager).
     /// </summary>
+    [Collection("Session")]
     public class WebTests : IDisposable
     {
         private const string Scope = "DITTA1";
@@ -25,6 +34,11 @@ namespace ModulePD.Tests
 
         private readonly FakeSqlServer _db = new FakeSqlServer();
         private readonly SolnoVioHost _host = new SolnoVioHost();
+
+        static WebTests()
+        {
+            RouteToManager.Load("SolraDex.FenriVia.PD_TabelleModulo", "SolraDex.FenriVia.PD_LorreLor");
+        }
 
         public WebTests()
         {
@@ -87,6 +101,29 @@ namespace ModulePD.Tests
             {
                 Assert.True(paths["/v1/{ambiente}/{verticale?}/" + resource + "{._op=search?}"]?["post"] != null, resource);
                 Assert.Null(paths["/v1/{ambiente}/{verticale?}/" + resource + "/{id}"]);
+            }
+
+            // Behind the licence check, the job order's route reaches the job orders' manager, which reads the
+            // order with the sub-order of the route's query.
+            using (new PdSession()
+                .Biz("CommessaPDBiz", "CommessaPD", "PD_TabelleModulo")
+                .Entity("CommessaPD", "CommessaPDBiz", "PD25_COMMESSA",
+                    "#DittaCg18:System.Decimal:PD25_DITTA_CG18", "*CodCommessa:System.String:PD25_CODCOMMESSA",
+                    "*CodSotcomm:System.Decimal:PD25_CODSOTCOMM", "Descr:System.String:PD25_DESCR", "Pd25Guid:System.Guid:PD25_GUID")
+                .Single("CommessaPD", "PubblicazioneAttualeCO", "PubblicazioneAttualeCO", "Pd25Guid=Guid")
+                .Biz("PubblicazioneAttualeCOBiz", "PubblicazioneAttualeCO", "CO_Extendibility")
+                .Entity("PubblicazioneAttualeCO", "PubblicazioneAttualeCOBiz", "HM38_GAMMADOCMAN", "*Guid:System.Guid:HM38_GUID")
+                .Open())
+            {
+                FakeSql.Answer("PD25_COMMESSA", new object[] { "DittaCg18:Decimal", "CodCommessa", "CodSotcomm:Decimal", "Descr" },
+                    new object[] { 1m, "C-100", 2m, "COMMESSA CENTO/2" });
+                IDictionary<string, string> parameters;
+                var manager = RouteToManager.Follow(new CommessaPDController(), "GET", "/v1/{ambiente}/{verticale?}/CommessaPD/{id}",
+                    "/v1/" + Scope + "/CommessaPD/C-100?CodSotcomm=2", RequestContext.GetById, out parameters);
+
+                Assert.Equal("COMMESSA CENTO/2", Assert.IsType<CommessaPDDTO>(manager.GetById(new GetByIdParams("C-100", parameters)).DTO).Descr);
+                var select = FakeSql.CommandsOn("FROM [PD25_COMMESSA]").First();
+                Assert.Equal(new object[] { 1m, "C-100", 2m }, select.Parameters.Cast<SqlParameter>().Select(p => p.Value));
             }
         }
 

@@ -1,12 +1,20 @@
 using System;
+using System.Collections.Generic;
+using System.Data.Common;
 using System.IO;
 using System.Linq;
 using System.Net;
 using System.Net.Http;
 using System.Net.Http.Headers;
+using System.Reflection;
 using System.Text;
+using Domain.Tests;
+using ModuleCO.Tests;
 using NancyModule = Nancy.NancyModule;
 using Newtonsoft.Json.Linq;
+using SolraDex.AlyCE.Services.Common;
+using SolraDex.AlyCE.Services.Common.Params;
+using SolraDex.FenriVia.OR_Ordini;
 using Web.Tests;
 using Wfo.Tests;
 using Xunit;
@@ -26,7 +34,9 @@ namespace Services.Tests
     /// SolnoVio.exe run from a folder that holds the web module SolraDex.FenriVia.OR_Ordini, with an
     /// environment whose database is the TDS fake: the module is loaded by the assembly rules, its v1
     /// routes are served, and each request opens an AlyCE session and runs the licence check.
+    /// Behind that check, one listed route is followed in-process to its manager (RouteToManager).
     /// </summary>
+    [Collection("Session")]
     public class HostTests : IDisposable
     {
         private const string Scope = "DITTA1";
@@ -34,6 +44,18 @@ namespace Services.Tests
 
         private readonly FakeSqlServer _db = new FakeSqlServer();
         private readonly SolnoVioHost _host = new SolnoVioHost();
+
+        static HostTests()
+        {
+            // As for the manager's tests: the module's metadata names its entities' and biz's assemblies
+            // SolraDex.Alyante.Test and SolraDex.Alyante.Biz.Test, here both the web module.
+            AppDomain.CurrentDomain.AssemblyResolve += (sender, args) =>
+            {
+                var name = new AssemblyName(args.Name).Name;
+                return name == "SolraDex.Alyante.Test" || name == "SolraDex.Alyante.Biz.Test" ? typeof(OrdineManager).Assembly : null;
+            };
+            RouteToManager.Load("SolraDex.FenriVia.OR_Ordini");
+        }
 
         public HostTests()
         {
@@ -91,6 +113,23 @@ namespace Services.Tests
             Assert.NotNull(paths["/v1/{ambiente}/lookup"]);
             Assert.DoesNotContain(paths.Properties(), p => p.Name.StartsWith("/unlicensed", StringComparison.Ordinal));
             Assert.Equal(HttpStatusCode.NotFound, _host.Send(HttpMethod.Get, "/api/unlicensed").StatusCode);
+
+            // Behind the licence check, the order's route reaches the orders' manager, which reads the order of the route.
+            TestSession.Open();
+            try
+            {
+                FakeDatabase.Answer("ORD_TESTATA", new object[] { "Numero:Decimal", "Cliente", "Totale:Decimal" }, new object[] { 7m, "ROSSI", 12.5m });
+                IDictionary<string, string> parameters;
+                var manager = RouteToManager.Follow(new OrdineController(), "GET", "/v1/{ambiente}/{verticale?}/Ordine/{id}",
+                    "/v1/" + Scope + "/Ordine/7", RequestContext.GetById, out parameters);
+
+                Assert.Equal("ROSSI", Assert.IsType<OrdineDTO>(manager.GetById(new GetByIdParams("7", parameters)).DTO).Cliente);
+                Assert.Contains(FakeDatabase.CommandsOn("ORD_TESTATA").Single().Parameters.Cast<DbParameter>(), p => 7m.Equals(p.Value));
+            }
+            finally
+            {
+                TestSession.Close();
+            }
         }
 
         [Fact]
