@@ -1,6 +1,7 @@
 // Example: the VB6 caller's part of RALRAREN.CLS_BILANCIWS (login, statement upload, analyses) against a local
 // stand-in of the financial-statements services (stubs/LocalServices: HubLogin for the sign-in and registry; the
-// statements and their analyses are kept here, the analysis period read from the XBRL posted).
+// statements, for an item the registry gave out, and their analyses are kept here, the analysis period read from
+// the XBRL posted).
 // Usage: BilanciExample.exe [taxId] [closingDate yyyy-MM-dd]
 using System;
 using System.Collections.Generic;
@@ -16,7 +17,12 @@ class Program
     static void Main(string[] args)
     {
         string taxId = args.Length > 0 ? args[0] : "01234567890";
-        DateTime closing = args.Length > 1 ? DateTime.Parse(args[1]) : new DateTime(2023, 12, 31);
+        DateTime closing = new DateTime(2023, 12, 31);
+        if (args.Length > 1 && !DateTime.TryParse(args[1], out closing))
+        {
+            Console.WriteLine("Not a closing date (yyyy-MM-dd): " + args[1]);
+            return;
+        }
         var hub = new HubLogin("user", "password");
         var statements = new List<JObject>();
         using (var service = new LocalServer(r =>
@@ -28,6 +34,8 @@ class Program
             {
                 case "POST /statements":
                     var st = JObject.Parse(r.Body);
+                    if (!hub.Holds((string)st["itemId"]))
+                        return Reply.Code(404, "{\"message\":\"no item " + st["itemId"] + "\"}");
                     st["id"] = "STATEMENT-" + (statements.Count + 1);
                     statements.Add(st);
                     return Reply.Json(new JObject { ["id"] = st["id"] }.ToString(), 201);
@@ -55,6 +63,7 @@ class Program
             string error = "";
             ws.Login(ref login, ref session, ref error);
             Console.WriteLine("Login: " + session.albenixId + " " + error);
+            if (error != "") return;
             string xbrl = "<xbrli:xbrl><xbrli:period><xbrli:startDate>" + closing.AddYears(-1).AddDays(1).ToString("yyyy-MM-dd") + "</xbrli:startDate><xbrli:endDate>"
                 + closing.ToString("yyyy-MM-dd") + "</xbrli:endDate></xbrli:period></xbrli:xbrl>";
             var ins = new FinStatInsRequestDTO { itemId = session.albenixId, transmitterId = "T1", document = Convert.ToBase64String(Encoding.UTF8.GetBytes(xbrl)) };

@@ -11,13 +11,13 @@ internal static class Program
     {
         var file = args.Length > 0 ? args[0] : System.IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Vendite.map");
         var mapping = new TablesAndRelations();
-        mapping.Load(file);
-        foreach (var pair in mapping.TableEntityPairs)
-            Console.WriteLine("{0}{1} (biz {2})", pair, pair.IsRoot ? " root" : "", pair.IsRoot ? pair.CreateBizName() : "-");
-        foreach (var relation in mapping.SuggestedInternalRelations)
-            Console.WriteLine("{0} {1}: {2}", relation, relation.Cardinality, string.Join(", ", relation.ParentChildPairs.Select(p => p.Item1 + "=" + p.Item2)));
         try
         {
+            mapping.Load(file);
+            foreach (var pair in mapping.TableEntityPairs)
+                Console.WriteLine("{0}{1} (biz {2})", pair, pair.IsRoot ? " root" : "", pair.IsRoot ? pair.CreateBizName() : "-");
+            foreach (var relation in mapping.SuggestedInternalRelations)
+                Console.WriteLine("{0} {1}: {2}", relation, relation.Cardinality, string.Join(", ", relation.ParentChildPairs.Select(p => p.Item1 + "=" + p.Item2)));
             new ReverseEngineeringFromDBExecutor().Execute(file);
             Console.WriteLine("Imported; script in {0}", ApplicationSettings.SqlGenerationPath);
             return 0;

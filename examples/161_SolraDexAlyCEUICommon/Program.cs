@@ -52,7 +52,7 @@ internal static class Example
         host.OnMessage(Message("Device_Proteo", "Request", formId, new JProperty("programtype", "Service"),
             new JProperty("servicetype", "Lookup"), new JProperty("servicename", lookupName)));
         host.OnMessage(Message("Device_Proteo", "Request", formId, new JProperty("devicetoproteocommand", "ClearProgramControl")));
-        Console.WriteLine("work area closed: {0} programs, session {1}", host.ProgramCount, ServerSession.Current == null ? "closed" : "open");
+        Console.WriteLine("work area closed: {0} programs open, session {1}", host.ProgramCount, ServerSession.Current == null ? "closed" : "open");
         return 0;
     }
 
@@ -71,7 +71,7 @@ internal sealed class ExampleHost : ProgramHost
 {
     public int ProgramCount
     {
-        get { return Programs.Count; }
+        get { return Programs.Values.Count(p => !((LookupProgram)p).Closed); }
     }
 
     protected override void InitProtocol()
@@ -90,6 +90,8 @@ internal sealed class ExampleHost : ProgramHost
 /// <summary>The program: answers each lookup request with the lookup's row count and first page.</summary>
 internal sealed class LookupProgram : Program
 {
+    public bool Closed;
+
     public LookupProgram(IProgramContainer container) : base(container) { }
 
     public override bool CanProcess(ProteoMessage msg) { return true; }
@@ -125,4 +127,6 @@ internal sealed class LookupProgram : Program
     }
 
     protected override void DecorateWithAdditionalAttributes(ProteoMessage msg) { }
+
+    protected override void DisposeManagedResources() { Closed = true; }
 }

@@ -10,9 +10,24 @@ class Program
 {
     static void Main(string[] args)
     {
-        int port = args.Length > 0 ? int.Parse(args[0]) : 8733;
+        int port = 8733;
+        if (args.Length > 0 && !int.TryParse(args[0], out port))
+        {
+            Console.WriteLine("Not a port number: " + args[0]);
+            return;
+        }
         int discoveryPort = new Uri(ConfigurationManager.AppSettings["LicenceDiscoveryAddress"]).Port;
-        using (var licenceServer = new LicenceServerHost(port, discoveryPort))
+        LicenceServerHost licenceServer;
+        try
+        {
+            licenceServer = new LicenceServerHost(port, discoveryPort);
+        }
+        catch (Exception ex)
+        {
+            Console.WriteLine("The licence server stand-in can't listen on port {0} (discovery {1}): {2}", port, discoveryPort, ex.Message);
+            return;
+        }
+        using (licenceServer)
         {
             string server = "127.0.0.1:" + port;
 

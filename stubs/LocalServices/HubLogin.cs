@@ -2,7 +2,8 @@
 // clients (012, 013, 015, 018, 063, 064), answered on a LocalServer. It knows one account: POST /v2/nonces issues a
 // fresh nonce for the login; POST /v2/tokens checks the digest sha256(sha256(lower(user)+lower(password)) + nonce)
 // against the nonce it issued and issues a token; POST /v3/tokens exchanges a token it issued; GET /v3/items gives
-// the registry id of the company whose tax id is asked. Every other call must carry a token it issued (Authorized).
+// the registry id of the company whose tax id is asked, an item it then holds (Holds). Every other call must carry a
+// token it issued (Authorized).
 using System;
 using System.Collections.Generic;
 using Newtonsoft.Json.Linq;
@@ -15,6 +16,7 @@ namespace LocalServices
         private readonly string password;
         private readonly Dictionary<string, string> nonces = new Dictionary<string, string>(StringComparer.OrdinalIgnoreCase);
         private readonly HashSet<string> tokens = new HashSet<string>();
+        private readonly HashSet<string> registered = new HashSet<string>();
 
         public HubLogin(string user, string password)
         {
@@ -55,6 +57,7 @@ namespace LocalServices
                     if (!Authorized(r))
                         return Refused();
                     string taxId = r.Query["identifier.taxId"];
+                    if (!string.IsNullOrEmpty(taxId)) registered.Add(CompanyId(taxId));
                     JArray items = string.IsNullOrEmpty(taxId) ? new JArray()
                         : new JArray(new JObject { ["item"] = new JObject { ["base"] = new JObject { ["id"] = CompanyId(taxId) } } });
                     return Reply.Json(new JObject { ["totalItems"] = items.Count, ["items"] = items }.ToString());
@@ -67,6 +70,12 @@ namespace LocalServices
         {
             string header = r.Headers["Authorization"] ?? "";
             return header.StartsWith("Bearer ") && tokens.Contains(header.Substring(7));
+        }
+
+        /// <summary>True when the registry gave out this item id.</summary>
+        public bool Holds(string itemId)
+        {
+            return registered.Contains(itemId ?? "");
         }
 
         public static Reply Refused()
