@@ -1,7 +1,7 @@
 // Example: the VB6 caller's part of BRALAZA.PELLATEC_CSCWS (Knos CS login, preservation of a document, its state)
 // against the local stand-in of the Knos CS services (stubs/LocalServices/KnosCsService.cs, account utente/pwd),
-// started on the addresses of the configuration XML that the program passes (127.0.0.1:18082), then one login with a
-// wrong password.
+// started on the addresses of the configuration XML that the program passes (127.0.0.1:18082), then the state of a PdI
+// never sent, which the service refuses.
 // Usage: BralazaExample.exe [file] [documentNumber]
 using System;
 using System.Collections.Generic;
@@ -50,18 +50,18 @@ namespace BralazaExample
                         "IT", "01234567890", "01234567890", "Azienda spa", "", "", "IT", "01234567890", "01234567890", "Azienda spa", "", "",
                         "IT", "09876543210", "09876543210", "Cliente srl", "", "", "D", ref id, ref error);
                     Console.WriteLine(error == null ? "Document " + number + " (" + name + ", " + new FileInfo(file).Length + " bytes) preserved as PdI " + id : "InvioFile: " + error.Split('\n')[0]);
-                    int idStato = 0;
-                    string stato = null;
-                    DateTime changed = DateTime.MinValue;
-                    csc.StatoFile(id, ref idStato, ref stato, ref changed, ref error);
-                    Console.WriteLine("PdI " + id + ": " + stato + " (" + idStato + ") since " + changed);
+                    // The PdI sent, then one never sent.
+                    foreach (int pdi in new[] { id, id + 1 })
+                    {
+                        int idStato = 0;
+                        string stato = null;
+                        DateTime changed = DateTime.MinValue;
+                        error = null;
+                        csc.StatoFile(pdi, ref idStato, ref stato, ref changed, ref error);
+                        Console.WriteLine("PdI " + pdi + ": " + (error == null ? stato + " (" + idStato + ") since " + changed : error.Split('\n')[0]));
+                    }
                 }
                 csc.Terminate();
-
-                PELLATEC_CSCWS wrong = new PELLATEC_CSCWS { ConfigXML = Config, Username = "utente", Password = "wrong" };
-                error = null;
-                wrong.Login(ref version, ref token, ref error);
-                Console.WriteLine("Wrong password: " + error.Split('\n')[0]);
                 return 0;
             }
             finally

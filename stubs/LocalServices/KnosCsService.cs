@@ -2,11 +2,13 @@
 // used by 060_BRALAZA as CSC_*), for the Knos tests and 060's example (hosted on 127.0.0.1 by the caller). It knows the
 // account "utente"/"pwd": BasicAuthentication checks the password; GetTicket gives a fresh ticket and the caller's
 // address; DigestAuthentication checks SHA1(lower(user) + address + SHA1(lower(user) + lower(password)) + ticket)
-// (uppercase hex, ISO-8859-1) and gives the security token it issued, which every other call must carry. Uploaded PdIs are kept
-// (ids from 501 on) and their state is read back; a preserved file is "Registro-{id}.pdf.p7m".
+// (uppercase hex, ISO-8859-1) and gives the security token it issued, which every other call must carry. Each PdI uploaded
+// is kept under a new id (from 501 on) with the file sent: its state (Conservato since the upload) and its file are read
+// back from there, and an id never given gets a fault.
 using System;
 using System.Collections.Generic;
 using System.Linq;
+using System.Reflection;
 using System.Security.Cryptography;
 using System.ServiceModel;
 using System.Text;
@@ -30,8 +32,8 @@ namespace LocalServices
         private const string User = "utente", Password = "pwd", ClientAddress = "127.0.0.1";
         /// <summary>The ticket handed out and the security token issued by this instance.</summary>
         public readonly string Ticket = Guid.NewGuid().ToString("N"), Token = Guid.NewGuid().ToString("N");
-        /// <summary>The PdIs uploaded, by id: document name and time of upload.</summary>
-        public readonly Dictionary<int, KeyValuePair<string, DateTime>> Uploaded = new Dictionary<int, KeyValuePair<string, DateTime>>();
+        /// <summary>The PdIs uploaded, by id: the file sent and the time of upload.</summary>
+        public readonly Dictionary<string, KeyValuePair<CsServizio.FileInfoDC_v2, DateTime>> Uploaded = new Dictionary<string, KeyValuePair<CsServizio.FileInfoDC_v2, DateTime>>();
 
         private static string Sha1(string s)
         {
@@ -49,6 +51,28 @@ namespace LocalServices
         {
             int header = OperationContext.Current.IncomingMessageHeaders.FindHeader("Language", "KnosCSServices");
             LastLanguage = header < 0 ? null : OperationContext.Current.IncomingMessageHeaders.GetHeader<string>(header);
+        }
+
+        /// <summary>Keeps the file of a new PdI (its type and hash as sent) and gives its id.</summary>
+        private string Keep(string fileName, byte[] content, object fileType, object hashType, string hashValue)
+        {
+            string id = (501 + Uploaded.Count).ToString();
+            var file = new CsServizio.FileInfoDC_v2
+            {
+                FileName = fileName, FileContent = content, FileSize = content.Length, FileType = (CsServizio.PdIFileType)(int)fileType,
+                HashType = (CsServizio.HashType)(int)hashType, HashValue = hashValue
+            };
+            Uploaded[id] = new KeyValuePair<CsServizio.FileInfoDC_v2, DateTime>(file, DateTime.Now);
+            return id;
+        }
+
+        /// <summary>The PdI of the id, or the service's fault for an id it never gave.</summary>
+        private KeyValuePair<CsServizio.FileInfoDC_v2, DateTime> Find(string idPdI)
+        {
+            KeyValuePair<CsServizio.FileInfoDC_v2, DateTime> uploaded;
+            if (!Uploaded.TryGetValue(idPdI, out uploaded))
+                throw new FaultException("PdI " + idPdI + " inesistente");
+            return uploaded;
         }
 
         public AuthenticationOutputDC BasicAuthentication(BasicAuthenticationInputDC input)
@@ -85,9 +109,8 @@ namespace LocalServices
             LastToken = identity.SecurityToken;
             CheckToken(identity.SecurityToken);
             LastPdI = input;
-            int id = 501 + Uploaded.Count;
-            Uploaded[id] = new KeyValuePair<string, DateTime>(input.DatiDocumento.FileName, DateTime.Now);
-            return new UploadPdIOutputDC { IdPdI = id };
+            DatiDocumentoDC d = input.DatiDocumento;
+            return new UploadPdIOutputDC { IdPdI = int.Parse(Keep(d.FileName, d.FileContent, d.FileType, d.HashType, d.HashValue)) };
         }
 
         public UploadPdIOutputDC_v2 UploadPdI_v2(CsFile.UserIdentityInputDC identity, UploadTypedPdIInputDC input)
@@ -96,37 +119,26 @@ namespace LocalServices
             LastToken = identity.SecurityToken;
             CheckToken(identity.SecurityToken);
             LastTypedPdI = input;
-            return new UploadPdIOutputDC_v2 { IdPdI = "PDI-77" };
+            PdIBase pdi = input.PdIBase;
+            // The typed PdIs that have a file type carry it in their own FileType.
+            PropertyInfo fileType = pdi.GetType().GetProperty("FileType", BindingFlags.Instance | BindingFlags.NonPublic);
+            return new UploadPdIOutputDC_v2 { IdPdI = Keep(pdi.FileName, pdi.FileContent, fileType?.GetValue(pdi) ?? CsServizio.PdIFileType.Altro, pdi.HashType, pdi.HashValue) };
         }
 
         public GetPdIOutputDC GetPdI(CsServizio.UserIdentityInputDC identity, int idPdI, bool downloadFile)
         {
             CheckToken(identity.SecurityToken);
-            KeyValuePair<string, DateTime> uploaded;
-            DateTime changed = Uploaded.TryGetValue(idPdI, out uploaded) ? uploaded.Value : new DateTime(2024, 3, 1);
+            DateTime changed = Find(idPdI.ToString()).Value;
             return new GetPdIOutputDC { InfoPdI = new InfoPdIDC { IdPdI = idPdI, IdStatus = 3, StatusName = "Conservato", DateChangeStatus = changed } };
         }
 
-        /// <summary>The preserved file of a PdI: "Registro-{id}.pdf.p7m"; "0" is a PdI with no file.</summary>
+        /// <summary>The preserved file of a PdI: the one uploaded.</summary>
         public GetTypedPdIOutputDC_v2 GetTypedPdI_v2(CsServizio.UserIdentityInputDC identity, string idPdI, bool downloadFile)
         {
             LastToken = identity.SecurityToken;
             CheckToken(identity.SecurityToken);
             Calls.Add("GetTypedPdI_v2 " + idPdI + " " + downloadFile);
-            if (idPdI == "0")
-                return new GetTypedPdIOutputDC_v2();
-            return new GetTypedPdIOutputDC_v2
-            {
-                InfoTypedPdI = new InfoPdI2014DC_v2
-                {
-                    IdPdI = idPdI,
-                    FileInfo = new CsServizio.FileInfoDC_v2
-                    {
-                        FileName = "Registro-" + idPdI + ".pdf.p7m", FileType = CsServizio.PdIFileType.pdf_p7m,
-                        FileContent = Encoding.UTF8.GetBytes("signed " + idPdI), HashType = CsServizio.HashType.SHA256
-                    }
-                }
-            };
+            return new GetTypedPdIOutputDC_v2 { InfoTypedPdI = new InfoPdI2014DC_v2 { IdPdI = idPdI, FileInfo = Find(idPdI).Key } };
         }
 
         SearchPdIOutputDC IServizioCS.SearchPdI(CsServizio.UserIdentityInputDC u, SearchPdIInputDC s) { throw new NotSupportedException(); }

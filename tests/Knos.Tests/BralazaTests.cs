@@ -180,26 +180,34 @@ namespace Knos.Tests
                 "IT", "0123456789", "0123456789", "Azienda", "", "", "IT", "111", "111", "Produttore", "", "",
                 "IT", "222", "222", "Cliente", "", "", "D", ref id, ref error);
             Assert.Null(error);
-            Assert.Equal(501, id);
             Assert.Equal(knos.Cs.Token, knos.Cs.LastToken);
             Assert.Equal(1001, knos.Cs.LastPdI.DatiDocumento.IdTipoDocumento);
             Assert.Equal("7", knos.Cs.LastPdI.DatiDocumento.AdditionalStringParameters["NumeroDocumento"]);
             Assert.Equal(64, knos.Cs.LastPdI.DatiDocumento.HashValue.Length);
             Assert.Equal("Cliente", knos.Cs.LastPdI.SoggettoDestinazione.Denominazione);
+
+            // The id given is the one StatoFile reads the state of.
+            int idStato = 0;
+            string stato = null;
+            DateTime changed = DateTime.MinValue;
+            csc.StatoFile(id, ref idStato, ref stato, ref changed, ref error);
+            Assert.Null(error);
+            Assert.Equal(3, idStato);
+            Assert.Equal("Conservato", stato);
+            Assert.Equal(DateTime.Today, changed.Date);
         }
 
         [Fact]
-        public void CscStatoFileReadsTheStateOfThePdI()
+        public void CscStatoFileOfAPdINeverSentComesBackInError()
         {
             PELLATEC_CSCWS csc = Csc();
             int idStato = 0;
             string stato = null, error = null;
             DateTime changed = DateTime.MinValue;
-            csc.StatoFile(501, ref idStato, ref stato, ref changed, ref error);
-            Assert.Null(error);
-            Assert.Equal(3, idStato);
-            Assert.Equal("Conservato", stato);
-            Assert.Equal(new DateTime(2024, 3, 1), changed);
+            csc.StatoFile(-1, ref idStato, ref stato, ref changed, ref error);
+            Assert.Null(stato);
+            Assert.StartsWith("Code: ", error);
+            Assert.Contains("PdI -1 inesistente", error);
         }
 
         [Fact]

@@ -2,6 +2,7 @@ using System;
 using System.Collections.Generic;
 using System.Dynamic;
 using System.IO;
+using System.Linq;
 using System.Text;
 using OBRILOR;
 using OBRILOR.FileTransfer;
@@ -68,6 +69,17 @@ namespace Knos.Tests
             configurazione.DocId = 7;
             configurazione.Ditta = ditta;
             return configurazione;
+        }
+
+        /// <summary>Publishes a file of its own (the id is then recorded on SQL Server, not here) and gives the id the service kept it under.</summary>
+        private string Preserve(string content)
+        {
+            string file = Path.Combine(Path.GetTempPath(), "registro-" + Guid.NewGuid().ToString("N") + ".pdf.p7m");
+            File.WriteAllText(file, content);
+            Cct().Pubblica(Configurazione("G-" + content), "1", file, new[] { "AnnoRegistro" }, new object[] { 2024 }, null, null, null, null);
+            File.Delete(file);
+            errors.Clear();
+            return knos.Cs.Uploaded.Single(p => p.Value.Key.FileName == Path.GetFileName(file)).Key;
         }
 
         [Fact]
@@ -141,32 +153,36 @@ namespace Knos.Tests
         [Fact]
         public void GetPubblicationDownloadsThePreservedFileToTemp()
         {
+            string id = Preserve("signed 42");
             CLSHM_CCT cct = Cct();
             string path = null;
-            Assert.True(cct.GetPubblication("42", ref path));
-            Assert.Equal(Path.Combine(Path.GetTempPath(), "Registro-42.pdf.p7m"), path);
+            Assert.True(cct.GetPubblication(id, ref path));
+            Assert.Equal(Path.Combine(Path.GetTempPath(), knos.Cs.Uploaded[id].Key.FileName), path);
             Assert.Equal("signed 42", File.ReadAllText(path));
-            Assert.Contains("GetTypedPdI_v2 42 True", knos.Cs.Calls);
+            Assert.Contains("GetTypedPdI_v2 " + id + " True", knos.Cs.Calls);
             Assert.Empty(errors);
         }
 
         [Fact]
         public void ImportaWritesTheNewFilesAndKeepsTheExistingOnes()
         {
+            string id1 = Preserve("signed 1"), id2 = Preserve("signed 2");
             string folder = Path.Combine(Path.GetTempPath(), "obrilor-" + Guid.NewGuid().ToString("N"));
             Directory.CreateDirectory(folder);
-            File.WriteAllText(Path.Combine(folder, "Registro-1.pdf.p7m"), "local");
+            string file1 = Path.Combine(folder, knos.Cs.Uploaded[id1].Key.FileName), file2 = Path.Combine(folder, knos.Cs.Uploaded[id2].Key.FileName);
+            File.WriteAllText(file1, "local");
             CLSHM_CCT cct = Cct();
             cct.DefaultPath = folder;
             List<int> importati = new List<int>();
             cct.ImportazioneEseguita += docId => importati.Add(docId);
 
-            Assert.True(cct.Importa(new[] { "1", "2", "0" }));
+            // A PdI never sent (0) stops the import with the service's fault.
+            Assert.False(cct.Importa(new[] { id1, id2, "0" }));
 
-            Assert.Equal(new[] { 2 }, importati);
-            Assert.Equal("local", File.ReadAllText(Path.Combine(folder, "Registro-1.pdf.p7m")));
-            Assert.Equal("signed 2", File.ReadAllText(Path.Combine(folder, "Registro-2.pdf.p7m")));
-            Assert.Equal(new[] { "5 Errore: File CCT 0 non disponibile" }, errors);
+            Assert.Equal(new[] { int.Parse(id2) }, importati);
+            Assert.Equal("local", File.ReadAllText(file1));
+            Assert.Equal("signed 2", File.ReadAllText(file2));
+            Assert.Equal(new[] { "6 Errore in Importa: PdI 0 inesistente" }, errors);
         }
     }
 }
