@@ -1,7 +1,8 @@
 // Example: the VB6 caller's part of JalneTec.DrameliaServiceCom against a local stand-in of the credit-information
 // API (JALNETEC_DRAMELIA_URI points the component at it). The stand-in holds a small register of companies, finds
 // those whose name holds the text searched, gives the profile of the subject asked (404 for an unknown one), and
-// refuses a call without its API key.
+// refuses a call without the API key that the example configures (JALNETEC_DRAMELIA_APIKEY), as once with the
+// client's placeholder key.
 // Usage: DrameliaExample.exe [searchText] [subjectId]
 using System;
 using System.Linq;
@@ -35,9 +36,11 @@ class Program
     static void Main(string[] args)
     {
         string text = args.Length > 0 ? args[0] : "rossi";
+        string key = Guid.NewGuid().ToString("N");
         using (var service = new LocalServer(r =>
         {
-            if (string.IsNullOrEmpty(r.Headers["apikey"] ?? r.Query["apikey"])) return Reply.Code(401, "{\"status\":401,\"errorDescription\":\"apikey missing\"}");
+            if ((r.Headers["apikey"] ?? r.Query["apikey"]) != key)
+                return Reply.Json("{\"status\":401,\"errorCode\":\"UNAUTHORIZED\",\"errorDescription\":\"apikey not valid\"}", 401);
             if (r.Key == "POST /drameliaApi/v1/entitySearch/advanced")
             {
                 string search = (string)JObject.Parse(r.Body)["search_string"] ?? "";
@@ -55,11 +58,12 @@ class Program
         }))
         {
             Environment.SetEnvironmentVariable("JALNETEC_DRAMELIA_URI", service.BaseUrl + "/drameliaApi/v1");
+            Environment.SetEnvironmentVariable("JALNETEC_DRAMELIA_APIKEY", key);
             var dramelia = new DrameliaServiceCom();
             Console.WriteLine("Initialize: " + dramelia.Initialize("IT", "AZ1", "Server=127.0.0.1;Database=ALY", "", "user"));
             var found = dramelia.EntitySearch(text, EntitySearchFilterTypeCom.ALL, false);
             Console.WriteLine("Found " + found.CompaniesTotalNumber + " for \"" + text + "\"");
-            foreach (CompanyCom company in found.Companies)
+            foreach (CompanyCom company in found.Companies ?? new CompanyCom[0])
             {
                 Console.WriteLine("  " + company.dati_anagrafici.id_soggetto + " " + company.dati_anagrafici.denominazione + " ATECO " + company.dati_attivita.codice_ateco);
                 foreach (string pec in dramelia.EntityProfile(company.dati_anagrafici.id_soggetto.ToString()).dati_anagrafici.pec.Emails)
@@ -73,6 +77,15 @@ class Program
             catch (Exception ex)
             {
                 Console.WriteLine("Unknown subject: " + ex.Message);
+            }
+            Environment.SetEnvironmentVariable("JALNETEC_DRAMELIA_APIKEY", null);
+            try
+            {
+                dramelia.EntitySearch(text, EntitySearchFilterTypeCom.ALL, false);
+            }
+            catch (Exception ex)
+            {
+                Console.WriteLine("Placeholder key: " + ex.Message);
             }
             dramelia.Terminate();
         }

@@ -41,6 +41,7 @@ namespace Rest.Tests
                 return Reply.Code(404);
             });
             Environment.SetEnvironmentVariable("JALNETEC_DRAMELIA_URI", srv.BaseUrl + "/drameliaApi/v1");
+            Environment.SetEnvironmentVariable("JALNETEC_DRAMELIA_APIKEY", "test-key");
             return srv;
         }
 
@@ -59,7 +60,7 @@ namespace Rest.Tests
                 Assert.Equal("62.01", company.dati_attivita.codice_ateco);
                 Assert.Equal("RM-123", company.dati_attivita.codice_rea);
                 var req = srv.Single("POST /drameliaApi/v1/entitySearch/advanced");
-                Assert.Equal("YOUR_API_KEY", req.Headers["apikey"]);
+                Assert.Equal("test-key", req.Headers["apikey"]);
                 var body = JObject.Parse(req.Body);
                 Assert.Equal("acme", (string)body["search_string"]);
                 Assert.Equal(new[] { "INDIVIDUAL_COMPANY", "COMPANY", "FOREIGN" }, body["subject_type"].Values<string>());
@@ -96,7 +97,7 @@ namespace Rest.Tests
                 Assert.Equal("62.01", profile.dati_attivita.ateco_info.codifica_ateco.codice_ateco);
                 Assert.Equal("J62", profile.dati_attivita.ateco_info.codifica_nace.codice);
                 Assert.Equal("12", profile.dati_economici_dimensionali.numero_dipendenti);
-                Assert.Equal("YOUR_API_KEY", srv.Single("GET /drameliaApi/v1/entityProfile/live").Query["apikey"]);
+                Assert.Equal("test-key", srv.Single("GET /drameliaApi/v1/entityProfile/live").Query["apikey"]);
             }
         }
 

@@ -22,6 +22,9 @@ namespace JalneTec
 
         private const string ApiKey = "YOUR_API_KEY";
 
+        /// <summary>The key sent: JALNETEC_DRAMELIA_APIKEY where set, else ApiKey.</summary>
+        private readonly string apiKey = Environment.GetEnvironmentVariable("JALNETEC_DRAMELIA_APIKEY") ?? ApiKey;
+
 
 
         private const string ApiKeyParam = "apikey";
@@ -60,7 +63,7 @@ namespace JalneTec
 
             // The profile call sends the key as a parameter, while the search sends it as a
             // header.
-            request.AddParameter(ApiKeyParam, ApiKey);
+            request.AddParameter(ApiKeyParam, apiKey);
             request.AddParameter(SubjectId, subjectId);
             var response = DrameliaClient.Execute<EntityProfileResult>(request);
 
@@ -131,7 +134,7 @@ namespace JalneTec
             var request = new RestRequest("entitySearch/advanced", Method.POST);
             request.AddHeader("Content-Type", "application/json; charset=utf-8");
             // The key goes as a header here, unlike the profile call.
-            request.AddHeader(ApiKeyParam, ApiKey);
+            request.AddHeader(ApiKeyParam, apiKey);
             request.RequestFormat = DataFormat.Json;
             var body = Bodytext( searchText, entitySearchFilterType);
             request.AddJsonBody(body);
