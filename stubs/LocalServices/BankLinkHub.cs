@@ -2,8 +2,9 @@
 // Thrift, for its tests (Thrift.Tests) and its example: one TCP listener on 127.0.0.1 per service, on the port that a
 // DORBERIA_config.xml names or a free one. auth gives a token only for its professional and nonce; every other call
 // must carry a token it gave. The registry (anagrafe, served by 056's generated Processor) keeps the professional's
-// profile and the companies created; upload keeps the records of each CBI file sent, informative hands the records not
-// yet acknowledged out in an extraction, and comunicaElaborazione acknowledges an extraction it handed out.
+// profile and the companies created; upload keeps the records of each CBI file sent with the SIA and IBAN of its RH
+// header (" RH" + SIA of 5 + IBAN) and refuses a file without one, informative hands the records of the SIA and IBAN
+// asked, not yet acknowledged, out in an extraction, and comunicaElaborazione acknowledges an extraction it handed out.
 using System;
 using System.Collections.Generic;
 using System.IO;
@@ -118,6 +119,8 @@ namespace LocalServices
         private readonly Dictionary<string, int> _ports = new Dictionary<string, int>();
         private readonly string _dir = Path.Combine(Path.GetTempPath(), "dorberia-" + Guid.NewGuid().ToString("N"));
         private readonly List<com.solradex.informative.Record> _records = new List<com.solradex.informative.Record>();
+        /// <summary>The SIA and IBAN ("SIA IBAN") of the file of each record kept.</summary>
+        private readonly Dictionary<com.solradex.informative.Record, string> _accounts = new Dictionary<com.solradex.informative.Record, string>();
         private readonly Dictionary<string, List<com.solradex.informative.Record>> _extractions = new Dictionary<string, List<com.solradex.informative.Record>>();
 
         /// <param name="configPath">A DORBERIA_config.xml whose ports the services take; null for free ports.</param>
@@ -184,13 +187,23 @@ namespace LocalServices
                     {
                         CheckToken(a.SecurityToken);
                         string[] lines = Encoding.UTF8.GetString(a.File).Split(new[] { "\r\n", "\n" }, StringSplitOptions.RemoveEmptyEntries);
+                        string header = lines.FirstOrDefault(line => line.StartsWith(" RH") && line.Length > 8);
+                        if (header == null)
+                        {
+                            r.ValidationException = new com.solradex.upload.thrift.ValidationException { Message = a.NomeFile + ": manca il record di testa RH" };
+                            return r;
+                        }
                         foreach (string line in lines)
-                            _records.Add(new com.solradex.informative.Record
+                        {
+                            var record = new com.solradex.informative.Record
                             {
                                 Id = (_records.Count + 1).ToString(), IdContesto = a.NomeFile, Progressivo = (_records.Count + 1).ToString("0000"),
                                 Tipo = line.Length >= 3 ? line.Substring(1, 2) : line, Data = DateTime.Today.ToString("yyyyMMdd"),
                                 Record_ = Convert.ToBase64String(Encoding.UTF8.GetBytes(line))
-                            });
+                            };
+                            _records.Add(record);
+                            _accounts[record] = header.Substring(3, 5) + " " + header.Substring(8).Trim();
+                        }
                         r.Success = new List<com.solradex.upload.thrift.Esito> { new com.solradex.upload.thrift.Esito { Msg = lines.Length + " record acquisiti", Count = lines.Length } };
                     }
                     catch (AuthenticationException e) { r.AuthException = e; }
@@ -207,7 +220,7 @@ namespace LocalServices
                             r.GenericError = new com.solradex.upload.thrift.GenericError { Code = "E02", Message = "estrazione " + a.Request.IdEstrazione + " sconosciuta" };
                         else
                         {
-                            records.ForEach(rec => _records.Remove(rec));
+                            records.ForEach(rec => { _records.Remove(rec); _accounts.Remove(rec); });
                             _extractions.Remove(a.Request.IdEstrazione);
                             r.Success = new AckResponse();
                         }
@@ -225,7 +238,8 @@ namespace LocalServices
                     {
                         CheckToken(a.SecurityToken);
                         Intervallo period = a.Request.Intervallo;
-                        List<com.solradex.informative.Record> records = _records.Where(rec => a.Request.Utente.Id == Professionista
+                        var asked = new HashSet<string>(a.Request.Aziende.Azienda.SelectMany(az => az.Conti.Iban.Select(iban => az.Sia + " " + iban)));
+                        List<com.solradex.informative.Record> records = _records.Where(rec => a.Request.Utente.Id == Professionista && asked.Contains(_accounts[rec])
                             && string.CompareOrdinal(rec.Data, period.DataDa) >= 0 && string.CompareOrdinal(rec.Data, period.DataA) <= 0).ToList();
                         string id = "EX-" + (_extractions.Count + 1);
                         _extractions[id] = records;
