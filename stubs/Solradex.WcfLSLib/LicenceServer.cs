@@ -74,7 +74,7 @@ namespace Solradex.WcfLSLib
 
         public Uri ServiceAddress { get; private set; }
 
-        /// <summary>Number of probes for the licence service received so far.</summary>
+        /// <summary>Number of probes naming the licence service contract received so far.</summary>
         public int ProbesReceived { get { return _probes; } }
 
         private void Respond()
@@ -94,9 +94,12 @@ namespace Solradex.WcfLSLib
                 {
                     var probe = XDocument.Parse(Encoding.UTF8.GetString(data).TrimStart('\uFEFF'));
                     var body = probe.Descendants(XName.Get("Probe", Discovery)).FirstOrDefault();
-                    if (body == null || !AsksForService(body))
+                    var types = body == null ? null : body.Element(XName.Get("Types", Discovery));
+                    bool named = types != null && NamesService(types);
+                    if (body == null || !named && !string.IsNullOrWhiteSpace(types?.Value))
                         continue;
-                    Interlocked.Increment(ref _probes);
+                    if (named)
+                        Interlocked.Increment(ref _probes);
                     string messageId = probe.Descendants(XName.Get("MessageID", Addressing)).First().Value;
                     byte[] reply = Encoding.UTF8.GetBytes(ProbeMatches(messageId));
                     _udp.Send(reply, reply.Length, from);
@@ -108,12 +111,9 @@ namespace Solradex.WcfLSLib
             }
         }
 
-        /// <summary>True when the probe names no type, or names the licence service contract.</summary>
-        private static bool AsksForService(XElement probe)
+        /// <summary>True when the probe's types name the licence service contract (a probe naming no type is answered too).</summary>
+        private static bool NamesService(XElement types)
         {
-            var types = probe.Element(XName.Get("Types", Discovery));
-            if (types == null || string.IsNullOrWhiteSpace(types.Value))
-                return true;
             foreach (var qname in types.Value.Split(new[] { ' ', '\t', '\r', '\n' }, StringSplitOptions.RemoveEmptyEntries))
             {
                 string ns, name;
