@@ -1,14 +1,10 @@
-// Example for 121_SolraDexAlyanteTSIDclient: does the VB6 caller's part, VerifyStatus, with the enterprise bus stand-in
-// (stubs/LocalServices/TsBusService.cs) started where the library's SolraDexAlyanteTSIDclient.dll.config points
-// (ProductionBusAddress, 127.0.0.1:8084). VerifyStatus first reads the licence database (SQL Server, not here), then
-// encrypts the message with the product's AES key, which the sources hold only as a placeholder: the example shows
-// where each step stops.
+// Example for 121_SolraDexAlyanteTSIDclient: does the VB6 caller's part, VerifyStatus. The bus addresses come from the
+// example's copy of SolraDexAlyanteTSIDclient.dll.config (this machine, 127.0.0.1:8084). VerifyStatus first reads the
+// licence database (SQL Server, not here), then encrypts the message with the product's AES key, which the sources hold
+// only as a placeholder: the example shows where each step stops, before any bus is called.
 // Usage: TsidExample.exe [email] [userCode] [sqlConnectionString]
 using System;
-using System.ServiceModel;
-using LocalServices;
 using SolraDex.Alyante.TSIDclient;
-using TSSProdEnterpriseBusRef = SolraDex.Alyante.TSIDclient.TSSProdEnterpriseBusRef;
 
 static class Program
 {
@@ -19,25 +15,21 @@ static class Program
         string cs = args.Length > 2 ? args[2] : "Data Source=127.0.0.1;Initial Catalog=ALYANTE;User ID=sa;Password=sa;Connect Timeout=5";
         string address = Singleton<Env>.Instance.Configuration.ProductionBusAddress;
         Console.WriteLine("Bus (SolraDexAlyanteTSIDclient.dll.config): " + address);
-        var bus = new TsBusService();
-        using (new SoapHost(bus, typeof(TSSProdEnterpriseBusRef.ITsInterface), new BasicHttpBinding(), new Uri(address)))
+        VerifyStatusOutcome outcome = new TSIDclient().VerifyStatus(email, userCode, "", cs);
+        Console.WriteLine(outcome == null ? "VerifyStatus: no outcome (licence database not reachable)"
+                                          : "VerifyStatus: " + outcome.Status.Code + " " + outcome.Status.Description);
+        // The bus step of VerifyStatus, for the user asked, as it runs once the database has answered (here with no licence).
+        var head = new VerifyStatusMsgHeadBuilder();
+        head.SetMessage(email, "EXAMPLE");
+        try
         {
-            VerifyStatusOutcome outcome = new TSIDclient().VerifyStatus(email, userCode, "", cs);
-            Console.WriteLine(outcome == null ? "VerifyStatus: no outcome (licence database not reachable)"
-                                              : "VerifyStatus: " + outcome.Status.Code + " " + outcome.Status.Description);
-            // The bus step of VerifyStatus, for the user asked, as it runs once the database has answered.
-            var head = new VerifyStatusMsgHeadBuilder();
-            head.SetMessage(email, "EXAMPLE");
-            try
-            {
-                TsBusMessageSender<VerifyStatusBody, VerifyStatusOutcome>.Send(head.Head, new VerifyStatusBody(), "pwd");
-            }
-            catch (Exception ex)
-            {
-                Console.WriteLine("Bus message for " + email + ": " + ex.Message + (ex.InnerException == null ? "" : " (" + ex.InnerException.Message + ")"));
-            }
-            Console.WriteLine("Calls received by the bus: " + bus.Calls);
-            return outcome == null ? 1 : 0;
+            var body = new VerifyStatusBody("Jalvotro Enterprise/Alyante", VerifyStatusApplicationEnviron.enm_installType.OnPremises, "", "", "");
+            TsBusMessageSender<VerifyStatusBody, VerifyStatusOutcome>.Send(head.Head, body, "pwd");
         }
+        catch (Exception ex)
+        {
+            Console.WriteLine("Bus message for " + email + ": " + ex.Message + (ex.InnerException == null ? "" : " (" + ex.InnerException.Message + ")"));
+        }
+        return outcome == null ? 1 : 0;
     }
 }
