@@ -30,10 +30,8 @@ namespace SolraDex.Alyante.TSIDclient
             try
             {
                 string serializedHead = Serializer<MessageHead>.Serialize(head);
-                string gryptedHead = BusSecurityClass.Encrypt(serializedHead);
 
                 string serializedBody = Serializer<Tbody>.Serialize(body);
-                string gryptedBody = BusSecurityClass.Encrypt(serializedBody);
 
                 string headWithPwd = serializedHead + pwd;
 
@@ -41,6 +39,9 @@ namespace SolraDex.Alyante.TSIDclient
 
                 Singleton<Log4netAdapter>.Instance.Debug("Sending HEAD+MAC: " + serializedHead + MACHeader);
                 Singleton<Log4netAdapter>.Instance.Debug("Sending BODY: " + serializedBody);
+
+                string gryptedHead = BusSecurityClass.Encrypt(serializedHead);
+                string gryptedBody = BusSecurityClass.Encrypt(serializedBody);
 
                 string encryptedResponse = null;
 

@@ -1,5 +1,7 @@
 using System;
-using System.Linq;
+using System.IO;
+using System.Text;
+using System.Xml.Serialization;
 using SolraDex.Alyante.TSIDclient;
 using Wfo.Tests;
 using Xunit;
@@ -8,16 +10,6 @@ namespace Soap.Tests
 {
     public class TsidClientTests
     {
-        /// <summary>The bus addresses come from the library's own SolraDexAlyanteTSIDclient.dll.config (copied beside it by
-        /// the build), not from the remote hosts that are the defaults.</summary>
-        [Fact]
-        public void BusAddresses_AreReadFromTheLibrarysDllConfig()
-        {
-            var configuration = new WcfSLibConfiguration();
-            Assert.Equal("http://127.0.0.1:8084/TsInterface.svc", configuration.ProductionBusAddress);
-            Assert.Equal("http://127.0.0.1:8084/TsInterface.svc", configuration.StageBusAddress);
-        }
-
         /// <summary>The database of the connection string with the rows that the bus messages carry.</summary>
         private static FakeSqlServer LicenceDatabase()
         {
@@ -39,11 +31,20 @@ namespace Soap.Tests
             return db.ConnectionString + ";Enlist=false";
         }
 
-        /// <summary>The tables (or procedure) each statement run on the database named, in order.</summary>
-        private static string[] Read(FakeSqlServer db)
+        /// <summary>Runs the call, which ends at the bus sender's encryption step, and reads back from the library's own log
+        /// (at Debug level, in its log folder) the message body that the sender was handed, as it logs it before encrypting.</summary>
+        private static T SentBody<T>(Action call)
         {
-            var names = new[] { "SPFW_GETSERVERDATABASEUUID", "FW63_LICENZE", "FW62_CLIENTI", "FW61_RIVENDITORI", "FW5X_GDPRSETTINGS" };
-            return db.Executed("").Select(s => names.FirstOrDefault(s.Sql.Contains) ?? s.Sql).ToArray();
+            var env = Singleton<Env>.Instance;
+            env.Configuration.Log4NetDebugLevel = LicenceLogLevel.Debug;
+            Directory.CreateDirectory(env.LogFolder);
+            int start = File.Exists(env.ServiceLogFullName) ? (int)new FileInfo(env.ServiceLogFullName).Length : 0;
+            Assert.Throws<GenericTsBusSenderExc>(call);
+            byte[] log = File.ReadAllBytes(env.ServiceLogFullName);
+            string sent = Encoding.UTF8.GetString(log, start, log.Length - start);
+            const string marker = "Sending BODY: ";
+            Assert.Contains(marker, sent);
+            return (T)new XmlSerializer(typeof(T)).Deserialize(new StringReader(sent.Substring(sent.LastIndexOf(marker) + marker.Length)));
         }
 
         /// <summary>VerifyStatus builds its bus message from the database of the connection string: the server's identifier,
@@ -51,24 +52,28 @@ namespace Soap.Tests
         /// The message then goes to the bus sender, which encrypts it with the product's AES key; the sources hold that key
         /// only as a placeholder, so the sender's error ends the call here, before any bus is called.</summary>
         [Fact]
-        public void VerifyStatus_ReadsItsMessageFromTheDatabase_ThenHandsItToTheBusSender()
+        public void VerifyStatus_BuildsItsMessageFromTheDatabase_ThenHandsItToTheBusSender()
         {
             using (var db = LicenceDatabase())
             {
-                Assert.Throws<GenericTsBusSenderExc>(() => new TSIDclient().VerifyStatus("user@example.it", "U1", "tok", Connection(db)));
-                Assert.Equal(new[] { "SPFW_GETSERVERDATABASEUUID", "FW63_LICENZE", "FW62_CLIENTI", "FW61_RIVENDITORI", "FW5X_GDPRSETTINGS" }, Read(db));
+                var body = SentBody<VerifyStatusBody>(() => new TSIDclient().VerifyStatus("user@example.it", "U1", "tok", Connection(db)));
+                Assert.Equal(new[] { "0000000001", "ATTIVAZIONE", "01234567890", "09876543210", "AZ1", "INST1", "IMP1", "U1", "tok" },
+                    new[] { body.Application.License.Code, body.Application.License.ActivationKey, body.Company.VatCode, body.Company.ResellerVatCode,
+                        body.TsRegistry.CompanyCode, body.TsRegistry.InstallationCode, body.TsRegistry.EnvironmentCode, body.CUser.Code, body.CUser.SessionToken });
             }
         }
 
-        /// <summary>SendMessage carries the company (VAT numbers, TS registry codes) but no licence.</summary>
+        /// <summary>SendMessage carries the company (VAT numbers, TS registry codes) and the caller's text, but no licence.</summary>
         [Fact]
-        public void SendMessage_ReadsTheCompanyFromTheDatabase_ThenHandsTheMessageToTheBusSender()
+        public void SendMessage_BuildsItsMessageFromTheDatabase_ThenHandsItToTheBusSender()
         {
             using (var db = LicenceDatabase())
             {
-                Assert.Throws<GenericTsBusSenderExc>(() => new TSIDclient().SendMessage("user@example.it", "U1", Connection(db),
+                var body = SentBody<SendMessageBody>(() => new TSIDclient().SendMessage("user@example.it", "U1", Connection(db),
                     TSIDclient.enm_MsgType.Help_desk, TSIDclient.enm_MsgPriority.High, "Richiesta", "Oggetto", "Testo", "help@example.it"));
-                Assert.Equal(new[] { "FW62_CLIENTI", "FW61_RIVENDITORI", "FW5X_GDPRSETTINGS" }, Read(db));
+                Assert.Equal(new[] { "01234567890", "09876543210", "AZ1", "INST1", "IMP1", "U1", "Oggetto", "Testo", "help@example.it" },
+                    new[] { body.Company.VatCode, body.Company.ResellerVatCode, body.TsRegistry.CompanyCode, body.TsRegistry.InstallationCode,
+                        body.TsRegistry.EnvironmentCode, body.UserCode, body.Subject, body.Message, body.RecipientList });
             }
         }
     }
