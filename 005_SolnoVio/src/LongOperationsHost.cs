@@ -1,6 +1,6 @@
 using System;
 using System.Configuration;
-using System.Threading.Tasks;
+using System.Threading;
 using SolraDex.AlyCE.Common.Authentication;
 using SolraDex.AlyCE.LongOperationEngine;
 using WebApi.Shared;
@@ -16,6 +16,7 @@ namespace SolnoVio
   internal static class LongOperationsHost
   {
     private static volatile bool _started;
+    private static Timer _checks;
 
     internal static void Start()
     {
@@ -25,22 +26,34 @@ namespace SolnoVio
         HostLog.Info("Long operations engine not started: no LongOperations_UserName setting");
         return;
       }
-      // On its own thread: the web host does not wait for the database.
-      Task.Run(() =>
+      // On a timer of its own: the web host does not wait for the database.
+      _checks = new Timer(_ => Check(userName));
+      _checks.Change(0, Timeout.Infinite);
+    }
+
+    /// <summary>
+    /// Starts the engine; once it runs, repeats its checks at each of its rounds. The engine's timer
+    /// thread throws a refusal or a database error of a later round where nothing catches it:
+    /// under App.config's legacyUnhandledExceptionPolicy that ends the round only and is reported
+    /// nowhere, so the same checks here log it.
+    /// </summary>
+    private static void Check(string userName)
+    {
+      try
       {
-        try
-        {
-          StartEngine(userName);
-        }
-        catch (Exception ex)
-        {
-          HostLog.Error("Long operations engine not started: " + ex.Message, ex);
-        }
-      });
+        StartEngine(userName);
+      }
+      catch (Exception ex)
+      {
+        HostLog.Error((_started ? "Long operations engine round skipped: " : "Long operations engine not started: ") + ex.Message, ex);
+      }
+      if (_started)
+        _checks.Change(30000, Timeout.Infinite); // the engine's round
     }
 
     internal static void Stop()
     {
+      _checks?.Dispose();
       if (_started)
         Manager.Current.StopManager();
     }
@@ -60,13 +73,14 @@ namespace SolnoVio
       SessionProviderManager.Current.CreateSession(new UserAccount { UserName = userName }, configuration);
       try
       {
-        // The engine's timer checks the licence and the version at each round and throws a refusal
-        // on its thread, which ends the process: the same checks run here first, so that a refusal
-        // leaves the engine stopped and the host serving.
+        // The engine's timer checks the licence and the version at each round: the same checks run
+        // here first, so that a refusal at the start leaves the engine stopped and the host serving.
         var license = LicenseChecker.CheckLicense(LicenseChecker.AlyanteEnterpriseCodeLicense);
         if (license != null && !license.IsValid)
           throw new InvalidLicenseException(string.Format("license '{0}' not valid", LicenseChecker.AlyanteEnterpriseCodeLicense));
         VersionChecker.CheckVersion();
+        if (_started)
+          return;
         Manager.Current.StartManager();
         _started = true;
         HostLog.Info(string.Format("Long operations engine started as '{0}'", userName));

@@ -59,14 +59,19 @@ namespace Web.Tests
             throw new TimeoutException("not logged: " + text + "\n" + content);
         }
 
-        [Fact]
-        public void Refused_licence_leaves_the_host_serving_and_the_engine_stopped()
+        /// <summary>A licence row whose activation key does not verify.</summary>
+        private void AnswerInvalidLicence()
         {
-            // A licence row whose activation key does not verify.
             _db.Answer("FW63_LICENZE", new object[] { "R0:Int32", "R1", "R2", "R3:DateTime" },
                 new object[] { 0, "0000000001", "NON-VALIDA", new DateTime(2020, 1, 1) },
                 new object[] { 1, "01234567890", null, null },
                 new object[] { 2, "RSSMRA80A01H501U", null, null });
+        }
+
+        [Fact]
+        public void Refused_licence_leaves_the_host_serving_and_the_engine_stopped()
+        {
+            AnswerInvalidLicence();
             _host.Start();
 
             var log = WaitForLog("Long operations engine not started: license '5070' not valid");
@@ -78,12 +83,19 @@ namespace Web.Tests
         }
 
         [Fact]
-        public void Engine_starts_when_the_licence_and_the_minimum_version_are_not_refused()
+        public void Engine_starts_when_not_refused_and_a_later_refusal_skips_its_rounds_with_the_host_serving()
         {
             _host.Start();
 
             WaitForLog("Long operations engine started as 'mario'");
             Assert.Contains(_db.Executed("FW95_SETTINGS"), s => s.Sql.Contains("FNFW_INUPGRADE"));
+            Assert.Equal(HttpStatusCode.OK, _host.Send(HttpMethod.Get, "/api/nancy/").StatusCode);
+
+            // The licence row turns invalid: the engine's next round (5 s after its start) refuses it
+            // on its timer thread, and the host's own check at the next round logs it.
+            AnswerInvalidLicence();
+            var log = WaitForLog("Long operations engine round skipped: license '5070' not valid");
+            Assert.Contains("ERROR|SolraDex.Alyante|LicenseChecker.CheckLicense: license '5070' not valid", log);
             Assert.Equal(HttpStatusCode.OK, _host.Send(HttpMethod.Get, "/api/nancy/").StatusCode);
         }
     }
