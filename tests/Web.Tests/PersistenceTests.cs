@@ -1,9 +1,9 @@
 using System;
 using System.IO;
+using System.Linq;
 using System.Net;
 using System.Net.Http;
 using Newtonsoft.Json.Linq;
-using SolnoVio.Core.Authentication.Infrastructure.DataBase;
 using SolraDex.AlyCE.IO.Environments;
 using Xunit;
 
@@ -30,18 +30,31 @@ namespace Web.Tests
         }
 
         [Fact]
-        public void Storage_load_answers_true_when_it_failed()
+        public void Host_save_keeps_what_the_configurator_changed_meanwhile_and_its_own_fields()
         {
-            var folder = Path.Combine(Path.GetTempPath(), "auth-" + Guid.NewGuid().ToString("n"));
-            var storage = new FileAuthStorage(folder, folder);
-            Assert.True(storage.LoadData());
+            using (var host = new SolnoVioHost().Start())
+            {
+                var removed = host.PublishEnvironment("ditta8", "Ditta 8", "");
+                var edited = host.PublishEnvironment("ditta9", "Ditta 9", "");
+                // The host adds an environment and loads the store again: ditta8 and ditta9 as well.
+                Assert.Equal(HttpStatusCode.Created, host.AsAdmin(HttpMethod.Post, "/api/auth/environments", "environment_dto",
+                    "{\"scope\":\"prova\",\"description\":\"Prova\",\"istest\":true,\"connectionstring\":\"Server=127.0.0.1;Database=PROVA;User ID=sa;Password=pw\"}").StatusCode);
 
-            Directory.CreateDirectory(folder);
-            foreach (var file in Directory.GetFiles(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Authentication", "master")))
-                File.Copy(file, Path.Combine(folder, Path.GetFileName(file)));
-            Assert.False(storage.LoadData());
-            Assert.Equal("webapi_admin", Assert.Single(storage.Environments).Scope);
-            Directory.Delete(folder, true);
+                // The configurator removes ditta8 and edits ditta9; then the host saves for a new user.
+                var repository = new EnvironmentFactory().CreateRepository(Path.Combine(host.Folder, EnvironmentFactory.EnvironmentsFileName));
+                Assert.True(repository.Delete(removed));
+                var model = (EnvironmentModel)repository.Read(edited);
+                model.Description = "Ditta 9 bis";
+                Assert.True(repository.Publish(model));
+                Assert.Equal(HttpStatusCode.Created, host.AsAdmin(HttpMethod.Post, "/api/auth/users", "user_dto", "{\"name\":\"other\",\"password_hash\":\"pw\"}").StatusCode);
+
+                Assert.Equal(3, repository.ReadAll(true).Cast<IEnvironmentModel>().Count());
+                Assert.Null(repository.Read(removed));
+                Assert.Equal("Ditta 9 bis", repository.Read(edited).Description);
+                var prova = JArray.Parse(host.AsAdmin(HttpMethod.Get, "/api/auth/environments?ignoreuser=true&q=all").Text()).Single(e => (string)e["scope"] == "prova");
+                Assert.True((bool)prova["istest"]);
+                Assert.Equal("PROVA", (string)prova["databasename"]);
+            }
         }
 
         [Fact]

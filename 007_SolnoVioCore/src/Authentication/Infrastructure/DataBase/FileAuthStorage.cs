@@ -167,12 +167,19 @@ namespace SolnoVio.Core.Authentication.Infrastructure.DataBase.Environments
     /// <summary>
     /// The host's environments: environment 1 (the administration scope, for internal use) and the
     /// environments of the IO.Environments repository, whose new ids start at 2. Saving publishes
-    /// the new and changed environments there and removes those marked as removed.
+    /// the environments that changed since the last load and removes those marked as removed, so
+    /// that what the configurator changed in the repository meanwhile stays.
     /// </summary>
     public class EnvironmentsFile
     {
         private const int AdminEnvironmentId = 1;
         private readonly IEnvironmentRepository _repository;
+
+        /// <summary>
+        /// The environments as last loaded or published, by id: what a save compares with, and the
+        /// host's own fields (istest, timestamp, ...) that the repository does not hold.
+        /// </summary>
+        private Dictionary<int, string> _known = new Dictionary<int, string>();
 
         /// <param name="folder">The folder of environments.ini; null: the repository's own (the application folder).</param>
         public EnvironmentsFile(string folder)
@@ -185,39 +192,53 @@ namespace SolnoVio.Core.Authentication.Infrastructure.DataBase.Environments
             return new AuthEnv { Id = AdminEnvironmentId, Scope = "webapi_admin", Description = "Amministrazione WebApi" };
         }
 
+        private static string DatabaseName(string connectionString)
+        {
+            try
+            {
+                return new SqlConnectionStringBuilder(connectionString).InitialCatalog;
+            }
+            catch (ArgumentException)
+            {
+                return string.Empty;
+            }
+        }
+
         public IList<AuthEnv> Load()
         {
             var environments = new List<AuthEnv> { AdminEnvironment() };
-            environments.AddRange(_repository.ReadAll(false).OfType<IEnvironmentModel>().Select(e => new AuthEnv
+            foreach (var e in _repository.ReadAll(false).OfType<IEnvironmentModel>())
             {
-                Id = e.Id,
-                Scope = e.Scope,
-                Description = e.Description,
-                ConnectionString = e.ConnectionString,
-                DatabaseName = e.Database,
-                IsProduction = e.IsProduction
-            }));
+                string known;
+                var env = _known.TryGetValue(e.Id, out known) ? JsonConvert.DeserializeObject<AuthEnv>(known) : new AuthEnv();
+                env.Id = e.Id;
+                env.Scope = e.Scope;
+                env.Description = e.Description;
+                env.ConnectionString = e.ConnectionString;
+                env.DatabaseName = DatabaseName(e.ConnectionString);
+                env.IsProduction = e.IsProduction;
+                environments.Add(env);
+            }
+            _known = environments.ToDictionary(e => e.Id, e => e.ToJson());
             return environments;
         }
 
         public void Save(IEnumerable<AuthEnv> environments)
         {
-            var stored = _repository.ReadAll(false).OfType<IEnvironmentModel>().ToList();
             foreach (var env in environments.Where(e => e.Id != AdminEnvironmentId))
             {
-                var record = stored.FirstOrDefault(e => e.Id == env.Id);
                 if (env.MarkToRemoved)
                 {
-                    if (record != null && !_repository.Delete(env.Id))
-                        throw new InvalidOperationException(string.Format("Environment {0} not removed", env.Id));
+                    _repository.Delete(env.Id);
                     continue;
                 }
-                if (record != null && record.Scope == env.Scope && record.Description == env.Description
-                    && record.ConnectionString == env.ConnectionString && record.IsProduction == env.IsProduction)
+                string known;
+                var loaded = _known.TryGetValue(env.Id, out known);
+                if (loaded && known == env.ToJson())
                     continue;
                 var model = new EnvironmentModel
                 {
-                    Id = record == null ? 0 : env.Id,
+                    Id = loaded ? env.Id : 0,
                     Scope = env.Scope,
                     Description = env.Description,
                     IsProduction = env.IsProduction,
@@ -225,6 +246,7 @@ namespace SolnoVio.Core.Authentication.Infrastructure.DataBase.Environments
                 };
                 if (!_repository.Publish(model))
                     throw new InvalidOperationException(string.Format("Environment '{0}' not saved", env.Scope));
+                _known[model.Id] = env.ToJson();
             }
         }
     }
