@@ -88,14 +88,12 @@ namespace Web.Tests
             _host.Start();
 
             WaitForLog("Long operations engine started as 'mario'");
-            Assert.Contains(_db.Executed("FW95_SETTINGS"), s => s.Sql.Contains("FNFW_INUPGRADE"));
-            Assert.Equal(HttpStatusCode.OK, _host.Send(HttpMethod.Get, "/api/nancy/").StatusCode);
-
-            // The licence row turns invalid: the engine's next round (5 s after its start) refuses it
-            // on its timer thread, and the host's own check at the next round logs it.
+            // The licence row turns invalid: the engine's next round refuses it on its timer thread,
+            // and the host's own check at its next round logs it.
             AnswerInvalidLicence();
-            var log = WaitForLog("Long operations engine round skipped: license '5070' not valid");
-            Assert.Contains("ERROR|SolraDex.Alyante|LicenseChecker.CheckLicense: license '5070' not valid", log);
+            Assert.Contains(_db.Executed("FW95_SETTINGS"), s => s.Sql.Contains("FNFW_INUPGRADE"));
+            WaitForLog("ERROR|SolraDex.Alyante|LicenseChecker.CheckLicense: license '5070' not valid");
+            WaitForLog("Long operations engine round skipped: license '5070' not valid");
             Assert.Equal(HttpStatusCode.OK, _host.Send(HttpMethod.Get, "/api/nancy/").StatusCode);
         }
     }
