@@ -295,18 +295,20 @@ Partial Public Class MainForm
     Private Sub loadInterceptorSettings()
         fileConfInt = pathInterceptor & "\" & nomefileconfInt
         fileConnInt = pathInterceptor & "\" & nomefileconnInt
-        bolFileConfMissInt = Not File.Exists(fileConfInt)
+        bolFileConfMissInt = False
         bolErrLetturaXMLConfInt = False
 
-        confInt = New Configurazione
-        If Not bolFileConfMissInt Then
-            Try
-                confInt = New DALConfigurazione().Load()
-            Catch ex As Exception
-                bolErrLetturaXMLConfInt = True
-                confInt = New Configurazione
-            End Try
-        End If
+        ' The configuration is found as the DAL reads it (Interceptor\ under the working folder, which
+        ' 030 uses too): File.Exists misses it under MONO_IOMAP, where opening it succeeds.
+        Try
+            confInt = New DALConfigurazione().Load()
+        Catch ex As Exception When TypeOf ex Is FileNotFoundException OrElse TypeOf ex Is DirectoryNotFoundException
+            bolFileConfMissInt = True
+            confInt = New Configurazione
+        Catch ex As Exception
+            bolErrLetturaXMLConfInt = True
+            confInt = New Configurazione
+        End Try
         Try
             connInt = New DALConnessioni().Load()
         Catch ex As Exception
