@@ -43,6 +43,33 @@ Public Class MonitorConsoleTests
     End Sub
 
     <Fact>
+    Public Sub TheInterceptorGridListsTheRulesOfTheInterceptorConfiguration()
+        ' The console, as the Interceptor (030), reads Interceptor\InterceptorConfig.xml in the working folder
+        ' (the tests run under MONO_IOMAP=all, as the console does).
+        Dim logs As String = Monitor.TempFolder()
+        Dim previous As String = Environment.CurrentDirectory
+        Dim conf As New SolraDex.Interceptor.PropertyCodes.Configurazione
+        conf.ElencoControllori.Add(New SolraDex.Interceptor.PropertyCodes.Controllore With {.Descrizione = "Fatture fornitori"})
+        Directory.CreateDirectory(logs & "Interceptor")
+        Using w As New StreamWriter(logs & "Interceptor/InterceptorConfig.xml")
+            Call New Xml.Serialization.XmlSerializer(conf.GetType()).Serialize(w, conf)
+        End Using
+        Environment.CurrentDirectory = logs
+        Try
+            Using db As New FakeSqlServer()
+                Monitor.WriteServiceConfig(db, Settings(logs), "DITTA1")
+                Using frm As MainForm = OpenConsole()
+                    Dim grid = Monitor.Find(Of DataGridView)(frm, "grdElencoControllori")
+                    Assert.Equal({"Fatture fornitori"}, grid.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(0).Value)).ToArray())
+                End Using
+            End Using
+        Finally
+            Environment.CurrentDirectory = previous
+        End Try
+        Directory.Delete(logs, True)
+    End Sub
+
+    <Fact>
     Public Sub AddTestsTheDatabaseAndApplySavesItInTheServicesLayout()
         Dim logs As String = Monitor.TempFolder()
         Dim messages As New List(Of String)
@@ -130,10 +157,14 @@ Public Class MonitorConsoleTests
                 Dim app As Object = Activator.CreateInstance(GetType(MainForm).Assembly.GetType("JalvotroMonitorEvent.My.MyApplication", True), True)
                 app.GetType().GetProperty("MainForm", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).SetValue(app, frm)
                 Dim args As New Microsoft.VisualBasic.ApplicationServices.UnhandledExceptionEventArgs(True, clickError)
+                ' Any other error ends the program, unreported.
+                Dim other As New Microsoft.VisualBasic.ApplicationServices.UnhandledExceptionEventArgs(True, New NotImplementedException())
                 Using Monitor.AnswerMessageBoxes(messages)
                     Monitor.Call(app, "MyApplication_UnhandledException", app, args)
+                    Monitor.Call(app, "MyApplication_UnhandledException", app, other)
                 End Using
                 Assert.False(args.ExitApplication)
+                Assert.True(other.ExitApplication)
                 Assert.Equal("TabInterceptor", tabs.SelectedTab.Name)
             End Using
         End Using
