@@ -150,10 +150,16 @@ namespace QUARINIA
                 strClasseDS = DS.ClasseDAL;
                 if (strClasseDS != "")
                 {
-                    // A .NET type name is tried first, then a ProgID. If neither resolves,
-                    // CreateObject throws.
-                    Type t = System.Type.GetType(strClasseDS);
-                    strClasseDAL = (IServiceBusDal)(t != null ? Activator.CreateInstance(t) : Interaction.CreateObject(strClasseDS));
+                    // A ProgID is tried first, then a .NET type name. If neither resolves,
+                    // CreateInstance receives null and throws.
+                    try
+                    {
+                        strClasseDAL = (IServiceBusDal)Interaction.CreateObject(strClasseDS);
+                    }
+                    catch (Exception)
+                    {
+                        strClasseDAL = (IServiceBusDal)Activator.CreateInstance(System.Type.GetType(strClasseDS));
+                    }
                 }
                 if (strClasseDAL != null)
                 {
