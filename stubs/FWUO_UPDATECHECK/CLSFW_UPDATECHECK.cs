@@ -2,7 +2,8 @@
 // Jalvotro services (051, 052) ask at start whether the ERP is being updated. It is handed nothing: it asks
 // the ERP databases of the service that creates it (the ConnectionString0, 1, ... of its settings, password
 // encrypted as the services keep it) whether an upgrade is running (dbo.FNFW_INUPGRADE(), as the services
-// and 125 ask it). A database that can't be reached counts as not updating.
+// and 125 ask it). An error (a database that can't be reached, a wrong password) reaches the caller, as the
+// COM server's error does.
 using System;
 using System.Configuration;
 using System.Linq;
@@ -40,9 +41,6 @@ namespace FWUO_UPDATECHECK
                     {
                         return true;
                     }
-                }
-                catch (Exception)
-                {
                 }
                 finally
                 {
