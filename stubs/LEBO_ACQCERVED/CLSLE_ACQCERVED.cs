@@ -6,12 +6,15 @@
 //                                                                         ("ACQCERVED" purchase, "DWLCERVED" download)
 //   LE02_RICHIESTE (LE02_TICKET, LE02_DITTA_CG18, LE02_STATO, LE02_FILE, LE02_IDGRUPPO)  the report requests
 //   LE03_INDICATORI (LE03_IDGRUPPO, LE03_CODICE, LE03_VALORE)              the indicators read from a report
-// The provider's services can't be had here: the stand-in answers as when the provider does not answer.
-// Requests waiting to be bought are read and reported as not sent (an error naming them), the state of a
-// requested report is Errore and nothing is downloaded; the database side (requests, report file, indicators
-// of a report's XML) is done on the connection.
+// The provider's services can't be had here: the stand-in plays its part from the requests. A request sent
+// to buy is kept (the provider's side, for the life of the process) and recorded on its row as sent; the
+// state of a sent request is Pronto, of a ticket never sent Errore; the download of a sent request writes
+// into FilePath its report as a PDF (0) or as the XML of its indicators (1), built from the request
+// (company, ticket). The database side (requests, report file, indicators of a report's XML) is done on the
+// connection.
 using System;
 using System.Collections.Generic;
+using System.IO;
 using System.Linq;
 using System.Runtime.InteropServices;
 using System.Xml.Linq;
@@ -39,8 +42,17 @@ namespace LEBO_ACQCERVED
         /// <summary>ValutaStatoRichiesta's answer when the provider gives no state (038's enumStati.Errore).</summary>
         private const int StatoErrore = 0;
 
+        /// <summary>ValutaStatoRichiesta's answer for a report that is ready (038's enumStati.Pronto).</summary>
+        private const int StatoPronto = 3;
+
+        /// <summary>The state of a request sent to the provider, waiting for its report (the one 038 downloads).</summary>
+        private const int StatoInviata = 2;
+
         /// <summary>The state of a request whose report has been downloaded.</summary>
         private const int StatoScaricato = 4;
+
+        /// <summary>The requests sent to the provider (company, ticket): the provider's side.</summary>
+        private static readonly HashSet<Tuple<int, string>> Inviate = new HashSet<Tuple<int, string>>();
 
         public object gcon_connect { get; set; }
 
@@ -107,15 +119,19 @@ namespace LEBO_ACQCERVED
             return Colonna(Esegui("SELECT LE02_TICKET FROM LE02_RICHIESTE WHERE LE02_DITTA_CG18 = ? AND LE02_STATO = ? ORDER BY LE02_TICKET", DittaCorrente, stato), "LE02_TICKET");
         }
 
-        /// <summary>Sends the current company's requests in the state to the provider: here none can be sent.</summary>
+        /// <summary>Sends the current company's requests in the state to the provider and records them as sent.</summary>
         public void VerificaRichiesteAcquistoPerStato(int stato)
         {
-            var richieste = Richieste(stato);
-            if (richieste.Count > 0)
+            foreach (var ticket in Richieste(stato).Select(Convert.ToString))
             {
-                throw new COMException(string.Format("Fornitore non raggiungibile: {0} richieste della ditta {1} non inviate ({2})",
-                    richieste.Count, DittaCorrente, string.Join(", ", richieste)));
+                lock (Inviate) Inviate.Add(Tuple.Create(DittaCorrente, ticket));
+                Esegui("UPDATE LE02_RICHIESTE SET LE02_STATO = ? WHERE LE02_TICKET = ? AND LE02_DITTA_CG18 = ?", StatoInviata, ticket, DittaCorrente);
             }
+        }
+
+        private bool Inviata(string ticket)
+        {
+            lock (Inviate) return Inviate.Contains(Tuple.Create(DittaCorrente, ticket));
         }
 
         /// <summary>The tickets of the current company's requests in the state (bought, waiting for their report).</summary>
@@ -124,16 +140,29 @@ namespace LEBO_ACQCERVED
             ListaRapporti = new CLSLE_LISTA(Richieste(stato));
         }
 
-        /// <summary>The provider's state of the request: it does not answer here.</summary>
+        /// <summary>The provider's state of the current company's request: Pronto once sent, else Errore.</summary>
         public int ValutaStatoRichiesta(string ticket)
         {
-            return StatoErrore;
+            return Inviata(ticket) ? StatoPronto : StatoErrore;
         }
 
-        /// <summary>Downloads the report (0 PDF, 1 XML) into FilePath: the provider does not answer here.</summary>
+        /// <summary>Downloads the report of a sent request (0 PDF, 1 XML) into FilePath as ticket.pdf or ticket.xml.</summary>
         public bool DownloadProdotto(string ticket, int modo)
         {
-            return false;
+            if (!Inviata(ticket))
+            {
+                return false;
+            }
+            var file = FilePath + ticket + (modo == 0 ? ".pdf" : ".xml");
+            if (modo == 0)
+            {
+                File.WriteAllBytes(file, MGUO_STDOCUMENTI.CLSMG_STDOCUMENTI.Pdf(new[] { "Rapporto " + ticket, "Ditta: " + DittaCorrente }));
+            }
+            else
+            {
+                new XElement("Rapporto", new XElement("Ditta", DittaCorrente), new XElement("Ticket", ticket)).Save(file);
+            }
+            return true;
         }
 
         /// <summary>Records the downloaded report on the request; the answer is the request's indicator group.</summary>

@@ -69,8 +69,8 @@ namespace MGUO_STDOCUMENTI
             }));
         }
 
-        /// <summary>A one-page A4 PDF with the lines of text in Helvetica.</summary>
-        private static byte[] Pdf(string[] lines)
+        /// <summary>A one-page A4 PDF with the lines of text in Helvetica (also the LEBO_ACQCERVED stand-in's reports).</summary>
+        public static byte[] Pdf(string[] lines)
         {
             var content = new StringBuilder("BT /F1 14 Tf 56 780 Td 18 TL");
             foreach (var line in lines)

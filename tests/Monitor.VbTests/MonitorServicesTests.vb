@@ -92,31 +92,50 @@ Public Class MonitorServicesTests
                Monitor.Setting("drameliaLastExec", "") & Monitor.Setting("drameliaLog", logs)
     End Function
 
+    Private Shared Sub AnswerRequests(ByVal db As FakeSqlServer, ByVal company As Integer, ByVal state As Integer, ParamArray tickets As String())
+        Dim rows As New List(Of Object()) From {New Object() {"LE02_TICKET"}}
+        rows.AddRange(tickets.Select(Function(t) New Object() {t}))
+        db.Answer("FROM LE02_RICHIESTE", Function(s) CInt(s("p0")) = company AndAlso CInt(s("p1")) = state, rows.ToArray())
+    End Sub
+
     <Fact>
-    Public Sub DrameliaServiceReadsTheRequestsOfTheEnrolledCompanies()
+    Public Sub DrameliaServiceBuysAndDownloadsTheRequestsOfTheEnrolledCompanies()
         Dim logs As String = Monitor.TempFolder()
-        Using db As New FakeSqlServer()
-            AnswerDrameliaTables(db)
-            db.Answer("FROM LE01_AZIENDESERVIZI", New Object() {"LE01_DITTA_CG18:Int32"}, New Object() {5})
-            db.Answer("FROM LE02_RICHIESTE", New Object() {"LE02_TICKET"}, New Object() {"T1"}, New Object() {"T2"})
-            Monitor.WriteServiceConfig(db, DrameliaSettings(logs), "DITTA1")
-            Using service As New ServiceDomain("DrameliaService.exe", "DrameliaService.DrameliaService", "JalvotroMonitorEventService.exe.config")
-                service.Start()
-                service.Call("TimeChecker", Nothing, Nothing)
-                service.Stop()
+        Dim previous As String = Environment.CurrentDirectory
+        ' The provider's reports are written into the stand-in's FilePath: the working folder.
+        Environment.CurrentDirectory = logs
+        Try
+            Using db As New FakeSqlServer()
+                AnswerDrameliaTables(db)
+                db.Answer("FROM LE01_AZIENDESERVIZI", New Object() {"LE01_DITTA_CG18:Int32"}, New Object() {1}, New Object() {2})
+                ' Waiting to be bought (state 3): T1 of company 1, T2 of company 2. Bought (state 2): the same, and
+                ' T9 of company 1, which was never sent.
+                AnswerRequests(db, 1, 3, "T1")
+                AnswerRequests(db, 2, 3, "T2")
+                AnswerRequests(db, 1, 2, "T1", "T9")
+                AnswerRequests(db, 2, 2, "T2")
+                db.Answer("OUTPUT INSERTED.LE02_IDGRUPPO", Function(s) CStr(s("p2")) = "T1", New Object() {"LE02_IDGRUPPO:Int32"}, New Object() {11})
+                db.Answer("OUTPUT INSERTED.LE02_IDGRUPPO", Function(s) CStr(s("p2")) = "T2", New Object() {"LE02_IDGRUPPO:Int32"}, New Object() {12})
+                Monitor.WriteServiceConfig(db, DrameliaSettings(logs), "DITTA1")
+                Using service As New ServiceDomain("DrameliaService.exe", "DrameliaService.DrameliaService", "JalvotroMonitorEventService.exe.config")
+                    service.Start()
+                    ' The one-minute tick, run now: the purchase pass, then the download pass.
+                    service.Call("TimeChecker", Nothing, Nothing)
+                    service.Stop()
+                End Using
+                Assert.Equal({"2 T1 1", "2 T2 2"}, db.Executed("UPDATE LE02_RICHIESTE SET LE02_STATO = @p0 WHERE").Select(Function(s) s("p0") & " " & s("p1") & " " & s("p2")).ToArray())
+                Assert.Equal({"T1 T1.pdf", "T2 T2.pdf"}, db.Executed("OUTPUT INSERTED.LE02_IDGRUPPO").Select(Function(s) s("p2") & " " & s("p1")).ToArray())
+                Assert.Equal({"11 Ditta 1", "11 Ticket T1", "12 Ditta 2", "12 Ticket T2"}, db.Executed("INSERT INTO LE03_INDICATORI").Select(Function(s) s("p0") & " " & s("p1") & " " & s("p2")).ToArray())
             End Using
-            Assert.Equal({"ACQCERVED", "DWLCERVED"}, db.Executed("FROM LE01_AZIENDESERVIZI").Select(Function(s) CStr(s("p0"))).ToArray())
-            ' The requests of company 5 to buy (state 3), then the bought ones (state 2).
-            Dim richieste As FakeSqlServer.Statement() = db.Executed("FROM LE02_RICHIESTE")
-            Assert.Equal({5, 5}, richieste.Select(Function(s) CInt(s("p0"))).ToArray())
-            Assert.Equal({3, 2}, richieste.Select(Function(s) CInt(s("p1"))).ToArray())
-        End Using
+            Assert.StartsWith("%PDF", File.ReadAllText(logs & "T2.pdf"))
+            Assert.False(File.Exists(logs & "T9.pdf"))
+        Finally
+            Environment.CurrentDirectory = previous
+        End Try
         Dim log As String = File.ReadAllText(logs & "LogDramelia_" & Today() & ".txt")
-        Assert.Contains("DITTA1: Si è verificato un errore in VerificaAcquistoProdottiPerStato: Fornitore non raggiungibile: 2 richieste della ditta 5 non inviate (T1, T2)", log)
-        ' The two bought requests are listed; the provider gives no state, so none is downloaded.
-        Assert.DoesNotContain("non attivo", log)
-        Assert.DoesNotContain("Non ci sono prodotti da scaricare", log)
-        Assert.DoesNotContain("Download del prodotto", log)
+        Assert.Contains("DITTA1: Numero indicatori associati al prodotto = 2", log)
+        Assert.DoesNotContain("T9", log)
+        Assert.DoesNotContain("errore", log)
         Directory.Delete(logs, True)
     End Sub
 

@@ -1,8 +1,9 @@
 // Test helper: a small SQL Server stand-in on 127.0.0.1 that speaks the part of the TDS protocol the
 // SqlClient of the framework uses (pre-login without encryption, SQL login, SQL batches and
 // sp_executesql calls), so the parts' own SqlConnection code runs as it does against SQL Server.
-// Each statement is answered with the latest table whose key its text contains (no result when none
-// does) and recorded with its parameters, so that a test can check what the code read and wrote.
+// Each statement is answered with the latest table whose key its text contains and whose condition on
+// its parameters, where one is given, it meets (no result when none does), and recorded with its
+// parameters, so that a test can check what the code read and wrote.
 using System;
 using System.Collections.Generic;
 using System.IO;
@@ -30,6 +31,7 @@ namespace Wfo.Tests
             public Type[] Types;
             public List<object[]> Rows = new List<object[]>();
             public string Error;
+            public Func<Statement, bool> When;
         }
 
         private static readonly byte[] Collation = { 0x09, 0x04, 0xD0, 0x00, 0x34 };
@@ -58,7 +60,10 @@ namespace Wfo.Tests
         /// The answer to statements whose text contains key (the latest answer given first): the first row names the columns
         /// ("NAME:Type", the type a System type name, String when left out), the others are the values.
         /// </summary>
-        public void Answer(string key, params object[][] rows)
+        public void Answer(string key, params object[][] rows) => Answer(key, null, rows);
+
+        /// <summary>As above, for the statements that also meet the condition when (on their parameters).</summary>
+        public void Answer(string key, Func<Statement, bool> when, params object[][] rows)
         {
             var columns = rows[0].Cast<string>().ToArray();
             var table = new Table
@@ -66,6 +71,7 @@ namespace Wfo.Tests
                 Key = key,
                 Names = columns.Select(c => c.Split(':')[0]).ToArray(),
                 Types = columns.Select(c => Type.GetType("System." + (c.Contains(":") ? c.Split(':')[1] : "String"), true)).ToArray(),
+                When = when,
             };
             table.Rows.AddRange(rows.Skip(1));
             lock (_tables) _tables.Insert(0, table);
@@ -253,7 +259,7 @@ namespace Wfo.Tests
         {
             lock (_statements) _statements.Add(statement);
             Table table;
-            lock (_tables) table = _tables.FirstOrDefault(t => statement.Sql.IndexOf(t.Key, StringComparison.OrdinalIgnoreCase) >= 0);
+            lock (_tables) table = _tables.FirstOrDefault(t => statement.Sql.IndexOf(t.Key, StringComparison.OrdinalIgnoreCase) >= 0 && (t.When == null || t.When(statement)));
             var w = new Writer();
             long count = 0;
             ushort status = 0x0010;
