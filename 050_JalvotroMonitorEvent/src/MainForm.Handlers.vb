@@ -14,6 +14,9 @@ Partial Public Class MainForm
 #Region "Form"
 
     Private Sub MainForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        ' The console works in its own folder, which it shares with the Interceptor (030): Interceptor\ is
+        ' kept there (settings, Log\), and the Interceptor's DAL and forms read it from the working folder.
+        Environment.CurrentDirectory = basepath
         ' The start types are the combo's data, so SelectedItem and SelectedValue are StartType values.
         ComboBox1.DataSource = [Enum].GetValues(GetType(StartType))
 
@@ -298,8 +301,8 @@ Partial Public Class MainForm
         bolFileConfMissInt = False
         bolErrLetturaXMLConfInt = False
 
-        ' The configuration is found as the DAL reads it (Interceptor\ under the working folder, which
-        ' 030 uses too): File.Exists misses it under MONO_IOMAP, where opening it succeeds.
+        ' The configuration is found missing as the DAL reads it: File.Exists misses it under MONO_IOMAP,
+        ' where opening it succeeds.
         Try
             confInt = New DALConfigurazione().Load()
         Catch ex As Exception When TypeOf ex Is FileNotFoundException OrElse TypeOf ex Is DirectoryNotFoundException

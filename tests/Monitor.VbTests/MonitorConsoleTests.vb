@@ -44,14 +44,15 @@ Public Class MonitorConsoleTests
 
     <Fact>
     Public Sub TheInterceptorGridListsTheRulesOfTheInterceptorConfiguration()
-        ' The console, as the Interceptor (030), reads Interceptor\InterceptorConfig.xml in the working folder
-        ' (the tests run under MONO_IOMAP=all, as the console does).
+        ' The Interceptor's configuration in the console's folder (the tests run under MONO_IOMAP=all, as the
+        ' console does); the console is started from another folder.
         Dim logs As String = Monitor.TempFolder()
         Dim previous As String = Environment.CurrentDirectory
+        Dim configFile As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Interceptor", "InterceptorConfig.xml")
         Dim conf As New SolraDex.Interceptor.PropertyCodes.Configurazione
         conf.ElencoControllori.Add(New SolraDex.Interceptor.PropertyCodes.Controllore With {.Descrizione = "Fatture fornitori"})
-        Directory.CreateDirectory(logs & "Interceptor")
-        Using w As New StreamWriter(logs & "Interceptor/InterceptorConfig.xml")
+        Directory.CreateDirectory(Path.GetDirectoryName(configFile))
+        Using w As New StreamWriter(configFile)
             Call New Xml.Serialization.XmlSerializer(conf.GetType()).Serialize(w, conf)
         End Using
         Environment.CurrentDirectory = logs
@@ -65,6 +66,7 @@ Public Class MonitorConsoleTests
             End Using
         Finally
             Environment.CurrentDirectory = previous
+            File.Delete(configFile)
         End Try
         Directory.Delete(logs, True)
     End Sub
