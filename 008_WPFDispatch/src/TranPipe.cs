@@ -805,6 +805,7 @@ namespace WPF_Dispatch
                                                                 }
 
                                                             }
+                                                            reader.Close();
                                                         }
                                                     }
                                                     catch (Exception ex)

@@ -255,7 +255,14 @@ namespace Dispatcher.Tests
         }
 
         [Fact]
-        public void StartCommand_TakesTheSessionOfItsTokenFromThePortalCache()
+        public void StartCommands_TakeTheSessionOfTheirTokensFromThePortalCache()
+        {
+            // Two clients in a row: the pipes share one connection to the cache.
+            StartWithTheSessionOfANewToken();
+            StartWithTheSessionOfANewToken();
+        }
+
+        private void StartWithTheSessionOfANewToken()
         {
             var token = "token-" + Guid.NewGuid().ToString("N");
             string key;
