@@ -29,7 +29,8 @@ namespace QuaveVan
             Global.BaseUri = new[] { new Uri(_configuration.BaseUri) };
             Global.WebsocketUri = new Uri($"ws://{_configuration.ServerIp}:{_configuration.ServerPort}/");
             Global.LoadBalancerServer.GetRemoteServer().Loaddati();
-            Global.LoadBalancerServer.Start();
+            // Off the caller's context (the dispatcher's window): the web host's wait must not come back to it.
+            Task.Run(() => Global.LoadBalancerServer.Start()).Wait();
             var period = Math.Max(1, Global.ClientPollTimer);
             _clientPoll = new Timer(OnClientPoll, null, period, period);
         }

@@ -24,8 +24,11 @@ namespace Dispatcher.Tests
         {
         }
 
-        /// <summary>Started by another program of its folder that runs the dispatcher (DispatcherExitHarness.exe).</summary>
-        protected DispatcherProcess(string program)
+        /// <summary>
+        /// Started by another program of its folder that runs the dispatcher (DispatcherExitHarness.exe);
+        /// with load balancing, 008 starts the master (009) with the master's settings under VBRPath.
+        /// </summary>
+        protected DispatcherProcess(string program, bool loadBalancing = false)
         {
             Master = new FakeDispatcher(new Dictionary<string, string>());
             Folder = Path.Combine(Path.GetTempPath(), "dispatcher-008-" + Guid.NewGuid().ToString("N"));
@@ -39,6 +42,9 @@ namespace Dispatcher.Tests
             config["serverPORT"] = SocketPort;
             config["localPORT"] = Net.FreePort();
             config["UriHttpMasterTp"] = Master.BaseUri;
+            config["EnableLoadBalacing"] = loadBalancing;
+            Directory.CreateDirectory(Path.Combine(Folder, "config"));
+            File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "vbr", "config", "settings.json"), Path.Combine(Folder, "config", "settings.json"));
             File.WriteAllText(Path.Combine(Folder, "config.test"), config.ToString());
 
             // The program reads the dispatcher's application settings (TraceRouteHost).
@@ -354,6 +360,52 @@ namespace Dispatcher.Tests
             Assert.ThrowsAny<Exception>(() => _dispatcher.Admin("getconfig"));
             using (var client = new System.Net.Sockets.TcpClient())
                 Assert.ThrowsAny<Exception>(() => client.Connect("127.0.0.1", _dispatcher.SocketPort));
+        }
+    }
+
+    /// <summary>008 in load-balancing mode (the master's web routes on its web address), through its Program.Main.</summary>
+    public sealed class DispatcherLoadBalancingProcess : DispatcherProcess
+    {
+        public DispatcherLoadBalancingProcess() : base("DispatcherExitHarness.exe", true)
+        {
+        }
+    }
+
+    /// <summary>008 in load-balancing mode: its window answers and File -> Exit ends it.</summary>
+    public class DispatcherLoadBalancingTests : IClassFixture<DispatcherLoadBalancingProcess>
+    {
+        private readonly DispatcherLoadBalancingProcess _dispatcher;
+
+        public DispatcherLoadBalancingTests(DispatcherLoadBalancingProcess dispatcher)
+        {
+            _dispatcher = dispatcher;
+        }
+
+        [Fact]
+        public void FileExit_StopsTheDispatcherThatStartedTheMaster()
+        {
+            // The master's routes and the dispatcher's commands answer on its web address; its client socket is localPORT.
+            Assert.Contains("Servers", _dispatcher.Http.GetStringAsync(_dispatcher.BaseUri + "master/admin?getremoteserverlist").Result);
+            var port = (int)JObject.Parse(_dispatcher.Admin("getconfig"))["localPORT"];
+            Func<bool> listening = () =>
+            {
+                try
+                {
+                    using (var client = new System.Net.Sockets.TcpClient()) client.Connect("127.0.0.1", port);
+                    return true;
+                }
+                catch (System.Net.Sockets.SocketException)
+                {
+                    return false;
+                }
+            };
+            Assert.True(listening());
+
+            // The harness chooses Exit through the window's message loop.
+            _dispatcher.Process.StandardInput.WriteLine("exit");
+            var deadline = DateTime.Now.AddSeconds(30);
+            while (listening() && DateTime.Now < deadline) Thread.Sleep(200);
+            Assert.False(listening(), "File -> Exit did not stop the dispatcher");
         }
     }
 }

@@ -70,7 +70,8 @@ namespace Dispatcher.Tests
         }
     }
 
-    [CollectionDefinition("Master")]
+    /// <summary>After the other tests: its master keeps port 9001, which 008 in load-balancing mode takes too.</summary>
+    [CollectionDefinition("Master", DisableParallelization = true)]
     public class MasterCollection : ICollectionFixture<VbrPathFixture>
     {
     }
@@ -84,17 +85,7 @@ namespace Dispatcher.Tests
             // 009 listens for the servers on port 9001.
             SocketPort = 9001;
             Server = new LoadBalanceServer(new LbConfiguration { ServerIp = "127.0.0.1", ServerPort = SocketPort, BaseUri = HttpBase });
-            // Without the test's synchronization context, which would wait for the listeners' loops to end.
-            var context = SynchronizationContext.Current;
-            SynchronizationContext.SetSynchronizationContext(null);
-            try
-            {
-                Server.StartLoadBalancer();
-            }
-            finally
-            {
-                SynchronizationContext.SetSynchronizationContext(context);
-            }
+            Server.StartLoadBalancer();
             Http = new HttpClient(new HttpClientHandler { AllowAutoRedirect = false }) { Timeout = TimeSpan.FromSeconds(10) };
             // The web host comes up on a thread of its own.
             for (int i = 0; i < 100; i++)
