@@ -264,11 +264,19 @@ namespace Dispatcher.Tests
         public void StartCommands_TakeTheSessionOfTheirTokensFromThePortalCache()
         {
             // Two clients in a row: the pipes share one connection to the cache.
-            StartWithTheSessionOfANewToken();
+            var first = StartWithTheSessionOfANewToken();
+            // The first client has left: the one RDP session is freed for the next.
+            var deadline = DateTime.Now.AddSeconds(20);
+            while (Rdp(first).Count > 0 && DateTime.Now < deadline) Thread.Sleep(200);
             StartWithTheSessionOfANewToken();
         }
 
-        private void StartWithTheSessionOfANewToken()
+        private JArray Rdp(string session)
+        {
+            return (JArray)JObject.Parse(_dispatcher.Admin("getrdp=" + session))["rdp"];
+        }
+
+        private string StartWithTheSessionOfANewToken()
         {
             var token = "token-" + Guid.NewGuid().ToString("N");
             string key;
@@ -298,8 +306,10 @@ namespace Dispatcher.Tests
                 var deadline = DateTime.Now.AddSeconds(20);
                 while (!File.Exists(file) && DateTime.Now < deadline) Thread.Sleep(200);
                 Assert.Equal(xml, File.ReadAllText(file));
-                // The RDP session is now bound to the client's session.
-                Assert.Single((JArray)JObject.Parse(_dispatcher.Admin("getrdp=" + session))["rdp"]);
+                // The RDP session is then bound to the client's session.
+                while (Rdp(session).Count == 0 && DateTime.Now < deadline) Thread.Sleep(200);
+                Assert.Single(Rdp(session));
+                return session;
             }
         }
     }
