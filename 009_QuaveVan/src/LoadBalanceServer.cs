@@ -30,7 +30,16 @@ namespace QuaveVan
             Global.WebsocketUri = new Uri($"ws://{_configuration.ServerIp}:{_configuration.ServerPort}/");
             Global.LoadBalancerServer.GetRemoteServer().Loaddati();
             // Off the caller's context (the dispatcher's window): the web host's wait must not come back to it.
-            Task.Run(() => Global.LoadBalancerServer.Start()).Wait();
+            var context = SynchronizationContext.Current;
+            SynchronizationContext.SetSynchronizationContext(null);
+            try
+            {
+                Global.LoadBalancerServer.Start();
+            }
+            finally
+            {
+                SynchronizationContext.SetSynchronizationContext(context);
+            }
             var period = Math.Max(1, Global.ClientPollTimer);
             _clientPoll = new Timer(OnClientPoll, null, period, period);
         }

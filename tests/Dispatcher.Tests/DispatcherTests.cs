@@ -221,8 +221,11 @@ namespace Dispatcher.Tests
                 Assert.True(received.TryTake(out first, 20000));
                 Assert.Contains("dispatcher_pipe_ready", first);
             }
-            // The listener reported this dispatcher as Normal when it started.
-            Assert.Contains(_dispatcher.Master.Requests, r => r.StartsWith("POST /master/admin/slavestatus", StringComparison.Ordinal) && r.Contains("status=Normal"));
+            // The listener reported this dispatcher as Normal when it started (on a thread of its own).
+            Func<string, bool> normal = r => r.StartsWith("POST /master/admin/slavestatus", StringComparison.Ordinal) && r.Contains("status=Normal");
+            var deadline = DateTime.Now.AddSeconds(20);
+            while (!_dispatcher.Master.Requests.Any(normal) && DateTime.Now < deadline) Thread.Sleep(200);
+            Assert.Contains(_dispatcher.Master.Requests, r => normal(r));
         }
     }
 

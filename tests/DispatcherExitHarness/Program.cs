@@ -16,7 +16,9 @@ internal static class DispatcherExitHarness
         new Thread(() =>
         {
             Console.ReadLine();
-            var form = Application.OpenForms.Cast<Form>().Single(f => f.GetType().Name == "Form1");
+            // The web server may answer before the window is shown.
+            Form form;
+            while ((form = Application.OpenForms.Cast<Form>().SingleOrDefault(f => f.GetType().Name == "Form1")) == null) Thread.Sleep(100);
             var exit = (ToolStripMenuItem)form.GetType().GetField("exitToolStripMenuItem", BindingFlags.Instance | BindingFlags.NonPublic).GetValue(form);
             form.BeginInvoke((Action)exit.PerformClick);
         }) { IsBackground = true }.Start();
