@@ -193,6 +193,7 @@ namespace LocalServices
                             r.ValidationException = new com.solradex.upload.thrift.ValidationException { Message = a.NomeFile + ": manca il record di testa RH" };
                             return r;
                         }
+                        string account = header.Substring(3, 5) + " " + header.Substring(8).Trim();
                         foreach (string line in lines)
                         {
                             var record = new com.solradex.informative.Record
@@ -202,7 +203,7 @@ namespace LocalServices
                                 Record_ = Convert.ToBase64String(Encoding.UTF8.GetBytes(line))
                             };
                             _records.Add(record);
-                            _accounts[record] = header.Substring(3, 5) + " " + header.Substring(8).Trim();
+                            _accounts[record] = account;
                         }
                         r.Success = new List<com.solradex.upload.thrift.Esito> { new com.solradex.upload.thrift.Esito { Msg = lines.Length + " record acquisiti", Count = lines.Length } };
                     }
