@@ -122,6 +122,7 @@ namespace LocalServices
         /// <summary>The SIA and IBAN ("SIA IBAN") of the file of each record kept.</summary>
         private readonly Dictionary<com.solradex.informative.Record, string> _accounts = new Dictionary<com.solradex.informative.Record, string>();
         private readonly Dictionary<string, List<com.solradex.informative.Record>> _extractions = new Dictionary<string, List<com.solradex.informative.Record>>();
+        private int _lastRecord, _lastExtraction; // the last ids given (the counts shrink on an acknowledgement)
 
         /// <param name="configPath">A DORBERIA_config.xml whose ports the services take; null for free ports.</param>
         public BankLinkHub(string professionista, string nonce, string configPath = null)
@@ -198,7 +199,7 @@ namespace LocalServices
                         {
                             var record = new com.solradex.informative.Record
                             {
-                                Id = (_records.Count + 1).ToString(), IdContesto = a.NomeFile, Progressivo = (_records.Count + 1).ToString("0000"),
+                                Id = (++_lastRecord).ToString(), IdContesto = a.NomeFile, Progressivo = _lastRecord.ToString("0000"),
                                 Tipo = line.Length >= 3 ? line.Substring(1, 2) : line, Data = DateTime.Today.ToString("yyyyMMdd"),
                                 Record_ = Convert.ToBase64String(Encoding.UTF8.GetBytes(line))
                             };
@@ -242,7 +243,7 @@ namespace LocalServices
                         var asked = new HashSet<string>(a.Request.Aziende.Azienda.SelectMany(az => az.Conti.Iban.Select(iban => az.Sia + " " + iban)));
                         List<com.solradex.informative.Record> records = _records.Where(rec => a.Request.Utente.Id == Professionista && asked.Contains(_accounts[rec])
                             && string.CompareOrdinal(rec.Data, period.DataDa) >= 0 && string.CompareOrdinal(rec.Data, period.DataA) <= 0).ToList();
-                        string id = "EX-" + (_extractions.Count + 1);
+                        string id = "EX-" + (++_lastExtraction);
                         _extractions[id] = records;
                         r.Success = new DownloadResponse
                         {
