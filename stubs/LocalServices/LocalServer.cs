@@ -1,6 +1,7 @@
 // Stand-in plumbing (not a product): an HttpListener on 127.0.0.1 (a free port, or the one given) that records
 // each request and answers it through the handler of the stand-in or test that starts it. Linked by the REST
-// tests (Rest.Tests) and the examples of 012, 013, 014, 015, 018, 042, 059, 062, 063, 064.
+// tests (Rest.Tests, Wms.Tests) and the examples of 012, 013, 014, 015, 018, 042, 059, 062, 063, 064 and, through
+// WmsService.cs, 175.
 using System;
 using System.Collections.Generic;
 using System.Collections.Specialized;

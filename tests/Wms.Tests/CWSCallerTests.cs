@@ -1,5 +1,7 @@
 using System;
 using System.IO;
+using System.Linq;
+using LocalServices;
 using Newtonsoft.Json.Linq;
 using PELTEVIK;
 using PELTEVIK.Models.ComInteropDTO;
@@ -9,7 +11,7 @@ namespace Wms.Tests
 {
     public class CWSCallerTests : IDisposable
     {
-        private readonly FakeWms _wms = new FakeWms();
+        private readonly WmsService _wms = new WmsService("ENV1", "user", "pwd");
         private readonly CWSCaller _caller = new CWSCaller();
 
         public CWSCallerTests()
@@ -23,107 +25,93 @@ namespace Wms.Tests
             _wms.Dispose();
         }
 
-        private JObject Posted(string path)
-        {
-            var r = _wms.Next();
-            Assert.Equal("POST", r.Method);
-            Assert.Equal(path, r.Url);
-            Assert.Equal("ENV1", r.Headers["Authorization-Scope"]);
-            Assert.Equal("Basic dXNlcjpwd2Q=", r.Headers["Authorization"]);
-            return JObject.Parse(r.Body);
-        }
-
         [Fact]
-        public void ProcessHeaderIsImportedThenConfirmed()
+        public void ProcessHeaderBodyAndConfirmAreImported()
         {
             var header = new ProcessHeader { Company = 7, MasterKey = "MK1", WMSProcessCode = "PICK" };
             _caller.InsertProcessIni(header);
-            var body = Posted("/api/v1/ENV1/LO/ProcessCH/Import?user=admin&company=7");
-            Assert.Contains("MK1", body["ImportList"][0].ToString());
-            _caller.InsertProcessConfirm(header);
-            Assert.Contains("MK1", Posted("/api/v1/ENV1/LO/ProcessCH/Import?user=admin&company=7").ToString());
-            Assert.Equal(0, _caller.ErrorCode);
-        }
-
-        [Fact]
-        public void ProcessBodyRowsAreImported()
-        {
             var body = new ProcessBody();
             body.Add(new ProcessRow { ProcessMasterKey = "MK1", Company = 7, Row = 1, Masterpart = "ART", Quantity1 = 2 });
             _caller.InsertProcessBody(body);
-            Assert.Contains("ART", Posted("/api/v1/ENV1/LO/ProcessDetailCH/Import?user=admin&company=7").ToString());
+            Assert.Equal(0, (int)_wms.Processes["7/MK1"]["IndState"]);
+            _caller.InsertProcessConfirm(header);
             Assert.Equal(0, _caller.ErrorCode);
+            Assert.Equal(1, (int)_wms.Processes["7/MK1"]["IndState"]);
+            Assert.Equal("ART", (string)_wms.Processes["7/MK1"]["Rows"].Single()["PartLo66"]);
         }
 
         [Fact]
-        public void ProductionOperationAndStockAvailabilityArePosted()
+        public void StockAvailabilityAnswersTheProductionProgressSent()
         {
             int code = 0; string msg = "";
             var op = new ProductionOperation();
-            op.Add(new ProductionOperationRow());
+            op.Add(new ProductionOperationRow { company = 7, part = "ART", qty1 = 3, typeop = "CAR", warehouse = "W1" });
             _caller.InsertProductionOperation(op, ref code, ref msg);
-            Posted("/api/v1/ENV1/LO/WhOperationCH/phaseprogress?user=admin&company=7");
-            Assert.Equal(0, code);
+            Assert.Equal(3, (double)_wms.Progress.Single()["qty1"]);
 
-            _wms.Reply = "{\"data\":[{\"part\":\"ART\",\"qty\":3}]}";
             var stock = new StockAvailability();
-            stock.Add(new StockAvailabilityRow { part = "ART" });
-            string answer = _caller.InsertStockAvailability(stock, ref code, ref msg);
-            Assert.Contains("ART", Posted("/api/v1/ENV1/LO/WhOperationCH/getstockavailability?user=admin&company=7").ToString());
-            Assert.Equal(_wms.Reply, answer);
+            stock.Add(new StockAvailabilityRow { company = 7, part = "ART", qty1 = 2 });
+            var item = JObject.Parse(_caller.InsertStockAvailability(stock, ref code, ref msg))["stockItems"][0];
+            Assert.Equal(3, (double)item["wmsQty1"]);
+            Assert.Equal(0, code);
         }
 
         [Fact]
-        public void TagDetailAndVoidableCallsArePosted()
+        public void TagDetailIsSentAndAProcessIsVoidableUntilVoided()
         {
             _caller.SendTagDetailSN(new TagDetailSN { company_Cg18 = 7, typeCode = "SN", code = "S001" });
-            Assert.Contains("S001", Posted("/api/v1/ENV1/LO/TagDetailCO/Import?user=admin&company=7").ToString());
+            Assert.True(_wms.Tags.ContainsKey("7/SN/S001"));
 
-            _caller.ProcessVoidable("MK1");
-            Assert.Equal("MK1", (string)Posted("/api/v1/ENV1/LO/ProcessCH/processvoidable?company=7&user=admin")["masterKey"]);
-
-            _wms.Reply = "{\"voidable\": 1}";
+            _caller.InsertProcessIni(new ProcessHeader { Company = 7, MasterKey = "MK1", WMSProcessCode = "PICK" });
             int voidable = 0;
             _caller.CheckProcessVoidable("MK1", ref voidable);
-            Posted("/api/v1/ENV1/LO/ProcessCH/checkprocessvoidable?company=7&user=admin");
             Assert.Equal(1, voidable);
+            _caller.ProcessVoidable("MK1");
+            _caller.CheckProcessVoidable("MK1", ref voidable);
+            Assert.Equal(0, voidable);
+            Assert.Equal(0, _caller.ErrorCode);
+
+            // a master key never sent: the answer has no voidable, which keeps its value
+            voidable = 5;
+            _caller.CheckProcessVoidable("MK9", ref voidable);
+            Assert.Equal(5, voidable);
+            Assert.Equal(400, _caller.ErrorCode);
         }
 
         [Fact]
         public void SearchesMapTheDataItems()
         {
             string err = null;
-            _wms.Reply = "{\"data\":[{\"description\":\"Prelievo\",\"indEv\":1,\"indMode\":2,\"indOpass\":0,\"indState\":1,\"processtype\":\"PK\"}]}";
             var types = (ProcessTypeCHSearchResultItem[])_caller.ProcessTypeCHSearch(ref err);
-            Posted("/api/v1/ENV1/LO/ProcessTypeCH/search?user=admin&company=7");
-            Assert.Equal("PK", types[0].processtype);
-            Assert.Equal(2, types[0].indMode);
+            Assert.Equal(_wms.ProcessTypes.Select(t => (string)t["processtype"]), types.Select(t => t.processtype));
+            Assert.Equal((int)_wms.ProcessTypes[1]["indMode"], types[1].indMode);
 
-            _wms.Reply = "{\"data\":[{\"description\":\"Baia 1\",\"location\":\"B1\"}]}";
+            // the caller's filter: locations (flgIsloc 1) of any usage but 8 and 9
             var locations = (LocationWHSearchResultItem[])_caller.LocationWHSearch(ref err);
-            Assert.Contains("usageLo11", Posted("/api/v1/ENV1/LO/locationWH/search?user=admin&company=7").ToString());
-            Assert.Equal("B1", locations[0].location);
+            Assert.Equal(new[] { "A01" }, locations.Select(l => l.location));
 
-            _wms.Reply = "{\"data\":[{\"description\":\"Carico\",\"indOptype\":3,\"whopertype\":\"LD\"}]}";
             var opers = (WHOperTypeCHSearchResultItem[])_caller.WHOperTypeSearch(ref err);
-            Posted("/api/v1/ENV1/LO/WhOperTypeCH/search?user=admin");
-            Assert.Equal("LD", opers[0].whopertype);
+            Assert.Equal((string)_wms.OperationTypes[0]["whopertype"], opers[0].whopertype);
             Assert.Null(err);
         }
 
         [Fact]
-        public void ErrorAnswersSetTheErrorInfo()
+        public void AWrongPasswordOrEnvironmentIsRefused()
         {
-            _wms.Status = 500;
-            _caller.InsertProcessIni(new ProcessHeader { MasterKey = "MK1" });
-            Assert.Equal(200, _caller.ErrorCode);
-            Assert.NotEqual("", _caller.ErrorMessage);
+            var wrong = new CWSCaller();
+            wrong.Initialize(7, "ENV1", _wms.BaseUrl, "user", "bad");
+            wrong.InsertProcessIni(new ProcessHeader { Company = 7, MasterKey = "MK1", WMSProcessCode = "PICK" });
+            Assert.Equal(200, wrong.ErrorCode);
+            Assert.Contains("401", wrong.ErrorMessage);
+            Assert.Empty(_wms.Processes);
+            Assert.ThrowsAny<Exception>(() => wrong.ProcessVoidable("MK1"));
 
+            wrong.Initialize(7, "ENV2", _wms.BaseUrl, "user", "pwd");
             string err = null;
-            Assert.Empty((ProcessTypeCHSearchResultItem[])_caller.ProcessTypeCHSearch(ref err));
-            Assert.Equal(400, _caller.ErrorCode);
-            Assert.Equal(_caller.ErrorMessage, err);
-            Assert.ThrowsAny<Exception>(() => _caller.ProcessVoidable("MK1"));
+            Assert.Empty((ProcessTypeCHSearchResultItem[])wrong.ProcessTypeCHSearch(ref err));
+            Assert.Equal(400, wrong.ErrorCode);
+            Assert.Contains("403", err);
+            wrong.Terminate();
         }
 
         [Fact]

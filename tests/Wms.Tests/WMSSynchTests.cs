@@ -1,4 +1,5 @@
 using System.Collections.Generic;
+using LocalServices;
 using Newtonsoft.Json.Linq;
 using SolraDex.LogisticaNext.Services.LO_CommonData.DTO.Import;
 using WMSSynch;
@@ -17,32 +18,32 @@ namespace Wms.Tests
         [Fact]
         public void RoundLoadsEveryPlugAndGoesOnWhenTheErpIsUnreachable()
         {
-            using (var wms = new FakeWms())
+            using (var wms = new LocalServer(r => Reply.Json("{\"ResultList\":[]}")))
             {
-                var engine = new SynchEngine(Settings(wms.BaseUrl));
+                var engine = new SynchEngine(Settings(wms.BaseUrl + "/"));
                 var plugs = engine.LoadPlugs();
                 Assert.Equal(19, plugs.Count);
                 Assert.Equal("/api/v1/ENV1/LO/PartCO/import?user=admin", plugs[12].GetSendQueryString("ENV1", "admin"));
                 Assert.Equal(19, engine.RunRound());
-                Assert.Equal(0, wms.Requests.Count);
+                Assert.Empty(wms.Requests);
             }
         }
 
         [Fact]
         public void ImportListIsPostedAndRefusedRowsAreReturned()
         {
-            using (var wms = new FakeWms())
+            int status = 200;
+            using (var wms = new LocalServer(r => Reply.Json("{\"ResultList\":[{\"ObjectKey\":\"ART|RED\",\"OperationResult\":20,\"Message\":\"unknown\"}]}", status)))
             {
-                var engine = new SynchEngine(Settings(wms.BaseUrl));
-                wms.Reply = "{\"ResultList\":[{\"ObjectKey\":\"ART|RED\",\"OperationResult\":20,\"Message\":\"unknown\"}]}";
+                var engine = new SynchEngine(Settings(wms.BaseUrl + "/"));
                 var dto = new PartCOImportDTO(ImportOperationType.Write, 1, "ART", "RED", "Red", null, null, null);
                 var results = engine.Send("/api/v1/ENV1/LO/PartCO/import?user=admin", new List<BaseImportDTO> { dto });
-                var r = wms.Next();
+                var r = wms.Single("POST /api/v1/ENV1/LO/PartCO/import");
                 Assert.Equal("Basic dXNlcjpwd2Q=", r.Headers["Authorization"]);
                 Assert.Equal("RED", (string)JObject.Parse(r.Body)["ImportList"][0]["Config"]);
                 Assert.Equal("unknown", results.ResultList[0].Message);
 
-                wms.Status = 500;
+                status = 500;
                 Assert.ThrowsAny<System.Exception>(() => engine.Send("/api/v1/ENV1/LO/PartCO/import?user=admin", new List<BaseImportDTO> { dto }));
             }
         }
