@@ -789,7 +789,7 @@ namespace WPF_Dispatch
                                                         if (command != null)
                                                         {
                                                             command.Parameters.AddWithValue("@key", sHash);
-                                                            NpgsqlDataReader reader = command.ExecuteReader();
+                                                            using (NpgsqlDataReader reader = command.ExecuteReader())
                                                             if (reader.HasRows)
                                                             {
                                                                 while (reader.Read())
@@ -805,7 +805,6 @@ namespace WPF_Dispatch
                                                                 }
 
                                                             }
-                                                            reader.Close();
                                                         }
                                                     }
                                                     catch (Exception ex)

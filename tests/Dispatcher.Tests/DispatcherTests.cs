@@ -266,12 +266,15 @@ namespace Dispatcher.Tests
         [Fact]
         public void StartCommands_TakeTheSessionOfTheirTokensFromThePortalCache()
         {
-            // Two clients in a row: the pipes share one connection to the cache.
-            var first = StartWithTheSessionOfANewToken();
-            // The first client has left: the one RDP session is freed for the next.
-            var deadline = DateTime.Now.AddSeconds(20);
-            while (Rdp(first).Count > 0 && DateTime.Now < deadline) Thread.Sleep(200);
-            StartWithTheSessionOfANewToken();
+            // A client whose cache row is no session, then two in a row: the pipes share one connection to the cache.
+            var previous = StartWithTheSessionOfANewToken(false);
+            for (var i = 0; i < 2; i++)
+            {
+                // The client before has left: the one RDP session is freed for the next.
+                var deadline = DateTime.Now.AddSeconds(20);
+                while (Rdp(previous).Count > 0 && DateTime.Now < deadline) Thread.Sleep(200);
+                previous = StartWithTheSessionOfANewToken();
+            }
         }
 
         private JArray Rdp(string session)
@@ -279,7 +282,7 @@ namespace Dispatcher.Tests
             return (JArray)JObject.Parse(_dispatcher.Admin("getrdp=" + session))["rdp"];
         }
 
-        private string StartWithTheSessionOfANewToken()
+        private string StartWithTheSessionOfANewToken(bool isSession = true)
         {
             var token = "token-" + Guid.NewGuid().ToString("N");
             string key;
@@ -290,7 +293,7 @@ namespace Dispatcher.Tests
             using (var insert = new Npgsql.NpgsqlCommand("INSERT INTO bp098_tbcache (bp098_key, bp098_value) VALUES (@key, @value)", cache))
             {
                 insert.Parameters.AddWithValue("@key", key);
-                insert.Parameters.AddWithValue("@value", Convert.ToBase64String(System.Text.Encoding.UTF8.GetBytes("header " + xml)));
+                insert.Parameters.AddWithValue("@value", isSession ? Convert.ToBase64String(System.Text.Encoding.UTF8.GetBytes("header " + xml)) : "no session");
                 insert.ExecuteNonQuery();
             }
 
@@ -307,8 +310,8 @@ namespace Dispatcher.Tests
                 // The session data is kept for the program as datisessioni/<session>.xml under VBRPath.
                 var file = Path.Combine(_dispatcher.Folder, "datisessioni", session + ".xml");
                 var deadline = DateTime.Now.AddSeconds(20);
-                while (!File.Exists(file) && DateTime.Now < deadline) Thread.Sleep(200);
-                Assert.Equal(xml, File.ReadAllText(file));
+                while (isSession && !File.Exists(file) && DateTime.Now < deadline) Thread.Sleep(200);
+                if (isSession) Assert.Equal(xml, File.ReadAllText(file));
                 // The RDP session is then bound to the client's session.
                 while (Rdp(session).Count == 0 && DateTime.Now < deadline) Thread.Sleep(200);
                 Assert.Single(Rdp(session));
