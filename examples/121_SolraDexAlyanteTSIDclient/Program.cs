@@ -15,7 +15,9 @@ static class Program
         string cs = args.Length > 2 ? args[2] : "Data Source=127.0.0.1;Initial Catalog=ALYANTE;User ID=sa;Password=sa;Connect Timeout=5";
         string address = Singleton<Env>.Instance.Configuration.ProductionBusAddress;
         Console.WriteLine("Bus (SolraDexAlyanteTSIDclient.dll.config): " + address);
-        VerifyStatusOutcome outcome = new TSIDclient().VerifyStatus(email, userCode, "", cs);
+        VerifyStatusOutcome outcome = null;
+        try { outcome = new TSIDclient().VerifyStatus(email, userCode, "", cs); }
+        catch (GenericTsBusSenderExc ex) { Console.WriteLine("VerifyStatus: stopped at the bus step: " + ex.Message + " (" + ex.InnerException.Message + ")"); return 1; }
         Console.WriteLine(outcome == null ? "VerifyStatus: no outcome (licence database not reachable)"
                                           : "VerifyStatus: " + outcome.Status.Code + " " + outcome.Status.Description);
         // The bus step of VerifyStatus, for the user asked, as it runs once the database has answered (here with no licence).
