@@ -59,17 +59,16 @@ static class Program
             Console.WriteLine("  {0} asked {1}: held {2} {3}", item["part"], item["qty1"], item["wmsQty1"], item["singleResult"]);
         Try("SendTagDetailSN", () => caller.SendTagDetailSN(new TagDetailSN { company_Cg18 = 1, typeCode = "SN", code = masterKey + "-SN1", partLo66 = part }));
 
-        foreach (string key in new[] { masterKey, null, masterKey, masterKey + "-X" })
+        Action<string> check = key =>
         {
-            if (key == null)
-            {
-                Try("ProcessVoidable " + masterKey, () => caller.ProcessVoidable(masterKey));
-                continue;
-            }
             int voidable = -1;
             caller.CheckProcessVoidable(key, ref voidable);
             Console.WriteLine("CheckProcessVoidable {0}: voidable {1}, ErrorCode {2} {3}", key, voidable, caller.ErrorCode, caller.ErrorMessage);
-        }
+        };
+        check(masterKey);
+        Try("ProcessVoidable " + masterKey, () => caller.ProcessVoidable(masterKey));
+        check(masterKey);
+        check(masterKey + "-X");
         caller.Terminate();
 
         foreach (var wrong in new[] { new[] { Environment, "wrong" }, new[] { "PROD", Password } })
