@@ -21,7 +21,7 @@ namespace PellaLor
             _factory = new CRdpServerFactory();
             // An empty rdpservers.ini reads as no list: start from an empty one.
             if (_factory.GetServersCfg == null) _factory.GetServersCfg = new System.Collections.Generic.List<RdpServerCfg>();
-            _servers = new BindingList<RdpServerCfg>(_factory.GetServersCfg.ToList()) { AllowNew = true, AllowRemove = true };
+            _servers = new BindingList<RdpServerCfg>(_factory.GetServersCfg.ToList()) { AllowNew = false, AllowRemove = true };
             bsServers.DataSource = _servers;
             _settings = new Settings();
             pgSettings.SelectedObject = _settings;
@@ -39,14 +39,10 @@ namespace PellaLor
         /// </summary>
         private void btnAddLocal_Click(object sender, EventArgs e)
         {
-            // Without the grid's new-row line while the entry goes in: on an empty list, Mono's grid
-            // takes the move to the first row for the user adding a row there.
-            dgServers.AllowUserToAddRows = false;
             _servers.Add(new RdpServerCfg(Environment.MachineName,
                 String.Format("{0}:{1}", _settings.ServerIp, _settings.LocalPort),
                 _settings.NumSessions,
                 String.Format("http://{0}:{1}/", _settings.WebServerIp, _settings.WebServerPort)));
-            dgServers.AllowUserToAddRows = true;
         }
 
         private void btnRemoveAll_Click(object sender, EventArgs e)

@@ -41,6 +41,8 @@ namespace Dispatcher.Tests
                     var servers = Field<BindingSource>(form, "bsServers");
                     Assert.Equal(1, servers.Count);
                     Field<Button>(form, "btnAddLocal").PerformClick();
+                    // Servers are added with the button: the grid has no new row to type one into.
+                    Assert.DoesNotContain(Field<DataGridView>(form, "dgServers").Rows.Cast<DataGridViewRow>(), r => r.IsNewRow);
                     Field<Button>(form, "btnSave").PerformClick();
                     Assert.StartsWith("2 ", Field<Label>(form, "lblStatus").Text);
                 }
