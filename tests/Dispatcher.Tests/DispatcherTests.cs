@@ -18,7 +18,8 @@ namespace Dispatcher.Tests
     /// </summary>
     public class DispatcherProcess : IDisposable
     {
-        private readonly Process _process;
+        private Process _process;
+        private System.Collections.Concurrent.ConcurrentQueue<string> _output, _errors;
 
         public DispatcherProcess() : this("WPFDispatch.exe")
         {
@@ -27,8 +28,30 @@ namespace Dispatcher.Tests
         /// <summary>
         /// Started by another program of its folder that runs the dispatcher (DispatcherExitHarness.exe);
         /// with load balancing, 008 starts the master (009) with the master's settings under VBRPath.
+        /// A port that Net.FreePort let go can be taken before 008 binds it (by another 008, a master or a
+        /// session's socket); 008 then answers as another or not at all, and is started again on new ports.
         /// </summary>
         protected DispatcherProcess(string program, bool loadBalancing = false)
+        {
+            Http = new HttpClient { Timeout = TimeSpan.FromSeconds(20) };
+            var failures = "";
+            for (var tries = 1; ; tries++)
+            {
+                try
+                {
+                    Start(program, loadBalancing);
+                    return;
+                }
+                catch (Exception e)
+                {
+                    Stop();
+                    failures += e.Message + Environment.NewLine;
+                    if (tries == 3) throw new InvalidOperationException(failures);
+                }
+            }
+        }
+
+        private void Start(string program, bool loadBalancing)
         {
             Master = new FakeDispatcher(new Dictionary<string, string>());
             Folder = Path.Combine(Path.GetTempPath(), "dispatcher-008-" + Guid.NewGuid().ToString("N"));
@@ -61,9 +84,8 @@ namespace Dispatcher.Tests
             start.EnvironmentVariables["MONO_IOMAP"] = "all";
             start.EnvironmentVariables["VBRPath"] = Folder + "/";
             _process = Process.Start(start);
-            Net.Drain(_process.StandardOutput);
-            Net.Drain(_process.StandardError);
-            Http = new HttpClient { Timeout = TimeSpan.FromSeconds(20) };
+            _output = Net.Drain(_process.StandardOutput);
+            _errors = Net.Drain(_process.StandardError);
             WaitForWebServer();
         }
 
@@ -78,22 +100,38 @@ namespace Dispatcher.Tests
             get { return $"http://127.0.0.1:{WebPort}/"; }
         }
 
+        /// <summary>Until 008 answers as itself: with its own serverPORT, and no port of its in use.</summary>
         public void WaitForWebServer()
         {
             var deadline = DateTime.Now.AddSeconds(60);
             while (DateTime.Now < deadline)
             {
+                if (Log().Contains("Address already in use")) throw new InvalidOperationException(Output("The dispatcher found a port of its in use"));
+                string config = null;
                 try
                 {
-                    if (Http.GetAsync(BaseUri + "admin/?getconfig").Result.IsSuccessStatusCode) return;
+                    config = Admin("getconfig");
                 }
                 catch (Exception)
                 {
                 }
-                if (_process.HasExited) throw new InvalidOperationException("The dispatcher ended with code " + _process.ExitCode);
+                if (config != null && config.StartsWith("{", StringComparison.Ordinal) && (int?)JObject.Parse(config)["serverPORT"] == SocketPort) return;
+                if (config != null) throw new InvalidOperationException(Output("Another program answered on " + BaseUri + ": " + config));
+                if (_process.HasExited) throw new InvalidOperationException(Output("The dispatcher ended with code " + _process.ExitCode));
                 Thread.Sleep(250);
             }
-            throw new TimeoutException("The dispatcher's web server did not answer on " + BaseUri);
+            throw new TimeoutException(Output("The dispatcher's web server did not answer on " + BaseUri));
+        }
+
+        private string Log()
+        {
+            var logs = Path.Combine(Folder, "logs");
+            return Directory.Exists(logs) ? string.Concat(Directory.GetFiles(logs).Select(File.ReadAllText)) : "";
+        }
+
+        private string Output(string what)
+        {
+            return $"{what} (web port {WebPort}, serverPORT {SocketPort}).\nIts output:\n{string.Join("\n", _output)}\nIts errors:\n{string.Join("\n", _errors)}\nIts log:\n{Log()}";
         }
 
         public Process Process
@@ -108,6 +146,12 @@ namespace Dispatcher.Tests
 
         public void Dispose()
         {
+            Stop();
+            Http.Dispose();
+        }
+
+        private void Stop()
+        {
             try
             {
                 if (!_process.HasExited) _process.Kill();
@@ -116,8 +160,7 @@ namespace Dispatcher.Tests
             catch (Exception)
             {
             }
-            Http.Dispose();
-            Master.Dispose();
+            Master?.Dispose();
             try { Directory.Delete(Folder, true); } catch (Exception) { }
         }
     }

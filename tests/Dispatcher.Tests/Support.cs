@@ -25,11 +25,16 @@ namespace Dispatcher.Tests
 
         /// <summary>
         /// Reads a program's output to its end on a thread of its own: a pool thread blocked on it would
-        /// be missing to the tests that run beside it.
+        /// be missing to the tests that run beside it. The lines read so far are kept in the queue returned.
         /// </summary>
-        public static void Drain(StreamReader output)
+        public static ConcurrentQueue<string> Drain(StreamReader output)
         {
-            new Thread(() => output.ReadToEnd()) { IsBackground = true }.Start();
+            var lines = new ConcurrentQueue<string>();
+            new Thread(() =>
+            {
+                for (var line = output.ReadLine(); line != null; line = output.ReadLine()) lines.Enqueue(line);
+            }) { IsBackground = true }.Start();
+            return lines;
         }
     }
 
