@@ -23,6 +23,7 @@ namespace WPF_Dispatch
     {
         #region Membri
         private Thread _thServerExt;
+        private Thread _thWeb;
         private Thread _thWkServerExt;
         private Thread _thWssServerExt;
         private EventWaitHandle _eh;
@@ -226,8 +227,8 @@ namespace WPF_Dispatch
             try {
                 //WebServer
                 if (CSettaggi.Settaggi.EnableWebServer && !CSettaggi.Settaggi.EnableLoadBalacing) {
-                    var thWeb = new Thread(WPF_Dispatch.NancyWebServer.NancyWebServer.Start);
-                    thWeb.Start();
+                    _thWeb = new Thread(WPF_Dispatch.NancyWebServer.NancyWebServer.Start);
+                    _thWeb.Start();
                 }
 
                 ////gateway load balancer
@@ -270,6 +271,8 @@ namespace WPF_Dispatch
             var rc = true; //true tutto ok
             _inClose = true;
             WpfGlobal.ServerSignal.Set();
+            // The web server lets its address go before a restart binds it again.
+            _thWeb?.Join(5000);
             //chiusu websocket
             if (WpfGlobal.GlPostgreSql != null)
             {
