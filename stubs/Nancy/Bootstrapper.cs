@@ -89,7 +89,9 @@ namespace Nancy.Bootstrapper
                         {
                             try
                             {
-                                var name = AssemblyName.GetAssemblyName(file);
+                                // The file's name is its assembly's name: Mono's AssemblyName.GetAssemblyName opens
+                                // the file apart and aborts the process when another thread loads it at that moment.
+                                var name = new AssemblyName(Path.GetFileNameWithoutExtension(file));
                                 if (IsIgnored(name.Name)) continue;
                                 if (AppDomain.CurrentDomain.GetAssemblies().Any(a => a.GetName().Name == name.Name)) continue;
                                 Assembly.Load(name);
