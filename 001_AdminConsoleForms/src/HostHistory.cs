@@ -38,7 +38,11 @@ namespace AdminConsole.Forms
 
         public void SaveHistory(string[] newval)
         {
-            newval.CopyTo(_history.ToArray(), 0);
+            _history.Clear();
+            foreach (var s in newval)
+            {
+                _history.Push(s);
+            }
             string toConf = JsonConvert.SerializeObject(newval, Formatting.None);
             File.WriteAllText(_fname, toConf);
         }
