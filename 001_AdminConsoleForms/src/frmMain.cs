@@ -160,8 +160,8 @@ namespace AdminConsole.Forms
                 contextMenuStrip1.Enabled = false;
                 _rdpfrm = new RdpForm();
                 _rdpfrm.StartRdp(_selectedRemoteServer, _currentRdp);
-                // The view opens on the first workarea listed.
-                _rdpfrm.ActiveWa((string)wa[0].Nodes[0].Tag);
+                // The view opens on the first workarea listed, when the session has one.
+                if (wa[0].Nodes.Count > 0) _rdpfrm.ActiveWa((string)wa[0].Nodes[0].Tag);
                 _rdpfrm.Left = Left + Width;
                 _rdpfrm.Top = Top;
                 _rdpfrm.Show();
@@ -360,8 +360,9 @@ namespace AdminConsole.Forms
                 treeView1.CollapseAll();
             else
             {
-                // Only the children of each server node are searched. This needs the root node to
-                // exist.
+                // Only the children of each server node are searched. Without a root node (not
+                // connected, or a failed load) there is nothing to search.
+                if (treeView1.Nodes.Count == 0) return;
                 foreach (var pnode in treeView1.Nodes[0].Nodes)
                 {
                     if (((TreeNode) pnode).GetNodeCount(false) <= 0) continue;
