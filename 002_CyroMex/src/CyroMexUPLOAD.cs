@@ -227,6 +227,9 @@ namespace CyroMex
                 return false;
             }
 
+            if (m_ListaCategorieDaspedire == null)
+                m_ListaCategorieDaspedire = new List<String>();
+
             m_ListaCategorieDaspedire.Add(parCodCategoria);
 
             return true;
@@ -345,7 +348,7 @@ namespace CyroMex
 
             // ' Non abbiamo trovato la categoria
             m_ErrorMessage = String.Format("Categoria [{0}] non presente nella lista", parCodCategoria);
-            return true;
+            return false;
         }
 
         public Boolean UploadAnagrafica()
@@ -373,14 +376,18 @@ namespace CyroMex
             int nAnno = 1900;
             int nMese = 1;
             int nGiorno = 1;
-            // The birth date is read as yyyyMMdd, e.g. "19851231" gives 1985, 12, 31. A non-digit
-            // part makes Convert.ToInt32 throw. A month or day out of range makes the DateTime
-            // constructor throw.
-            if (m_DataNascita.Length == 8)
+            // The birth date is read as yyyyMMdd, e.g. "19851231" gives 1985, 12, 31. A
+            // non-numeric part returns false with an error message. A month or day out of range
+            // makes the DateTime constructor throw.
+            if (m_DataNascita != null && m_DataNascita.Length == 8)
             {
-                nAnno = Convert.ToInt32(m_DataNascita.Substring(0, 4));
-                nMese = Convert.ToInt32(m_DataNascita.Substring(4, 2));
-                nGiorno = Convert.ToInt32(m_DataNascita.Substring(6, 2));
+                if (!int.TryParse(m_DataNascita.Substring(0, 4), out nAnno) ||
+                    !int.TryParse(m_DataNascita.Substring(4, 2), out nMese) ||
+                    !int.TryParse(m_DataNascita.Substring(6, 2), out nGiorno))
+                {
+                    m_ErrorMessage = "Data di nascita non valida";
+                    return false;
+                }
             }
 
             ChannelFactory<IPrivacyAPI> WcfChannelFactoryPrivacyAPI = new ChannelFactory<IPrivacyAPI>(new ConfigurableServiceEndpoint(typeof(IPrivacyAPI), m_ConfigurationXML, managerServiceNameNew));
@@ -401,9 +408,9 @@ namespace CyroMex
             ana.codiceFiscaleField = m_CodiceFiscale;
             ana.cittaNascitaField = m_CittaNascita;
             ana.provinciaNascitaField = m_ProvinciaNascita;
-            // When the date isn't 8 characters long, dataNascitaField keeps its default and the
-            // 1900-01-01 values above are never used.
-            if (m_DataNascita.Length == 8)
+            // When the date is missing or isn't 8 characters long, dataNascitaField keeps its
+            // default and the 1900-01-01 values above are never used.
+            if (m_DataNascita != null && m_DataNascita.Length == 8)
                 ana.dataNascitaField = new DateTime(nAnno, nMese, nGiorno);
 
             ana.capField = m_Cap;

@@ -79,6 +79,10 @@ namespace Soap.Tests
                 Assert.Contains("CategorieAnagraficaUpload", f.Upload.Actions.Last());
                 Assert.Matches("Fornitori</\\w+:string><\\w+:string[^>]*>Dipendenti<", f.Upload.LastRequest);
                 Assert.False(c.UploadListaCategorie());
+                // A new list can be collected and sent after an upload.
+                Assert.True(c.AddCategoriaLista("Agenti"));
+                Assert.True(c.UploadListaCategorie());
+                Assert.Contains("Agenti", f.Categorie.Keys);
             }
         }
 
@@ -90,7 +94,7 @@ namespace Soap.Tests
                 var c = Login(f);
                 Assert.True(c.AddAnagrafica("Mario", "Rossi", "RSSMRA85T31H501X", "Roma", "RM", "19851231", "00100", "Via Roma", "Roma", "RM", "m@r.it", "333"));
                 Assert.True(c.AddCategoriaAnagrafica("Clienti"));
-                Assert.True(c.AddCategoriaAnagrafica("Sconosciuta"));
+                Assert.False(c.AddCategoriaAnagrafica("Sconosciuta"));
                 Assert.Equal("Categoria [Sconosciuta] non presente nella lista", c.GetErrorMessage());
                 Assert.True(c.UploadAnagrafica());
                 var body = f.Upload.LastRequest;
@@ -101,6 +105,24 @@ namespace Soap.Tests
                 // The record is cleared after a successful upload.
                 Assert.False(c.UploadAnagrafica());
                 Assert.Equal("Codice fiscale non specificato", c.GetErrorMessage());
+            }
+        }
+
+        [Fact]
+        public void UploadAnagrafica_NonNumericBirthDateFailsAndMissingOneIsNotSent()
+        {
+            using (var f = new CyroMexServices("Mario", "Secret"))
+            {
+                var c = Login(f);
+                c.AddAnagrafica("A", "B", "CF1", "", "", "1985AB31", "", "", "", "", "", "");
+                c.AddCategoriaAnagrafica("Clienti");
+                Assert.False(c.UploadAnagrafica());
+                Assert.Equal("Data di nascita non valida", c.GetErrorMessage());
+                c.AddAnagrafica("A", "B", "CF2", "", "", null, "", "", "", "", "", "");
+                c.AddCategoriaAnagrafica("Clienti");
+                Assert.True(c.UploadAnagrafica());
+                Assert.Contains("0001-01-01T00:00:00", f.Upload.LastRequest);
+                Assert.Contains("CF2 C01", f.Anagrafiche);
             }
         }
 
