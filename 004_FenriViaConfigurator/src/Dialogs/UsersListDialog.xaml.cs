@@ -133,7 +133,8 @@ namespace FenriVia.Configurator.Dialogs
         private void ListBox_MouseDoubleClick(object sender, MouseButtonEventArgs e)
         {
             // A double-click confirms the same way as the OK button.
-            ExportCommandExecute(null);
+            if (ExportCommandCanExecute(null))
+                ExportCommandExecute(null);
         }
         #endregion
     }
