@@ -98,7 +98,7 @@ namespace FenriVia.Configurator
             // by the user typing.
             var stackTrace = new StackTrace();
             StackFrame isCalledFromNavigationFrame = stackTrace.GetFrames()
-                .SingleOrDefault(x => string.Equals(x.GetMethod().Name, "Navigate"));
+                .FirstOrDefault(x => string.Equals(x.GetMethod().Name, "Navigate"));
             var vm = (EnvsConfigurationViewModel)this.DataContext;
             if (isCalledFromNavigationFrame != null)
             {
