@@ -117,7 +117,8 @@ namespace FenriVia.Configurator
                 _selectedMenuItem = value;
                 this.OnPropertyChanged("SelectedMenuItem");
                 // The panel is shown only after both checks pass.
-                _selectedMenuItem.ShowPanel();
+                if (_selectedMenuItem != null)
+                    _selectedMenuItem.ShowPanel();
 
                 this.OnPropertyChanged("TitleBar");
             }
