@@ -111,7 +111,7 @@ namespace FenriVia.Configurator.ViewModels
 
         /// <summary>
         /// Null when no port is set, otherwise true when no active local TCP listener uses it. A
-        /// non-numeric port makes Convert.ToInt32 throw.
+        /// non-numeric port is treated as unknown and gives null.
         /// </summary>
         private bool? IsPortFree
         {
@@ -120,7 +120,10 @@ namespace FenriVia.Configurator.ViewModels
                 var portString = this.AppConfig.ServerPort;
                 if (string.IsNullOrEmpty(portString))
                     return null;
-                int portNumeric = IPGlobalProperties.GetIPGlobalProperties().GetActiveTcpListeners().Count(x => x.Port == Convert.ToInt32(portString));
+                int port;
+                if (!int.TryParse(portString, out port))
+                    return null;
+                int portNumeric = IPGlobalProperties.GetIPGlobalProperties().GetActiveTcpListeners().Count(x => x.Port == port);
 
                 return portNumeric == 0;
             }
@@ -225,9 +228,9 @@ namespace FenriVia.Configurator.ViewModels
                     AppConfig.CorsDomains = value;
                 else
                 {
-                    // Only "\r\n" becomes a space, e.g. "a.com\r\nb.com" is stored as "a.com
+                    // Each "\r\n" or "\n" becomes a space, e.g. "a.com\r\nb.com" is stored as "a.com
                     // b.com".
-                    var objValue = value.Replace("\r\n", " ");
+                    var objValue = value.Replace("\r\n", " ").Replace("\n", " ");
                     this.AppConfig.CorsDomains = objValue;
                 }
 
