@@ -74,7 +74,6 @@ namespace FenriVia.Configurator.ViewModels
         {
             // Without force, only the first call loads; later calls return while Users is set.
             if (Users != null && !force) return;
-            _claimsForUsers.Clear();
             UIService.Async(() =>
             {
                 // Runs off the UI thread and makes one claims call per user; users are sorted by
@@ -111,6 +110,7 @@ namespace FenriVia.Configurator.ViewModels
                     // load.
                     var models = dtoUsers == null ? new List<AuthUserModel>() : dtoUsers.Select(dto => new AuthUserModel(dto));
                     var userModels = new ObservableCollection<AuthUserModel>(models);
+                    _claimsForUsers.Clear();
                     foreach (var userModel in userModels)
                     {
                         _claimsForUsers.Add(userModel, userClaimsDictionary[userModel.Id]);
@@ -316,13 +316,13 @@ namespace FenriVia.Configurator.ViewModels
             _timeStamp = userClaimsDto?.timestamp ?? DateTime.Now;
 
             //ALL ENV CLAIMS
-            var envClaims = userClaimsDto == null ? new List<AuthClaimsEnvsModel>() : userClaimsDto.claims.Where(x => x.env_id == 0).Select(x => new AuthClaimsEnvsModel(x)).ToList();
+            var envClaims = userClaimsDto?.claims == null ? new List<AuthClaimsEnvsModel>() : userClaimsDto.claims.Where(x => x.env_id == 0).Select(x => new AuthClaimsEnvsModel(x)).ToList();
             AllEnvClaims = new ObservableCollection<AuthClaimsEnvsModel>(envClaims);
 
             //INFRASTRUCTURE PERMISSION
             var infrEnv = _environments.SingleOrDefault(x => !x.IsProduction);
             if (infrEnv == null) throw new InvalidOperationException("Expected NOT NULL Infrastructure Environment");
-            var infrClaims = userClaimsDto == null ? new List<AuthClaimsEnvsModel>() : userClaimsDto.claims.Where(x => x.env_id == infrEnv.Id).Select(x => new AuthClaimsEnvsModel(x)).ToList();
+            var infrClaims = userClaimsDto?.claims == null ? new List<AuthClaimsEnvsModel>() : userClaimsDto.claims.Where(x => x.env_id == infrEnv.Id).Select(x => new AuthClaimsEnvsModel(x)).ToList();
             InfrastructureUserPermission = new UserPermissionsModel(SelectedUser, new UserClaimsModelForEnv(infrEnv, infrClaims), _claims, AllEnvClaims, SelectedUser.InfrastructureRole);
             // A new user starts with infrastructure access allowed.
             if (SelectedUser.NewItem) InfrastructureUserPermission.Allowed = true;
@@ -332,7 +332,7 @@ namespace FenriVia.Configurator.ViewModels
                 .Where(x => x.Id != infrEnv.Id)
                 .Select(g =>
                 {
-                    var claims = userClaimsDto == null ? new List<AuthClaimsEnvsModel>() : userClaimsDto.claims.Where(x => x.env_id == g.Id).Select(x => new AuthClaimsEnvsModel(x)).ToList();
+                    var claims = userClaimsDto?.claims == null ? new List<AuthClaimsEnvsModel>() : userClaimsDto.claims.Where(x => x.env_id == g.Id).Select(x => new AuthClaimsEnvsModel(x)).ToList();
                     // Every other environment gets the fixed role "user".
                     var model = new UserPermissionsModel(SelectedUser, new UserClaimsModelForEnv(g, claims), _claims, AllEnvClaims, "user");
                     return model;
@@ -420,6 +420,8 @@ namespace FenriVia.Configurator.ViewModels
             if (result == null || !result.Value) return;
 
             var newUser = new AuthUserModel { Name = dlg.UserName, Password = dlg.UserPassword };
+            var userClaims = SelectedUserPermissions.SelectMany(x => x.ActualClaims).Concat(AllEnvClaims).ToList();
+            var selectedDto = selected.ToDTO();
             UIService.Async(() =>
             {
                 var newUserDto = newUser.ToDTO();
@@ -428,12 +430,11 @@ namespace FenriVia.Configurator.ViewModels
                 // Ids of zero or less mean the save failed.
                 if (newId <= 0) throw new InvalidOperationException("Errore nel salvataggio dell'utente");
                 newUserDto.id = newId;
-                var userClaims = SelectedUserPermissions.SelectMany(x => x.ActualClaims).Concat(AllEnvClaims).ToList();
                 // If the source has no claims, only the new user is created and the copy call is
                 // skipped.
                 if (!userClaims.Any()) return newUserDto.id;
 
-                var result = _userRepository.Copy(SelectedUser.ToDTO(), newUserDto);
+                var result = _userRepository.Copy(selectedDto, newUserDto);
                 Console.WriteLine("UserCopyCommandExecute: Result '{0}'", result);
                 if (!result) throw new InvalidOperationException("Operazione di copia fallita");
 
