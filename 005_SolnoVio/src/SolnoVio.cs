@@ -100,7 +100,7 @@ namespace SolnoVio
           {
             //Sovrascrivi il file solo se è richiesto
             if (File.Exists(parameters.FileCfg))
-              parameters = JsonConvert.DeserializeObject<WebApiCommandParameters>(File.ReadAllText(parameters.FileCfg));
+              JsonConvert.PopulateObject(File.ReadAllText(parameters.FileCfg), parameters);
             else
             {
               HostLog.Info(string.Format("Configuration file {0} not found, save configuration ", parameters.FileCfg));
@@ -128,7 +128,7 @@ namespace SolnoVio
       }
 
       HostLog.Info($"After parser UserInteractive: {Environment.UserInteractive} RunAsConsole: {parameters.AsConsoleMode}");
-      // The parameters passed here may be the ones from the file, not from the command line.
+      // The server IP and port passed here may be the ones from the file, not from the command line.
       ServiceUtility.Startup(handler: new WebApiStartupHandler(), parameters: parameters, exeFileName: @"SolnoVio.exe");
       return 0;
     }

@@ -37,6 +37,11 @@ namespace Web.Tests
                 var otherPort = host.Port + 1;
                 host.Start("--asconsole -f host.json -s 127.0.0.1 -p " + otherPort + " --overwritecfg", otherPort);
                 Assert.Equal(otherPort, (int)JObject.Parse(File.ReadAllText(Path.Combine(host.Folder, "host.json")))["ServerPort"]);
+                host.Stop();
+
+                // A later start reads the address from the file and keeps the other switches.
+                host.Start("--asconsole -f host.json", otherPort);
+                Assert.Equal(HttpStatusCode.OK, host.Send(HttpMethod.Get, "/api/nancy/").StatusCode);
             }
         }
 
