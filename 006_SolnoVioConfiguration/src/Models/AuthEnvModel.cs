@@ -1,4 +1,5 @@
 using System;
+using System.Data.SqlClient;
 using System.Text;
 using System.Text.RegularExpressions;
 using FenriVia.Configurator.Models.Base;
@@ -178,11 +179,11 @@ namespace FenriVia.Configurator.Models
                     return null;
                 }
                 // An empty connection string gives null. A string that does not fit the template
-                // gives the text "Matching error".
+                // is read by its keys, or gives the text "Matching error" when it cannot be.
                 var match = Regex.Match(_connectionString, ConnectionStringTemplate, RegexOptions.IgnoreCase);
                 if (!match.Success)
                 {
-                    return "Matching error";
+                    return ReadByKeys()?.DataSource ?? "Matching error";
                 }
                 var result = match.Groups[1].Value;
                 return result;
@@ -190,9 +191,9 @@ namespace FenriVia.Configurator.Models
             set
             {
                 // Compares with the parsed value. The other three parts are read back from the
-                // current string, so when it does not fit the template, "Matching error" is
-                // written into the rebuilt string. When the string is empty, the others are null
-                // and end up empty, as in "Data Source=x;Initial Catalog=;...".
+                // current string, by their keys when it does not fit the template. When the string
+                // is empty, the others are null and end up empty, as in "Data Source=x;Initial
+                // Catalog=;...".
                 if (Equals(Server, value))
                 {
                     return;
@@ -215,7 +216,7 @@ namespace FenriVia.Configurator.Models
                 var match = Regex.Match(_connectionString, ConnectionStringTemplate, RegexOptions.IgnoreCase);
                 if (!match.Success)
                 {
-                    return "Matching error";
+                    return ReadByKeys()?.InitialCatalog ?? "Matching error";
                 }
                 var result = match.Groups[2].Value;
                 return result;
@@ -242,7 +243,7 @@ namespace FenriVia.Configurator.Models
                 var match = Regex.Match(_connectionString, ConnectionStringTemplate, RegexOptions.IgnoreCase);
                 if (!match.Success)
                 {
-                    return "Matching error";
+                    return ReadByKeys()?.UserID ?? "Matching error";
                 }
                 var result = match.Groups[3].Value;
                 return result;
@@ -269,7 +270,7 @@ namespace FenriVia.Configurator.Models
                 var match = Regex.Match(_connectionString, ConnectionStringTemplate, RegexOptions.IgnoreCase);
                 if (!match.Success)
                 {
-                    return "Matching error";
+                    return ReadByKeys()?.Password ?? "Matching error";
                 }
                 var result = match.Groups[4].Value;
                 return result;
@@ -282,6 +283,22 @@ namespace FenriVia.Configurator.Models
                 }
                 SetConnectionString(Server, Database, Username, value);
                 OnPropertyChanged("Password", true);
+            }
+        }
+
+        /// <summary>
+        /// A connection string in another layout or key order, read by its keys, e.g. "Server=srv;
+        /// Database=db;User ID=u;Password=p"; null when it cannot be read.
+        /// </summary>
+        private SqlConnectionStringBuilder ReadByKeys()
+        {
+            try
+            {
+                return new SqlConnectionStringBuilder(_connectionString);
+            }
+            catch (ArgumentException)
+            {
+                return null;
             }
         }
 
