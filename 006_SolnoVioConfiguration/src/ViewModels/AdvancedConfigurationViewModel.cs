@@ -210,9 +210,9 @@ namespace FenriVia.Configurator.ViewModels
                 }
                 else
                 {
-                    // Only "\r\n" is turned into a space, e.g. "a.com\r\nb.com" is stored as
-                    // "a.com b.com". A bare "\n" is kept.
-                    var newValue = value.Replace("\r\n", " ");
+                    // "\r\n" and a bare "\n" are each turned into a space, e.g. "a.com\r\nb.com" is
+                    // stored as "a.com b.com".
+                    var newValue = value.Replace("\r\n", " ").Replace("\n", " ");
                     AppConfig.CorsDomains = newValue;
                 }                
                 OnPropertyChanged("CorsDomains");
