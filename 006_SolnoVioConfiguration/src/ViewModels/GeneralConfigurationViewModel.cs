@@ -150,15 +150,16 @@ namespace SolnoVio.Configuration.ViewModels
         }
 
         /// <summary>
-        /// Null when no port is entered. Each read calls Services.IsPortFree again. The port must
-        /// be numeric text, because Convert.ToInt32 throws FormatException on other text.
+        /// Null when no port is entered or the text is not a valid number. Each read calls
+        /// Services.IsPortFree again.
         /// </summary>
         private bool? IsPortFree
         {
             get
             {
                 string strPort = AppConfig.ServerPort;
-                return string.IsNullOrEmpty(strPort) ? (bool?)null : Services.IsPortFree(Convert.ToInt32(strPort));
+                int port;
+                return string.IsNullOrEmpty(strPort) || !int.TryParse(strPort, out port) ? (bool?)null : Services.IsPortFree(port);
             }
         }
 
