@@ -71,14 +71,14 @@ namespace SolnoVio.Configuration.ViewModels {
                 return;
 
             UIService.Async(() => {
-                // While this is set, CanSave is false. The SelectedUser assignment below then
-                // replaces the user without the unsaved-changes question.
-                _forceNotEdited = true;
                 var envList = _envsRepository.List(false);
                 var claimList = _claimsRepository.List();
                 var userList = _usersRepository.List();
                 return new object[] { envList, claimList, userList };
             }, result => {
+                // While this is set, CanSave is false. The SelectedUser assignment below then
+                // replaces the user without the unsaved-changes question.
+                _forceNotEdited = true;
                 object[] values = (object[])result;
                 var envs = new ObservableCollection<AuthEnvModel>(((IList<IAuthEnvDTO>)values[0]).Select(dto => new AuthEnvModel(dto)));
                 EnvsData = envs;
@@ -219,10 +219,13 @@ namespace SolnoVio.Configuration.ViewModels {
                 if( _selectedUser == null )
                     return;
 
+                AuthUserModel loadUser = _selectedUser;
                 UIService.Async(() => {
-                    int userId = _selectedUser.Id;
+                    int userId = loadUser.Id;
                     return _repository.Get(userId);
                 }, result => {
+                    if( !ReferenceEquals(loadUser, _selectedUser) )
+                        return;
                     IAuthUserClaimsEnvsDTO dto = (IAuthUserClaimsEnvsDTO)result;
 
                     // Kept so the save sends back the timestamp of this load.
@@ -413,10 +416,12 @@ namespace SolnoVio.Configuration.ViewModels {
             UIService.Async(() => {
                 bool saved = _repository.Set(model.ToDTO());
                 Console.WriteLine("SaveCommandExecute: Result '{0}'", saved);
-                return null;
+                return saved;
 
             }, (o) => {
-                // Reloads after every save, whatever Set returned.
+                // Reloads after a successful save, or after a failed one if the user agrees.
+                if( !(o is bool && (bool)o) && !UIService.ShowQuestion("Salvataggio non riuscito. Ricaricando i dati le modifiche effettuate verranno perse: continuare?") )
+                    return;
                 Refresh(true, model.UserId);
             });
         }
