@@ -545,7 +545,7 @@ namespace SolnoVio.Configuration.ViewModels
             // Save timestamp.
             _timeStamp = userClaimsDto != null ? userClaimsDto.timestamp : DateTime.Now;
             // Get a list of the env claims related to the current env (empty list if null).
-            var claimsForUserAllEnv = userClaimsDto != null
+            var claimsForUserAllEnv = userClaimsDto != null && userClaimsDto.claims != null
                 ? userClaimsDto.claims.Where(x => x.env_id == 0 /*All environments*/).Select(x => new AuthClaimsEnvsModel(x)).ToList()
                 : new List<AuthClaimsEnvsModel>();
 
@@ -560,7 +560,7 @@ namespace SolnoVio.Configuration.ViewModels
             }
 
             // Get the claims from the passed list of claims for user in the infrastructure environment.
-            var claimsForInfrastructureEnv = userClaimsDto != null
+            var claimsForInfrastructureEnv = userClaimsDto != null && userClaimsDto.claims != null
                 ? userClaimsDto.claims.Where(x => x.env_id == infrEnv.Id).Select(x => new AuthClaimsEnvsModel(x)).ToList()
                 : new List<AuthClaimsEnvsModel>();
 
@@ -581,7 +581,7 @@ namespace SolnoVio.Configuration.ViewModels
             var claimsForDependantEnvs = dependantEnvs.Select(g =>
             {
                 // Gets the claims for the required environment and user.
-                var claimsForRequiredEnv = userClaimsDto != null
+                var claimsForRequiredEnv = userClaimsDto != null && userClaimsDto.claims != null
                     ? userClaimsDto.claims.Where(x => x.env_id == g.Id).Select(x => new AuthClaimsEnvsModel(x)).ToList()
                     : new List<AuthClaimsEnvsModel>(); // empty list
 
@@ -675,7 +675,15 @@ namespace SolnoVio.Configuration.ViewModels
                     _claimsForUsers.Remove(item);
 
                     // Select the last item, if any.
-                    SelectedUser = Users.LastOrDefault();
+                    _performing = true;
+                    try
+                    {
+                        SelectedUser = Users.LastOrDefault();
+                    }
+                    finally
+                    {
+                        _performing = false;
+                    }
                 }
                 else
                 {
@@ -770,16 +778,15 @@ namespace SolnoVio.Configuration.ViewModels
                 }
                 newDTOUser.id = result2;
 
-                // If all new claims envs are new and not changed then there is no copy required, the permissions
-                // will be added when the user will be saved (note: empty user claims will not be added).
+                // If the source user has no claims envs then there is no copy required
+                // (note: empty user claims will not be added).
                 var anyChangedClaimEnv = SelectedUserPermissions
                     .SelectMany(x => x.ActualClaims)
                     .Concat(AllEnvClaims)
                     .ToList()
-                    .Any(x => x.Changed);
-                // The claim copy runs only when some claim of the source user or of the
-                // all-environment set is flagged Changed. Otherwise the copy gets just name and
-                // password.
+                    .Any();
+                // The claim copy runs when the source user or the all-environment set has any
+                // claim. Otherwise the copy gets just name and password.
                 if (!anyChangedClaimEnv)
                 {
                     // No changes to the user claims.
