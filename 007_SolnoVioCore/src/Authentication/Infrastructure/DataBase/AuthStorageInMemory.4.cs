@@ -104,8 +104,8 @@ namespace SolnoVio.Core.Authentication.Infrastructure.DataBase
                 }
             }
 
-            // A successful save also returns false.
-            return false;
+            // A successful save returns true.
+            return true;
         }
         #endregion IAuthDataFactory implement
     }
