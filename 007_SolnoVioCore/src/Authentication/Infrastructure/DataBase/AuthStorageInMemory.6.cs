@@ -81,7 +81,7 @@ namespace SolnoVio.Core.Authentication.Infrastructure.DataBase
 
             }
 
-            return false;
+            return true;
         }
         #endregion
     }
