@@ -40,14 +40,17 @@ namespace SolnoVio.Core.Authentication.Infrastructure.DataBase
                     userIdentity.Claims.Add(new Claim("webapi:authentication:scope", scope));
                     // Starts from the environment's connection string, and the user's own value
                     // wins when one is stored for this environment.
-                    string userConnectionString = se.ConnectionString;
+                    string userConnectionString = se?.ConnectionString;
                     var cs = _db.UserClaims.FindByUserIdAndEnvIdAndClaimId(user.Id, envid, connectionStringClaimId);
                     if (cs != null)
                     {
                         userConnectionString = cs.Value;
                     }
-                    var claimconn = new Claim("webapi:connection_string", userConnectionString);
-                    userIdentity.Claims.Add(claimconn);
+                    if (userConnectionString != null)
+                    {
+                        var claimconn = new Claim("webapi:connection_string", userConnectionString);
+                        userIdentity.Claims.Add(claimconn);
+                    }
                     continue;
                 }
                 AuthClaim claim = _db.Claims.FindById(userClaim.ClaimId);
