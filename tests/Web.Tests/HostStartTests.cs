@@ -72,6 +72,18 @@ namespace Web.Tests
         }
 
         [Fact]
+        public void Program_starts_on_an_auth_store_with_no_user_claims_yet()
+        {
+            using (var host = new SolnoVioHost())
+            {
+                File.WriteAllText(Path.Combine(host.Folder, "Authentication", "master", "userclaims.json"), "[]");
+                host.Start();
+
+                Assert.Equal(HttpStatusCode.OK, host.Send(HttpMethod.Get, "/api/nancy/authenticated", "webapiadmin", "webapiadmin").StatusCode);
+            }
+        }
+
+        [Fact]
         public void Wrong_switch_ends_the_program_with_minus_one()
         {
             using (var host = new SolnoVioHost())

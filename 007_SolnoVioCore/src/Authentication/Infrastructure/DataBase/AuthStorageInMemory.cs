@@ -67,11 +67,11 @@ namespace SolnoVio.Core.Authentication.Infrastructure.DataBase
                     HostLog.Error("AuthStorageInMemory errore caricamento dati");
 
             // Each counter starts at the highest loaded id so the next issued id is one above it;
-            // Max throws on an empty sequence, so every table must hold at least one row.
-            _userid     = _storage.Users.Max(u => u.Id );
-            _claimid    = _storage.Claims.Max(u => u.Id);
-            _ucid       = _storage.UserClaims.Max(u => u.Id);
-            _envId      = storage.Environments.Max(u => u.Id);
+            // an empty table starts its counter at zero.
+            _userid     = _storage.Users.Max(u => (int?)u.Id ) ?? 0;
+            _claimid    = _storage.Claims.Max(u => (int?)u.Id) ?? 0;
+            _ucid       = _storage.UserClaims.Max(u => (int?)u.Id) ?? 0;
+            _envId      = storage.Environments.Max(u => (int?)u.Id) ?? 0;
 
             InizializeDb();
         }
