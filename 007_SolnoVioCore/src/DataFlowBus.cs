@@ -36,7 +36,7 @@ namespace SolnoVio.Core
 
             var excl = new ConcurrentExclusiveSchedulerPair();
 
-            Action<IRequest> action = async request =>
+            Func<IRequest, Task> action = async request =>
             {
                 // Only IDataBusRequest carries the handler; anything else, null included, is
                 // logged and dropped.
@@ -53,7 +53,7 @@ namespace SolnoVio.Core
                     try
                     {
                         var applicationNotify = dataBusRequest.Handler;
-                        await applicationNotify.HandleEventAsync(request).ConfigureAwait(false);
+                        await applicationNotify.HandleEventAsync(request);
                     }
                     catch (Exception e)
                     {
@@ -64,7 +64,7 @@ namespace SolnoVio.Core
                 }, 
                 CancellationToken.None,
                 TaskCreationOptions.None,
-                _sta))
+                _sta).Unwrap())
                 {
                     if (HostLog.IsDebugEnabled()) HostLog.Debug($"Manage thread {request} start");
 
@@ -116,6 +116,8 @@ namespace SolnoVio.Core
                     if (HostLog.IsErrorEnabled()) HostLog.Error($"ElabRequest BUS error {e}");
                 }
             }
+
+            _worker.Complete();
         }
 
         public BufferBlock<IRequest> GetBuffer()
@@ -128,7 +130,8 @@ namespace SolnoVio.Core
             // Lets the receive loop end once the remaining buffered requests are drained.
             _startBuffer.Complete();
 
-            _sta?.Dispose();
+            // The STA scheduler is released only after the worker has processed every forwarded request.
+            _worker.Completion.ContinueWith(t => _sta?.Dispose());
         }
     }
 }
