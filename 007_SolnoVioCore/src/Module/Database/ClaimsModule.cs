@@ -172,7 +172,7 @@ namespace SolnoVio.Core.Module.Database
                                                                    s.Flush();
                                                                };
 
-                                       response.Headers["Content-Length"] = Convert.ToString(bytes.Length);
+                                       response.Headers["Content-Length"] = Convert.ToString(bytes.Length + 1);
 
                                        return response;
                                    };
@@ -250,7 +250,7 @@ namespace SolnoVio.Core.Module.Database
                     s.Flush();
                 };
 
-                response.Headers["Content-Length"] = Convert.ToString(bytes.Length);
+                response.Headers["Content-Length"] = Convert.ToString(bytes.Length + 1);
 
                 return response;
             };
@@ -324,7 +324,7 @@ namespace SolnoVio.Core.Module.Database
                                                              s.Flush();
                                                          };
 
-                                 response.Headers["Content-Length"] = Convert.ToString(bytes.Length);
+                                 response.Headers["Content-Length"] = Convert.ToString(bytes.Length + 1);
 
                                  return response;
                              };
