@@ -149,7 +149,7 @@ namespace SolnoVio.Core.Module.Database
                         s.WriteByte((byte) '\n');
                         s.Flush();
                     };
-                    res.Headers["Content-Length"] = Convert.ToString(content.Length);
+                    res.Headers["Content-Length"] = Convert.ToString(content.Length + 1);
                     return res;
                 };
 
@@ -206,7 +206,7 @@ namespace SolnoVio.Core.Module.Database
                     s.WriteByte((byte) '\n');
                     s.Flush();
                 };
-                res.Headers["Content-Length"] = Convert.ToString(content.Length);
+                res.Headers["Content-Length"] = Convert.ToString(content.Length + 1);
                 return res;
             };
 
@@ -298,7 +298,7 @@ namespace SolnoVio.Core.Module.Database
                             s.WriteByte((byte)'\n');
                             s.Flush();
                         };
-                    res.Headers["Content-Length"] = Convert.ToString(content.Length);
+                    res.Headers["Content-Length"] = Convert.ToString(content.Length + 1);
                     return res;
                 };
             
@@ -607,7 +607,7 @@ namespace SolnoVio.Core.Module.Database
                     s.WriteByte((byte)'\n');
                     s.Flush();
                 };
-            res.Headers["Content-Length"] = Convert.ToString(content.Length);
+            res.Headers["Content-Length"] = Convert.ToString(content.Length + 1);
             return res;
         }
 
