@@ -125,7 +125,7 @@ namespace SolnoVio.Core.Module.Database
                         s.Flush();
                     };
                 
-                response.Headers["Content-Length"] = Convert.ToString(body.Length);
+                response.Headers["Content-Length"] = Convert.ToString(body.Length + 1);
 
                 return response;
             };
@@ -180,7 +180,7 @@ namespace SolnoVio.Core.Module.Database
                         s.Flush();
                     };
 
-                response.Headers["Content-Length"] = Convert.ToString(body.Length);
+                response.Headers["Content-Length"] = Convert.ToString(body.Length + 1);
 
                 return response;
             };
