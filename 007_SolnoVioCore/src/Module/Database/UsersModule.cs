@@ -134,7 +134,7 @@ namespace SolnoVio.Core.Module.Database
 					s.WriteByte((byte)'\n');
 					s.Flush();
 				};
-				response.Headers["Content-Length"] = Convert.ToString(jsonBytes.Length);
+				response.Headers["Content-Length"] = Convert.ToString(jsonBytes.Length + 1);
 
 				return response;
 			};
@@ -191,7 +191,7 @@ namespace SolnoVio.Core.Module.Database
 					s.WriteByte((byte)'\n');
 					s.Flush();
 				};
-				response.Headers["Content-Length"] = Convert.ToString(jsonBytes.Length);
+				response.Headers["Content-Length"] = Convert.ToString(jsonBytes.Length + 1);
 
 				return response;
 			};
@@ -248,7 +248,7 @@ namespace SolnoVio.Core.Module.Database
 					s.WriteByte((byte)'\n');
 					s.Flush();
 				};
-				response.Headers["Content-Length"] = Convert.ToString(jsonBytes.Length);
+				response.Headers["Content-Length"] = Convert.ToString(jsonBytes.Length + 1);
 
 				return response;
 			};
