@@ -62,7 +62,7 @@ namespace SolnoVio.Core.Module
                         s.Flush();
                     };
 
-                    response.Headers["Content-Length"] = Convert.ToString(jsonBytes.Length);
+                    response.Headers["Content-Length"] = Convert.ToString(jsonBytes.Length + 1);
 
                     return response;
                 }
@@ -108,7 +108,7 @@ namespace SolnoVio.Core.Module
                         s.Flush();
                     };
 
-                    response.Headers["Content-Length"] = Convert.ToString(jsonBytes.Length);
+                    response.Headers["Content-Length"] = Convert.ToString(jsonBytes.Length + 1);
 
                     return response;
                 }
