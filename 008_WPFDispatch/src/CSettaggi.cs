@@ -107,8 +107,8 @@ namespace WPF_Dispatch
                 string fs= test ? ".\\config.test" : ".\\config.ini";   
                 // Create an instance of StreamWriter to write to a file.
                 string jsonstring = JsonConvert.SerializeObject(Settaggi);
-                // Both config.ini and config.test are written encrypted.
-                jsonstring = CryptonEncDec.Encrypt(jsonstring, "<ENCRYPTION_KEY>");
+                // Only config.ini is written encrypted; config.test is written as plain JSON.
+                if (!test) jsonstring = CryptonEncDec.Encrypt(jsonstring, "<ENCRYPTION_KEY>");
                 // Create an instance of StreamWriter to write to a file.
                 using (StreamWriter sw = new StreamWriter(fs))
                 {

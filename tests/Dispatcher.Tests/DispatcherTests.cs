@@ -234,6 +234,10 @@ namespace Dispatcher.Tests
             // Stored encrypted, not as JSON.
             Assert.DoesNotContain("Dispatcher_Test", saved);
             Assert.NotEqual('{', saved[0]);
+
+            // The test configuration is saved as the dispatcher reads it back at start: plain JSON.
+            Assert.Equal("OK - Configuration saved", _dispatcher.Admin("saveconfig=true"));
+            Assert.Equal("Dispatcher_Test", (string)JObject.Parse(File.ReadAllText(Path.Combine(_dispatcher.Folder, "config.test")))["serverID"]);
         }
 
         [Fact]
