@@ -142,8 +142,8 @@ namespace WPF_Dispatch
             var nPathDir = Path.Combine(Common.GetNormalizeVBRPath(), @"www\uploads");
             var dtySrc = new DirectoryInfo(nPathDir);
             if (!dtySrc.Exists) return;
-            var dateRef = DateTime.Now.AddDays(1);
-            foreach (var fi in dtySrc.EnumerateFiles().Where(f => f.CreationTime <= dateRef).ToArray()) File.Delete(fi.FullName);
+            var dateRef = DateTime.Today;
+            foreach (var fi in dtySrc.EnumerateFiles().Where(f => f.CreationTime < dateRef).ToArray()) File.Delete(fi.FullName);
         }
 
         private void Form1_FormClosing(object sender, FormClosingEventArgs e)
