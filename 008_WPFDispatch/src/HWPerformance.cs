@@ -67,9 +67,9 @@ namespace WPF_Dispatch
                         _pc[i].CategoryName = sc[0];
                         _pc[i].CounterName = sc[1];
                         if (sc.Length == 3) _pc[i].InstanceName = sc[2];
-                        // Keys are the counter strings alone, so a repeated string makes Add
-                        // throw. "nc" stays until the first sample.
-                        _mresult.counters.Add(c, "nc");
+                        // Keys are the counter strings alone, so every machine shares one entry
+                        // per counter string. "nc" stays until the first sample.
+                        _mresult.counters[c] = "nc";
                         i++;
                     }
                 }
