@@ -60,10 +60,9 @@ namespace WPF_Dispatch.NancyWebServer
                                                {
                                                  // The file is opened only when Nancy writes the
                                                  // body, so it can vanish or change size after the
-                                                 // checks. Length doubles as the copy buffer size,
-                                                 // and the cast overflows above 2 GB.
+                                                 // checks.
                                                  using (var fileStream = File.OpenRead(fullPath))
-                                                     fileStream.CopyTo(stream, (int) length);
+                                                     fileStream.CopyTo(stream);
                                                };
                 }
                 else
@@ -122,7 +121,7 @@ namespace WPF_Dispatch.NancyWebServer
                     Context.Response.Contents = stream =>
                     {
                         using (var fileStream = File.OpenRead(fullPath))
-                            fileStream.CopyTo(stream, (int)length);
+                            fileStream.CopyTo(stream);
                     };
                 }
                 else
