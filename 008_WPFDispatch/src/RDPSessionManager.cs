@@ -47,8 +47,11 @@ namespace WPF_Dispatch
                 r.OnConnectionEvent += RdpSession_OnEvent;
                 r.OnFreeSession += RdpSession_OnFreeSession;
                 r.OnCloseSession += RdpSession_OnCloseSession;
-                _stackRdpFree.Push(r);
-                _rdpPool.Add(r);
+                lock (_padlock)
+                {
+                    _stackRdpFree.Push(r);
+                    _rdpPool.Add(r);
+                }
                 OnLoadRdp?.Invoke(this, r.NumLocId);
                 try
                 {
@@ -74,8 +77,11 @@ namespace WPF_Dispatch
             r.OnConnectionEvent += RdpSession_OnEvent;
             r.OnFreeSession += RdpSession_OnFreeSession;
             r.OnCloseSession += RdpSession_OnCloseSession;
-            _stackRdpFree.Push(r);
-            _rdpPool.Add(r);
+            lock (_padlock)
+            {
+                _stackRdpFree.Push(r);
+                _rdpPool.Add(r);
+            }
             try
             {
                 var thr = new Thread(r.Init);
@@ -136,6 +142,13 @@ namespace WPF_Dispatch
                                     // A session whose Init fails is dropped from the pool so
                                     // lookups never see it.
                                     _rdpPool.Remove(r);
+                                    r.OnError -= RdpSession_OnError;
+                                    r.OnConnectionEvent -= RdpSession_OnEvent;
+                                    r.OnFreeSession -= RdpSession_OnFreeSession;
+                                    r.OnCloseSession -= RdpSession_OnCloseSession;
+                                    var failed = r;
+                                    r = null;
+                                    failed.Dispose();
                                 }
                             }
                             catch
