@@ -137,7 +137,7 @@ namespace WPF_Dispatch
 
         public void StopSession()
             {
-            if (_rdpSocket.Connected)
+            if (_rdpSocket != null && _rdpSocket.Connected)
                 {
                 if(CSettaggi.Settaggi.Licenza != "demo")
                     SendRequest("{\"action\":\"terminate\"}\n");
