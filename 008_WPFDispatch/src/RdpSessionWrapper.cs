@@ -106,7 +106,9 @@ namespace WPF_Dispatch
                 {
                     var lst = _mPool.ToList();
                     lst.Remove(rdp);
-                    _mPool = new Queue<RdpSession>(lst);
+                    _mPool.Clear();
+                    foreach (var s in lst)
+                        _mPool.Enqueue(s);
                 }
             }
         }
