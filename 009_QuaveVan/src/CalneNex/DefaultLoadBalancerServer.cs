@@ -252,6 +252,8 @@ namespace QuaveVan.CalneNex
         /// </summary>
         private async void StartListener()
         {
+            if (_listenerStarted) return;
+            _listenerStarted = true;
             HostLog.Info($"{DateTime.Now} Client managment server started on: {Global.WebsocketUri.ToString()}...");
             var server = new DefaultSocket();
             server.ReceiveBufferSize = 1024 * 64;
@@ -259,10 +261,15 @@ namespace QuaveVan.CalneNex
             server.Listen(IPAddress.Any, 9001, ReuseAddress:false);
             while (true)
             {
-                // Accepts connections one after another forever; a faulted accept makes t.Result
-                // throw inside the continuation.
+                // Accepts connections one after another forever; a faulted accept is logged and
+                // skipped.
                 await server.AcceptAsync().Unwrap().ContinueWith(t =>
                 {
+                    if (t.IsFaulted || t.IsCanceled)
+                    {
+                        HostLog.Error($"{DateTime.Now} Accepting client connection failed: {t.Exception?.GetBaseException().Message}");
+                        return;
+                    }
                     HostLog.Info($"{DateTime.Now} Websocket server started, accepting client connections from remote IP: {t.Result.RemoteEndpoint}");
                     // Accepted clients are only queued; whatever dequeues IpClients serves them.
                     Global.IpClients.Enqueue(new IPClient(t.Result));
@@ -272,6 +279,7 @@ namespace QuaveVan.CalneNex
 
         public HostRemoteSession c_hostRemoteSession;
         private bool isLocal;
+        private bool _listenerStarted;
 
         public void AssociateRemoteHost(HostRemoteSession monhttphost)
         {
@@ -324,21 +332,31 @@ namespace QuaveVan.CalneNex
             {
                 Position = 0
             };
-            var serializer =
-                new DataContractJsonSerializer(typeof(SessionDataList), new DataContractJsonSerializerSettings() { UseSimpleDictionaryFormat = true });
-
-            var servers = new SessionDataList() { Sessions = new Dictionary<string, SessionData>() };
-            foreach (var server in Global.GlobalSessionDataDictionary.Values)
+            try
             {
-                // Add throws on a duplicate InstanceID, which aborts that timer tick and leaves
-                // the file partial.
-                servers.Sessions.Add(server.Server.InstanceID, server);
+                var serializer =
+                    new DataContractJsonSerializer(typeof(SessionDataList), new DataContractJsonSerializerSettings() { UseSimpleDictionaryFormat = true });
+
+                var servers = new SessionDataList() { Sessions = new Dictionary<string, SessionData>() };
+                foreach (var server in Global.GlobalSessionDataDictionary.Values)
+                {
+                    // Add throws on a duplicate InstanceID, which aborts that timer tick and leaves
+                    // the file partial.
+                    servers.Sessions.Add(server.Server.InstanceID, server);
+                }
+                serializer.WriteObject(fs, servers);
+                // Truncates to the bytes written; the file was just recreated, so this has no visible
+                // effect.
+                fs.SetLength(fs.Position);
             }
-            serializer.WriteObject(fs, servers);
-            // Truncates to the bytes written; the file was just recreated, so this has no visible
-            // effect.
-            fs.SetLength(fs.Position);
-            fs.Close();
+            catch (Exception ex)
+            {
+                HostLog.Error($"{DateTime.Now} Writing session list error: {ex.Message}");
+            }
+            finally
+            {
+                fs.Close();
+            }
         }
 
         private void OnSnapListTime(object state)
@@ -349,27 +367,37 @@ namespace QuaveVan.CalneNex
             {
                 Position = 0
             };
-            var serializer =
-                new DataContractJsonSerializer(typeof(ApplicationSettings), new DataContractJsonSerializerSettings() { UseSimpleDictionaryFormat = true });
-
-            var snapShotList = new ApplicationSettings() { Applications = new Dictionary<string, ApplicationInfo>() };
-
-            foreach (var server in Global.GlobalSessionDataDictionary.Values)
+            try
             {
-                var t = new ApplicationInfo
+                var serializer =
+                    new DataContractJsonSerializer(typeof(ApplicationSettings), new DataContractJsonSerializerSettings() { UseSimpleDictionaryFormat = true });
+
+                var snapShotList = new ApplicationSettings() { Applications = new Dictionary<string, ApplicationInfo>() };
+
+                foreach (var server in Global.GlobalSessionDataDictionary.Values)
                 {
-                    MaximumInstances = server.Server.MaximumInstances,
-                    Description = new ApplicationData()
+                    var t = new ApplicationInfo
                     {
-                        artinumber = server.Server.Description
-                    },
-                };
-                // Keyed by InstanceID, so a duplicate ID throws here as well.
-                snapShotList.Applications.Add(server.Server.InstanceID, t);
+                        MaximumInstances = server.Server.MaximumInstances,
+                        Description = new ApplicationData()
+                        {
+                            artinumber = server.Server.Description
+                        },
+                    };
+                    // Keyed by InstanceID, so a duplicate ID throws here as well.
+                    snapShotList.Applications.Add(server.Server.InstanceID, t);
+                }
+                serializer.WriteObject(fs, snapShotList);
+                fs.SetLength(fs.Position);
             }
-            serializer.WriteObject(fs, snapShotList);
-            fs.SetLength(fs.Position);
-            fs.Close();
+            catch (Exception ex)
+            {
+                HostLog.Error($"{DateTime.Now} Writing snapshot list error: {ex.Message}");
+            }
+            finally
+            {
+                fs.Close();
+            }
         }
 
 
