@@ -32,6 +32,8 @@ namespace QuaveVan.CalneNex
         public LoadBalancerServer(IEndPoint ipclient)
         {
             _socket = ipclient;
+            CancellationTokenSource = new CancellationTokenSource();
+            cancellationToken = CancellationTokenSource.Token;
         }
 
         public async Task Start(object ipclient)
@@ -40,7 +42,7 @@ namespace QuaveVan.CalneNex
             _processedWebSocketTime = _socket;
 
             _apdSocketMessagePool = new APDSocketMessagePool();
-            while (_socket.IsAvailable)
+            while (_socket.IsAvailable && !cancellationToken.IsCancellationRequested)
             {
                 if (_socket.Poll(20, SelectMode.SelectRead))
                 {
@@ -117,8 +119,8 @@ namespace QuaveVan.CalneNex
                     Thread.Sleep(50);
                 }	
             }
-            // cancellationToken is never assigned here, so it is the default token and this wait
-            // only delays by 2 ms.
+            // cancellationToken comes from the token source created in the constructor, so this
+            // wait delays by at most 2 ms.
             cancellationToken.WaitHandle.WaitOne(2);
             if (_socket != null && !_socket.IsAvailable)
             {
@@ -166,6 +168,10 @@ namespace QuaveVan.CalneNex
             if (!_disposedValue)
             {
                 CancellationTokenSource?.Cancel();
+                if (disposing)
+                {
+                    _socket?.Close();
+                }
                 _disposedValue = true;
             }
         }
