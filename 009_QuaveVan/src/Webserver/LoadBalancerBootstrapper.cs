@@ -50,7 +50,9 @@ namespace QuaveVan.Webserver
                                     // Loopback base URIs are never used as redirect targets.
                                     if (!rserver.Contains("localhost") && !rserver.Contains("127.0.0.1"))
                                     {
-                                        string redirect = rserver + cx.Request.Url.ToString().Substring(cx.Request.Url.ToString().IndexOf("9090", StringComparison.InvariantCultureIgnoreCase) + 4);
+                                        string url = cx.Request.Url.ToString();
+                                        int portIndex = url.IndexOf("9090", StringComparison.InvariantCultureIgnoreCase);
+                                        string redirect = rserver + (portIndex >= 0 ? url.Substring(portIndex + 4) : new Uri(url).PathAndQuery);
                                         HostLog.Info(string.Format("{0} LoadBalancer request redirect to: {1}", DateTime.Now, redirect));
                                         response = new RedirectResponse(redirect, RedirectResponse.RedirectType.SeeOther);
                                     }
