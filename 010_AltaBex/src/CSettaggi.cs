@@ -507,7 +507,10 @@ namespace AltaBex
                         try
                         {
                             string newHost = new Uri(UriHttpMasterTp).Host;
-                            CheckIpValid(newHost);
+                            if (!CheckIpValid(newHost))
+                            {
+                                throw new Exception("Host IPv4 address or Name is not valid !");
+                            }
                             if (EnableLoadBalacing)
                             {
                                 // With load balancing, the database lives on the master. If the
@@ -920,13 +923,12 @@ namespace AltaBex
                             act = sr.ReadToEnd();
                         }
                         // Content starting with '{' is read as plain JSON. An empty file makes
-                        // act[0] throw, and the load returns true. A test load is always parsed as
-                        // plain JSON.
-                        if (!test)
-                            if (act[0] != '{')
-                            {
-                                act = CryptonEncDec.Decrypt(act, @"<CONFIG_ENCRYPTION_KEY>");
-                            }
+                        // act[0] throw, and the load returns true. A test load is decrypted the
+                        // same way.
+                        if (act[0] != '{')
+                        {
+                            act = CryptonEncDec.Decrypt(act, @"<CONFIG_ENCRYPTION_KEY>");
+                        }
                         Settaggi = JsonConvert.DeserializeObject<Settings>(act);
                         if (!Directory.Exists(Settaggi.ImgSavePath)) Directory.CreateDirectory(Settaggi.ImgSavePath);
                         // Fills in a missing RDP port. Example: "host" gives the port "", and
@@ -934,12 +936,12 @@ namespace AltaBex
                         if (Settaggi.RdpServerPort == "") Settaggi.RdpServerPort = "3389";
                         // A missing Versione marks an older configuration. config.ini and
                         // rdpservers.ini are backed up, and rdpservers.ini is deleted. If
-                        // rdpservers.ini does not exist, File.Copy throws and the load returns
-                        // true, even though Settaggi already holds the parsed file.
+                        // rdpservers.ini does not exist, its backup is skipped.
                         if (String.IsNullOrEmpty(Settaggi.Versione))
                         {
                             File.Copy($@"{Common.GetNormalizeVBRPath()}Dispatcher\config.ini", $@"{Common.GetNormalizeVBRPath()}Dispatcher\config.bak", true);
-                            File.Copy($@"{Common.GetNormalizeVBRPath()}Dispatcher\rdpservers.ini", $@"{Common.GetNormalizeVBRPath()}Dispatcher\rdpservers.bak", true);
+                            if (File.Exists($@"{Common.GetNormalizeVBRPath()}Dispatcher\rdpservers.ini"))
+                                File.Copy($@"{Common.GetNormalizeVBRPath()}Dispatcher\rdpservers.ini", $@"{Common.GetNormalizeVBRPath()}Dispatcher\rdpservers.bak", true);
                             File.Delete($@"{Common.GetNormalizeVBRPath()}Dispatcher\rdpservers.ini");
                             Settaggi.EnableLoadBalacing = true;
                             if (Settaggi.EnableWebSocket)

@@ -85,6 +85,17 @@ namespace Installer.Tests
             Assert.False(File.Exists(Dispatcher("rdpservers.ini")));
         }
 
+        [Fact]
+        public void Loaddati_MigratesAnOldSettingsFileWithNoServerList()
+        {
+            File.WriteAllText(Dispatcher("config.ini"), "{\"EnableLoadBalacing\":false,\"RdpServer\":\"rdphost\"}");
+
+            Assert.False(Loaddati(false));
+            Assert.Equal("3.5.0", Settaggi.Versione);
+            Assert.True(Settaggi.EnableLoadBalacing);
+            Assert.True(File.Exists(Dispatcher("config.bak")));
+        }
+
         public void Dispose()
         {
             Settaggi = new Settings();
