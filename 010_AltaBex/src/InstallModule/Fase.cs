@@ -35,7 +35,9 @@ namespace AltaBex.InstallModule
             Stato = Visibility.Collapsed;
             Esito = Visibility.Visible;
             // The next phase starts only after a success. On failure the chain stops, and the
-            // exception is taken from e.Result.
+            // exception is taken from e.Error, or else from e.Result.
+            if (e.Error != null)
+                _retval = false;
             if (ContinueWith != null && _retval)
             {
                 OnFaseEnd(this, null);
@@ -44,7 +46,7 @@ namespace AltaBex.InstallModule
                 if (_retval)
                     OnFaseEnd(this, null);
                 else
-                    OnFaseEnd(this, e.Result as Exception);
+                    OnFaseEnd(this, e.Error ?? e.Result as Exception);
             }
         }
 
