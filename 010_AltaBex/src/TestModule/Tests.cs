@@ -109,7 +109,7 @@ namespace AltaBex.TestModule
         /// </summary>
         public System.ComponentModel.ProgressChangedEventHandler CallBackProgress
         {
-            set => _bw.ProgressChanged += value;
+            set => _bw.ProgressChanged += (s, e) => value(this, e);
         }
 
         public System.ComponentModel.DoWorkEventHandler DoTest
@@ -125,8 +125,9 @@ namespace AltaBex.TestModule
             if (_bw.IsBusy)
             {
                 _bw.CancelAsync();
-                while (_bw.CancellationPending)
+                while (_bw.IsBusy)
                 {
+                    System.Windows.Threading.Dispatcher.CurrentDispatcher.Invoke(System.Windows.Threading.DispatcherPriority.Background, new Action(() => { }));
                     Thread.Sleep(100);
                 }
             }
