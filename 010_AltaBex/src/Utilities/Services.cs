@@ -88,6 +88,12 @@ namespace AltaBex.Utilities
                     string script = $"sc.exe \\\\. stop '{EscapeArgument(servicename)}'\n";
                     ProcessStartInfo psi = new ProcessStartInfo("powershell.exe", script) { Verb = "runas" };
                     Process.Start(psi)?.WaitForExit();
+                    // sc.exe stop returns while the service may still be shutting down.
+                    using (var sc = new ServiceController(servicename))
+                    {
+                        if (sc.Status == ServiceControllerStatus.StopPending)
+                            sc.WaitForStatus(ServiceControllerStatus.Stopped);
+                    }
                 }
                 string scriptStart = $"sc.exe \\\\. start '{EscapeArgument(servicename)}'\n";
                 ProcessStartInfo psiStart = new ProcessStartInfo("powershell.exe", scriptStart) { Verb = "runas" };
