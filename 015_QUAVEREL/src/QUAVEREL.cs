@@ -535,8 +535,9 @@ namespace QUAVEREL
 
         /// <summary>
         /// Reads Allegati only under the first FatturaElettronicaBody, and only unprefixed
-        /// elements. A missing element makes the whole call fail, leaving errori set and returning
-        /// the attachments collected so far.
+        /// elements. A missing FormatoAttachment (optional) is read as null; another missing
+        /// element makes the whole call fail, leaving errori set and returning the attachments
+        /// collected so far.
         /// </summary>
         public object GetAttachments(string xmlFattura, ref string errori)
         {
@@ -551,7 +552,7 @@ namespace QUAVEREL
                 {
                     allegati.Add(new CAttachment() 
                                                { NomeAttachment = el.Element("NomeAttachment").Value, 
-                                                 FormatoAttachment = el.Element("FormatoAttachment").Value, 
+                                                 FormatoAttachment = (string)el.Element("FormatoAttachment"), 
                                                  Attachment = el.Element("Attachment").Value});
                 }
 

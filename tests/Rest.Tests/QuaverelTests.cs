@@ -172,6 +172,19 @@ namespace Rest.Tests
         }
 
         [Fact]
+        public void GetAttachments_ReadsAnAttachmentWithoutItsOptionalFormat()
+        {
+            string xml = Invoice.Replace("<FormatoAttachment>PDF</FormatoAttachment>", "")
+                .Replace("</FatturaElettronicaBody>", "<Allegati><NomeAttachment>b.txt</NomeAttachment><Attachment>REVG</Attachment></Allegati></FatturaElettronicaBody>");
+            string errori = "";
+            var list = ((object[])new QUAVEREL.QUAVEREL().GetAttachments(xml, ref errori)).Cast<CAttachment>().ToList();
+
+            Assert.Equal("", errori);
+            Assert.Equal(new[] { "a.pdf", "b.txt" }, list.Select(x => x.NomeAttachment));
+            Assert.Null(list[0].FormatoAttachment);
+        }
+
+        [Fact]
         public void EmbedPDF_AddsThePdfAsANewAllegati()
         {
             string xml = Path.GetTempFileName(), pdf = Path.GetTempFileName();
