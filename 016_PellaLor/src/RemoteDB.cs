@@ -143,7 +143,7 @@ namespace PellaLor
                         using (StreamReader sr = new StreamReader(pathname))
                         {
                             String json = sr.ReadToEnd();
-                            _lServerCfg = JsonConvert.DeserializeObject<List<RdpServerCfg>>(json);
+                            _lServerCfg = JsonConvert.DeserializeObject<List<RdpServerCfg>>(json) ?? new List<RdpServerCfg>(10);
                             _error = false;
                         }
                     }
@@ -364,14 +364,14 @@ namespace PellaLor
         }
         /// <summary>
         /// Returns the part at pos of an "a@b" value, or "" when val is null or has too few parts.
-        /// Example: "localhost@3389" with pos 1 gives "3389". In "a@b@c", pos 1 gives "b".
+        /// Example: "localhost@3389" with pos 1 gives "3389". In "a@b@c", pos 1 gives "b@c".
         /// </summary>
         string GetSplit(String val, Int16 pos)
         {
             String _val = "";
             try
             {
-                _val = val.Split('@')[pos];
+                _val = val.Split(new[] { '@' }, 2)[pos];
             }
             catch (Exception)
             {
@@ -387,7 +387,7 @@ namespace PellaLor
             try
             {
                 if (pos == 0)
-                    _val = newval + "@" + variable.Split('@')[1];
+                    _val = newval + "@" + variable.Split(new[] { '@' }, 2)[1];
                 else
                     _val = variable.Split('@')[0] + "@" + newval;
 
