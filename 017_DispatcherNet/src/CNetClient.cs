@@ -93,6 +93,11 @@ namespace Dispatcher.Net
                         _esocket.StopEngine();
                     }
                     _hSignal.Set();
+                    var s = _socket;
+                    if (s != null)
+                    {
+                        s.Close();
+                    }
                     try
                     {
                         _thRun.Join(1000);
@@ -105,8 +110,11 @@ namespace Dispatcher.Net
             }
             finally
             {
+                if (_thRun == null || !_thRun.IsAlive)
+                {
+                    _hSignal.Reset();
+                }
                 _thRun = null;
-                _hSignal.Reset();
             }
         }
         /// <summary>
