@@ -68,5 +68,33 @@ namespace Foundation.Tests
                 }
             }
         }
+
+        [Fact]
+        public void PeerClosingAfterAPartialJsonLineIsSeenAsClosed()
+        {
+            var closed = new ManualResetEventSlim();
+            var got = new System.Collections.Concurrent.BlockingCollection<string>();
+            using (var server = new CNetServer { HostIp = "127.0.0.1", HostPort = FreePort(), TypeOfProtocol = TYPEOFPROTOCOL.tpJSON })
+            {
+                server.OnReceive = s => got.Add(s);
+                server.OnClose = e => closed.Set();
+                server.StartServer();
+                using (var raw = new TcpClient("127.0.0.1", server.HostPort))
+                {
+                    var buf = System.Text.Encoding.ASCII.GetBytes("{\"a\":1}\n{\"b\"");
+                    raw.GetStream().Write(buf, 0, buf.Length);
+                    Assert.True(got.TryTake(out var first, 10000));
+                }
+                try
+                {
+                    Assert.True(closed.Wait(10000), "the server did not see the peer close");
+                    Assert.Empty(server.Clients);
+                }
+                finally
+                {
+                    server.StopServer();
+                }
+            }
+        }
     }
 }

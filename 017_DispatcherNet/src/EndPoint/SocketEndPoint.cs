@@ -230,11 +230,18 @@ namespace Dispatcher.Net.EndPoint
             {
 				// Skips the read only when nothing arrived within the 1 s poll and no text is
 				// pending, so leftover buffered text is still handled on the next pass.
-				if (!this.Poll(1000000, SelectMode.SelectRead) && s.Length == 0) continue;
+				bool readable = this.Poll(1000000, SelectMode.SelectRead);
+				if (!readable && s.Length == 0) continue;
 				try
             	{
 
-                    s += Read();
+                    string chunk = Read();
+                    if (readable && chunk.Length == 0)
+                    {
+                        HostLog.Error("Read message nothing, my be close connection");
+                        break;
+                    }
+                    s += chunk;
                     try
                     {
                         if (s.Length > 0)
