@@ -522,6 +522,7 @@ namespace BELRAVEX
                 // Each call replaces the shared client field, so concurrent calls on one instance
                 // share and overwrite it.
                 clientBankLinkCommunication = new RestClient(endpoint_b2bwrite);
+                clientBankLinkCommunication.Proxy = proxy;
 
                 // Expect100Continue makes POSTs send an Expect header and wait for the server's
                 // 100 reply before sending the body. Like the connection limit, it is set
@@ -627,6 +628,7 @@ namespace BELRAVEX
 
             string endpoint_b2bread = this.endpoint_b2bread;
             clientBankLinkCommunication = new RestClient(endpoint_b2bread);
+            clientBankLinkCommunication.Proxy = proxy;
 
             System.Net.ServicePointManager.Expect100Continue = true;
             System.Net.ServicePointManager.DefaultConnectionLimit = 999999;
@@ -659,6 +661,7 @@ namespace BELRAVEX
 
                 string endpoint_b2bread = this.endpoint_b2bread;
                 clientBankLinkCommunication = new RestClient(endpoint_b2bread);
+                clientBankLinkCommunication.Proxy = proxy;
 
                 System.Net.ServicePointManager.Expect100Continue = true;
                 System.Net.ServicePointManager.DefaultConnectionLimit = 999999;
@@ -696,6 +699,7 @@ namespace BELRAVEX
 
                 string endpoint_b2bread = this.endpoint_b2bread;
                 clientBankLinkCommunication = new RestClient(endpoint_b2bread);
+                clientBankLinkCommunication.Proxy = proxy;
 
                 System.Net.ServicePointManager.Expect100Continue = true;
                 System.Net.ServicePointManager.DefaultConnectionLimit = 999999;
@@ -822,6 +826,7 @@ namespace BELRAVEX
 
                 string endpoint_b2bread = this.endpoint_b2bread;
                 clientBankLinkCommunication = new RestClient(endpoint_b2bread);
+                clientBankLinkCommunication.Proxy = proxy;
 
                 System.Net.ServicePointManager.Expect100Continue = true;
                 System.Net.ServicePointManager.DefaultConnectionLimit = 999999;
@@ -914,6 +919,7 @@ namespace BELRAVEX
             client.AddDefaultHeader("X-Item-ID", objAuth.albenixId);
             client.AddDefaultHeader("X-Request-ID", objReq.idRequest);
             client.AddDefaultHeader("X-Correlation-ID", objReq.idCorrelation);
+            client.Proxy = proxy;
 
         }
             
