@@ -59,13 +59,16 @@ namespace DORBERIA
 
             // licenze
             List<HUBLicenza> licenze = new List<HUBLicenza>();
-            foreach (Licenza l in p.Licenze)
+            if (p.Licenze != null)
             {
-                HUBLicenza l1 = new HUBLicenza();
-                l1.Pacchetto = l.Pacchetto;
-                l1.PacchettoAttivatoIl = COMUtilities.UnixTimestampToString(l.PacchettoAttivatoIl);
-                l1.PacchettoScadenzaIl = COMUtilities.UnixTimestampToString(l.PacchettoScadenzaIl); 
-                licenze.Add(l1);
+                foreach (Licenza l in p.Licenze)
+                {
+                    HUBLicenza l1 = new HUBLicenza();
+                    l1.Pacchetto = l.Pacchetto;
+                    l1.PacchettoAttivatoIl = COMUtilities.UnixTimestampToString(l.PacchettoAttivatoIl);
+                    l1.PacchettoScadenzaIl = COMUtilities.UnixTimestampToString(l.PacchettoScadenzaIl); 
+                    licenze.Add(l1);
+                }
             }
             Licenze = licenze;
 
