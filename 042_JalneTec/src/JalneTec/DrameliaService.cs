@@ -82,8 +82,9 @@ namespace JalneTec
             }
 
             // Data is filled by RestSharp's deserializer, which can leave it null on an error
-            // status, so setting ResponseError may fail there.
+            // status, so an empty result is created to carry ResponseError.
             var errorObject = JsonConvert.DeserializeObject<ResponseError>(content);
+            if (result == null) result = new EntityProfileResult();
             result.ResponseError = errorObject;
             return result;
         }
@@ -159,6 +160,7 @@ namespace JalneTec
             }
 
             var errorObject = JsonConvert.DeserializeObject<ResponseError>(content);
+            if (result == null) result = new AdvancedEntitySearchResult();
             result.ResponseError = errorObject;
             return result;
         }
