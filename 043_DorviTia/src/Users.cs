@@ -77,9 +77,10 @@ namespace DorviTia
             using (var context = new ConnectedByGlobalCredentialsContext(authToken))
             {
                 JArray list = await context.Client.Users.GetAllUsers(skip, top);
-                // Only the count is logged when the list is null; the loop below still needs a
-                // non-null list.
+                // Only the count is logged when the list is non-null; a null list is read as an
+                // empty page.
                 if (list != null) Logger.Log.Info("GetAllUsers: Count: " + list.Count);
+                if (list == null) return clientWrapList;
                 foreach (var item in list.Children())
                 {
                     IWebApiUserWrap clientWrap = new WebApiUserWrap();
