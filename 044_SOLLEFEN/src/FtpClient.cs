@@ -486,7 +486,7 @@ namespace SOLLEFEN
                 InternalFtpClient client = CreateClient(out rootUri);
 
                 if (remotePath.EndsWith("/"))
-                    remotePath += "*.*";
+                    remotePath += "*";
 
                 var separator = RootString[0];
                 var paths = remotePath.Split(new[] { separator }, StringSplitOptions.RemoveEmptyEntries);
@@ -512,7 +512,7 @@ namespace SOLLEFEN
                             continue;
 
                         var pattern = paths.Last();
-                        pattern = String.Format(@"^{0}$", pattern.Replace("*", ".*"));
+                        pattern = String.Format(@"^{0}$", Regex.Escape(pattern).Replace(@"\*", ".*").Replace(@"\?", "."));
                         if (Regex.IsMatch(file.Name, pattern, RegexOptions.IgnoreCase))
                             client.DeleteFile(file);
 
