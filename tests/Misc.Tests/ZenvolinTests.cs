@@ -81,13 +81,14 @@ namespace Misc.Tests
             Assert.Equal(new DateTime(2021, 5, 6).ToOADate().ToString(System.Globalization.CultureInfo.InvariantCulture), cells["C2"].CellValue.Text);
             Assert.Equal("dd/mm/yyyy", NumberFormatOf(file, cells["C2"]));
             Assert.Equal(CellValues.Boolean, cells["D2"].DataType.Value);
-            // The null record leaves its row to the next one.
-            Assert.Equal("Bianchi", cells["A3"].CellValue.Text);
-            Assert.Equal(CellValues.String, cells["B3"].DataType.Value);
-            Assert.Equal(CellValues.String, cells["C3"].DataType.Value);
-            Assert.Equal(CellValues.String, cells["D3"].DataType.Value);
-            Assert.Equal("1012.5", cells["B4"].CellValue.Text);
-            Assert.Equal("#,##0.00", NumberFormatOf(file, cells["B4"]));
+            // The null record keeps its own empty row; the next one moves down.
+            Assert.False(cells.ContainsKey("A3"));
+            Assert.Equal("Bianchi", cells["A4"].CellValue.Text);
+            Assert.Equal(CellValues.String, cells["B4"].DataType.Value);
+            Assert.Equal(CellValues.String, cells["C4"].DataType.Value);
+            Assert.Equal(CellValues.String, cells["D4"].DataType.Value);
+            Assert.Equal("1012.5", cells["B5"].CellValue.Text);
+            Assert.Equal("#,##0.00", NumberFormatOf(file, cells["B5"]));
         }
 
         [Fact]
@@ -104,6 +105,21 @@ namespace Misc.Tests
             Assert.Equal("Qty", cells["A4"].CellValue.Text);
             Assert.Equal(CellValues.Number, cells["B4"].DataType.Value);
             Assert.True(Export.IsValid(file));
+        }
+
+        [Fact]
+        public void ExportToOfficeScheda_and_MasterDetail_write_the_last_of_several_records()
+        {
+            var fields = NewFields(new Field { Title = "Code", Type = CellType.String });
+            var records = new object[] { new object[] { "A-1" }, new object[] { "A-2" } };
+            var scheda = NewFile();
+            var master = NewFile();
+
+            Assert.True(new GridExport().ExportToOfficeScheda(scheda, records, fields));
+            Assert.True(new GridExport().ExportToOfficeMasterDetail(master, records, fields, new object[0], NewFields()));
+
+            Assert.Equal("A-2", ReadCells(scheda)["B7"].CellValue.Text);
+            Assert.Equal("A-2", ReadCells(master)["B5"].CellValue.Text);
         }
 
         [Fact]

@@ -208,16 +208,13 @@ namespace ZENVOLIN.SpreadSheet
       writer.WriteStartElement(new SheetData());
       int masterNumFields = fieldsMaster.Count();
       int masterMaxRow = datiMaster.GetUpperBound(0);
-      // GetUpperBound returns last index, and the loop below is exclusive, so the last master
-      // record is skipped; a one-element array (bound 0) becomes 1 so its single record is still
-      // written.
-      if (masterMaxRow == 0) masterMaxRow = 1;
+      // GetUpperBound returns the last index, so the loop below is inclusive.
 
       // Master cards start at row 3; each field takes one row, and one blank row separates
       // records.
       uint rIndex = 3;
 
-      for (int r = 0; r < masterMaxRow; r++)
+      for (int r = 0; r <= masterMaxRow; r++)
       {
         for (int f = 0; f < masterNumFields; f++)
         {
@@ -272,7 +269,7 @@ namespace ZENVOLIN.SpreadSheet
 
       try
       {
-        // Unlike the master loop, the detail loop is inclusive, so every element up to the upper
+        // Like the master loop, the detail loop is inclusive, so every element up to the upper
         // bound is written.
         for (int r = 0; r <= detailMaxRow; r++)
         {
@@ -280,11 +277,12 @@ namespace ZENVOLIN.SpreadSheet
           writer.WriteStartElement(row);
           int c = 1;
           Object[] objs = (Object[])datiDetail.GetValue(r);
-          // A null detail element still writes an empty row element, but rIndex is not advanced,
-          // so the next record reuses the same row index.
+          // A null detail element still writes an empty row element and advances rIndex, so the
+          // next record gets its own row index.
           if (objs == null)
           {
             writer.WriteEndElement();
+            rIndex++;
             continue;
           }
           for (int f = 0; f < detailNumFields; f++)
@@ -350,14 +348,12 @@ namespace ZENVOLIN.SpreadSheet
       writer.WriteStartElement(new SheetData());
       int numFields = fields.Count();
       int maxRow = dati.GetUpperBound(0);
-      // Same bound handling as the master cards: the last element is skipped unless the array has
-      // only one.
-      if (maxRow == 0) maxRow = 1;
+      // Same bound handling as the master cards: the loop below is inclusive.
 
       uint rIndex = 3;
       try
       {
-        for (int r = 0; r < maxRow; r++)
+        for (int r = 0; r <= maxRow; r++)
         {
           for (int f = 0; f < numFields; f++)
           {
@@ -428,10 +424,11 @@ namespace ZENVOLIN.SpreadSheet
           writer.WriteStartElement(row);
           int c = 1;
           Object[] objs = (Object[])dati.GetValue(r);
-          // A null record leaves an empty row and keeps the same row index for the next record.
+          // A null record leaves an empty row and the next record moves to the following row index.
           if (objs == null)
           {
             writer.WriteEndElement();
+            rCount++;
             continue;
           }
           for (int f = 0; f < numFields; f++)
