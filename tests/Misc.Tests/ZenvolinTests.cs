@@ -158,12 +158,13 @@ namespace Misc.Tests
 
             var a = ReadCells(fileA);
             Assert.Equal(CellValues.Number, a["A2"].DataType.Value);
-            Assert.Equal("a", a["B2"].CellValue.Text);
+            Assert.Equal("a", a["B2"].InlineString.Text.Text);
             Assert.Equal(CellValues.InlineString, a["A3"].DataType.Value);
             Assert.False(a.ContainsKey("B3"));
             var b = ReadCells(fileB);
-            Assert.Equal("2", b["A2"].CellValue.Text);
-            Assert.Equal("x", b["B2"].CellValue.Text);
+            Assert.False(b.ContainsKey("A2"));
+            Assert.Equal("2", b["B2"].CellValue.Text);
+            Assert.Equal("x", b["C2"].InlineString.Text.Text);
         }
 
         [Fact]

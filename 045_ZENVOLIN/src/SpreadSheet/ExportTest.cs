@@ -1,5 +1,6 @@
 using System;
 using System.Data;
+using System.Globalization;
 using System.IO;
 
 using DocumentFormat.OpenXml;
@@ -87,8 +88,8 @@ namespace ZENVOLIN.SpreadSheet
                     {
                         Object val = dati.GetValue(j, i);
 
-                        // A null value writes no cell and does not advance the column, so the next
-                        // value in the row moves left into its place.
+                        // A null value writes no cell but still advances the column, so the later
+                        // values in the row keep their places.
                         if (val != null)
                         {
                             CellValues cellValues;
@@ -105,19 +106,22 @@ namespace ZENVOLIN.SpreadSheet
                             cell = new Cell
                             {
                                 CellReference = Common.GetExcelColumnName(currentCellIndex) + row.RowIndex,
-                                DataType = cellValues,
-                                CellValue = new CellValue(val.ToString())
+                                DataType = cellValues
                             };
 
                             if (cellValues == CellValues.InlineString)
                             {
                                 // Keeps leading and trailing spaces in text values.
-                                cell.CellValue.Space = SpaceProcessingModeValues.Preserve;
+                                cell.InlineString = new InlineString(new Text(val.ToString()) { Space = SpaceProcessingModeValues.Preserve });
+                            }
+                            else
+                            {
+                                cell.CellValue = new CellValue(Convert.ToString(val, CultureInfo.InvariantCulture));
                             }
 
                             writer.WriteElement(cell);
-                            currentCellIndex++;
                         }
+                        currentCellIndex++;
                     }
 
                     writer.WriteEndElement();
@@ -188,18 +192,21 @@ namespace ZENVOLIN.SpreadSheet
                             cell = new Cell
                             {
                                 CellReference = Common.GetExcelColumnName(currentCellIndex) + row.RowIndex,
-                                DataType = cellValues,
-                                CellValue = new CellValue(val.ToString())
+                                DataType = cellValues
                             };
 
                             if (cellValues == CellValues.InlineString)
                             {
-                                cell.CellValue.Space = SpaceProcessingModeValues.Preserve;
+                                cell.InlineString = new InlineString(new Text(val.ToString()) { Space = SpaceProcessingModeValues.Preserve });
+                            }
+                            else
+                            {
+                                cell.CellValue = new CellValue(val.ToString());
                             }
 
                             writer.WriteElement(cell);
-                            currentCellIndex++;
                         }
+                        currentCellIndex++;
                     }
 
                     writer.WriteEndElement();
