@@ -198,11 +198,12 @@ namespace ZENVOLIN.SpreadSheet
                 stylesPart.Stylesheet.NumberingFormats.Count = 0;
             }
 
-            // Ids come from the running count, so numbering formats get ids 0, 1, 2, ... in
-            // creation order. Each one is paired with the cell format appended alongside it.
+            // Ids come from the running count above the built-in range, so numbering formats get
+            // ids 164, 165, 166, ... in creation order. Each one is paired with the cell format
+            // appended alongside it.
             NumberingFormat newNumberItem = new NumberingFormat
             {
-                NumberFormatId = stylesPart.Stylesheet.NumberingFormats.Count,
+                NumberFormatId = 164 + stylesPart.Stylesheet.NumberingFormats.Count.Value,
                 FormatCode = format
             };
 
@@ -235,6 +236,8 @@ namespace ZENVOLIN.SpreadSheet
         public UInt32Value GetNumberStyleIndex(string format)
         {
             if (string.IsNullOrEmpty(format)) format = FormatDefaultNumeric;
+            // With no format code, use the bordered general cell format.
+            if (string.IsNullOrEmpty(format)) return 1;
             // One style per distinct format string keeps repeated columns from adding duplicate
             // entries to the stylesheet.
             if (!_numericStyle.ContainsKey(format))
