@@ -488,9 +488,10 @@ namespace QUARINIA
                         ExecMenuEntryWithOption(int.Parse(this.GetValue(StrParams, "IDVOCETS")),
                             this.GetValue(StrParams, "FLGMODAL") == "1", 
                             this.GetValue(StrParams, "OPTION"));
-                        // This branch sets SessionStatus and leaves ServiceRequestStatus as it
-                        // was.
+                        // This branch sets SessionStatus and marks ServiceRequestStatus as
+                        // executed.
                         SessionStatus = 4;
+                        ServiceRequestStatus = SBServiceRequestExit.SBActionExecuted;
                         break;
                     case SBServiceRequestType.SBActionTypeExecMenuWithVars:
                         if (StrParams == "")
@@ -859,6 +860,8 @@ namespace QUARINIA
                     }
                     else
                     {
+                        if (ServiceRequestStatus == SBServiceRequestExit.SBServiceNotFound)
+                            ServiceRequestStatus = default(SBServiceRequestExit);
                         TipoAzione = (SBServiceRequestType)dr.GetByte(0);
                         clsBusinessObject = (dr.IsDBNull(1) ? "" : dr.GetString(1));
                         AutoDeleteData = dr.GetByte(2) == 1;
