@@ -188,6 +188,7 @@ namespace QUARINIA
             }
             catch (Exception ex)
             {
+                CloseConnection();
                 ErrorCode = 1;
                 ErrorDescription = "CLSFW_SERVICEBUS LoadPendingRequests: " + ex.Message;
 
@@ -232,6 +233,8 @@ namespace QUARINIA
             }
             catch (Exception ex)
             {
+                CloseConnection();
+                ErrorCode = 1;
                 ErrorDescription = "CLSFW_SERVICEBUS LoadPendingResponses: " + ex.Message;
                 result = 0;
             }
