@@ -93,6 +93,7 @@ namespace JalvotroSBService
                     objApp = null;
                     writeErrorLog("Attenzione: servizio Service Bus non avviato, aggiornamento in corso");
                     Stop();
+                    return;
                 }
                 objApp = null;
             }
@@ -134,7 +135,7 @@ namespace JalvotroSBService
         protected override void OnStop()
         {
             //blocca nuove attivazioni del timer stesso
-            this.timer.Enabled = false;
+            if (this.timer != null) this.timer.Enabled = false;
 
             //se attualmente c'è un'elaborazione in corso attendo che finisce prima di aver stoppato la logica del servizio
             if (inElaborazione)
@@ -184,9 +185,9 @@ namespace JalvotroSBService
                                 elaboraRealTime();
                                 lastExecRealOneTime = now;
 
-                                // Written to the config file under lastExecution1; startup reads
-                                // sbLastExec.
-                                SetConfig.UpdateLastExec("lastExecution1", lastExecRealOneTime.ToString(), configfile);
+                                // Written to the config file under sbLastExec, which startup
+                                // reads.
+                                SetConfig.UpdateLastExec("sbLastExec", lastExecRealOneTime.ToString(), configfile);
                             }
                             else
                             {
@@ -281,7 +282,7 @@ namespace JalvotroSBService
             if (cstrings <= 0)
             {
                 writeErrorLog("Il Servizio JalvotroMonitorEventService non possiede alcuna configurazione riguardante la sezione database, potrebbe non essere configurato correttamente");
-                if (CanStop) Stop();
+                if (CanStop) ThreadPool.QueueUserWorkItem(_ => Stop());
             }
             //-recero i connectionStrings in elenco
             connectionStrings.Clear();
@@ -302,12 +303,13 @@ namespace JalvotroSBService
 
                 int numElab = 0;
                 BRINOVO.CLSIE_NUCLEO Pcls_NucleoGE = null;
+                System.Data.SqlClient.SqlConnection sqlConn = null;
 
                 try
                 {
                     string conString = BuildFromADODBConnection(conn);
 
-                    System.Data.SqlClient.SqlConnection sqlConn = new System.Data.SqlClient.SqlConnection(conString);
+                    sqlConn = new System.Data.SqlClient.SqlConnection(conString);
                     sqlConn.Open();
                     int idditta = -1;
                     // Positional layout. Item 2 is key=user and item 3 is Pwd= plus the password,
@@ -382,6 +384,7 @@ namespace JalvotroSBService
                 }
                 finally
                 {
+                    if (sqlConn != null) sqlConn.Dispose();
                     writeLog("Richieste processate: " + numElab.ToString());
                 }
             }
