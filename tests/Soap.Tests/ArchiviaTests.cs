@@ -126,14 +126,14 @@ namespace Soap.Tests
         }
 
         [Fact]
-        public void LoginAndDownload_FailedDownloadGivesGenericError()
+        public void LoginAndDownload_FailedLoginGivesTheLoginError()
         {
             using (var archive = Archive())
             {
                 var req = new LoginAndDownloadRequestDTO { username = "Mario", password = "wrong", sysRecord = 42, fileDestPath = Path.GetTempPath(), endPointAuth = archive.AuthAddress, endPointDocs = archive.DocsAddress };
                 var resp = new LoginAndDownloadResponseDTO();
                 new CGCLS_ARCHPLUSWS().LoginAndDownload(ref req, ref resp);
-                Assert.Contains("Download Doc Error", resp.error);
+                Assert.Contains("bad digest for Mario", resp.error);
                 Assert.Null(resp.fileName);
             }
         }

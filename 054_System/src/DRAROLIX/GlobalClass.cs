@@ -527,9 +527,10 @@ namespace DRAROLIX
                 CryptoInitRequestDTO cir = new CryptoInitRequestDTO();
                 CryptoInitResponseDTO cor = new CryptoInitResponseDTO();
 
-                // An error from CryptoInit is not checked, so a failure only shows up later as
-                // login or download errors.
+                // An error from CryptoInit stops the sequence and is passed on to the caller.
                 wsClient.CryptoInit(ref cir, ref cor);
+                if (!string.IsNullOrEmpty(cor.error))
+                    throw new Exception(cor.error);
 
                 // The IP reported by the server goes into the login digest.
                 wsClient.Ip = cor.ipAddress;
@@ -545,6 +546,8 @@ namespace DRAROLIX
                 wsClient.password = loginAndDownloadRequest.password;
 
                 wsClient.Login(ref lir, ref lor);
+                if (!string.IsNullOrEmpty(lor.error))
+                    throw new Exception(lor.error);
 
                 DownloadDocRequestDTO ddr = new DownloadDocRequestDTO();
                 DownloadDocResponseDTO ddor = new DownloadDocResponseDTO();
