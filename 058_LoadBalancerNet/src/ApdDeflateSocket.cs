@@ -147,7 +147,12 @@ namespace LoadBalancer.Net
 				else
 				{
 					HostLog.Warn($"{DateTime.Now} EndPoint Deflate socket reading loop already started.");
-					if (!_runTask.IsAlive) _runTask.Start();
+					if (!_runTask.IsAlive)
+					{
+						_poolSignal.Reset();
+						_runTask = new Thread(Run);
+						_runTask.Start();
+					}
 				}
 			}
 			catch (Exception e)
@@ -236,6 +241,7 @@ namespace LoadBalancer.Net
 							catch (Exception e)
 							{
 								HostLog.Error($"{DateTime.Now} EndPoint Deflate socket send error: {e.Message} {e.StackTrace}");
+								break;
 							}
 						} while ((error < 5) && (len < size));
 						_socket.Blocking = false;
@@ -254,10 +260,16 @@ namespace LoadBalancer.Net
 			{
 				try
 				{
-					len = _socket.Receive(lenb, 4, SocketFlags.None);
-					if (len == 0) return result;
+					var received = _socket.Receive(lenb, len, 4 - len, SocketFlags.None);
+					if (received == 0) return result;
+					len += received;
 				}
-				catch (Exception e) { }
+				catch (SocketException e) when (e.SocketErrorCode == SocketError.WouldBlock) { }
+				catch (Exception e)
+				{
+					HostLog.Error($"{DateTime.Now} EndPoint Deflate socket read error: {e.Message} {e.StackTrace}");
+					return result;
+				}
 			}
 			while (len < 4);
 			uint message = 0;
@@ -284,7 +296,12 @@ namespace LoadBalancer.Net
 							if (received == 0) break;
 							len += received;
 						}
-						catch (Exception e) { }
+						catch (Exception e)
+						{
+							HostLog.Error($"{DateTime.Now} EndPoint Deflate socket read error: {e.Message} {e.StackTrace}");
+							len = 0;
+							break;
+						}
 					}
 					while (len < message);
 				}
