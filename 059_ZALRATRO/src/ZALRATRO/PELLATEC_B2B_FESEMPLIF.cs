@@ -3,6 +3,7 @@ using System.Net;
 using System.IO;
 using System.Text;
 using RestSharp;
+using RestSharp.Authenticators;
 using RestSharp.Serializers;
 using System.Security.Policy;
 using System.Runtime.Serialization.Json;
@@ -301,6 +302,10 @@ namespace ZALRATRO
                 // An empty baseUrl from a missing endpoint will make this call or Execute fail.
                 // That failure is reported through error.
                 var client = new RestClient(baseUrl);
+                if (!string.IsNullOrEmpty(username))
+                {
+                    client.Authenticator = new HttpBasicAuthenticator(username, password);
+                }
 
                 string requesturl = "/agyoes/VFSM10toVFPR12";
 
