@@ -375,7 +375,7 @@ namespace BRALAZA
                 NumFileModificati = Ncont;
                 // The buffer is cut to the Ncont ids actually read, e.g. 23 results over 3 pages
                 // of 10 give an array of length 23.
-                Array.Resize(ref ElencoFileTemp, NumFileModificati--);
+                Array.Resize(ref ElencoFileTemp, NumFileModificati);
                 ElencoFile = ElencoFileTemp;
                 client = null;
             }

@@ -272,6 +272,7 @@ namespace Knos.Tests
             fepa.RecuperaAggiornamenti(new DateTime(2024, 5, 1), ref ids, ref count, ref error);
             Assert.Null(error);
             Assert.Equal(new[] { 31, 32 }, ids);
+            Assert.Equal(2, count);
         }
 
         [Fact]
