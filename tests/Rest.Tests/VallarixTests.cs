@@ -52,6 +52,19 @@ namespace Rest.Tests
         }
 
         [Fact]
+        public void GeneraHTML_KeepsARiferimentoNormativoWithASingleHash()
+        {
+            string xml = Temp(Invoice.Replace("</DatiGenerali>", "</DatiGenerali><DatiBeniServizi><DatiRiepilogo><Natura>N2</Natura>"
+                + "<RiferimentoNormativo>Art. 7 # c.1</RiferimentoNormativo></DatiRiepilogo></DatiBeniServizi>"));
+            string xsl = Temp(HtmlXsl), html = Path.GetTempFileName();
+            int modo = 0;
+
+            string result = new CFEToPDFEngine().GeneraHTML(ref xml, ref xsl, ref html, ref modo);
+
+            Assert.Contains("<p id=\"num\">FT/7</p>", File.ReadAllText(result));
+        }
+
+        [Fact]
         public void GeneraPDF_RendersTheFoOfTheInvoiceToPdf()
         {
             string xml = Temp(Invoice), fo = Temp(FoXsl);

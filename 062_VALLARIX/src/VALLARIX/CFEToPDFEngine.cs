@@ -958,9 +958,8 @@ namespace VALLARIX
         {
             string result = "";
             // This takes the trimmed text between the first two '#': "Obbera #AB#" gives "AB". A
-            // '#' at position 0, or no '#' at all, gives "". A second '#' must follow the first,
-            // or Substring gets a length of -1 and throws.
-            if (obbera.IndexOf("#") > 0)
+            // '#' at position 0, no '#' at all, or no second '#' after the first, gives "".
+            if (obbera.IndexOf("#") > 0 && obbera.IndexOf("#", obbera.IndexOf("#") + 1) > 0)
             {
                 result = obbera.Substring(obbera.IndexOf("#") + 1);
                 result = result.Substring(0, result.IndexOf("#"));
