@@ -491,6 +491,7 @@ namespace SOLVEVIO
 
 					string url = endPoint;
 					var wrapper = new RestClient(url);
+					wrapper.Proxy = this.Proxy;
 					wrapper.AddDefaultHeader("accept", "*/*");
 					wrapper.AddDefaultHeader("Authorization", "Bearer " + token);
 					wrapper.AddDefaultHeader("User-Agent", "TSEnteprise");
