@@ -177,11 +177,10 @@ using RestSharp;
         public string endpointId { get; set; }
 
         /// <summary>
-        /// Single precision keeps about seven significant digits, so a total like 123456.78 may
-        /// read back as 123456.8.
+        /// Held as decimal so a total like 123456.78 keeps its cents.
         /// </summary>
         [DataMember(EmitDefaultValue = false, Name = "total"), JsonProperty(PropertyName = "total")]
-        public float total { get; set; }
+        public decimal total { get; set; }
     }
 
     [DataContractAttribute]
