@@ -50,14 +50,13 @@ namespace SolraDex.AlyCE.IoC
       var dir = new DirectoryInfo(rootDir);
       foreach (var file in dir.GetFiles(searchPattern))
       {
-        // FullName includes the folder, so the 'test' check matches anywhere in the path, and a
-        // root folder whose path contains 'test' skips every file. The '.dll' check is still
-        // needed because callers may pass any pattern, and a three-letter extension in GetFiles
-        // also matches longer ones.
+        // The 'test' check looks at the file name only, so the folder path does not matter. The
+        // '.dll' check is still needed because callers may pass any pattern, and a three-letter
+        // extension in GetFiles also matches longer ones.
         string fileName = file.FullName;
 
         // skip filenames named as 'xxtestxx.dll' (many test libs!!)
-        if (fileName.IndexOf(@"test", StringComparison.InvariantCultureIgnoreCase) > -1)
+        if (file.Name.IndexOf(@"test", StringComparison.InvariantCultureIgnoreCase) > -1)
         {
           if (Logger.IsTraceEnabled())
             Logger.Trace("RegisterIoC: file '{0}' excluded => match = '*test*'", fileName );
