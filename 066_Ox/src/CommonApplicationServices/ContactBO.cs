@@ -102,9 +102,12 @@ namespace Ox.CommonApplicationServices
             get { return this.address; }
             set
             {
-                // The previous address is freed before the new one is stored. A caller must not
+                // The previous address, if it is a different object, is freed before the new one is stored. A caller must not
                 // keep using an address it handed in earlier once it has been replaced.
-                ClassUtils.FreeAndNull(ref this.address);
+                if (!ReferenceEquals(this.address, value))
+                {
+                    ClassUtils.FreeAndNull(ref this.address);
+                }
                 this.address = value;
             }
         }
