@@ -270,10 +270,11 @@ namespace Ox.CommonApplicationServices
                 if (!STRUtils.IsNullOrEmpty(sourceString) && _RegEx.Matches(sourceString).Count != 0)
                 {
                     string[] elements = Regex.Split(sourceString, RegSysName);
-                    // More than three parts means text follows the closing bracket. In that case
+                    // More than three parts, or three with a non-blank last part, means text
+                    // follows a closing bracket. In that case
                     // only the "[code]" part is removed and the rest of the text is kept;
                     // otherwise everything before the first bracket is returned.
-                    if (elements.Length > 3 && !STRUtils.IsNullOrEmptyOrWhiteSpace(valueCode) && STRUtils.Contains(sourceString, valueCode))
+                    if ((elements.Length > 3 || (elements.Length == 3 && !STRUtils.IsNullOrEmptyOrWhiteSpace(elements[2]))) && !STRUtils.IsNullOrEmptyOrWhiteSpace(valueCode) && STRUtils.Contains(sourceString, valueCode))
                     {
 
                         // Example: "Red[r] dark" with code "r" gives "Red dark" after the
