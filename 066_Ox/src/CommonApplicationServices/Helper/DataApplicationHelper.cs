@@ -143,7 +143,7 @@ namespace Ox.CommonApplicationServices.Helper
             string _pathFile = _isAllUsers ? AllUsersUtils.Dir_CommonApplicationData() : UserCourant.Dir_LocalApplicationData();
             // CompleteDirName is applied to this root here, while the other methods append the
             // relative path to the root directly.
-            GetFileStream rst_FileStream = FilesUtils.NewFileStream(DirUtils.CompleteDirName(_pathFile) + @"Valnetia\OxDataPlugConfig", FileMode.OpenOrCreate, FileAccess.ReadWrite, false);
+            GetFileStream rst_FileStream = FilesUtils.NewFileStream(DirUtils.CompleteDirName(_pathFile) + @"Valnetia\OxDataPlugConfig", FileMode.Create, FileAccess.ReadWrite, false);
             if (!rst_FileStream.IsError)
             {
                 SerializationUtils.SaveXMLToStream(typeof(ConfigEntity), configEntity, rst_FileStream);
