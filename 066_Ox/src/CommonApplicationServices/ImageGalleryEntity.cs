@@ -78,7 +78,16 @@ namespace Ox.CommonApplicationServices
         public FileObject Image
         {
             get { return FileImageObject; }
-            set { FileImageObject = value; }
+            set
+            {
+                // A different file object drops the image decoded from the old one.
+                if (!ReferenceEquals(FileImageObject, value))
+                {
+                    ClassUtils.FreeObject(_ImageInformations);
+                    _ImageInformations = null;
+                }
+                FileImageObject = value;
+            }
         }
 
         /// <summary>
