@@ -487,10 +487,11 @@ namespace Ox.CommonApplicationServices
             }
             set
             {
-                // The old bundled items are disposed before the new ones are added, so earlier
-                // references to them must not be used afterwards. A null value makes AddRange
-                // throw after the clear.
-                orderDetailBundleItems.ClearAndDispose();
+                // Old bundled items that are not in the new value are disposed before the new ones
+                // are added, so earlier references to them must not be used afterwards. A null
+                // value makes AddRange throw after the clear.
+                orderDetailBundleItems.Where(i => value == null || !value.Contains(i)).ToList().DisposeAll();
+                orderDetailBundleItems.Clear();
                 orderDetailBundleItems.AddRange(value);
             }
         }
