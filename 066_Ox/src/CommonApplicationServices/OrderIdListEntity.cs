@@ -51,9 +51,12 @@ namespace Ox.CommonApplicationServices
 			}
 			set
 			{
-                // The old ids are disposed before the new array is added.
-                CollectionUtils.ClearAndDispose(orderIdList);
+                // The old ids that are not in the new array are disposed after it is added.
+                List<OrderIdEntity> oldIds = new List<OrderIdEntity>(orderIdList);
+                orderIdList.Clear();
 				orderIdList.AddRange(value);
+                oldIds.RemoveAll(item => orderIdList.Exists(newItem => ReferenceEquals(newItem, item)));
+                CollectionUtils.ClearAndDispose(oldIds);
 			}
 		}
 
