@@ -39,7 +39,7 @@ namespace Ox.CommonApplicationServices
 				new ValidateHandler<Ox.CommonApplicationServices.Contracts.IOrderProgressStateLogEntity, ResultService>(ValidateOrderId),
 				new ValidateHandler<Ox.CommonApplicationServices.Contracts.IOrderProgressStateLogEntity, ResultService>(ValidateOrderProgressStateId),
 				new ValidateHandler<Ox.CommonApplicationServices.Contracts.IOrderProgressStateLogEntity, ResultService>(ValidateOrderInvoiceID),
-
+				new ValidateHandler<Ox.CommonApplicationServices.Contracts.IOrderProgressStateLogEntity, ResultService>(ValidateOrderInvoicetFileName),
 				new ValidateHandler<Ox.CommonApplicationServices.Contracts.IOrderProgressStateLogEntity, ResultService>(ValidateOrderProgressAttachmentFileName),
 				new ValidateHandler<Ox.CommonApplicationServices.Contracts.IOrderProgressStateLogEntity, ResultService>(ValidateTrackingNumber),
 				new ValidateHandler<Ox.CommonApplicationServices.Contracts.IOrderProgressStateLogEntity, ResultService>(ValidateInvoiceDate)
@@ -183,7 +183,7 @@ namespace Ox.CommonApplicationServices
 		private static void ValidateOrderInvoicetFileName(Ox.CommonApplicationServices.Contracts.IOrderProgressStateLogEntity ProgressState, ResultService result)
 		{
 			ProgressState.InvoiceFileName = STRUtils.Trim(ProgressState.InvoiceFileName);
-			if (!STRUtils.IsNullOrEmpty(ProgressState.InvoiceFileName) && IsValidExtension(ProgressState.AttachmentFileName, result) 
+			if (!STRUtils.IsNullOrEmpty(ProgressState.InvoiceFileName) && IsValidExtension(ProgressState.InvoiceFileName, result) 
 				&& ProgressState.Invoice != null && ProgressState.Invoice.ManagerStream != null && !ProgressState.Invoice.IsValid &&
 				(ProgressState.Invoice.ManagerStream.Length > 512000L))
 			{
