@@ -161,7 +161,7 @@ namespace Ox.CommonApplicationServices {
 		
 		[XmlArray("QuotationSummaries")]
 		[XmlArrayItem("QuotationSummary", typeof(QuotationSummaryEntity))]
-		public QuotationSummaryEntity[] QuotationList { get { return quotationList.ToArray(); } set { quotationList.ClearAndDispose();  quotationList.AddRange(value); } }
+		public QuotationSummaryEntity[] QuotationList { get { return quotationList.ToArray(); } set { CollectionUtils.DisposeAll(quotationList.FindAll(delegate(QuotationSummaryEntity q) { return value == null || Array.IndexOf(value, q) < 0; }).ToArray()); quotationList.Clear();  quotationList.AddRange(value); } }
 
 		/// <summary>
 		/// Provides the item's quotations list
