@@ -108,8 +108,10 @@ namespace Ox.CommonApplicationServices
             get { return userList.ToArray(); }
             set 
 			{
-                // Old entries are disposed before the new ones are added; a null value throws
-                // after that disposal.
+                // Old entries that are not in the new value are disposed before the new ones are
+                // added; a null value throws after that disposal.
+                userList.RemoveAll(delegate(UserIdEntity u) { return value != null
+                    && Array.Exists(value, delegate(UserIdEntity v) { return object.ReferenceEquals(v, u); }); });
                 CollectionUtils.ClearAndDispose<UserIdEntity>(userList);
                 userList.AddRange(value); 
 			}
