@@ -289,9 +289,9 @@ namespace Ox.CommonApplicationServices
             } //end get
             set
             {
-                // The setter stores value.Value and does not copy the nullable as a whole, so a
-                // caller is expected to assign a country id that has a value.
-                countryID = value.Value;
+                // The setter copies the nullable as a whole, so a caller may assign null to clear
+                // the country id.
+                countryID = value;
             } //end set
         }
 
