@@ -333,8 +333,8 @@ namespace Ox.CommonApplicationServices
         {
             if (User.Password != null && User.Password.Length > cst_UserPasswordLength)
             {
-                // The message text includes the rejected password itself.
-                result.AppendLine(STRUtils.Format(SR.UserPasswordTooLong, User.Password, cst_UserPasswordLength));
+                // The message text shows the rejected password masked.
+                result.AppendLine(STRUtils.Format(SR.UserPasswordTooLong, new String('*', User.Password.Length), cst_UserPasswordLength));
                 result.StatusCode = (int)System.Net.HttpStatusCode.InternalServerError; 
             }
         }
