@@ -137,7 +137,7 @@ namespace Ox.ProxyApplicationServices.Configuration
         private static void InitModuleInfoPropertiesService(Hashtable methods)
         {
             InnerURLServices._P_ModuleInfoPropertiesService = new WebPropertyInfos<OxAccountModules>((OxAccountModules)null, ServicePropertyOptions.None, ModeSendValue.Form);
-            WebMethodInfo webMethodInfo = new WebMethodInfo("ModulesGet", ContextUrl.Url("URL_ModuleInfoServices"), (WebPropertyInfos)InnerURLServices._P_CharacteristicsPropertiesService, ModeSendValue.Form);
+            WebMethodInfo webMethodInfo = new WebMethodInfo("ModulesGet", ContextUrl.Url("URL_ModuleInfoServices"), (WebPropertyInfos)InnerURLServices._P_ModuleInfoPropertiesService, ModeSendValue.Form);
             methods.Add((object)webMethodInfo.NameMethod, (object)webMethodInfo);
         }
 
@@ -704,7 +704,7 @@ namespace Ox.ProxyApplicationServices.Configuration
             WebMethodInfo webMethodInfo4 = new WebMethodInfo("UserGet", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserIdEntityService, ModeSendValue.Form);
             methods.Add((object)webMethodInfo4.NameMethod, (object)webMethodInfo4);
             WebMethodInfo webMethodInfo5 = new WebMethodInfo("UserDelete", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo5.NameMethod, (object)webMethodInfo3);
+            methods.Add((object)webMethodInfo5.NameMethod, (object)webMethodInfo5);
             WebMethodInfo webMethodInfo6 = new WebMethodInfo("UserGetBillingAddress", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserIdEntityService, ModeSendValue.Form);
             methods.Add((object)webMethodInfo6.NameMethod, (object)webMethodInfo6);
             WebMethodInfo webMethodInfo7 = new WebMethodInfo("UserGetBillingAddressLines", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserIdEntityService, ModeSendValue.Form);
