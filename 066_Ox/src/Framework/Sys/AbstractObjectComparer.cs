@@ -85,11 +85,11 @@ namespace Ox.Framework.Sys
 
 		#region newGeneric
 		/// <summary>
-		/// Casts obj to T, so a non-T argument throws InvalidCastException.
+		/// Compares obj with this comparer; a non-T argument returns false.
 		/// </summary>
 		public sealed override bool Equals(object obj)
 		{
-			return base.Equals((T)obj);
+			return base.Equals(obj);
 		}
 		public abstract bool Equals(T x, T y);
 		public abstract int Compare(T x, T y);
