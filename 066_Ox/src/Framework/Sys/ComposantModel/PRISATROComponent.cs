@@ -124,6 +124,9 @@ namespace Ox.Framework.Sys.ComposantModel
         // #######################
         private void DoInternalDispose(bool expliciteDispose)
         {
+            if (disposing)
+                return;
+
             // Order of hooks: DoDispose always runs first, then either ExpliciteDispose plus the
             // ExpliciteDisposed event, or GCDispose. A failure in any step stops the steps after
             // it, but the finally block still runs.
