@@ -358,8 +358,10 @@ namespace Ox.Framework.Sys.Module
 
 		protected sealed override Boolean ExtendEquals(object obj)
 		{
-			// Assumes obj is a String; an Assembly reaching this point would fail the cast.
-			return this.Id.Equals(new Guid((String)obj));
+			// A string argument must be in Guid format, otherwise the Guid constructor throws.
+			if (obj.GetType() == typeof(String))
+				return this.Id.Equals(new Guid((String)obj));
+			return this.Id.Equals(StandardAttributeUtils.GetGuid((Assembly) obj));
 		}
 
 		/// <summary>
