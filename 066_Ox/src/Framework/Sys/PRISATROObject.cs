@@ -155,8 +155,10 @@ namespace Ox.Framework.Sys
 		[System.Security.Permissions.ReflectionPermissionAttribute(System.Security.Permissions.SecurityAction.Assert,Flags=System.Security.Permissions.ReflectionPermissionFlag.MemberAccess)]
 		public void Dispose()
 		{
+			if (_disposing)
+				return;
 			_DestroyType = PRISATRODestroyType.dt_Dispose;
-			// There is no guard, so calling Dispose twice repeats every step and event.
+			// A repeated call returns at once and does not repeat the steps and events.
 			DoInternalDispose(true);
 		}
 		#endregion
@@ -171,12 +173,19 @@ namespace Ox.Framework.Sys
     
 		#region Méthodes Overridables 
 		/// <summary>
-		/// On the finalizer path, exceptions from the steps propagate from the finalizer thread.
+		/// On the finalizer path, exceptions from the steps are not propagated from the finalizer thread.
 		/// </summary>
 		~PRISATROObject()
 		{
 			_DestroyType = PRISATRODestroyType.dt_GC;
-			DoInternalDispose(false);
+			try
+			{
+				DoInternalDispose(false);
+			}
+			catch (Exception)
+			{
+				// An exception escaping a finalizer would end the process.
+			}
 		}
 		#endregion
 
