@@ -187,7 +187,7 @@ namespace Ox.Framework.Sys.RegisterClasse.Classes
                 // classes throw InvalidTypeInfosClassException.
                 if (t.IsClass && !t.IsAbstract)
                 {
-                    if (t.GetCustomAttributes(typeof(NoRegisterTypeAttribute), false) == null)
+                    if (t.GetCustomAttributes(typeof(NoRegisterTypeAttribute), false).Length > 0)
                         throw new UnauthorizedRegisterTypeException(t.GetType().FullName);
                 }
                 else throw new InvalidTypeInfosClassException(t.FullName + "is not instantiable type");
@@ -218,9 +218,9 @@ namespace Ox.Framework.Sys.RegisterClasse.Classes
 
         IITCInfosModule IITCInfosClass.InfosModule
         {
-            // The explicit interface returns the field without filling it, so it stays null until
-            // the public InfosModule has been read.
-            get { return infosModule; }
+            // The explicit interface returns the public InfosModule, which fills the field on
+            // first read.
+            get { return InfosModule; }
         }
         #endregion
     }
