@@ -234,15 +234,15 @@ namespace Ox.Framework.Sys.RegisterClasse
             {
                 if (inherited)
                 {
-                    // This filters on the string key, not on the descriptor stored in item.Value.
-                    if (ClassUtils.ClassIs(typeclass, item.Key))
+                    // This filters on the descriptor stored in item.Value, not on the string key.
+                    if (ClassUtils.ClassIs(typeclass, item.Value))
                     {
-                        oid.Add((T)(object)item.Key);
+                        oid.Add((T)(object)item.Value);
                     }
                 }
-                else if (typeclass == item.Key.GetType())
+                else if (typeclass == item.Value.GetType())
                 {
-                    oid.Add((T)(object)item.Key);
+                    oid.Add((T)(object)item.Value);
                 }
             }
             return oid.ToArray();
