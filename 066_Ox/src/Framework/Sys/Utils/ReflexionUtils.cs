@@ -322,7 +322,7 @@ namespace Ox.Framework.Sys.Utils
                         }
 
                         // Le caractère '`' à la fin d'un nom de générique définition est indésirable donc on factorise
-                        genericName = genericName.Replace(ReflexionUtils.cst_DefGenericType, ReflexionUtils.cst_FrmtGeneric);
+                        genericName = genericName.Replace("`" + returnType.GetGenericArguments().Length.ToString(), ReflexionUtils.cst_FrmtGeneric);
 
 
                         // De la même manière on watch out les typages génériques au sein d'un type générique. C'est fun...
@@ -331,7 +331,7 @@ namespace Ox.Framework.Sys.Utils
 
                         // Balayage de la liste des typages
                         int i = 0;
-                        // i is never incremented, so each argument name overwrites typeName[0].
+                        // Each argument name goes to its own slot of typeName.
                         foreach(Type genType in genericsTypes)
                         {
                             if (useFullNameType)
@@ -342,6 +342,7 @@ namespace Ox.Framework.Sys.Utils
                             {
                                  typeName[i] = genType.Name;
                             }
+                            i++;
                         }
 
                         // Application au nom du type récupéré puis fai un sb.Append()
