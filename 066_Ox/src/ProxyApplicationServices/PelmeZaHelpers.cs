@@ -73,8 +73,8 @@ namespace Ox.ProxyApplicationServices
         static void InnerInitialize()
         {
             factoryServices = new FactoryProxyApplicationServices();
-            // Set as soon as Authentication passes argument checks, before the server answers, so
-            // it stays true even when the server rejects the token.
+            // Set as soon as Authentication passes argument checks, before the server answers;
+            // it is reset when the server rejects the token.
             isAuthentication = true;
         }
         #region Proxy
@@ -140,6 +140,7 @@ namespace Ox.ProxyApplicationServices
                         proxyWSIdentity.Status = AuthenticationStatusCode.Unauthorized;
                     // A failed sign-in after an earlier success switches services off again.
                     _NewServices = NewService_AuthenticationNotCall;
+                    isAuthentication = false;
                 }
                 else
                 {
