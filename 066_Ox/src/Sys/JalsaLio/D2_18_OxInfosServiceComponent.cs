@@ -281,7 +281,7 @@ namespace Ox.Sys.JalsaLio
 		}
 		protected sealed override int ExtendCompareTo(object obj)
 		{
-			return Id.TypeOfContract.FullName.CompareTo(obj);
+			return Id.TypeOfContract.FullName.CompareTo(((Type)obj).FullName);
 		}
 
 		protected override bool ExtendSupportedType(object obj)
