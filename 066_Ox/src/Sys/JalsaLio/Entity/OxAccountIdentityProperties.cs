@@ -36,10 +36,10 @@ namespace Ox.Sys.JalsaLio.Entity
     {
       try
       {
-        accessRights.Dispose();
+        if (accessRights != null) accessRights.Dispose();
         accessRights = null;
 
-        setting.Dispose();
+        if (setting != null) setting.Dispose();
         setting = null;
       }
       finally
