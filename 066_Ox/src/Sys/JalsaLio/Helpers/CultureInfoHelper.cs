@@ -164,8 +164,8 @@ namespace Ox.Sys.JalsaLio.Helpers
         }
 
         /// <summary>
-        /// Support is judged on the neutral name but the switch uses the raw input, so "fr-FR" is
-        /// supported yet goes to default and returns defaultLang, or throws when that is None.
+        /// Support and the mapping are both judged on the neutral name, so "fr-FR" gives fr; an
+        /// unsupported code returns defaultLang, or throws when that is None.
         /// </summary>
         public static ValnetiaCultureInfo GetValnetiaCultureInfo(string isoLang, ValnetiaCultureInfo defaultLang)
         {
@@ -176,7 +176,7 @@ namespace Ox.Sys.JalsaLio.Helpers
 
                 if (IsSupported(name))
                 {
-                    switch (isoLang.ToLowerInvariant())
+                    switch (name.ToLowerInvariant())
                     {
                         case cst_Fr:
                             return ValnetiaCultureInfo.fr;
@@ -223,7 +223,7 @@ namespace Ox.Sys.JalsaLio.Helpers
         }
 
         /// <summary>
-        /// No fallback: any code outside the seven neutral ones throws.
+        /// No fallback: any code whose language is not one of the seven throws.
         /// </summary>
         public static ValnetiaCultureInfo GetValnetiaCultureInfo(string isoLang)
         {
