@@ -241,6 +241,8 @@ namespace Ox.Sys.JalsaLio.Helpers
                 try
                 {
                     err.InternalResult.Data = HTTPTransportUtils.Transfert_FormPost(formPost.Url, formPost.QueryValues, formPost.FormValues, formPost.ReadEncoding, formPost.WriteEncoding);
+                    err.InternalResult.IsError = false;
+                    err.InternalResult.Clear();
                 }
                 catch (SocketException socketError)
                 {
