@@ -13,8 +13,8 @@ namespace Ox.Sys.JalsaLio.Helpers
     public static class ResultServiceHelper
     {
         /// <summary>
-        /// Built once by the static constructor and handed out as is by NewResultMaintenance, so
-        /// every caller shares this one instance.
+        /// Built once by the static constructor; NewResultMaintenance builds a new instance per
+        /// call.
         /// </summary>
         private static IResult _ResultMaintenance;
 
@@ -279,9 +279,8 @@ namespace Ox.Sys.JalsaLio.Helpers
         /// </summary>
         public static IResult NewResultMaintenance()
         {
-            // Always the same shared instance with status 600; callers that modify it affect every
-            // later caller.
-            return _ResultMaintenance;
+            // A new instance with status 600 on each call, so callers may modify it freely.
+            return init();
         }
 
         /// <summary>
