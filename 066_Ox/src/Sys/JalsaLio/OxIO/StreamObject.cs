@@ -660,6 +660,7 @@ namespace Ox.Sys.JalsaLio.OxIO
             {
                 // pas vraiment les infos sur des elements supplémentaires...
                 isEmpty = true;
+                reader.Skip();
             }
             else 
             {
