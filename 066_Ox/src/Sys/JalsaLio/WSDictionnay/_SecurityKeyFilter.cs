@@ -39,7 +39,12 @@ namespace Ox.Sys.JalsaLio.WSDictionnay
             StringBuilder builder = new StringBuilder();
             // Only the matching segments are kept, in order, joined with no separator. A key with
             // no match returns an empty string.
-            foreach (Match m in filterRegEx.Matches(securityKey))
+            Regex regex;
+            lock (_SyncRoot)
+            {
+                regex = filterRegEx;
+            }
+            foreach (Match m in regex.Matches(securityKey))
             {
                 builder.Append(m.Value);
             }
@@ -48,9 +53,9 @@ namespace Ox.Sys.JalsaLio.WSDictionnay
 
         private void InnerReset(IMelneLinDictonary newDictionary)
         {
-            ClassUtils.FreeAndNull(ref filterRegEx);
             lock (_SyncRoot)
             {
+                ClassUtils.FreeAndNull(ref filterRegEx);
                 int[] aux = newDictionary.RegisteredOxGroupID;
                 StringBuilder builder = new StringBuilder();
                 foreach (var id in aux)
