@@ -39,6 +39,7 @@ namespace Ox.Sys.OxComponentModel
         {
             try
             {
+                AppDomain.CurrentDomain.AssemblyLoad -= CurrentDomain_AssemblyLoad;
                 ClassUtils.FreeAndNull(ref handlersList);
             }
             finally
