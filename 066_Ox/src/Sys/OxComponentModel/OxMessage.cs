@@ -85,7 +85,7 @@ namespace Ox.Sys.OxComponentModel
 				}
 				else
 				{
-					if (OxRegisterMessages.IsUntypedMessage(typeOfMessage))
+					if (!OxRegisterMessages.IsUntypedMessage(typeOfMessage))
 						throw new OxInvalidCastException(String.Concat(typeOfMessage.FullName, " not UntypedMessage"));
 
 					OxRegisterMessages.IsRegistered(idUntypedMessage, true);
