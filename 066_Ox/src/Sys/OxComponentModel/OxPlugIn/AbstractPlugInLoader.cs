@@ -453,9 +453,12 @@ namespace Ox.Sys.OxComponentModel.OxPlugIn
         {
             try
             {
-                plugins.Clear();
-                plugins.Dispose();
-                plugins = null;
+                if (plugins != null)
+                {
+                    plugins.Clear();
+                    plugins.Dispose();
+                    plugins = null;
+                }
                 ClearTreeCommandId();
             }
             finally
@@ -558,7 +561,7 @@ namespace Ox.Sys.OxComponentModel.OxPlugIn
             // Sorts by Text, with null titles placed last. Example: "B", null, "A" becomes "A",
             // "B", null.
             plugins.Sort((IOxPlugInInfo o1, IOxPlugInInfo o2) =>
-                { return o1.Text != null ? o2.Text != null ? o1.Text.CompareTo(o2.Text) : -1 : 1; }
+                { return o1.Text != null ? o2.Text != null ? o1.Text.CompareTo(o2.Text) : -1 : o2.Text != null ? 1 : 0; }
             );
 
             foreach (var info in plugins)
