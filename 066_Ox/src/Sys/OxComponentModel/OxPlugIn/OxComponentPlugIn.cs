@@ -49,6 +49,11 @@ namespace Ox.Sys.OxComponentModel.OxPlugIn
         {
             lock (SyncRoot)
             {
+                if (processor != null)
+                {
+                    return;
+                }
+
                 processor = Id.Service.FactoryProcessor.NewPlugInProcessor(this);
 
                 if (IsInitialization)
