@@ -55,21 +55,24 @@ namespace Ox.Sys.OxComponentModel.OxPlugIn
         {
             get
             {
-                // The check is outside the lock, so two threads that both see null can each create
-                // a processor. The later one replaces the earlier.
+                // The check is repeated inside the lock, so only one of two threads that both see
+                // null creates a processor.
                 if (processor == null)
                 {
                     System.Threading.Monitor.Enter(SyncRoot);
                     try
                     {
-                        processor = Id.Service.FactoryProcessor.NewPlugInProcessor(this);
-                        if (IsInitialization)
+                        if (processor == null)
                         {
-                            processor.Initialization(IdentityContext);
+                            processor = Id.Service.FactoryProcessor.NewPlugInProcessor(this);
+                            if (IsInitialization)
+                            {
+                                processor.Initialization(IdentityContext);
+                            }
+                            // Finalization from the processor itself clears the field, so it is
+                            // rebuilt on the next access.
+                            processor.OnFinalisation += processor_OnFinalisation;
                         }
-                        // Finalization from the processor itself clears the field, so it is
-                        // rebuilt on the next access.
-                        processor.OnFinalisation += processor_OnFinalisation;
                     }
                     finally
                     {
