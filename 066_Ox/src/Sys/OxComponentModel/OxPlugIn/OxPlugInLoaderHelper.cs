@@ -117,10 +117,7 @@ namespace Ox.Sys.OxComponentModel.OxPlugIn
 			domainSetup.PrivateBinPath = FilesUtils.ExtractDirFileName(fileName);
 			
 			//http://msdn.microsoft.com/en-us/library/ms227360(VS.80).aspx sur True
-			if (!setup.ShadowCopyFiles)
-			{
-				domainSetup.ShadowCopyFiles = "false";
-			}
+			domainSetup.ShadowCopyFiles = setup.ShadowCopyFiles ? "true" : "false";
 
 			domainSetup.ConfigurationFile = setup.ConfigurationFile;
 			
