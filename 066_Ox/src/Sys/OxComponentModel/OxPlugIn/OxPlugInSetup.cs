@@ -48,8 +48,11 @@ namespace Ox.Sys.OxComponentModel.OxPlugIn
             }
             ApplicationName = setup.ApplicationName;
             // The source getter returns null when its SharingConfigFile is false, and the setter
-            // rejects null; this line then throws for such a source.
-            TypeOfConfManager = setup.TypeOfConfManager;
+            // rejects null; the default set by this() is then kept.
+            if (!STRUtils.IsNullOrWhiteSpace(setup.TypeOfConfManager))
+            {
+                TypeOfConfManager = setup.TypeOfConfManager;
+            }
             ShadowCopyFiles = setup.ShadowCopyFiles;
             SharingConfigFile = setup.SharingConfigFile;
             AllowSharingAssembly = setup.AllowSharingAssembly;
