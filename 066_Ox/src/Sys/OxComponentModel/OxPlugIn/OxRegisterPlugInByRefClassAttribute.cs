@@ -23,11 +23,14 @@ namespace Ox.Sys.OxComponentModel.OxPlugIn
         { }
 
         /// <summary>
-        /// The uid and menuGroup arguments are not used; this only forwards refClass.
+        /// The menuGroup argument is not used; the given uid is kept as the UID.
         /// </summary>
         public OxRegisterPlugInByRefClassAttribute(string uid, Guid menuGroup, string refClass)
             : this(refClass)
-        { }
+        {
+            SetUIDValue(uid);
+            this.getGUID = false;
+        }
 
         /// <summary>
         /// Resolution is lazy: the referenced class must be registered by the time this is first
