@@ -25,7 +25,8 @@ namespace Ox.Sys.OxComponentModel.OxPlugIn
   
   /// <summary>
   /// Holds one level of the command tree. Every non-ignored node lives in flatHierarchicalNodes,
-  /// and the top-level nodes are worked out lazily by Linked() the first time Nodes is read.
+  /// and the top-level nodes are worked out lazily by Linked() the first time Nodes, Count or
+  /// IsEmpty is read or nodes are added.
   /// </summary>
   [ReflectionPermission(System.Security.Permissions.SecurityAction.Assert, Flags=System.Security.Permissions.ReflectionPermissionFlag.MemberAccess)]
   internal sealed class OxTreeCommandId : AbstractIdentifInstance<IOxCommandIdInfo, IOxTreeCommandId>, IOxTreeCommandId
@@ -411,6 +412,7 @@ namespace Ox.Sys.OxComponentModel.OxPlugIn
     {
       if (CollectionUtils.IsElementArray(commands))
       {
+        Linked();
         IOxCommandIdNode[] added = AddNodes(this, commands, true);
         // If every entry is ignored, added is an empty array, and linking and the event then
         // operate on zero nodes.
@@ -440,14 +442,13 @@ namespace Ox.Sys.OxComponentModel.OxPlugIn
 
     public Boolean IsEmpty
     {
-      // Reads nodes without calling Linked(), so before Nodes is first read this reports an
-      // unlinked tree as empty.
-      get { return nodes.Count <= 0; }
+      // Calls Linked() first, so the top-level nodes are worked out before they are counted.
+      get { Linked(); return nodes.Count <= 0; }
     }
 
     public Int32 Count
     {
-      get { return nodes.Count; }
+      get { Linked(); return nodes.Count; }
     }
 
     public Int32 TotalNode
