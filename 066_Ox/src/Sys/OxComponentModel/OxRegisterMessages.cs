@@ -329,9 +329,13 @@ namespace Ox.Sys.OxComponentModel
 				}
 				else
 				{
-					if (typeById != null && !type2.Equals(typeById))
+					if (typeById != null)
 					{
-						throw new RegisterMessagesException("incoherent type and Id --> " + id + " : " + type2.FullName);
+						if (!typeById.Equals(InnerGetType(type2)))
+						{
+							throw new RegisterMessagesException("incoherent type and Id --> " + id + " : " + type2.FullName);
+						}
+						return typeById;
 					}
 				}
 
