@@ -31,12 +31,12 @@ namespace Ox.Sys.OxComponentModel.SysServices
 		[ReflectionPermission(SecurityAction.Assert , Flags= ReflectionPermissionFlag.MemberAccess )]
 		private static  System.Collections.Hashtable init ( ) 
 		{
-			// There is no Host entry. The Host lookups below get a null handler from this table
-			// unless the identity is the entry domain, because that case remaps the lookup to
-			// Current first.
+			// The Host entry resolves to the root domain. When the identity is the entry domain,
+			// the lookup is remapped to Current first.
 			return new System.Collections.Hashtable
 				{
 					{ OxFindService.Owner   , new FindServiceProviderByHandler ( FindServiceByOwner ) }, 
+					{ OxFindService.Host    , new FindServiceProviderByHandler ( FindServiceByRoot  ) }, 
 					{ OxFindService.Root    , new FindServiceProviderByHandler ( FindServiceByRoot  ) }, 
 					{ OxFindService.Current     , new FindServiceProviderByHandler ( FindServiceByCurrent   ) }
 
