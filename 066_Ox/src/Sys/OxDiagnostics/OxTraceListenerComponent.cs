@@ -293,6 +293,7 @@ namespace Ox.Sys.OxDiagnostics
 				//
 				// Post actions
 				//
+				Trace.Listeners.Remove(this);
 				if (!this.disposing)
 					System.Runtime.Remoting.RemotingServices.Disconnect(this);
 				this.disposing = true;
