@@ -106,7 +106,8 @@ namespace Ox.Sys.OxSecurity
 		{
 			// Any failure in the subclass is rewrapped with the overridden method's name, so
 			// callers see OxOverrideTypeException whatever the subclass threw. CheckIdentity is
-			// not called on this path.
+			// called first, outside the wrapping.
+			this.CheckIdentity(identity);
 			try {
 				return this.InnerNewWSDataContext(identity);
 			} catch (Exception e) {
@@ -130,6 +131,7 @@ namespace Ox.Sys.OxSecurity
 		{
 			// Same wrapping as the single-argument form; args goes to the subclass unchanged,
 			// including null.
+			this.CheckIdentity(identity);
 			try {
 				return this.InnerNewWSDataContextArgs(identity, args);
 			} catch (Exception e) {
