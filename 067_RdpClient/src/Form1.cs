@@ -54,6 +54,7 @@ namespace RdpClient {
             }
             // Login has 15 seconds; after login the interval is cut to 5 seconds.
             ConnectionTimeout.Interval = 15000;
+            ConnectionTimeout.SynchronizingObject = this;
             ConnectionTimeout.Elapsed += connectionTimeout_Elapsed;
             ConnectionTimeout.Enabled = true;
             CreateRdpSession(ConnectionInfo[0], ConnectionInfo[1], ConnectionInfo[2], ConnectionInfo[3]);
@@ -99,7 +100,8 @@ namespace RdpClient {
                 ConnectionTimeout.Enabled = false;
                 rdpClient.Disconnect();
             } else {
-                throw new Exception("Connessione RDP non riuscita (TimeOut) !");
+                ConnectionTimeout.Enabled = false;
+                Close();
             }
         }
 
