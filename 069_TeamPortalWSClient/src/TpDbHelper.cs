@@ -120,7 +120,11 @@ namespace TeamPortalWSClient
 
         private void RollbackTransaction()
         {
-            this.command.Transaction.Rollback();
+            DbTransaction transaction = this.command.Transaction;
+            if (transaction != null && transaction.Connection != null)
+            {
+                transaction.Rollback();
+            }
             this.connection.Close();
         }
 
