@@ -36,10 +36,10 @@ namespace SolraDex.Alyante.Biz.CO_TabelleModulo
         public AnagGenStoricoCO FindAnagByCodeAndDate(int cg16Codice, DateTime dateToLookfor)
         {
             // Only the end date is filtered; there is no start-date bound. Every version whose
-            // CG1LDATAFINEVAL <= date qualifies.
+            // CG1LDATAFINEVAL >= date qualifies; the earliest-ending one is the one valid then.
             SimpleSearchRequestInfo info = new SimpleSearchRequestInfo("AnagGenStoricoCOSet");
             info.AddSearch("CG1LCodice", SearchComparer.Eq, cg16Codice);
-            info.AddSearch("CG1LDATAFINEVAL", SearchComparer.LtEq, dateToLookfor);
+            info.AddSearch("CG1LDATAFINEVAL", SearchComparer.Ge, dateToLookfor);
 
             IEnumerable<AnagGenStoricoCO> searchResult = this.Search(info).Cast<AnagGenStoricoCO>();
             return searchResult
@@ -54,7 +54,7 @@ namespace SolraDex.Alyante.Biz.CO_TabelleModulo
         /// <returns></returns>
         public AnagGenStoricoCO FindCurrentAnagVersionByCode(int cg16Codice)
         {
-            // DateTime.Now is passed, so versions ending later today, or in the future, are
+            // DateTime.Now is passed, so versions that ended before now are
             // excluded.
             return this.FindAnagByCodeAndDate(cg16Codice, DateTime.Now);
         }
