@@ -112,12 +112,12 @@ namespace SolraDex.Alyante.Biz.CO_TabelleModulo.Utilities
 
             anagProps = cacheAnag.Get(cacheNameAnag);
 
-            // After a rebuild the out value is not read again, so this call can return null; a
-            // caller that uses the set directly, as IsPropertyToCheck does, then gets a null
-            // reference.
+            // After a rebuild the set is read again; when still no entry exists an empty set is
+            // returned, so a caller can use the set directly, as IsPropertyToCheck does.
             if (anagProps == null)
             {
                 InitializeCacheAnagForConfigStoricoAnag();
+                anagProps = cacheAnag.Get(cacheNameAnag) ?? new HashSet<string>();
             }
 
             if (cacheIndirizzo == null)
@@ -130,6 +130,7 @@ namespace SolraDex.Alyante.Biz.CO_TabelleModulo.Utilities
             if (indiProps == null)
             {
                 InitializeCacheIndirForConfigStoricoAnag();
+                indiProps = cacheIndirizzo.Get(cacheNameIndi) ?? new HashSet<string>();
             }
         }
 
@@ -205,7 +206,7 @@ namespace SolraDex.Alyante.Biz.CO_TabelleModulo.Utilities
                 if (childEntityDescr == null)
                     continue;
                 var propertyDescriptor =
-                    entityDescr.Properties.FirstOrDefault(prop => prop.PropertyDBMapDescriptor != null &&
+                    childEntityDescr.Properties.FirstOrDefault(prop => prop.PropertyDBMapDescriptor != null &&
                                                                   prop.PropertyDBMapDescriptor.FieldName == element.CG1HNOMECAMPO);
                 if (propertyDescriptor != null)
                     indirCachePropertyNames.Add(propertyDescriptor.PropertyName);
