@@ -49,7 +49,18 @@ namespace SolraDex.Alyante.Biz.FW_TabelleModulo
 
         public override int GetHashCode(MessaggioAttivazioneEventoGestionaleFW obj)
         {
-            return obj.GetHashCode();
+            if (obj == null)
+                return 0;
+
+            StringComparer comparer = StringComparer.InvariantCultureIgnoreCase;
+            unchecked
+            {
+                int hash = 17;
+                hash = hash * 31 + (obj.Oggetto == null ? 0 : comparer.GetHashCode(obj.Oggetto));
+                hash = hash * 31 + (obj.Msgdest == null ? 0 : comparer.GetHashCode(obj.Msgdest));
+                hash = hash * 31 + (obj.Intestaz == null ? 0 : comparer.GetHashCode(obj.Intestaz));
+                return hash;
+            }
         }
     }
 }
