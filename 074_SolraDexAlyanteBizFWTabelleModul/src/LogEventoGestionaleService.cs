@@ -259,6 +259,11 @@ namespace SolraDex.Alyante.Biz.FW_TabelleModulo
                     return false;
                 });
 
+            // Summary text per activation and recipient template, and params per activation,
+            // gathered over the logs until the last log of the activation is sent
+            var summaryTexts = new Dictionary<string, string>();
+            var summaryFilters = new Dictionary<int, List<string>>();
+
             foreach (var eventLog in logs)
             {
                 // Recupero l'ID più alto del log riepilogativo ancora da elaborare per l'attivazione
@@ -320,7 +325,16 @@ namespace SolraDex.Alyante.Biz.FW_TabelleModulo
                 var sommryMsgs = MessaggioAttivazioneEventoGestionaleFWBiz.Search(request)
                     .Cast<MessaggioAttivazioneEventoGestionaleFW>();
 
-                var listFilter = new List<string>();
+                List<string> listFilter;
+                if (!summaryFilters.TryGetValue(eventLog.AttregFw8h, out listFilter))
+                {
+                    listFilter = new List<string>();
+                    summaryFilters.Add(eventLog.AttregFw8h, listFilter);
+                }
+
+                // Text of this log for each recipient template, and recipient groups already sent
+                var logTexts = new Dictionary<string, string>();
+                var sentGroups = new HashSet<string>(StringComparer.InvariantCultureIgnoreCase);
 
                 // scorro ogni messaggio delle attività riepilogative
                 foreach (var message in emailAggregateMsgs)
@@ -374,6 +388,13 @@ namespace SolraDex.Alyante.Biz.FW_TabelleModulo
                             newFilter += this.TrascodificaMsgGestionale(eventLog, destinatario, dittaCg18.Value, groupCode, userCode, eventDate, argsValueList);
                         }
 
+                        // Earlier logs of the same activation come first in the summary text
+                        string textKey = string.Format("{0}|{1}", eventLog.AttregFw8h, destinatario);
+                        string previousText;
+                        if (summaryTexts.TryGetValue(textKey, out previousText))
+                            newFilter = previousText + newFilter;
+                        logTexts[textKey] = newFilter;
+
                         // Keeps the log's own Params plus the user context. For example,
                         // "<CLI_COD=C01/>" becomes "<CLI_COD=C01/><GRP_COD=G1/><USR_COD=U1/>".
                         // Each entry is stored later as one MessaggioEventoGestionaleFW row.
@@ -384,6 +405,10 @@ namespace SolraDex.Alyante.Biz.FW_TabelleModulo
                         // solo se ultimo if dentro al foreach, ossia trascodificato l'ultimo evento del riepilogo
                         if (eventLog.Id == maxIdInAggregateLog)
                         {
+                            string groupKey = string.Format("{0}|{1}|{2}|{3}|{4}", message.IndAzione, message.IndPrior, message.Msgdest, message.Oggetto, message.Intestaz);
+                            if (!sentGroups.Add(groupKey))
+                                continue;
+
                             string intestaz = message.Intestaz;
                             // inserisco l'intestazione
                             if (!string.IsNullOrEmpty(intestaz))
@@ -632,6 +657,9 @@ namespace SolraDex.Alyante.Biz.FW_TabelleModulo
                         }
                     }
                 }
+
+                foreach (var kvp in logTexts)
+                    summaryTexts[kvp.Key] = kvp.Value;
             }
 
             if (!string.IsNullOrEmpty(elaborationError))
@@ -735,6 +763,8 @@ namespace SolraDex.Alyante.Biz.FW_TabelleModulo
 
             foreach (LogEventoGestionaleFW eventLog in logs)
             {
+                errInElab = false;
+
                 // carico l'ereditarietà multipla
                 eventLog.LoadExternalRelations(eventLog.CurrentEntityDescriptor.ExternalRelations);
 
@@ -1253,12 +1283,15 @@ namespace SolraDex.Alyante.Biz.FW_TabelleModulo
 
         /// <summary>
         /// True only for action 2 when Params holds a non-empty DATA_SCAD.
-        /// GetParameterValueFromParams throws if Params is null.
+        /// A null Params gives false.
         /// </summary>
         private bool IsMessageWithExpiryDate(byte indAzione, string @params)
         {
+            if (indAzione != 2 || @params == null)
+                return false;
+
             string dateValue = GetParameterValueFromParams(@params, "DATA_SCAD");
-            return indAzione == 2 && !string.IsNullOrEmpty(dateValue);
+            return !string.IsNullOrEmpty(dateValue);
         }
 
         private AssociazioneGruppoUtenteFW GetAssociationGroupFromUserId(int idUtente)
