@@ -187,7 +187,7 @@ namespace SolraDex.Alyante.Biz.FW_TabelleModulo
                     if (!string.IsNullOrEmpty(preferredGroupToAdd))
                     {
                         var gr = this.SearchGroupByCode(preferredGroupToAdd);
-                        var ass = this.SearchAssociationByUserIdAndGroupId(gr.Id, user.Id);
+                        var ass = gr == null ? null : this.SearchAssociationByUserIdAndGroupId(gr.Id, user.Id);
 
                         if (ass != null)
                         {
@@ -209,7 +209,7 @@ namespace SolraDex.Alyante.Biz.FW_TabelleModulo
                     if (!string.IsNullOrEmpty(preferredGroupToRemove))
                     {
                         var gr = this.SearchGroupByCode(preferredGroupToRemove);
-                        var ass = this.SearchAssociationByUserIdAndGroupId(gr.Id, user.Id);
+                        var ass = gr == null ? null : this.SearchAssociationByUserIdAndGroupId(gr.Id, user.Id);
 
                         if (ass != null)
                         {
