@@ -384,12 +384,12 @@ and DATAINIZIOVALIDITA <= @data and DATAFINEVALIDITA >= @data";
   SELECT * INTO #CO4H_STATIATTUALI_DELETED FROM #CO4H_STATIATTUALI WHERE 1 = 0";
                 cmdPriming.ExecuteNonQuery();
 
-                // The reader from this select is never disposed.
+                // The reader from this select is disposed at once.
                 cmdPriming = dbConnection.CreateCommand();
                 cmdPriming.CommandType = CommandType.Text;
                 var tabName = "#CO4H_STATIATTUALI";
                 cmdPriming.CommandText = "select * from " + tabName;
-                cmdPriming.ExecuteReader();
+                cmdPriming.ExecuteReader().Dispose();
 
                 var cmd = dbConnection.CreateCommand();
                 cmd.CommandType = CommandType.StoredProcedure;
@@ -552,14 +552,16 @@ and DATAINIZIOVALIDITA <= @data and DATAFINEVALIDITA >= @data";
                 par.Value = ((SolraDex.AlyCE.Common.Authentication.Session)(SolraDex.AlyCE.Common.Authentication.ServerSession.Current)).UserAccount.UserId;
                 cmd.Parameters.Add(par);
 
-                // Because this reader is not in a using block, it stays open after the method
+                // Because this reader is in a using block, it is closed before the method
                 // returns.
-                var r = cmd.ExecuteReader();
-                /* Deve tornare sicuramente un valore, dato che cercciamo il default */
-                if (r.Read())
+                using (var r = cmd.ExecuteReader())
                 {
-                    idFlusso = r.GetInt16(r.GetOrdinal("CO4B_IDFLUSSO"));
+                    /* Deve tornare sicuramente un valore, dato che cercciamo il default */
+                    if (r.Read())
+                    {
+                        idFlusso = r.GetInt16(r.GetOrdinal("CO4B_IDFLUSSO"));
 
+                    }
                 }
             }
         }
