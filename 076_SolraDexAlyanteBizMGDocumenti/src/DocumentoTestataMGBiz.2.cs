@@ -129,9 +129,9 @@ namespace SolraDex.Alyante.Biz.MG_Documenti
                 }
             }
 
-            // The tender data is sent only when Cig and Cup both changed, because the engine takes
-            // them as a pair.
-            if (scalarModifiedProperties.Contains("Cig") && scalarModifiedProperties.Contains("Cup"))
+            // The tender data is sent when Cig or Cup changed; both are passed because the engine
+            // takes them as a pair.
+            if (scalarModifiedProperties.Contains("Cig") || scalarModifiedProperties.Contains("Cup"))
                 boDoc.CambiaDocTestataAppalto(entity.Cig, entity.Cup);
 
             foreach (string tmp in modifiedProperties)
