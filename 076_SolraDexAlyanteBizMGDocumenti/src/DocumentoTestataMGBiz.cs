@@ -212,7 +212,18 @@ namespace SolraDex.Alyante.Biz.MG_Documenti
 
 
                 // Conteggio entità con le medesime caratteristiche
-                return biz.SearchCount(ric) > 0;
+                var count = biz.SearchCount(ric);
+
+                // Il documento in modifica non conta come duplicato di se stesso
+                if (count > 0 && !String.IsNullOrEmpty(entity.NumReg))
+                {
+                    var numRegGroup = new SearchGroup { Operator = SearchLogicalOperators.AndLogicalOperator };
+                    numRegGroup.AddSearch("NumReg", SearchComparer.Equals, entity.NumReg);
+                    ric.AddSearch(numRegGroup);
+                    count -= biz.SearchCount(ric);
+                }
+
+                return count > 0;
             }
 
             return false;
