@@ -96,10 +96,9 @@ namespace SolraDex.Alyante.Biz.MG_Documenti
                         _isRowLoaded = true;
                     }
             
-                    // CambiaDocCorpoIndTipoRiga is called when any modified property other than
-                    // Indtiporiga exists. A line whose only change is Indtiporiga skips this call,
-                    // and a line with no changes skips it as well.
-                    if(modifiedProperties.Any(s=>!s.Equals("Indtiporiga")))
+                    // CambiaDocCorpoIndTipoRiga is called only when Indtiporiga is among the
+                    // modified properties. A line with no changes skips it.
+                    if(modifiedProperties.Contains("Indtiporiga"))
                     {
                         boDoc.CambiaDocCorpoIndTipoRiga(riga.Indtiporiga);
                     }        
@@ -297,9 +296,9 @@ namespace SolraDex.Alyante.Biz.MG_Documenti
                             boDoc.CambiaDocCorpoMagImp(riga.Magimp);
                         }
 
-                        // The tender data is pushed only when Cig and Cup have both changed. A
-                        // change to just one of them is not sent.
-                        if (modifiedProperties.Contains("Cig") && modifiedProperties.Contains("Cup"))
+                        // The tender data is pushed when Cig or Cup has changed, and both values
+                        // are sent together.
+                        if (modifiedProperties.Contains("Cig") || modifiedProperties.Contains("Cup"))
                         {
                             boDoc.CambiaDocCorpoAppalto(riga.Cig, riga.Cup);
                         }
