@@ -145,13 +145,13 @@ namespace SolraDex.Alyante.Biz.MG_TabelleModulo
 
         /// <summary>
         /// Ensures the deserialization level loads the DatoDescrizione relation, which publishing
-        /// needs; skipped for a null level or when validity is not enforced.
+        /// needs; skipped for a null level, and stored levels are only checked when validity is enforced.
         /// </summary>
         private void HandleDLevel(ref IDeserializationLevel dlevel)
         {
-            if (dlevel == null || _returnIfNotValid) return;
+            if (dlevel == null) return;
 
-            if (dlevel is IStoredDlevel)
+            if (dlevel is IStoredDlevel && !_returnIfNotValid)
             {
                 Type t = typeof(ArticoloMG.Informations.DeserializationLeveles);
                 var dlevelName = ((IStoredDlevel)dlevel).Name;
