@@ -56,7 +56,7 @@ namespace SolraDex.Alyante.Biz.MG_TabelleModulo
 
         /// <summary>
         /// When true and a language is requested, an option with no translated text and no grouping
-        /// text still takes the grouping value. CalculateDowngradeDescrOptItalian recomputes it on
+        /// text still takes the base option text. CalculateDowngradeDescrOptItalian recomputes it on
         /// every description calculation.
         /// </summary>
         private bool _gbolDowngradeDescrOptToItalian = true;
@@ -571,11 +571,11 @@ namespace SolraDex.Alyante.Biz.MG_TabelleModulo
                     
                     int newValue = 0;
                     // A segment that is not numeric parses as 0, so the result becomes 1 padded.
-                    // The padding width is based on the digits of the old value, so the result can
-                    // be one character longer when a carry adds a digit.
+                    // The padding width is based on the digits of the new value, so a carry keeps
+                    // the configured size.
                     Int32.TryParse(value, out newValue);
 
-                    res = new string('0', gbolReturn - newValue.ToString().Length) + (newValue + 1);
+                    res = (newValue + 1).ToString().PadLeft(gbolReturn, '0');
                 }
             }
 
@@ -1326,9 +1326,10 @@ namespace SolraDex.Alyante.Biz.MG_TabelleModulo
             // loop reads _gbolDowngradeDescrOptToItalian and builds on _descrizioneDaElaborare.
             this.CalculateDowngradeDescrOptItalian(currDitta);
             this.CalculateParentDescriptions(currDitta, @params);
-            // The overflow flag starts off for each calculation, so the first part that passes 72
-            // characters turns it on.
+            // The overflow flag and overflow text start off empty for each calculation, so the
+            // first part that passes 72 characters turns the flag on.
             _flagUtilizzaDescrizioneAggiuntiva = false;
+            _descrizioneDaInserireInAggiuntiva = string.Empty;
             foreach (var config in rstConfig)
             {
                 // A null Iniz belongs to the first part by code, whose sum query has no earlier
@@ -1433,7 +1434,7 @@ namespace SolraDex.Alyante.Biz.MG_TabelleModulo
                                 else
                                     if (_gbolDowngradeDescrOptToItalian)
                                     {
-                                        descrizioneOpzione = descFromConfig;
+                                        descrizioneOpzione = descrizioneBase;
                                     }
                         }
                         else
@@ -1856,9 +1857,10 @@ namespace SolraDex.Alyante.Biz.MG_TabelleModulo
                             }
 
                             dbc.CommandText = string.Format(dbc.CommandText, langJoin, join);
-                            // The same parameter object from the outer query is added again. The
-                            // same applies to codeParam below.
-                            dbc.Parameters.Add(dittaParam);
+                            var dittaParamOpz = dbc.CreateParameter();
+                            dittaParamOpz.ParameterName = "@CodiceDitta";
+                            dittaParamOpz.Value = codiceDitta;
+                            dbc.Parameters.Add(dittaParamOpz);
 
                             var variazCodeParam = dbc.CreateParameter();
                             variazCodeParam.ParameterName = "@CodiceVariante";
@@ -1931,11 +1933,11 @@ namespace SolraDex.Alyante.Biz.MG_TabelleModulo
                                                     this._descrizioneDaElaborare = this._descrizioneDaElaborare.PadRight(72);
                                                     var descrizPrima = this._descrizioneDaElaborare.Substring(0, Math.Min(posInizToDescrInp - 1, this._descrizioneDaElaborare.Length));
                                                     var descrizNuova = descrOpzLang;
-                                                    // Here the tail starts at PosFinDescr + 1 (0-based),
-                                                    // so the character at that index is dropped.
+                                                    // Here the tail starts at PosFinDescr (0-based),
+                                                    // the first character after the replaced range.
                                                     // Example: positions 5 to 8 keep the original from
-                                                    // index 9 onward.
-                                                    var descrizDopo = this._descrizioneDaElaborare.Substring(Math.Min(posFineToDescrInp + 1, this._descrizioneDaElaborare.Length));
+                                                    // index 8 onward.
+                                                    var descrizDopo = this._descrizioneDaElaborare.Substring(Math.Min(posFineToDescrInp, this._descrizioneDaElaborare.Length));
                                                     this._descrizioneDaElaborare = string.Format("{0}{1}{2}", descrizPrima, descrizNuova, descrizDopo).TrimEnd();
                                                 }
 
@@ -1967,8 +1969,15 @@ namespace SolraDex.Alyante.Biz.MG_TabelleModulo
                               "      MG87_OPZIONE_MG5E = @CodiceOpzione AND " +
                               "      MG87_LINGUA_MG52 = @CodiceLingua";
 
-                    dbc.Parameters.Add(dittaParam);
-                    dbc.Parameters.Add(codeParam);
+                    var dittaParamArt = dbc.CreateParameter();
+                    dittaParamArt.ParameterName = "@CodiceDitta";
+                    dittaParamArt.Value = codiceDitta;
+                    dbc.Parameters.Add(dittaParamArt);
+
+                    var codeParamArt = dbc.CreateParameter();
+                    codeParamArt.ParameterName = "@CodiceArticoloMG";
+                    codeParamArt.Value = @params.CodiceArticolo;
+                    dbc.Parameters.Add(codeParamArt);
 
                     optCodeParam = dbc.CreateParameter();
                     optCodeParam.ParameterName = "@CodiceOpzione";
@@ -2052,8 +2061,8 @@ namespace SolraDex.Alyante.Biz.MG_TabelleModulo
             }
 
             // Substring throws ArgumentOutOfRangeException if the code is shorter than posStart +
-            // posLength.
-            var tempOpMG5E = codiceOpzione.Substring(posStart, posLength);
+            // posLength - 1.
+            var tempOpMG5E = codiceOpzione.Substring(posStart - 1, posLength);
             if (string.IsNullOrWhiteSpace(tempOpMG5E))
             {
                 return string.Empty;
@@ -2134,7 +2143,7 @@ namespace SolraDex.Alyante.Biz.MG_TabelleModulo
         }
 
         /// <summary>
-        /// The downgrade flag is on when FW95 holds the NO_DWN_DES_OPT_LIN setting for this company
+        /// The downgrade flag is off when FW95 holds the NO_DWN_DES_OPT_LIN setting for this company
         /// or with a NULL value.
         /// </summary>
         private void CalculateDowngradeDescrOptItalian(string codiceDitta)
@@ -2153,7 +2162,7 @@ namespace SolraDex.Alyante.Biz.MG_TabelleModulo
 
                 var rstDwn = dbc.ExecuteReader();
 
-                _gbolDowngradeDescrOptToItalian = rstDwn.HasRows;
+                _gbolDowngradeDescrOptToItalian = !rstDwn.HasRows;
             }
         }
 
