@@ -28,9 +28,9 @@ namespace SolraDex.Alyante.Biz.MG_TabelleModulo
         /// <returns>Entità di <see cref="ClienteFornitoreMG">ClienteFornitoreMG</see></returns>
         public ClienteFornitoreMG SearchByAnagrafica(decimal codiceDitta, decimal tipoCF, decimal codiceAnagrafica)
         {
-            // Filters only on the registry type and the registry code. The company code is not
-            // part of the search.
+            // Filters on the company code, the registry type and the registry code.
             SimpleSearchRequestInfo testataInfoRequest = new SimpleSearchRequestInfo(ClienteFornitoreMGSet.DataSetName);
+            testataInfoRequest.AddSearch(ClienteFornitoreMG.Informations.DittaCg18, codiceDitta);
             testataInfoRequest.AddSearch(ClienteFornitoreMGSet.Columns.TipoCf.ColumnName, tipoCF);
             testataInfoRequest.AddSearch(ClienteFornitoreMGSet.Columns.CodiceCg16.ColumnName, codiceAnagrafica);
 
