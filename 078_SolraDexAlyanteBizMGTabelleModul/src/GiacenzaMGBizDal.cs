@@ -1,4 +1,5 @@
 using System;
+using System.Collections.Generic;
 using System.Data;
 using System.Text;
 using SolraDex.AlyCE.Common.Authentication;
@@ -455,8 +456,9 @@ namespace SolraDex.Alyante.Biz.MG_TabelleModulo {
 				p3.Size = 5;
 				command.Parameters.Add(p3);
 				// The reader is opened here and read row by row below. The return code and the
-				// output parameters are read while this reader is still open.
+				// output parameters are read after this reader is closed.
 				var reader = command.ExecuteReader();
+				var elaborati = new List<GiacenzaMG>();
 				// Convert.ToInt32 turns a null Value into 0, so in that case the rows are read. A
 				// nonzero code goes to the throw below.
 				if (Convert.ToInt32(returnValue.Value) == 0) {
@@ -1022,17 +1024,24 @@ namespace SolraDex.Alyante.Biz.MG_TabelleModulo {
 						if (!reader.IsDBNull(reader.GetOrdinal("QODPBLOC2"))) {
                         item.QODPBloc2 = reader.GetDecimal(reader.GetOrdinal("QODPBLOC2"));
 						} 
+						result.Add(item);
+						elaborati.Add(item);
+					}
+					reader.Close();
+					if (Convert.ToInt32(returnValue.Value) != 0) {
+						throw new InvalidOperationException("Errore stored RicalcoloGiacenze (SPMG_INTINV)");
+					}
+					foreach (var elaborato in elaborati) {
                         // The output parameters are read for every row. Each item in the set
                         // receives the same list number and processed code. Convert.ToDecimal
                         // turns a null Value into 0, and Convert.ToString turns it into an empty
                         // string.
-                        item.NumeroListinoElaborato = Convert.ToDecimal(p2.Value);
-                        item.SiglaElaborata = Convert.ToString(p3.Value);
-						result.Add(item);
+                        elaborato.NumeroListinoElaborato = Convert.ToDecimal(p2.Value);
+                        elaborato.SiglaElaborata = Convert.ToString(p3.Value);
 					}
 				} else {
-					// Any nonzero return code ends up here. The caller gets an exception and no
-					// rows, even if the reader has rows.
+					// A nonzero return code already available before the rows are read ends up
+					// here. The caller gets an exception and no rows, even if the reader has rows.
 					throw new InvalidOperationException("Errore stored RicalcoloGiacenze (SPMG_INTINV)");
 				}
 			}
