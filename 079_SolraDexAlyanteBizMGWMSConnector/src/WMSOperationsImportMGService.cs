@@ -72,6 +72,9 @@ namespace SolraDex.Alyante.Biz.MG_WMSConnector
 
 				Process process = Process.Start(processStartInfo);
 
+				process.OutputDataReceived += (sender, e) => { if (e.Data != null) Logger.Debug("{0}", e.Data); };
+				process.BeginOutputReadLine();
+
 				Logger.Debug("Launched process " + process.Id);
 			}
 
