@@ -1324,7 +1324,7 @@ namespace SolraDex.Alyante.CG_TabelleModulo
                     validationResults.Add(new ValidationResult("Un ContoPDC non può avere associata un'entità ClienteFornitore con flag GestisciCliFor disabilitato."));
                 }
 
-                return false;
+                return this.CliFor == null;
             }
 
             // The first two characters are the mastro code. For example, Conto "0100000123" gives
@@ -1344,7 +1344,7 @@ namespace SolraDex.Alyante.CG_TabelleModulo
                     validationResults.Add(new ValidationResult("Impossibile associare un'entità ClienteFornitore senza i CodiciMastro specificati."));
                 }
 
-                return false;
+                return this.CliFor == null;
             }
 
             // The remaining 8 characters with leading zeros removed. For example, "0100000123"
