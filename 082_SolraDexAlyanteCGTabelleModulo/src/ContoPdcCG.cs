@@ -40,7 +40,7 @@ namespace SolraDex.Alyante.CG_TabelleModulo
 
         public Int32 ExtendGetHashCode()
         {
-            if (this.CliFor != null)
+            if (((IContoPDCContract)this).GestisciCliFor && this.CliFor != null)
             {
                 return this.CliFor.GetHashCode();
             }
