@@ -117,9 +117,9 @@ namespace SolraDex.Alyante.CO_Extendibility
 		public StatoAttualeCO()
 			: base()
 		{
-			// DateTime.Parse turns the "Z" (UTC) text into local time, so this starting value has
-			// Kind Local and its clock time shifts by the machine's UTC offset.
-			_datavalidita = DateTime.Parse("1753-01-01 00:00:00Z");
+			// The starting value is 1753-01-01 00:00 with Kind Unspecified, the same on every
+			// machine whatever its UTC offset.
+			_datavalidita = new DateTime(1753, 1, 1);
 		}
 
 		#endregion
