@@ -499,7 +499,7 @@ namespace SolraDex.Alyante.FW_TabelleModulo {
 					}
 					continue;
 				}
-				toReturn = toReturn.Replace(item.Value, Convert.ToString(paramsValues[paramKey]));
+				toReturn = toReturn.Replace(item.Value, Convert.ToString(paramsValues[paramKey]).Replace("'", "''"));
 			}
 
 			return toReturn;
