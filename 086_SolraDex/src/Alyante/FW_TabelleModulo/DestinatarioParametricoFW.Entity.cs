@@ -421,7 +421,7 @@ namespace SolraDex.Alyante.FW_TabelleModulo {
 				using (var command = connection.CreateCommand())
 				{
 					command.CommandText = query;
-					var reader = command.ExecuteReader();
+					using (var reader = command.ExecuteReader())
 					while (reader.Read())
 					{
 						var dic = new Dictionary<string, string>();
