@@ -7,8 +7,9 @@ namespace SolraDex.Alyante.FW_TabelleModulo
     public class ElaboraUtenteResult
     {
         /// <summary>
-        /// Neither this nor the other properties carry DataMember, so none of them are serialized.
+        /// This and the MessageList and OperationSuccedeed properties carry DataMember, so they are serialized.
         /// </summary>
+        [DataMember]
         public int Result { get; set; }
 
         private MessageList _messageList;
@@ -25,12 +26,14 @@ namespace SolraDex.Alyante.FW_TabelleModulo
 
         public int Id => this.Result;
 
+        [DataMember]
         public MessageList MessageList
         {
             get { return _messageList; }
             set { _messageList = value; }
         }
 
+        [DataMember]
         public bool OperationSuccedeed
         {
             get { return _operationSuccedeed; }
