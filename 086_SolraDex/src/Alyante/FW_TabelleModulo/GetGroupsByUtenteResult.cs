@@ -23,6 +23,7 @@ namespace SolraDex.Alyante.FW_TabelleModulo
         /// <summary>
         /// Container for Result.
         /// </summary>
+        [DataMemberAttribute()]
         public System.Collections.Generic.IList<SolraDex.Alyante.FW_TabelleModulo.GruppoFW> Result
         {
             get;
