@@ -65,11 +65,10 @@ namespace SolraDex.Alyante.FW_TabelleModulo {
 		/// There are no comments for MessaggioFW in the schema.
 		/// </summary>
 		public MessaggioFW() {
-			// The trailing Z marks the text as UTC, and DateTime.Parse converts it to local time
-			// with Kind Local. The default therefore depends on the machine's time zone: at UTC+1
-			// it is 1753-01-01 01:00, and at UTC-5 it is 1752-12-31 19:00. The field is written
+			// The default is 1753-01-01 00:00 with Kind Unspecified, the same on every machine
+			// whatever its time zone. The field is written
 			// directly, so this default raises no change notification.
-			this._data = System.DateTime.Parse("1753-01-01 00:00:00Z");
+			this._data = new System.DateTime(1753, 1, 1, 0, 0, 0);
 			// Going through the internal setter means the constructor raises DestinatariMessaggio
 			// change notifications and registers the set as a child collection.
 			this.DestinatariMessaggio = new DestinatarioMessaggioFWSet(this);
