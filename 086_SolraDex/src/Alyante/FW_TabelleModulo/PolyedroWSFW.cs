@@ -141,7 +141,8 @@ namespace SolraDex.Alyante.FW_TabelleModulo {
                     // Se PolyedroWSFW.Idservizio è uguale a 1--> esegui i controlcli per verificare se i parametri relativi al servizio del menu siano stati tutti valorizzati 
                     // (PolyedroWS.Url e PolyedroWS.Username e PolyedroWS.Pwd e PolyedroWS.Sqlserver e PolyedroWS.Sqldatabase e PolyedroWS.IpDispatcher e PolyedroWS.Raggruppamento e PolyedroWS.Vocemenu)
                     // Se tutti i parametri non risultano valorizzati --> mostra il messaggio [S]FW_MissingParametersPublishingOnPolyedro
-                    if (string.Empty.Equals(Url) || string.Empty.Equals(Username) || string.Empty.Equals(Pwd) || string.Empty.Equals(Sqlserver) || string.Empty.Equals(Sqldatabase) || string.Empty.Equals(Ipdispatcher) || string.Empty.Equals(Raggruppamento) || string.Empty.Equals(Vocemenu)) {
+                    // Username and Pwd are refused only when empty, not null: PolyedroWSFWBiz.PublishBaseConfiguration writes the menu service without them.
+                    if (string.IsNullOrEmpty(Url) || string.Empty.Equals(Username) || string.Empty.Equals(Pwd) || string.IsNullOrEmpty(Sqlserver) || string.IsNullOrEmpty(Sqldatabase) || string.IsNullOrEmpty(Ipdispatcher) || string.IsNullOrEmpty(Raggruppamento) || string.IsNullOrEmpty(Vocemenu)) {
                         var err = new AlyCEValidationResult(FW_TabelleModulo_MessageCodes.MissingParametersPublishingOnPolyedro, new string[] { string.Empty });
                         validationResults.Add(err);
                         return false;
@@ -151,7 +152,7 @@ namespace SolraDex.Alyante.FW_TabelleModulo {
                         // Se PolyedroWS.Idservizio è uguale a 4--> esegui i controlcli per verificare se i parametri relativi al servizio di autenticazione siano stati tutti valorizzati 
                         // (PolyedroWS.Url e PolyedroWS.Userauth e PolyedroWS.Pwdauth)
                         // Se tutti i parametri non risultano valorizzati --> mostra il messaggio [S]FW_MissingParameters
-                    if (string.Empty.Equals(Url) || string.Empty.Equals(Userauth) || string.Empty.Equals(Pwdauth)) {
+                    if (string.IsNullOrEmpty(Url) || string.IsNullOrEmpty(Userauth) || string.IsNullOrEmpty(Pwdauth)) {
                         var err = new AlyCEValidationResult(FW_TabelleModulo_MessageCodes.MissingParameters, new string[] { string.Empty });
                         validationResults.Add(err);
                         return false;
