@@ -194,6 +194,10 @@ namespace SolraDex.Alyante.GDPR
                 {
                     UpdateSendRecord(idLog, LogStatus.ServiceError, "", sendLogAlert, String.Format("Invio log non effettuato. Errore: {0} {1}", ex.Message, ex.ErrorCode));
                 }
+                catch (Exception ex)
+                {
+                    UpdateSendRecord(idLog, LogStatus.ServiceError, "", sendLogAlert, String.Format("Errore in DeleteLog: {0}", ex.Message));
+                }
             }
             catch (Exception ex)
             {
@@ -345,6 +349,7 @@ namespace SolraDex.Alyante.GDPR
             catch (Exception ex)
             {
                 LogFileMessage(String.Format("Errore in DeleteLog: {0}", ex.Message));
+                throw;
             }
         }
 
@@ -430,7 +435,7 @@ namespace SolraDex.Alyante.GDPR
                             break;
                     }
 
-                    switch (((string)reader["FW5V_OPERATION"] ?? ""))
+                    switch ((reader["FW5V_OPERATION"] as string ?? ""))
                     {
                         case "C":
                             pdata.Operation = Data.OperationEnum.Create;
@@ -446,7 +451,7 @@ namespace SolraDex.Alyante.GDPR
                             break;
                     }
 
-                    pdata.Message = ((string)reader["FW5V_MESSAGE"] ?? "");
+                    pdata.Message = (reader["FW5V_MESSAGE"] as string ?? "");
 
                     String hash = (string)reader["FW5V_HASH"] ?? "";
                     // The chain seed is the hash stored after the last delivered batch; each row
