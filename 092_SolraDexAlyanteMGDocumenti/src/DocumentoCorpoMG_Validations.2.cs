@@ -6,7 +6,7 @@ namespace SolraDex.Alyante.MG_Documenti
 	/// <summary>
 	/// Holds no validation rules for document lines.
 	/// </summary>
-	public class DocumentoCorpoMG_Validations
+	public partial class DocumentoCorpoMG_Validations
 	{
 	}
 }
