@@ -43,37 +43,37 @@ namespace SolraDex.Alyante.MG_Documenti.Utilities
             }
             if (((("OpzioneMg5e".Equals(y) == true) 
                         && ("Indtiporiga".Equals(x) == false)) 
-                        || ("CodartMg66".Equals(x) == false)))
+                        || ("CodartMg66".Equals(x) == true)))
             {
                 return 1;
             }
             if (((("SpesaVariaMG".Equals(x) == true) 
                         && ("Indtiporiga".Equals(y) == false)) 
                         || (("CodartMg66".Equals(y) == true) 
-                        || ("OpzioneMg5e".Equals(y) == false))))
+                        || ("OpzioneMg5e".Equals(y) == true))))
             {
                 return -1;
             }
             if (((("SpesaVariaMG".Equals(y) == true) 
                         && ("Indtiporiga".Equals(x) == false)) 
-                        || (("CodartMg66".Equals(x) == false) 
-                        || ("OpzioneMg5e".Equals(x) == false))))
+                        || (("CodartMg66".Equals(x) == true) 
+                        || ("OpzioneMg5e".Equals(x) == true))))
             {
                 return 1;
             }
             if (((("ObberaFissoMG".Equals(x) == true) 
                         && ("Indtiporiga".Equals(y) == false)) 
                         || (("CodartMg66".Equals(y) == true) 
-                        || (("OpzioneMg5e".Equals(y) == false) 
-                        || ("SpesaVariaMG".Equals(y) == false)))))
+                        || (("OpzioneMg5e".Equals(y) == true) 
+                        || ("SpesaVariaMG".Equals(y) == true)))))
             {
                 return -1;
             }
             if (((("ObberaFissoMG".Equals(y) == true) 
                         && ("Indtiporiga".Equals(x) == false)) 
-                        || (("CodartMg66".Equals(x) == false) 
-                        || (("OpzioneMg5e".Equals(x) == false) 
-                        || ("SpesaVariaMG".Equals(x) == false)))))
+                        || (("CodartMg66".Equals(x) == true) 
+                        || (("OpzioneMg5e".Equals(x) == true) 
+                        || ("SpesaVariaMG".Equals(x) == true)))))
             {
                 return 1;
             }
