@@ -150,11 +150,10 @@ namespace SolraDex.Alyante.MG_TabelleModulo
 		public ArticoloMG()
 		{
 			// 1753-01-01 is the earliest value the SQL Server datetime type accepts, so the
-			// mandatory dates are storable before real values are set. DateTime.Parse converts the
-			// trailing-Z UTC value to local time, so the clock time stored depends on the server
-			// time zone.
-			_dtcreaz = DateTime.Parse("1753-01-01 00:00:00Z");
-			_dtultagganag = DateTime.Parse("1753-01-01 00:00:00Z");
+			// mandatory dates are storable before real values are set. The value has Kind
+			// Unspecified, so it reads 1753-01-01 00:00 whatever the server time zone.
+			_dtcreaz = new DateTime(1753, 1, 1);
+			_dtultagganag = new DateTime(1753, 1, 1);
 			// The child sets are created eagerly here. Each getter would also create and register
 			// a set on first use.
 			DatoBarCode = new BarCodeArticoloMGSet(this);
@@ -607,8 +606,8 @@ namespace SolraDex.Alyante.MG_TabelleModulo
 
 		public int ExtendGetHashCode()
 		{
-			// A null option contributes 0 to the article hash.
-			return OpzioneMg5e == null ? 0 : OpzioneMg5e.GetHashCode();
+			// A null or empty option contributes 0 to the article hash.
+			return String.IsNullOrEmpty(OpzioneMg5e) ? 0 : OpzioneMg5e.GetHashCode();
 		}
 
 		#region Descrizione
