@@ -561,8 +561,8 @@ namespace SolraDex.Alyante.MG_TabelleModulo
         }
         
         public static bool operator == (OpzioneMG obj, OpzioneMG other) {
-            return ((obj == default(SolraDex.Alyante.MG_TabelleModulo.OpzioneMG))
-                        ? (other == default(SolraDex.Alyante.MG_TabelleModulo.OpzioneMG))
+            return (Object.ReferenceEquals(obj, default(SolraDex.Alyante.MG_TabelleModulo.OpzioneMG))
+                        ? Object.ReferenceEquals(other, default(SolraDex.Alyante.MG_TabelleModulo.OpzioneMG))
                         : obj.Equals(other));
         }
         
