@@ -255,6 +255,7 @@ namespace SolraDex.Alyante.MG_TabelleModulo
                 {
                     OnPropertyChanging("CodRaggvar");
                     this._codRaggvar = value;
+                    this.CurrentKey.CodRaggvar = value;
                     OnPropertyChanged("CodRaggvar");
                 }
             }
