@@ -1869,7 +1869,7 @@ namespace SolraDex.Alyante.MG_TabelleModulo
         /// Tipologia listino da valorizzare Aly dalla 7.00.01 si aggiunge il codice 133 per il listino vendita
         /// </summary>
         [DataMember]
-        [WellFormedNumber(2,0)]
+        [WellFormedNumber(3,0)]
         public decimal TipoListinoElaborato
         {
             get
