@@ -211,8 +211,8 @@ namespace SolraDex.Alyante.MG_TabelleModulo
         }
         
         public static bool operator == (TipoAgenteMG obj, TipoAgenteMG other) {
-            return ((obj == default(SolraDex.Alyante.MG_TabelleModulo.TipoAgenteMG))
-                        ? (other == default(SolraDex.Alyante.MG_TabelleModulo.TipoAgenteMG))
+            return ((Object.ReferenceEquals(obj, null))
+                        ? (Object.ReferenceEquals(other, null))
                         : obj.Equals(other));
         }
         
