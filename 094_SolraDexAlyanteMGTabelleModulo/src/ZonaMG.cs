@@ -244,7 +244,7 @@ namespace SolraDex.Alyante.MG_TabelleModulo
                 {
                     OnPropertyChanging("CodiceZona");
                     _codiceZona = value;
-
+                    CurrentKey.CodiceZona = value;
                     OnPropertyChanged("CodiceZona");
                 }
             }
