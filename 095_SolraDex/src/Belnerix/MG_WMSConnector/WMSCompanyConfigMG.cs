@@ -316,7 +316,7 @@ namespace SolraDex.Alyante.MG_WMSConnector
 			public const string DittaCg18 = "WM00_DITTA_CG18";
 			public const string FlgWmsattivo = "WM00_FLGWMSATTIVO";
 			public const string Id = "WM00_ID";
-			public const string Rowversion = "WM01_ROWVERSION";
+			public const string Rowversion = "WM00_ROWVERSION";
 			public const string Tseambiente = "WM00_TSEAMBIENTE";
 			public const string Waambiente = "WM00_WAAMBIENTE";
 			public const string Wabaseurl = "WM00_WABASEURL";
