@@ -311,11 +311,10 @@ namespace SolraDex.Alyante.PD_TabelleModulo
 		/// <remarks>Il costruttore inizializza i campi della classe con il valore specificato dal valore di default per il campo nel database.</remarks>
 		public CostiRiferimentoPD()
 		{
-			// 1753-01-01 is the lowest date a SQL Server DATETIME column holds. Because the text
-			// ends in Z, DateTime.Parse converts it to the machine's local time with Kind Local,
-			// so at UTC+1 this field reads 1753-01-01 01:00.
-			this._datafinval = DateTime.Parse("1753-01-01 00:00:00Z");
-			this._datainival = DateTime.Parse("1753-01-01 00:00:00Z");
+			// 1753-01-01 is the lowest date a SQL Server DATETIME column holds. The value has
+			// Kind Unspecified, so it reads 1753-01-01 00:00 whatever the machine's time zone.
+			this._datafinval = new DateTime(1753, 1, 1);
+			this._datainival = new DateTime(1753, 1, 1);
 		}
 
 		/// <summary>
