@@ -45,7 +45,7 @@ namespace SolraDex.FenriVia.CO_TabelleModulo.Metadata
                             Required = true,
                             In = Swagger.ObjectModel.ParameterIn.Query,
                             Type = Primitive.FromType(typeof(string)).Type,
-                            Enum = new string[] { "search" }
+                            Enum = new string[] { "defaultpath" }
                         }
                         )
                      .Response(
@@ -81,7 +81,7 @@ namespace SolraDex.FenriVia.CO_TabelleModulo.Metadata
                             Required = true,
                             In = Swagger.ObjectModel.ParameterIn.Query,
                             Type = Primitive.FromType(typeof(string)).Type,
-                            Enum = new string[] { "search" }
+                            Enum = new string[] { "defaultmedia" }
                         },
                         new Parameter
                         {
@@ -127,7 +127,7 @@ namespace SolraDex.FenriVia.CO_TabelleModulo.Metadata
                             Required = true,
                             In = Swagger.ObjectModel.ParameterIn.Query,
                             Type = Primitive.FromType(typeof(string)).Type,
-                            Enum = new string[] { "search" }
+                            Enum = new string[] { "allpaths" }
                         }
                         )
                      .Response(
@@ -163,7 +163,7 @@ namespace SolraDex.FenriVia.CO_TabelleModulo.Metadata
                             Required = true,
                             In = Swagger.ObjectModel.ParameterIn.Query,
                             Type = Primitive.FromType(typeof(string)).Type,
-                            Enum = new string[] { "search" }
+                            Enum = new string[] { "allmedias" }
                         },
                         new Parameter
                         {
