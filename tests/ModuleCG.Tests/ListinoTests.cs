@@ -91,11 +91,11 @@ namespace ModuleCG.Tests
         [Fact]
         public void SearchListino_WithoutAListAroundTheDate_GivesNothing()
         {
-            // Before every list of the article; after its last one; on the first day of a list
-            // (the start must come before the date).
+            // Before every list of the article; after its last one; on the day before the only
+            // list of the article starts.
             Assert.Null(Manager(RequestContext.Additional).SearchListino(Listino("ART1", new DateTime(2025, 6, 1))).DTO);
             Assert.Null(Manager(RequestContext.Additional).SearchListino(Listino("ART1", new DateTime(2027, 1, 1))).DTO);
-            Assert.Null(Manager(RequestContext.Additional).SearchListino(Listino("ART2", new DateTime(2026, 3, 10))).DTO);
+            Assert.Null(Manager(RequestContext.Additional).SearchListino(Listino("ART2", new DateTime(2026, 3, 9))).DTO);
         }
 
         [Fact]

@@ -97,18 +97,18 @@ namespace SolraDex.FenriVia.LI_TabelleModulo.Managers
                 return new GetByIdResult();
             }
 
-            // If no list starts before the date, or none ends after it, nothing can contain the
-            // date and an empty result is returned. Both comparisons are strict, so a list
-            // starting or ending exactly on the date does not count.
-            if (!results.Any(l => l.Datainizioval < searchDTO.DataRiferimento) || !results.Any(l => l.Datafineval > searchDTO.DataRiferimento))
+            // If no list starts on or before the date, or none ends on or after it, nothing can contain the
+            // date and an empty result is returned. Both comparisons are inclusive, so a list
+            // starting or ending exactly on the date counts.
+            if (!results.Any(l => l.Datainizioval <= searchDTO.DataRiferimento) || !results.Any(l => l.Datafineval >= searchDTO.DataRiferimento))
             {
                 return new GetByIdResult();
             }
 
-            // Takes the latest start before the date and the earliest end after it; for date 15/03
+            // Takes the latest start on or before the date and the earliest end on or after it; for date 15/03
             // with lists 01/01–31/12 and 01/03–30/04 these are 01/03 and 30/04.
-            var maxDataIni = results.Where(l => l.Datainizioval < searchDTO.DataRiferimento).Max(l => l.Datainizioval);
-            var minDataFine = results.Where(l => l.Datafineval > searchDTO.DataRiferimento).Min(l => l.Datafineval);
+            var maxDataIni = results.Where(l => l.Datainizioval <= searchDTO.DataRiferimento).Max(l => l.Datainizioval);
+            var minDataFine = results.Where(l => l.Datafineval >= searchDTO.DataRiferimento).Min(l => l.Datafineval);
 
             // Picks the first list whose range covers that window; with the example above both
             // lists qualify and the first in search order wins. If none covers both bounds,
