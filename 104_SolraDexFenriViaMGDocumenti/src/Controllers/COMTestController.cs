@@ -93,16 +93,23 @@ namespace SolraDex.FenriVia.MG_Documenti.Controllers
                     string numreg = (string)_.numreg;
                     var bf = new BizFactory();
                     Alyante.MG_Documenti.IDocumentoService biz = bf.CreateService<Alyante.MG_Documenti.IDocumentoService>();
-                    // Service configuration 1 with "CLI-DDT" selects the delivery-note document
-                    // type that both the read and create tests work on.
-                    biz.Initialize(new Alyante.MG_Documenti.DocumentoServiceConfigurations(1, "CLI-DDT"));
-                    biz.OpenDocTestata(string.Format("DO11_NUMREG_CO99 = '{0}' ", (numreg ?? string.Empty).Replace("'", "''")));
-                    biz.ModifyDocTestata(numreg, true);
-                    // The echoed number is read back from the opened header, so a mismatch with
-                    // the requested one shows in the response text.
-                    string readNumreg = biz.GetFieldValue(Alyante.MG_Documenti.RecordsetType.Testata, "DO11_NUMREG_CO99").ToString();
-                    Response response = (Response) string.Format("Requested numreg {0}, read {1}", numreg, readNumreg);
-                    biz.Dispose();
+                    Response response;
+                    try
+                    {
+                        // Service configuration 1 with "CLI-DDT" selects the delivery-note document
+                        // type that both the read and create tests work on.
+                        biz.Initialize(new Alyante.MG_Documenti.DocumentoServiceConfigurations(1, "CLI-DDT"));
+                        biz.OpenDocTestata(string.Format("DO11_NUMREG_CO99 = '{0}' ", (numreg ?? string.Empty).Replace("'", "''")));
+                        biz.ModifyDocTestata(numreg, true);
+                        // The echoed number is read back from the opened header, so a mismatch with
+                        // the requested one shows in the response text.
+                        string readNumreg = biz.GetFieldValue(Alyante.MG_Documenti.RecordsetType.Testata, "DO11_NUMREG_CO99").ToString();
+                        response = (Response) string.Format("Requested numreg {0}, read {1}", numreg, readNumreg);
+                    }
+                    finally
+                    {
+                        biz.Dispose();
+                    }
                     response.StatusCode = HttpStatusCode.OK;
                     return response;
                 });
