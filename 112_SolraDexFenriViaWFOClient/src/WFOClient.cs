@@ -617,11 +617,10 @@ namespace SolraDex.FenriVia.WFO.Client
                 // File names follow flusso_{ID}.bpmn20.xml; menu item codes use the same id.
                 flussi.Add(new FlussoFile() { name = "flusso_" + f.FW8K_ID + ".bpmn20.xml", data = Base64Encode(f.FW8K_CODE) });
 
-                // FW8K_NOME goes into the XML and into LT('...') with no escaping, so a name with
-                // quotes or markup changes the menu.
+                // FW8K_NOME is escaped for XML before it goes into the description and tooltip.
                 Menu += String.Format(@"<item code=""flussi_wfo.flusso_{0}""><description>LT('{1}')</description><tooltip>LT('{1}')</tooltip><alias /><type>2</type>
                         <environment>A</environment><command /><params /><internal>0</internal><hidden>0</hidden><license /><target /><tpservice>0</tpservice></item>",
-                        f.FW8K_ID, f.FW8K_NOME);
+                        f.FW8K_ID, System.Security.SecurityElement.Escape(f.FW8K_NOME));
             }
             CloseConnection();
 
