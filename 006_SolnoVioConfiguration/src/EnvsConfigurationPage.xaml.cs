@@ -96,9 +96,8 @@ namespace SolnoVio.Configuration
 		{
 			if (DataContext == null) return;
 
-			// Navigation is detected by method name on the call stack. SingleOrDefault throws if
-			// two frames are named Navigate.
-			var calledByNavigateMethod = new StackTrace().GetFrames().SingleOrDefault(x => String.Equals(x.GetMethod().Name, @"Navigate"));
+			// Navigation is detected by method name on the call stack.
+			var calledByNavigateMethod = new StackTrace().GetFrames().FirstOrDefault(x => String.Equals(x.GetMethod().Name, @"Navigate"));
 
 			var vm = (EnvsConfigurationViewModel) DataContext;
 
