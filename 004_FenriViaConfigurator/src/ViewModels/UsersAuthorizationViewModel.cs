@@ -188,8 +188,9 @@ namespace FenriVia.Configurator.ViewModels
                 if (value == _selectedUser) return;
                 _selectedUser = value;
 
-                // _performing is true only inside Refresh's result callback, so reloads replace
-                // the selection without asking; user-driven changes with unsaved edits ask first.
+                // _performing is true inside Refresh's result callback and while a deletion moves
+                // the selection, so these replace the selection without asking; user-driven
+                // changes with unsaved edits ask first.
                 if (!_performing && saveCommandCanExecute && !UIService.ShowQuestion("Le modifiche effettuate verranno perse: continuare?"))
                 {
                     Debug.WriteLine("Selection Cancelled.");
@@ -381,8 +382,16 @@ namespace FenriVia.Configurator.ViewModels
                     Users.Remove(selected);
                     _claimsForUsers.Remove(selected);
                     // After deletion the selection moves to the last user, or null when the list
-                    // is empty.
-                    SelectedUser = Users.LastOrDefault();
+                    // is empty, without asking again about the deleted user's changes.
+                    _performing = true;
+                    try
+                    {
+                        SelectedUser = Users.LastOrDefault();
+                    }
+                    finally
+                    {
+                        _performing = false;
+                    }
                 }
                 else
                 {
