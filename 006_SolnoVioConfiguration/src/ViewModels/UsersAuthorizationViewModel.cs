@@ -149,15 +149,11 @@ namespace SolnoVio.Configuration.ViewModels
         public void Refresh(bool force, int userId = 0)
         {
             // _users is null only before the first load, so the first call always loads. Later
-            // calls reload only when force is true. The dictionary is emptied next because its
-            // keys are model instances that the reload replaces.
+            // calls reload only when force is true.
             if (_users != null && !force)
             {
                 return;
             }
-            
-            // Clear all existing references to the claims for users.
-            _claimsForUsers.Clear();
 
             UIService.Async(() =>
             {
@@ -217,6 +213,10 @@ namespace SolnoVio.Configuration.ViewModels
                     var model = new ObservableCollection<AuthUserModel>(users == null
                         ? new List<AuthUserModel>()
                         : users.Select(dto => new AuthUserModel(dto)));
+
+                    // Clear all existing references to the claims for users: their keys are the
+                    // model instances that the reload replaces.
+                    _claimsForUsers.Clear();
 
                     // Enumerate all users and update the claims for each of this.
                     foreach (var user in model)
@@ -766,6 +766,14 @@ namespace SolnoVio.Configuration.ViewModels
                 Password = inputDialog.UserPassword
             };
 
+            // The source's claims and record are read here, on the UI thread, so a selection
+            // change while the copy runs does not change the source.
+            var sourceClaims = SelectedUserPermissions
+                .SelectMany(x => x.ActualClaims)
+                .Concat(AllEnvClaims)
+                .ToList();
+            var originalDTO = original.ToDTO();
+
             UIService.Async(() =>
             {
                 // Creates the new user
@@ -780,11 +788,7 @@ namespace SolnoVio.Configuration.ViewModels
 
                 // If the source user has no claims envs then there is no copy required
                 // (note: empty user claims will not be added).
-                var anyChangedClaimEnv = SelectedUserPermissions
-                    .SelectMany(x => x.ActualClaims)
-                    .Concat(AllEnvClaims)
-                    .ToList()
-                    .Any();
+                var anyChangedClaimEnv = sourceClaims.Any();
                 // The claim copy runs when the source user or the all-environment set has any
                 // claim. Otherwise the copy gets just name and password.
                 if (!anyChangedClaimEnv)
@@ -794,7 +798,7 @@ namespace SolnoVio.Configuration.ViewModels
                 }
 
                 // Performs the copy command and get the result.
-                var r = _userRepository.Copy(SelectedUser.ToDTO(), newDTOUser);
+                var r = _userRepository.Copy(originalDTO, newDTOUser);
                 Console.WriteLine("UserCopyCommandExecute: Result '{0}'", r);
 
                 // Exit on error.
