@@ -77,11 +77,6 @@ namespace FenriVia.Configurator.ViewModels
 
             UIService.Async(() =>
                 {
-                    // Raised for the whole reload so CanSave stays false while SelectedUser is
-                    // reassigned at the end, which keeps the unsaved-changes question from
-                    // appearing during a refresh or after a save.
-                    _forceNotEdited = true;
-
                     var repEnvs = _envsRepository.List(false);
                     var repClaims = _claimsRepository.List();
                     var repUsers = _usersRepository.List();
@@ -91,6 +86,11 @@ namespace FenriVia.Configurator.ViewModels
                 },
                 (result) =>
                 {
+                    // Raised while the loaded data is applied so CanSave stays false while
+                    // SelectedUser is reassigned at the end, which keeps the unsaved-changes
+                    // question from appearing during a refresh or after a save.
+                    _forceNotEdited = true;
+
                     var results = (object[])result;
 
                     IList<IAuthEnvDTO> repEnvs = (IList<IAuthEnvDTO>)results[0];
@@ -281,15 +281,18 @@ namespace FenriVia.Configurator.ViewModels
                 if (_selectedUser == null)
                     return;
 
+                var loadUser = _selectedUser;
                 UIService.Async(() =>
                     {
-                        var userId = _selectedUser.Id;
+                        var userId = loadUser.Id;
                         var rep = _repository.Get(userId);
                         return rep;
 
                     },
                     (result) =>
                     {
+                        // A load that ends after another user was selected is dropped.
+                        if (!ReferenceEquals(loadUser, _selectedUser)) return;
                         var rep = (IAuthUserClaimsEnvsDTO)result;
 
                         // Kept so SaveCommandExecute can send back the timestamp of the data the
