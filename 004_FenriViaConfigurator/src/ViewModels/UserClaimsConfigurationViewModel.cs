@@ -299,7 +299,7 @@ namespace FenriVia.Configurator.ViewModels
                         // edits were based on.
                         _timeStamp = rep.timestamp;
 
-                        var claimsEnv = rep.claims.Select(x => new AuthClaimsEnvsModel(x))
+                        var claimsEnv = (rep.claims ?? new List<AuthClaimsEnvsDTO>()).Select(x => new AuthClaimsEnvsModel(x))
                                       .GroupBy(i => i.EnvId).ToList();
 
                         // Claims are grouped into one tab per environment. Group 0 with no

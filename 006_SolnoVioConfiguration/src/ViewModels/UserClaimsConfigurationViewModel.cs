@@ -231,7 +231,7 @@ namespace SolnoVio.Configuration.ViewModels {
                     // Kept so the save sends back the timestamp of this load.
                     _timeStamp = dto.timestamp;
 
-                    IList<UserClaimsModelForEnv> items = dto.claims
+                    IList<UserClaimsModelForEnv> items = (dto.claims ?? new List<AuthClaimsEnvsDTO>())
                         .Select(x => new AuthClaimsEnvsModel(x))
                         .GroupBy(i => i.EnvId)
                         .ToList()
