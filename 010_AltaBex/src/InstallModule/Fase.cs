@@ -78,7 +78,7 @@ namespace AltaBex.InstallModule
 
         public ProgressChangedEventHandler CallBackProgress
         {
-            set { _bw.ProgressChanged += value; }
+            set { _bw.ProgressChanged += (s, e) => value(this, e); }
         }
         /// <summary>
         /// Each assignment adds another DoWork handler and never replaces one.
@@ -93,8 +93,9 @@ namespace AltaBex.InstallModule
             if (_bw.IsBusy)
             {
                 _bw.CancelAsync();
-                while (_bw.CancellationPending)
+                while (_bw.IsBusy)
                 {
+                    System.Windows.Threading.Dispatcher.CurrentDispatcher.Invoke(System.Windows.Threading.DispatcherPriority.Background, new Action(() => { }));
                     System.Threading.Thread.Sleep(100);
                 }
             }
