@@ -294,9 +294,10 @@ namespace DorviTia
             using (var context = new ConnectedByGlobalCredentialsContext(authToken))
             {
                 var allCompanies = await context.Client.Companies.GetAllItemsModifiedSince(from, skip, top, select);
-                // The null check guards only the log; a null result still throws at Children()
-                // below.
+                // Only the count is logged when the result is non-null; a null result is read as
+                // an empty page.
                 if (allCompanies != null) Logger.Log.Info("GetAllCompaniesModifiedSince: Count: {0} Skip: {1} Top: {2}", allCompanies.Count.ToString(), skip.ToString(), top.ToString());
+                if (allCompanies == null) return companies;
                 
                 //Export companies
                 foreach (JObject c in allCompanies.Children())
@@ -353,8 +354,9 @@ namespace DorviTia
             using (var context = new ConnectedByGlobalCredentialsContext(authToken))
             {
                 var allCompanies = await context.Client.Companies.GetNotMappedItems(from, excludeDeleted, skip, top, select);
-                // As above, a null result is logged nothing and then throws at Children().
+                // As above, a null result is logged nothing and read as an empty page.
                 if (allCompanies != null) Logger.Log.Info("GetNotMappedItems: Count: {0} Skip: {1} Top: {2}", allCompanies.Count.ToString(), skip.ToString(), top.ToString());
+                if (allCompanies == null) return companies;
                 
                 //Export companies
                 foreach (JObject c in allCompanies.Children())
