@@ -201,7 +201,7 @@ namespace ZENVOLIN.SpreadSheet
                             }
                             else
                             {
-                                cell.CellValue = new CellValue(val.ToString());
+                                cell.CellValue = new CellValue(Convert.ToString(val, CultureInfo.InvariantCulture));
                             }
 
                             writer.WriteElement(cell);
