@@ -302,7 +302,7 @@ using RestSharp;
         public string id { get; set; }
         public string issuedAt { get; set; }
         public string endpointId { get; set; }
-        public float total { get; set; }
+        public decimal total { get; set; }
         public string customizationId { get; set; }
         public string profileId { get; set; }
     }
