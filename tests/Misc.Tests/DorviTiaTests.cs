@@ -153,6 +153,24 @@ namespace Misc.Tests
         }
 
         [Fact]
+        public void A_null_page_ends_the_user_and_company_lists()
+        {
+            Server.Handler = r =>
+            {
+                var skip = r.Method == "POST" ? (int)JObject.Parse(r.Body)["Skip"] : int.Parse(r.Query("$skip"));
+                return new FakeHttpServer.Reply(200, skip == 0 ? Page(0, 20) : "");
+            };
+
+            var users = new Users().GetAllUser("key");
+            var companies = new Companies();
+
+            Assert.Equal(0, users.Status);
+            Assert.Equal(20, users.Data.countRows());
+            Assert.Equal(20, companies.GetAllCompaniesModifiedSince("key", new DateTime(2021, 1, 1)).countRows());
+            Assert.Equal(20, companies.GetNotMappedCompanies("key").countRows());
+        }
+
+        [Fact]
         public void GetAllUser_reads_every_page_and_fails_whole_on_an_error()
         {
             Server.Handler = r =>
