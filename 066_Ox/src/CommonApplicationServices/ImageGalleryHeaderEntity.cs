@@ -232,9 +232,9 @@ namespace Ox.CommonApplicationServices
                 if (!CanModified(CanModifiedFields.FileImageObject))
                     throw new ImageGalleryEntityException(STRUtils.Format(SR.ImageGalleryEntity_PropertyReadonly,"Image"));
 
-                // The image object already held is freed before it is replaced, so the entity owns
-                // only one image at a time.
-                if (fileImageObject != null)
+                // The image object already held, if it is a different object, is freed before it
+                // is replaced, so the entity owns only one image at a time.
+                if (fileImageObject != null && !ReferenceEquals(fileImageObject, value))
                 {
                     ClassUtils.FreeObject(fileImageObject);
                 }

@@ -129,9 +129,12 @@ namespace Ox.CommonApplicationServices
             get { return this.billingContact; }
             set
             {
-                // The previous billing contact is freed before being replaced; a contact that has
-                // been replaced must not be used afterwards.
-                ClassUtils.FreeAndNull(ref this.billingContact);
+                // The previous billing contact, if it is a different object, is freed before being
+                // replaced; a contact that has been replaced must not be used afterwards.
+                if (!ReferenceEquals(this.billingContact, value))
+                {
+                    ClassUtils.FreeAndNull(ref this.billingContact);
+                }
                 this.billingContact = value;
             }
         }
@@ -144,9 +147,12 @@ namespace Ox.CommonApplicationServices
             get { return this.shippingContact; }
             set
             {
-                // The previous shipping contact is freed before being replaced, the same ownership
-                // rule as for the billing contact.
-                ClassUtils.FreeAndNull(ref this.shippingContact);
+                // The previous shipping contact, if it is a different object, is freed before being
+                // replaced, the same ownership rule as for the billing contact.
+                if (!ReferenceEquals(this.shippingContact, value))
+                {
+                    ClassUtils.FreeAndNull(ref this.shippingContact);
+                }
                 this.shippingContact = value;
             }
         }
