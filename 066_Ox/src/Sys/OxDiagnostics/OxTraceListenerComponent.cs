@@ -269,6 +269,9 @@ namespace Ox.Sys.OxDiagnostics
 		/// <param name="expliciteDispose">explicite dispose</param>
 		private void DoInternalDispose(bool expliciteDispose)
 		{
+			if (this.disposing)
+				return;
+
 			// The order is: leave the container, raise ExpliciteDisposed (explicit dispose only),
 			// then raise Disposed. The finally block disconnects from remoting only the first time
 			// and marks the instance disposed even if a handler threw.
