@@ -1494,10 +1494,11 @@ namespace Ox.CommonApplicationServices
 			get { return orderDetails.ToArray(); }
 			set
 			{
-				// Every line currently held is disposed before the new ones are added. Do not pass
-				// back any line object that the order still holds, because it is disposed first.
+				// Every line currently held and not in the new array is disposed before the new
+				// ones are added; lines passed back are kept.
 				// AddRange throws on a null array, and at that point the old lines are already
 				// disposed and removed, so the order is left with no lines.
+				orderDetails.RemoveAll(item => value != null && Array.Exists(value, v => ReferenceEquals(v, item)));
 				orderDetails.ClearAndDispose();
 				orderDetails.AddRange(value);
 			}
@@ -1526,9 +1527,10 @@ namespace Ox.CommonApplicationServices
 			get { return orderTaxDetails.ToArray(); }
 			set
 			{
-				// Disposes the tax breakdowns currently held before adding the new ones, so do not
-				// pass back objects still held by this order. A null value throws in AddRange
+				// Disposes the tax breakdowns currently held and not in the new array before adding
+				// the new ones. A null value throws in AddRange
 				// after the old items are already gone, which leaves the list empty.
+				orderTaxDetails.RemoveAll(item => value != null && Array.Exists(value, v => ReferenceEquals(v, item)));
 				orderTaxDetails.ClearAndDispose();
 				orderTaxDetails.AddRange(value);
 			}

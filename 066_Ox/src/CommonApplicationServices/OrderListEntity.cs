@@ -48,9 +48,10 @@ namespace Ox.CommonApplicationServices
         {
             // Returns a copy; changing the returned array does not change the entity.
             get { return orderList.ToArray(); }
-            // Replacing the list disposes the previous items, so a caller must not keep using
-            // them; a null value makes AddRange throw after the old items are already cleared.
-            set { orderList.ClearAndDispose(); orderList.AddRange(value); }
+            // Replacing the list disposes the previous items that the new array does not hold, so
+            // a caller must not keep using them; a null value makes AddRange throw after the old
+            // items are already cleared.
+            set { orderList.RemoveAll(item => value != null && Array.Exists(value, v => ReferenceEquals(v, item))); orderList.ClearAndDispose(); orderList.AddRange(value); }
         }
 
         /// <summary>

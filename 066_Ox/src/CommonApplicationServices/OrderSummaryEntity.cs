@@ -44,8 +44,9 @@ namespace Ox.CommonApplicationServices
             get { return orderList.ToArray(); }
             set
             {
-                // Entries already held are disposed before new ones are added, so do not keep
-                // using summaries from a previous getter array. AddRange throws on a null array.
+                // Entries already held and not in the new array are disposed before new ones are
+                // added, so do not keep using those summaries. AddRange throws on a null array.
+                orderList.RemoveAll(item => value != null && Array.Exists(value, v => ReferenceEquals(v, item)));
                 orderList.ClearAndDispose();
                 orderList.AddRange(value);
             }

@@ -154,8 +154,9 @@ namespace Ox.CommonApplicationServices
             get { return this.productList.ToArray(); }
             set
             {
-                // The previous entries are disposed before the new array is added; a null value
-                // throws ArgumentNullException after that.
+                // The previous entries not in the new array are disposed before it is added; a
+                // null value throws ArgumentNullException after that.
+                this.productList.RemoveAll(item => value != null && Array.Exists(value, v => ReferenceEquals(v, item)));
                 CollectionUtils.ClearAndDispose(this.productList);
                 this.productList.AddRange(value);
             }

@@ -59,8 +59,9 @@ namespace Ox.CommonApplicationServices
             get { return progressStateList.ToArray(); }
             set
             {
-                // States already held are disposed before new ones are added; a null array makes
-                // AddRange throw.
+                // States already held and not in the new array are disposed before new ones are
+                // added; a null array makes AddRange throw.
+                progressStateList.RemoveAll(item => value != null && Array.Exists(value, v => ReferenceEquals(v, item)));
                 progressStateList.ClearAndDispose();
                 progressStateList.AddRange(value);
             }

@@ -720,9 +720,9 @@ namespace Ox.CommonApplicationServices
 			// Each read returns a fresh array copy, so changing its elements' slots does not alter
 			// the stored list; assign the whole array back to replace the lines.
 			get { return this.quotationDetails.ToArray(); }
-			// Replacing the lines disposes every previously held detail before adding the new
-			// ones, so callers must not keep using old items after assignment.
-			set { this.quotationDetails.ClearAndDispose(); this.quotationDetails.AddRange(value); }
+			// Replacing the lines disposes every previously held detail that the new array does
+			// not hold before adding the new ones, so callers must not keep using those items.
+			set { this.quotationDetails.RemoveAll(item => value != null && Array.Exists(value, v => ReferenceEquals(v, item))); this.quotationDetails.ClearAndDispose(); this.quotationDetails.AddRange(value); }
 		}
 
 		/// <summary>
@@ -741,9 +741,9 @@ namespace Ox.CommonApplicationServices
 		public QuotationTaxDetailEntity[] QuotationTaxDetails
 		{
 			get { return this.quotationTaxDetails.ToArray(); }
-			// Same replace rule as the quotation items: old tax details are disposed before the
-			// new array is copied in.
-			set { this.quotationTaxDetails.ClearAndDispose(); this.quotationTaxDetails.AddRange(value); }
+			// Same replace rule as the quotation items: old tax details that the new array does
+			// not hold are disposed before it is copied in.
+			set { this.quotationTaxDetails.RemoveAll(item => value != null && Array.Exists(value, v => ReferenceEquals(v, item))); this.quotationTaxDetails.ClearAndDispose(); this.quotationTaxDetails.AddRange(value); }
 		}
 
 		/// <summary>

@@ -39,9 +39,9 @@ namespace Ox.CommonApplicationServices
 		{
 			// Returns a copy; changes to the array do not touch the stored list.
 			get { return this.quotationList.ToArray(); }
-			// Assigning a new array disposes all existing identifier entries before copying in the
-			// new ones.
-			set { this.quotationList.ClearAndDispose(); this.quotationList.AddRange(value); }
+			// Assigning a new array disposes the existing identifier entries that it does not hold
+			// before copying in the new ones.
+			set { this.quotationList.RemoveAll(item => value != null && Array.Exists(value, v => ReferenceEquals(v, item))); this.quotationList.ClearAndDispose(); this.quotationList.AddRange(value); }
 		}
 
 		IQuotationIdEntity[] IQuotationListEntity.QuotationList

@@ -51,8 +51,9 @@ namespace Ox.CommonApplicationServices
 
             set
             {
-                // A null value makes AddRange throw ArgumentNullException after ClearAndDispose
-                // has already run on the current entries.
+                // Entries not in the new array are disposed. A null value makes AddRange throw
+                // ArgumentNullException after ClearAndDispose has already run on the current entries.
+                salesRepList.RemoveAll(item => value != null && Array.Exists(value, v => ReferenceEquals(v, item)));
                 CollectionUtils.ClearAndDispose<SalesRepIdEntity>(salesRepList);
                 salesRepList.AddRange(value);
             }

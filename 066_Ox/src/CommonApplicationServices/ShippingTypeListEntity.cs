@@ -78,9 +78,10 @@ namespace Ox.CommonApplicationServices
             get { return this.shippingTypeList.ToArray(); }
             set
             {
-                // Replacing the list disposes the old entries first, so callers must not keep
-                // using entities from a previous array. A null value makes AddRange throw
+                // Replacing the list disposes the old entries not in the new array first, so
+                // callers must not keep using those entities. A null value makes AddRange throw
                 // ArgumentNullException after the old entries are already gone.
+                this.shippingTypeList.RemoveAll(item => value != null && Array.Exists(value, v => ReferenceEquals(v, item)));
                 CollectionUtils.ClearAndDispose(this.shippingTypeList);
                 this.shippingTypeList.AddRange(value);
             }

@@ -60,8 +60,9 @@ namespace Ox.CommonApplicationServices
             get { return taxRateList.ToArray(); }
             set
             {
-                // Rates already held are disposed before new ones are added; a null array makes
-                // AddRange throw.
+                // Rates already held and not in the new array are disposed before new ones are
+                // added; a null array makes AddRange throw.
+                taxRateList.RemoveAll(item => value != null && Array.Exists(value, v => ReferenceEquals(v, item)));
                 taxRateList.ClearAndDispose<TaxRateEntity>();
                 taxRateList.AddRange(value);
             }
