@@ -109,7 +109,7 @@ namespace SolraDex.AlyCE.Dal
                     cmdCreate.CommandType = CommandType.Text;
                     string tableName = "#CO4H_STATIATTUALI";
                     cmdCreate.CommandText = "select * from " + tableName;
-                    var sr = cmdCreate.ExecuteReader();
+                    cmdCreate.ExecuteReader().Dispose();
                 }
 
                 var cmd = cnn.CreateCommand();
