@@ -66,9 +66,9 @@ namespace SolraDex.Alyante.MG_TabelleModulo
         public AnagraficaLottoMG()
         {
             // Written to the field, not the property, so no change events fire during
-            // construction. DateTime.Parse converts the trailing Z to the local time zone, so the
-            // stored value has Kind Local and its clock time depends on the machine's zone.
-            this._datacre = DateTime.Parse("1753-01-01 00:00:00Z");
+            // construction. The value has Kind Unspecified, so it reads 1753-01-01 00:00 whatever
+            // the machine's zone.
+            this._datacre = new DateTime(1753, 1, 1);
             // Runs after the field defaults, so the Guid assignment is the last step of
             // construction.
             this.PartialConstructor();

@@ -35,13 +35,12 @@ namespace SolraDex.Alyante.MG_TabelleModulo
         /// </summary>
         public ClienteFornitoreArticoloMG()
         {
-            // DateTime.Parse converts a "Z" time to the local zone with Kind Local, so this
-            // default depends on the machine's offset. At UTC+1 it is 01:00 on 1 January 1753, and
-            // at UTC-5 it is 19:00 on 31 December 1752. DataContractSerializer does not run this
+            // The default is 1753-01-01 00:00 with Kind Unspecified, whatever the machine's
+            // offset. DataContractSerializer does not run this
             // constructor, so deserialized instances take both dates only from the serialized
             // data.
-            this._dtcreaz = DateTime.Parse("1753-01-01 00:00:00Z");
-            this._dtultagg = DateTime.Parse("1753-01-01 00:00:00Z");
+            this._dtcreaz = new DateTime(1753, 1, 1);
+            this._dtultagg = new DateTime(1753, 1, 1);
         }
 
         #region Primitive Properties

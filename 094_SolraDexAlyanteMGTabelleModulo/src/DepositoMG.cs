@@ -26,9 +26,9 @@ namespace SolraDex.Alyante.MG_TabelleModulo {
 		}
 		
 		public DepositoMG() {
-			// Dataatt is mandatory and cannot be null, so a new deposit starts with a fixed parsed
+			// Dataatt is mandatory and cannot be null, so a new deposit starts with a fixed
 			// date instead of DateTime.MinValue.
-			this._dataatt = DateTime.Parse("1753-01-01 00:00:00Z");
+			this._dataatt = new DateTime(1753, 1, 1);
 		}
 		#endregion
 		#region [ Public Properties ]

@@ -58,10 +58,9 @@ namespace SolraDex.Alyante.FW_TabelleModulo {
 		}
 		
 		public AttivazioneEventoGestionaleFW() {
-			// DateTime.Parse converts this UTC-marked text to local time with Kind Local, so the
-			// default depends on the machine's time zone. At UTC+1 it becomes 1753-01-01 01:00,
-			// and at UTC-5 it becomes 1752-12-31 19:00.
-			this._data = System.DateTime.Parse("1753-01-01 00:00:00Z");
+			// The default is 1753-01-01 00:00 with Kind Unspecified, the same on every machine
+			// whatever its time zone.
+			this._data = new System.DateTime(1753, 1, 1);
 			// The set is assigned through the property so that it is registered as a child
 			// collection. This also raises change events during construction.
 			this.CondizioniAttivazioneEventoGestionale = new CondizioneAttivazioneEventoGestionaleFWSet(this);

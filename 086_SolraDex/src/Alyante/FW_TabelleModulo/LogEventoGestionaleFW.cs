@@ -72,10 +72,9 @@ namespace SolraDex.Alyante.FW_TabelleModulo {
 		/// <summary>Initializes a new instance of LogEventoGestionaleFW</summary>
 		public LogEventoGestionaleFW() : 
 				base() {
-			// The trailing Z makes DateTime.Parse read the text as UTC and convert it to local
-			// time. The resulting value and its Kind therefore follow the machine's time zone. The
-			// field is written directly, so no change notification fires during construction.
-			this._datains = System.DateTime.Parse("1753-01-01 00:00:00Z");
+			// The default is 1753-01-01 00:00 with Kind Unspecified, whatever the machine's time
+			// zone. The field is written directly, so no change notification fires during construction.
+			this._datains = new System.DateTime(1753, 1, 1);
 			this.OnInitialization();
 		}
 		

@@ -143,11 +143,10 @@ namespace SolraDex.Alyante.PD_TabelleModulo {
         /// Default Constructor
         /// </summary>
         public TurnoLavoroDipendentePD() {
-            // The trailing "Z" makes DateTime.Parse convert the value to local time with Kind
-            // Local. The stored clock time therefore depends on the machine's time zone rather
-            // than being exactly midnight.
-            this._datafinval = DateTime.Parse("1753-01-01 00:00:00Z");
-            this._datainival = DateTime.Parse("1753-01-01 00:00:00Z");
+            // The value has Kind Unspecified, so it reads 1753-01-01 00:00 whatever the
+            // machine's time zone.
+            this._datafinval = new DateTime(1753, 1, 1);
+            this._datainival = new DateTime(1753, 1, 1);
         }
 
     	/// <summary>
