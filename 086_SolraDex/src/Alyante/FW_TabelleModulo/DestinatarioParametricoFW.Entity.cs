@@ -405,7 +405,7 @@ namespace SolraDex.Alyante.FW_TabelleModulo {
 						}
 						return toReturn;
 					}
-					arr[i][2] = Convert.ToString(paramsValues[paramKey]);
+					arr[i][2] = Convert.ToString(paramsValues[paramKey]).Replace("'", "''");
 				}
 			}
 
