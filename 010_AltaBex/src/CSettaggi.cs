@@ -443,14 +443,15 @@ namespace AltaBex
             return ret;
         }
         /// <summary>
-        /// Returns "" when val is null or has no part at pos.
+        /// Returns "" when val is null or has no part at pos. The part at 1 runs to the end, e.g.
+        /// "user@p@ss" gives "p@ss".
         /// </summary>
         private string GetSplit(string val, short pos)
         {
             var ret = "";
             try
             {
-                ret = val.Split('@')[pos];
+                ret = val.Split(new[] { '@' }, 2)[pos];
             }
             catch (Exception)
             {
@@ -469,7 +470,7 @@ namespace AltaBex
             {
                 if (pos == 0)
                 {
-                    ret = newval + "@" + variable.Split('@')[1];
+                    ret = newval + "@" + variable.Split(new[] { '@' }, 2)[1];
                 }
                 else
                 {
