@@ -88,13 +88,13 @@ namespace SolraDex.AlyCE.IO.Environments
 
                 // This is a case-insensitive match against ConnectionStringTemplate, where groups
                 // 1 to 4 are server, database, user and password. A string with other keys or a
-                // different key order does not match.
+                // different key order does not match and is read by its keys.
                 var match = Regex.Match(ConnectionString, ConnectionStringTemplate, RegexOptions.IgnoreCase);
                 if (!match.Success)
                 {
-                    // The literal text "Matching error" is returned in place of a value, and the
-                    // other three getters do the same.
-                    return "Matching error";
+                    // The literal text "Matching error" is returned only when the string cannot be
+                    // read by its keys either, and the other three getters do the same.
+                    return ReadByKeys()?.DataSource ?? "Matching error";
                 }
 
                 return match.Groups[1].Value;
@@ -131,7 +131,7 @@ namespace SolraDex.AlyCE.IO.Environments
                 var match = Regex.Match(ConnectionString, ConnectionStringTemplate, RegexOptions.IgnoreCase);
                 if (!match.Success)
                 {
-                    return "Matching error";
+                    return ReadByKeys()?.InitialCatalog ?? "Matching error";
                 }
 
                 return match.Groups[2].Value;
@@ -162,7 +162,7 @@ namespace SolraDex.AlyCE.IO.Environments
                 var match = Regex.Match(ConnectionString, ConnectionStringTemplate, RegexOptions.IgnoreCase);
                 if (!match.Success)
                 {
-                    return "Matching error";
+                    return ReadByKeys()?.UserID ?? "Matching error";
                 }
 
                 return match.Groups[3].Value;
@@ -193,7 +193,7 @@ namespace SolraDex.AlyCE.IO.Environments
                 var match = Regex.Match(ConnectionString, ConnectionStringTemplate, RegexOptions.IgnoreCase);
                 if (!match.Success)
                 {
-                    return "Matching error";
+                    return ReadByKeys()?.Password ?? "Matching error";
                 }
 
                 return match.Groups[4].Value;
@@ -206,6 +206,22 @@ namespace SolraDex.AlyCE.IO.Environments
                 }
 
                 SetConnectionString(Server, Database, Username, value);
+            }
+        }
+
+        /// <summary>
+        /// A connection string in another layout or key order, read by its keys, e.g. "Server=srv;
+        /// Database=db;User ID=u;Password=p"; null when it cannot be read.
+        /// </summary>
+        private SqlConnectionStringBuilder ReadByKeys()
+        {
+            try
+            {
+                return new SqlConnectionStringBuilder(ConnectionString);
+            }
+            catch (ArgumentException)
+            {
+                return null;
             }
         }
 
