@@ -50,15 +50,13 @@ namespace SolraDex.Alyante.LI_TabelleModulo
 		/// </summary>
 		public ListinoArticoloLI()
 		{
-				// The trailing Z marks the text as UTC, and DateTime.Parse converts it to local
-				// time. The stored value therefore has Kind Local, and its clock time depends on
-				// the machine's zone: at UTC+1 it is 1753-01-01 01:00, and at UTC-5 it is
-				// 1752-12-31 19:00. Both validity dates are key parts, so this zone-dependent
-				// value takes part in Equals and GetHashCode.
-				this._datafineval = DateTime.Parse("1753-01-01 00:00:00Z");
+				// The default is 1753-01-01 00:00 with Kind Unspecified, the same on every machine
+				// whatever its zone. Both validity dates are key parts, so this value takes part in
+				// Equals and GetHashCode.
+				this._datafineval = new DateTime(1753, 1, 1);
 				// Same starting value as Datafineval, so a new row begins with equal start and end
 				// dates.
-				this._datainizioval = DateTime.Parse("1753-01-01 00:00:00Z");
+				this._datainizioval = new DateTime(1753, 1, 1);
 				// This is a single space, not null, so on a new row the mandatory key part is
 				// already filled, fits MaxTextLength(2), and hashes as a real string.
 				this._deposMg58 = " ";
