@@ -131,7 +131,14 @@ namespace SolraDex.AlyCE.InstallationUtilities
 
             try
             {
-                if (IsServiceRun(serviceName)) InternalStopService(serviceName);
+                if (IsServiceRun(serviceName))
+                {
+                    InternalStopService(serviceName);
+                    // sc.exe stop returns while the service may still be shutting down, and a start
+                    // sent then is refused.
+                    var service = GetService(serviceName);
+                    if (service != null && service.Status == ServiceControllerStatus.StopPending) service.WaitForStatus(ServiceControllerStatus.Stopped, TimeSpan.FromSeconds(30));
+                }
                 InternalStartService(serviceName);
                 return true;
             }
