@@ -37,6 +37,11 @@ namespace Web.Tests
                 var otherPort = host.Port + 1;
                 host.Start("--asconsole -f host.json -s 127.0.0.1 -p " + otherPort + " --overwritecfg", otherPort);
                 Assert.Equal(otherPort, (int)JObject.Parse(File.ReadAllText(Path.Combine(host.Folder, "host.json")))["ServerPort"]);
+                host.Stop();
+
+                // A later start reads the address from the file and keeps the other switches.
+                host.Start("--asconsole -f host.json", otherPort);
+                Assert.Equal(HttpStatusCode.OK, host.Send(HttpMethod.Get, "/api/nancy/").StatusCode);
             }
         }
 
@@ -63,6 +68,18 @@ namespace Web.Tests
                 var other = new HttpRequestMessage(HttpMethod.Get, host.BaseUrl + "/api/nancy/");
                 other.Headers.Add("Origin", "http://c.example");
                 Assert.False(host.Client.SendAsync(other).Result.Headers.Contains("Access-Control-Allow-Origin"));
+            }
+        }
+
+        [Fact]
+        public void Program_starts_on_an_auth_store_with_no_user_claims_yet()
+        {
+            using (var host = new SolnoVioHost())
+            {
+                File.WriteAllText(Path.Combine(host.Folder, "Authentication", "master", "userclaims.json"), "[]");
+                host.Start();
+
+                Assert.Equal(HttpStatusCode.OK, host.Send(HttpMethod.Get, "/api/nancy/authenticated", "webapiadmin", "webapiadmin").StatusCode);
             }
         }
 

@@ -35,7 +35,9 @@ namespace AltaBex.InstallModule
             Stato = Visibility.Collapsed;
             Esito = Visibility.Visible;
             // The next phase starts only after a success. On failure the chain stops, and the
-            // exception is taken from e.Result.
+            // exception is taken from e.Error, or else from e.Result.
+            if (e.Error != null)
+                _retval = false;
             if (ContinueWith != null && _retval)
             {
                 OnFaseEnd(this, null);
@@ -44,7 +46,7 @@ namespace AltaBex.InstallModule
                 if (_retval)
                     OnFaseEnd(this, null);
                 else
-                    OnFaseEnd(this, e.Result as Exception);
+                    OnFaseEnd(this, e.Error ?? e.Result as Exception);
             }
         }
 
@@ -76,7 +78,7 @@ namespace AltaBex.InstallModule
 
         public ProgressChangedEventHandler CallBackProgress
         {
-            set { _bw.ProgressChanged += value; }
+            set { _bw.ProgressChanged += (s, e) => value(this, e); }
         }
         /// <summary>
         /// Each assignment adds another DoWork handler and never replaces one.
@@ -91,8 +93,9 @@ namespace AltaBex.InstallModule
             if (_bw.IsBusy)
             {
                 _bw.CancelAsync();
-                while (_bw.CancellationPending)
+                while (_bw.IsBusy)
                 {
+                    System.Windows.Threading.Dispatcher.CurrentDispatcher.Invoke(System.Windows.Threading.DispatcherPriority.Background, new Action(() => { }));
                     System.Threading.Thread.Sleep(100);
                 }
             }

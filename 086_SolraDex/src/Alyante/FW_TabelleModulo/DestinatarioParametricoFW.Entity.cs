@@ -405,7 +405,7 @@ namespace SolraDex.Alyante.FW_TabelleModulo {
 						}
 						return toReturn;
 					}
-					arr[i][2] = Convert.ToString(paramsValues[paramKey]);
+					arr[i][2] = Convert.ToString(paramsValues[paramKey]).Replace("'", "''");
 				}
 			}
 
@@ -421,7 +421,7 @@ namespace SolraDex.Alyante.FW_TabelleModulo {
 				using (var command = connection.CreateCommand())
 				{
 					command.CommandText = query;
-					var reader = command.ExecuteReader();
+					using (var reader = command.ExecuteReader())
 					while (reader.Read())
 					{
 						var dic = new Dictionary<string, string>();
