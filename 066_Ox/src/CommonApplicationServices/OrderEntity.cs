@@ -1498,8 +1498,7 @@ namespace Ox.CommonApplicationServices
 				// ones are added; lines passed back are kept.
 				// AddRange throws on a null array, and at that point the old lines are already
 				// disposed and removed, so the order is left with no lines.
-				orderDetails.RemoveAll(item => value != null && Array.Exists(value, v => ReferenceEquals(v, item)));
-				orderDetails.ClearAndDispose();
+				orderDetails.ClearAndDispose(value);
 				orderDetails.AddRange(value);
 			}
 		}
@@ -1530,8 +1529,7 @@ namespace Ox.CommonApplicationServices
 				// Disposes the tax breakdowns currently held and not in the new array before adding
 				// the new ones. A null value throws in AddRange
 				// after the old items are already gone, which leaves the list empty.
-				orderTaxDetails.RemoveAll(item => value != null && Array.Exists(value, v => ReferenceEquals(v, item)));
-				orderTaxDetails.ClearAndDispose();
+				orderTaxDetails.ClearAndDispose(value);
 				orderTaxDetails.AddRange(value);
 			}
 		}

@@ -51,7 +51,7 @@ namespace Ox.CommonApplicationServices
             // Replacing the list disposes the previous items that the new array does not hold, so
             // a caller must not keep using them; a null value makes AddRange throw after the old
             // items are already cleared.
-            set { orderList.RemoveAll(item => value != null && Array.Exists(value, v => ReferenceEquals(v, item))); orderList.ClearAndDispose(); orderList.AddRange(value); }
+            set { orderList.ClearAndDispose(value); orderList.AddRange(value); }
         }
 
         /// <summary>

@@ -50,7 +50,7 @@ namespace Ox.CommonApplicationServices {
 		/// </summary>
 		[XmlArray("OrderProgressStateLogs")]
 		[XmlArrayItem("OrderProgressStateHistoryEntity", typeof(OrderProgressStateHistoryEntity))]
-		public OrderProgressStateHistoryEntity[] OrderProgressStateLogList { get { return orderProgressStateHistoryList.ToArray(); } set { orderProgressStateHistoryList.RemoveAll(item => value != null && Array.Exists(value, v => ReferenceEquals(v, item))); orderProgressStateHistoryList.ClearAndDispose(); orderProgressStateHistoryList.AddRange(value); } }
+		public OrderProgressStateHistoryEntity[] OrderProgressStateLogList { get { return orderProgressStateHistoryList.ToArray(); } set { orderProgressStateHistoryList.ClearAndDispose(value); orderProgressStateHistoryList.AddRange(value); } }
 
 		/// <summary>
 		/// Gets the array of the status-change history

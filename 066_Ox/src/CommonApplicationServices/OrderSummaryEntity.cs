@@ -46,8 +46,7 @@ namespace Ox.CommonApplicationServices
             {
                 // Entries already held and not in the new array are disposed before new ones are
                 // added, so do not keep using those summaries. AddRange throws on a null array.
-                orderList.RemoveAll(item => value != null && Array.Exists(value, v => ReferenceEquals(v, item)));
-                orderList.ClearAndDispose();
+                orderList.ClearAndDispose(value);
                 orderList.AddRange(value);
             }
         }

@@ -968,8 +968,7 @@ namespace Ox.CommonApplicationServices
                 // Existing items not in the new array are disposed before the new ones are added,
                 // so the caller must not keep using those elements. Only the bool constructor and
                 // the ProductEntityImagesList getter create the list this relies on.
-                this.imagesList.RemoveAll(item => value != null && Array.Exists(value, v => ReferenceEquals(v, item)));
-                this.imagesList.ClearAndDispose();
+                this.imagesList.ClearAndDispose(value);
                 this.imagesList.AddRange(value);
             }
         }

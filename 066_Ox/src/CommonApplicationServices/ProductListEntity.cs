@@ -156,8 +156,7 @@ namespace Ox.CommonApplicationServices
             {
                 // The previous entries not in the new array are disposed before it is added; a
                 // null value throws ArgumentNullException after that.
-                this.productList.RemoveAll(item => value != null && Array.Exists(value, v => ReferenceEquals(v, item)));
-                CollectionUtils.ClearAndDispose(this.productList);
+                CollectionUtils.ClearAndDispose(this.productList, value);
                 this.productList.AddRange(value);
             }
         }

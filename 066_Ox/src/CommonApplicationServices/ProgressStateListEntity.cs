@@ -61,8 +61,7 @@ namespace Ox.CommonApplicationServices
             {
                 // States already held and not in the new array are disposed before new ones are
                 // added; a null array makes AddRange throw.
-                progressStateList.RemoveAll(item => value != null && Array.Exists(value, v => ReferenceEquals(v, item)));
-                progressStateList.ClearAndDispose();
+                progressStateList.ClearAndDispose(value);
                 progressStateList.AddRange(value);
             }
         }

@@ -307,8 +307,7 @@ namespace Ox.CommonApplicationServices
                 // Disposes the current bundled items that are not kept in the new set before
                 // replacing them, because this entity owns them and disposes whatever it holds on
                 // its own disposal; entities left out of the new set would otherwise never be disposed.
-                quotationDetailBundleItems.RemoveAll(item => value != null && Array.Exists(value, v => ReferenceEquals(v, item)));
-                CollectionUtils.ClearAndDispose<QuotationDetailBundledItemEntity>(quotationDetailBundleItems);
+                CollectionUtils.ClearAndDispose<QuotationDetailBundledItemEntity>(quotationDetailBundleItems, value);
                 // AddRange throws ArgumentNullException on a null array, and by then the old items
                 // are already cleared and disposed, so assigning null leaves the line with no
                 // bundled items and an exception.

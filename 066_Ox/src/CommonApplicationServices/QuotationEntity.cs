@@ -722,7 +722,7 @@ namespace Ox.CommonApplicationServices
 			get { return this.quotationDetails.ToArray(); }
 			// Replacing the lines disposes every previously held detail that the new array does
 			// not hold before adding the new ones, so callers must not keep using those items.
-			set { this.quotationDetails.RemoveAll(item => value != null && Array.Exists(value, v => ReferenceEquals(v, item))); this.quotationDetails.ClearAndDispose(); this.quotationDetails.AddRange(value); }
+			set { this.quotationDetails.ClearAndDispose(value); this.quotationDetails.AddRange(value); }
 		}
 
 		/// <summary>
@@ -743,7 +743,7 @@ namespace Ox.CommonApplicationServices
 			get { return this.quotationTaxDetails.ToArray(); }
 			// Same replace rule as the quotation items: old tax details that the new array does
 			// not hold are disposed before it is copied in.
-			set { this.quotationTaxDetails.RemoveAll(item => value != null && Array.Exists(value, v => ReferenceEquals(v, item))); this.quotationTaxDetails.ClearAndDispose(); this.quotationTaxDetails.AddRange(value); }
+			set { this.quotationTaxDetails.ClearAndDispose(value); this.quotationTaxDetails.AddRange(value); }
 		}
 
 		/// <summary>

@@ -41,7 +41,7 @@ namespace Ox.CommonApplicationServices
 			get { return this.quotationList.ToArray(); }
 			// Assigning a new array disposes the existing identifier entries that it does not hold
 			// before copying in the new ones.
-			set { this.quotationList.RemoveAll(item => value != null && Array.Exists(value, v => ReferenceEquals(v, item))); this.quotationList.ClearAndDispose(); this.quotationList.AddRange(value); }
+			set { this.quotationList.ClearAndDispose(value); this.quotationList.AddRange(value); }
 		}
 
 		IQuotationIdEntity[] IQuotationListEntity.QuotationList

@@ -53,8 +53,7 @@ namespace Ox.CommonApplicationServices
             {
                 // Entries not in the new array are disposed. A null value makes AddRange throw
                 // ArgumentNullException after ClearAndDispose has already run on the current entries.
-                salesRepList.RemoveAll(item => value != null && Array.Exists(value, v => ReferenceEquals(v, item)));
-                CollectionUtils.ClearAndDispose<SalesRepIdEntity>(salesRepList);
+                CollectionUtils.ClearAndDispose<SalesRepIdEntity>(salesRepList, value);
                 salesRepList.AddRange(value);
             }
         }		

@@ -81,8 +81,7 @@ namespace Ox.CommonApplicationServices
                 // Replacing the list disposes the old entries not in the new array first, so
                 // callers must not keep using those entities. A null value makes AddRange throw
                 // ArgumentNullException after the old entries are already gone.
-                this.shippingTypeList.RemoveAll(item => value != null && Array.Exists(value, v => ReferenceEquals(v, item)));
-                CollectionUtils.ClearAndDispose(this.shippingTypeList);
+                CollectionUtils.ClearAndDispose(this.shippingTypeList, value);
                 this.shippingTypeList.AddRange(value);
             }
         }

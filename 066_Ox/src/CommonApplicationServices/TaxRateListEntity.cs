@@ -62,8 +62,7 @@ namespace Ox.CommonApplicationServices
             {
                 // Rates already held and not in the new array are disposed before new ones are
                 // added; a null array makes AddRange throw.
-                taxRateList.RemoveAll(item => value != null && Array.Exists(value, v => ReferenceEquals(v, item)));
-                taxRateList.ClearAndDispose<TaxRateEntity>();
+                taxRateList.ClearAndDispose<TaxRateEntity>(value);
                 taxRateList.AddRange(value);
             }
         }

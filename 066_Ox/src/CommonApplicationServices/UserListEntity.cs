@@ -110,9 +110,7 @@ namespace Ox.CommonApplicationServices
 			{
                 // Old entries that are not in the new value are disposed before the new ones are
                 // added; a null value throws after that disposal.
-                userList.RemoveAll(delegate(UserIdEntity u) { return value != null
-                    && Array.Exists(value, delegate(UserIdEntity v) { return object.ReferenceEquals(v, u); }); });
-                CollectionUtils.ClearAndDispose<UserIdEntity>(userList);
+                CollectionUtils.ClearAndDispose<UserIdEntity>(userList, value);
                 userList.AddRange(value); 
 			}
         }

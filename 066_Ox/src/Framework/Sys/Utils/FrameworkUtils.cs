@@ -308,6 +308,17 @@ namespace Ox.Framework.Sys.Utils
             list.Clear();
         }
 
+        /// <summary>Disposes the items of the list that kept does not hold (the same objects), and
+        /// empties it; a null kept disposes them all.</summary>
+        public static void ClearAndDispose<T>(this List<T> list, T[] kept)
+        {
+            if (list == null)
+                return;
+            if (kept != null)
+                list.RemoveAll(item => Array.Exists(kept, k => ReferenceEquals(k, item)));
+            ClearAndDispose(list);
+        }
+
         /// <summary>The items cast to TOut.</summary>
         public static TOut[] ArrayCast<TIn, TOut>(this TIn[] items) where TIn : TOut
         {
