@@ -117,8 +117,13 @@ namespace SolraDex.FenriVia.WFO.Controllers
                 }
 
                 // This result is what the caller receives. The background run below starts
-                // whatever status it has.
+                // only for 200 or 202.
                 var response = handler.CanHandleEvent(request);
+
+                if (response.Status != System.Net.HttpStatusCode.OK && response.Status != System.Net.HttpStatusCode.Accepted)
+                {
+                    return GetResponse(response);
+                }
 
                 // The lambda is async, so the new thread returns at the first await that does not
                 // complete at once. The rest of the work continues where the awaited task resumes,
@@ -126,22 +131,29 @@ namespace SolraDex.FenriVia.WFO.Controllers
                 var handleEventTask = new Thread(
                     async state =>
                     {
-                        if (isInfoEnabled)
+                        try
                         {
-                            Logger.Info("application_notify => CREATE HandleEventAsync");
+                            if (isInfoEnabled)
+                            {
+                                Logger.Info("application_notify => CREATE HandleEventAsync");
+                            }
+
+                            var task = handler.HandleEventAsync(request);
+
+                            if (isInfoEnabled)
+                            {
+                                Logger.Info("application_notify => BEFORE HandleEventAsync");
+                            }
+
+                            await task;
+                            if (isInfoEnabled)
+                            {
+                                Logger.Info("application_notify => AFTER HandleEventAsync: IsCompleted = '{0}'", task.IsCompleted);
+                            }
                         }
-
-                        var task = handler.HandleEventAsync(request);
-
-                        if (isInfoEnabled)
+                        catch (Exception ex)
                         {
-                            Logger.Info("application_notify => BEFORE HandleEventAsync");
-                        }
-
-                        await task;
-                        if (isInfoEnabled)
-                        {
-                            Logger.Info("application_notify => AFTER HandleEventAsync: IsCompleted = '{0}'", task.IsCompleted);
+                            Logger.Warn("application_notify => HandleEventAsync failed: '{0}'", ex);
                         }
                     }
                 );
