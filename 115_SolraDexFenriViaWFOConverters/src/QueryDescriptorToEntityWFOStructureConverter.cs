@@ -543,7 +543,7 @@ namespace SolraDex.FenriVia.WFO.Converters
                     break;
                 case "System.Decimal":
                 case "System.Double":
-                case "System.Float":
+                case "System.Single":
                     ret = DecimalType;
                     break;
                 case "System.DateTime":
