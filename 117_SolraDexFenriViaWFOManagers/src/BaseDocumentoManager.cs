@@ -167,20 +167,19 @@ namespace SolraDex.FenriVia.WFO.Managers
                 case ServicePublishDMS:
                     {
                         // PublishDMS returns null when the GUID or document code is missing.
-                        // res.Value would then throw before any response is saved.
+                        // That case is saved as a failure with an empty IDKNOS.
                         var res = PublishDMS(entity);
-                        string idKnos = res.Value<string>("IDKNOS");
+                        string idKnos = res != null ? res.Value<string>("IDKNOS") : null;
                         string errorMessage = string.Empty;
                         // An empty or "-1" IDKNOS counts as failure, and only then is the ERR text
                         // passed on.
                         if (string.IsNullOrEmpty(idKnos) || idKnos.Equals("-1"))
                         {
-                            errorMessage = res.Value<string>("ERR");
+                            errorMessage = res != null ? res.Value<string>("ERR") : string.Empty;
                         }
                         // The entity XML is HTML-encoded inside a CDATA section of a JSON string.
-                        // idKnos and errorMessage are inserted unescaped, so quotes in them change
-                        // the JSON.
-                        SaveResponse(entity, azione, string.Format("{{\"servicename\":\"{0}\", \"idknos\": \"{1}\", \"xmlEntita\":\"<![CDATA[{2}]]>\", \"errorMessage\": \"{3}\"}}", ServicePublishDMS, idKnos, System.Web.HttpUtility.HtmlEncode(entity.ToStringWithDeclaration()), errorMessage));
+                        // idKnos and errorMessage are escaped as JSON string content.
+                        SaveResponse(entity, azione, string.Format("{{\"servicename\":\"{0}\", \"idknos\": \"{1}\", \"xmlEntita\":\"<![CDATA[{2}]]>\", \"errorMessage\": \"{3}\"}}", ServicePublishDMS, System.Web.HttpUtility.JavaScriptStringEncode(idKnos), System.Web.HttpUtility.HtmlEncode(entity.ToStringWithDeclaration()), System.Web.HttpUtility.JavaScriptStringEncode(errorMessage)));
                     }
                     break;
                 case ServiceApprova:
