@@ -255,8 +255,8 @@ namespace SolraDex.FenriVia.WFO.Managers
                 var guid = actionParams["guid"].ToString();
 
                 StatoManagerWFO statoConverter = new StatoManagerWFO();
-                // A false result is logged as a warning and is not thrown, so the caller cannot
-                // tell that the state change failed.
+                // A false result is logged as a warning and then thrown as ArgumentException, so the
+                // caller can tell that the state change failed.
                 bool success = statoConverter.SetFlussoStato(idStato, idFlusso, guid);
 
                 if (success)
@@ -272,6 +272,8 @@ namespace SolraDex.FenriVia.WFO.Managers
                     {
                         Logger.Warn("Set stato non completata ☻");
                     }
+
+                    throw new ArgumentException(string.Format("Set stato non completata per idstato {0} e idflusso {1}", idStato, idFlusso));
                 }
                 
             }
