@@ -425,7 +425,7 @@ namespace SolraDex.FenriVia.WFO.MonEngine
                             strValue = monLogAtt.FW8I_DATAINS.ToString("dd/MM/yyyy");
                             break;
                         case "TIME_INS":
-                            strValue = monLogAtt.FW8I_DATAINS.ToString("hh:mm:ss"); ;
+                            strValue = monLogAtt.FW8I_DATAINS.ToString("HH:mm:ss"); ;
                             break;
                         case "GRP_COD":
                             strValue = monLogAtt.FW06_CODICE;
@@ -652,7 +652,7 @@ namespace SolraDex.FenriVia.WFO.MonEngine
                     if (r.FW8T_INDTIPOCONFR == 0)
                         dbCondValue = r.FW8T_VALCONFR;
                     else
-                        dbCondValue = gdicArgValues[r.FW8T_ARGCONFR];
+                        dbCondValue = gdicArgValues[r.FW8T_ARGCONFR.ToUpper().TrimEnd()];
 
                     // Numbers and dates are parsed with the current culture. DATE_INS is produced
                     // as dd/MM/yyyy, so date comparisons depend on that culture reading it.
