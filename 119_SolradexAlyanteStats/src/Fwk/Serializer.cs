@@ -78,7 +78,10 @@ namespace Solradex.Alyante.Stats.Fwk
                     var serializer = new XmlSerializer(instance.GetType());
                     serializer.Serialize(xmlWriter, instance);
                 }
-                return encoding.GetString(stream.ToArray());
+                var bytes = stream.ToArray();
+                var preamble = encoding.GetPreamble();
+                int offset = preamble.Length > 0 && bytes.Length >= preamble.Length && bytes.Take(preamble.Length).SequenceEqual(preamble) ? preamble.Length : 0;
+                return encoding.GetString(bytes, offset, bytes.Length - offset);
             }
         }
 
