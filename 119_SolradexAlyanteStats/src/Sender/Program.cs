@@ -74,7 +74,7 @@ namespace Solradex.Alyante.Stats.Sender
                 // Riempio variabili d'ambiente da lanciatore
                 if (!ReadArgs(args))
                 {
-                    Log.Singleton<LogWriter>.Instance.Write("ERRORE - Argomenti da riga di comando mancanti o dati di connessione non corretti. Stringa inviata: \"" + string.Join("\" \"", args) + "\"");
+                    Log.Singleton<LogWriter>.Instance.Write("ERRORE - Argomenti da riga di comando mancanti o dati di connessione non corretti. Stringa inviata: \"" + string.Join("\" \"", args.Skip(args.Length == 4 ? 1 : 0)) + "\"");
                     Log.Singleton<LogWriter>.Instance.Write("------------- FINE -------------");
                     return;
                 }
