@@ -130,7 +130,7 @@ namespace Solradex.Alyante.Stats.TSLibalWrapper
             int retCode = -190;
 
             // Buffer eventuali messaggi di errori.
-            StringBuilder exceptionMsgErr = new StringBuilder();
+            StringBuilder exceptionMsgErr = new StringBuilder(1024);
 
             // Allocazione zone di dati.
             int responseLength = 0;
@@ -180,7 +180,7 @@ namespace Solradex.Alyante.Stats.TSLibalWrapper
             int retCode = -190;
 
             // Buffer eventuali messaggi di errori.
-            StringBuilder exceptionMsgErr = new StringBuilder();
+            StringBuilder exceptionMsgErr = new StringBuilder(1024);
 
             // Allocazione zone di dati.
             int responseLength = 0;
