@@ -41,6 +41,15 @@ namespace SolraDex.Alyante.TSIDclient
          }
       }
 
+      private void CloseConnection()
+      {
+         if (_conn != null)
+         {
+            _conn.Dispose();
+            _conn = null;
+         }
+      }
+
       #region " Public Method "
 
       public SendMessageOutcome SendMessage(string username, string usercode, string AppCaller, SendMessageType.enm_MsgType_int pType,
@@ -54,7 +63,15 @@ namespace SolraDex.Alyante.TSIDclient
          headBuilder.SetMessage(username, AppCaller);
          MessageHead head = headBuilder.Head;
 
-         SendMessageBody body = SendMessageGetBody(usercode, pType, pPriority, Description, Subject, Message, RecipientList);
+         SendMessageBody body;
+         try
+         {
+            body = SendMessageGetBody(usercode, pType, pPriority, Description, Subject, Message, RecipientList);
+         }
+         finally
+         {
+            CloseConnection();
+         }
          
          SendMessageOutcome oc = TsBusMessageSender<SendMessageBody, SendMessageOutcome>.Send(head, body, productPwd); 
          Singleton<Log4netAdapter>.Instance.Debug("Outcome received from TS Bus.");
@@ -105,7 +122,15 @@ namespace SolraDex.Alyante.TSIDclient
          headBuilder.SetMessage(username, AppCaller);
          MessageHead head = headBuilder.Head;
 
-         VerifyStatusBody body = VerifyStatusGetBody(usercode, sessiontoken);
+         VerifyStatusBody body;
+         try
+         {
+            body = VerifyStatusGetBody(usercode, sessiontoken);
+         }
+         finally
+         {
+            CloseConnection();
+         }
          VerifyStatusOutcome oc = TsBusMessageSender<VerifyStatusBody, VerifyStatusOutcome>.Send(head, body, productPwd); 
          Singleton<Log4netAdapter>.Instance.Debug("Outcome received  from TS Bus.");
 
