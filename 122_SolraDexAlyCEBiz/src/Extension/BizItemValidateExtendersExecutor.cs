@@ -41,8 +41,9 @@ namespace SolraDex.AlyCE.Biz.Extension
                 }
                 catch (Exception ex)
                 {
-                    // A validator that throws is logged and skipped, so a fault adds no error and
-                    // the validation can still pass.
+                    // A validator that throws is logged and reported as a validation error,
+                    // so the validation cannot pass.
+                    allValidationResults.Add(new ValidationResult("ExtendersExecutor.Validate error"));
                     var logger = FrameworkServices.FwLogger;
                     if (logger.IsErrorEnabled())
                     {
