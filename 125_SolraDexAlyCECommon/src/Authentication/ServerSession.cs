@@ -118,8 +118,8 @@ namespace SolraDex.AlyCE.Common.Authentication
 
         private void DisposeUnmanagedResources()
         {
-            if (ConnectionProvider != null)
-                ConnectionProvider.Dispose();
+            if (_internalConnectionProvider != null)
+                _internalConnectionProvider.Dispose();
         }
 
         public static ServerSession Current => Session.Current as ServerSession;
