@@ -469,7 +469,7 @@ namespace EnvDTE100
         [DispId(15)]
         [MethodImpl(MethodImplOptions.InternalCall)]
         [return: MarshalAs(UnmanagedType.Interface)]
-        global::EnvDTE.Project AddFromTemplate([In][MarshalAs(UnmanagedType.BStr)] string FileName, [In][MarshalAs(UnmanagedType.BStr)] string Destination, [In][MarshalAs(UnmanagedType.BStr)] string ProjectName, [In] bool Exclusive = true);
+        global::EnvDTE.Project AddFromTemplate([In][MarshalAs(UnmanagedType.BStr)] string FileName, [In][MarshalAs(UnmanagedType.BStr)] string Destination, [In][MarshalAs(UnmanagedType.BStr)] string ProjectName, [In] bool Exclusive = false);
 
         //
         // Summary:
