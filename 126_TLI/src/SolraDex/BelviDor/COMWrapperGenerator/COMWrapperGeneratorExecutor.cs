@@ -1160,10 +1160,13 @@ namespace SolraDex.AlyCE.COMWrapperGenerator
                 if (oDefaultValue != null)
                 {
                     defaultValue = oDefaultValue.ToString();
-                    // The default is written into the source exactly as ToString gives it. Because
-                    // of that, booleans are lowercased into C# literals, and an empty value
-                    // becomes "" so the emitted code stays valid.
-                    if (defaultValue.Equals("True") || defaultValue.Equals("False"))
+                    // String defaults are written as quoted C# literals. Other defaults are written
+                    // into the source exactly as ToString gives it. Because of that, booleans are
+                    // lowercased into C# literals, and an empty value becomes "" so the emitted
+                    // code stays valid.
+                    if (oDefaultValue is string)
+                        defaultValue = "\"" + defaultValue.Replace("\\", "\\\\").Replace("\"", "\\\"") + "\"";
+                    else if (defaultValue.Equals("True") || defaultValue.Equals("False"))
                         defaultValue = defaultValue.ToLower();
                     if (defaultValue.Equals(""))
                         defaultValue = "\"\"";
