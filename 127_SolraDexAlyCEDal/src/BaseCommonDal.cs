@@ -507,13 +507,13 @@ namespace SolraDex.AlyCE.Dal
                 return Enumerable.Empty<RelationChainDescriptor>();
             }
 
-            // Otherwise one item is made per link. A link with no match gives a null relation
-            // descriptor, and SingleOrDefault throws if two relations share the same navigation
-            // property name.
+            // Otherwise one item is made per link. A link with no match is skipped, and
+            // SingleOrDefault throws if two relations share the same navigation property name.
             return
                 chain.Select(link => new RelationChainDescriptor(
                     relations.SingleOrDefault(rel => rel.PrincipalNavigationPropertyName == link.EntityName),
-                     link));
+                     link))
+                     .Where(rcd => rcd.RelationDescriptor != null);
         }
 
         /// <summary>
