@@ -61,7 +61,7 @@ namespace SolraDex.AlyCE.Dal
 					// XOR is order-independent, so two dictionaries holding the same pairs in
 					// different insertion order hash alike, matching Equals.
 					result ^= p.Key.GetHashCode();
-					result ^= p.Value.GetHashCode();
+					result ^= p.Value == null ? 0 : p.Value.GetHashCode();
 				}
 			}
 
