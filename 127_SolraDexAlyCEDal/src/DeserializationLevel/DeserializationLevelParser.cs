@@ -134,6 +134,11 @@ namespace SolraDex.AlyCE.Dal.DeserializationLevel
             {
                 foreach (var link in GetRelationFromDeserializationChain(entityDescriptor.InternalRelations, chain.InternalRelationChain))
                 {
+                    if (link.RelationDescriptor == null)
+                    {
+                        continue;
+                    }
+
                     // Records reached through internal relations are always flagged typed,
                     // whatever the parent's flag.
                     entityDescriptionList.Add(new KeyValuePair<IEntityDescriptor, bool>(link.RelationDescriptor.DependentEntityDescriptor, true));
@@ -154,6 +159,11 @@ namespace SolraDex.AlyCE.Dal.DeserializationLevel
             {
                 foreach (var link in GetRelationFromDeserializationChain(entityDescriptor.ExternalRelations, chain.ExternalRelationChain))
                 {
+                    if (link.RelationDescriptor == null)
+                    {
+                        continue;
+                    }
+
                     var descriptorProvider = DescriptorProvider.Instance;
                     // External targets are resolved through the provider by name, and the
                     // relation's own IsTyped flag is carried down to the next level.
