@@ -92,7 +92,7 @@ namespace SolraDex.AlyCE.Dal
                     // The session column is appended after the copy, so the temporary table has
                     // one column more than CO4H_STATIATTUALI and any insert into it must name its
                     // columns.
-                    cmdCreate.CommandText = @"ALTER TABLE #CO4H_STATIATTUALI ADD CO4H_SESSIONE VARCHAR(50) NULL DEFAULT ''";
+                    cmdCreate.CommandText = @"if COL_LENGTH('tempdb..#CO4H_STATIATTUALI', 'CO4H_SESSIONE') IS NULL ALTER TABLE #CO4H_STATIATTUALI ADD CO4H_SESSIONE VARCHAR(50) NULL DEFAULT ''";
                     cmdCreate.ExecuteNonQuery();
                     //eseguo la stessa cosa per Deleted
                     cmdCreate = cnn.CreateCommand();
