@@ -134,13 +134,13 @@ ORDER BY rw.[IsDefault] DESC, rw.[NumOrder];";
                         // RangeBaseType is stored as a number and cast straight to the enum,
                         // without any range check.
                         var rangeValueType = (RangeValueType)descriptor.RangeBaseType;
-                        // Items are sorted with IsDefault DESC, so First() is the default item. A
-                        // range whose items are all removed throws InvalidOperationException here.
+                        // Items are sorted with IsDefault DESC, so the first item is the default. A
+                        // range with no items comes back empty, with no default item.
                         var range = new RangeValueCollection()
                         {
                             Name = rangeName,
                             ValueType = rangeValueType,
-                            DefaultItem = items.First(),
+                            DefaultItem = items.FirstOrDefault(),
                             ComponentName = descriptor.ComponentName,
                         };
                         range.AddRange(items);
@@ -221,7 +221,7 @@ ORDER BY val.CO5D_FLGDEFAULT DESC
             {
                 Name = rangeName,
                 ValueType = rangeValueType,
-                DefaultItem = items.First(),
+                DefaultItem = items.FirstOrDefault(),
             };
             range.AddRange(items);
 
