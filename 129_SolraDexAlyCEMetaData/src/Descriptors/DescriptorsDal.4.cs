@@ -22,7 +22,7 @@ namespace SolraDex.AlyCE.MetaData.Descriptors
             id = item.CO5B_INDTIPODATO;
             flagOb = item.CO5B_INDOBBLIGATORIO;
             // Codes other than 0 to 3 leave SystemTypeName empty and GEType unset; the nullable
-            // step below then wraps the empty name when the attribute is flagged.
+            // step below then wraps the empty name when the attribute is optional.
             switch (id)
             {
                 case 0: //AlphaNumeric
@@ -72,9 +72,9 @@ namespace SolraDex.AlyCE.MetaData.Descriptors
                     break;
             }
             // Trattamento evenutalmente opzionale
-            if (flagOb == 1 && !String.Equals(typeof(System.String).FullName, systemTypeName))
+            if (flagOb == 0 && !String.Equals(typeof(System.String).FullName, systemTypeName))
                 systemTypeName = String.Format("System.Nullable`1[[{0}]]", systemTypeName);
-            // When the mandatory flag equals 1 and the type is not String, the name has been
+            // When the mandatory flag is 0 and the type is not String, the name has been
             // turned into Nullable`1, e.g. System.Nullable`1[[System.DateTime]]. String is never
             // wrapped because it already accepts null.
             propertyDomain.SystemTypeName = systemTypeName;
