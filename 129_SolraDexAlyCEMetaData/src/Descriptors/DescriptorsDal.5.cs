@@ -337,9 +337,14 @@ AND [CustomizationLevel] = @pLevel";
                     cmd.ExecuteNonQuery();
                 }
 
-                // DeleteQuery removes every remaining registration for this id, under any name or
-                // level, not just the one matched above, and then the descriptor itself.
-                DeleteQuery(item.Id);
+                // DeleteQuery runs only when no other registration still points to this id, and
+                // then removes the descriptor itself.
+                bool stillRegistered;
+                using (var p = ServerSession.Current.ConnectionProvider.Wrap())
+                    stillRegistered = p.Connection.Query<int>("SELECT TOP(1) 1 FROM [FW_QUERY_DESCRIPTORS_REPOSITORY] WHERE [QueryId] = @id;", new { id = item.Id }).Any();
+
+                if (!stillRegistered)
+                    DeleteQuery(item.Id);
 
                 scope.Complete();
             }
