@@ -77,6 +77,10 @@ WHERE FW06_CODICE <> 'TEAMSA'";
             if (item.IdGruppo != null)
             {
                 // Aggiorna un' impostazione di gruppo
+                if (!IsCurrentUserAdministrator())
+                {
+                    throw new ApplicationException("You are not an Administrator. You can't publish group component settings.");
+                }
                 idGruppo = item.IdGruppo; 
             }
             else
