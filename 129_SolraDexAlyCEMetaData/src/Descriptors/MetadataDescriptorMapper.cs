@@ -244,8 +244,8 @@ namespace SolraDex.AlyCE.MetaData.Descriptors
             let ent = kvp.Value
             group ent by ent.TypeInfoDescriptor.BaseClassName;
 
-            // Every derived entity in the whole cache is appended again on each call, so a parent
-            // that was already linked by an earlier fill gets its children added once more.
+            // Every derived entity in the whole cache is visited again on each call, so a child
+            // that an earlier fill already linked to its parent is skipped here.
             // DerivedEntities is a plain Collection and does not reject duplicates.
             foreach (var derivedEntity in derivedEntities)
             {
@@ -253,7 +253,10 @@ namespace SolraDex.AlyCE.MetaData.Descriptors
 
                 foreach (var entityDescriptor in derivedEntity)
                 {
-                    parent.DerivedEntities.Add(entityDescriptor);
+                    if (!parent.DerivedEntities.Contains(entityDescriptor))
+                    {
+                        parent.DerivedEntities.Add(entityDescriptor);
+                    }
                 }
             }
 
@@ -430,8 +433,9 @@ namespace SolraDex.AlyCE.MetaData.Descriptors
 
                 // The pushed name is popped by the first non-cached entity built later that has no
                 // CertainlyBizName and no BizDescriptor. If the dependent entity comes from the
-                // cache or has its own biz name, the name stays on the stack and can be taken by a
-                // later, unrelated entity.
+                // cache or has its own biz name, the name is removed once the dependent entity
+                // has been built.
+                var externalBizHandlerCount = _externalBizHandler.Count;
                 if (!string.IsNullOrEmpty(relationDescr.ExternalBizHandlerName))
                 {
                     _externalBizHandler.Push(relationDescr.ExternalBizHandlerName);
@@ -442,6 +446,10 @@ namespace SolraDex.AlyCE.MetaData.Descriptors
                 // it takes its biz name from the handler name pushed just above, so the push must
                 // stay before this call.
                 relationDescr.DependentEntityDescriptor = FillEntity(externalRelation.ExternalEntityName, null, false);
+                if (_externalBizHandler.Count > externalBizHandlerCount)
+                {
+                    _externalBizHandler.Pop();
+                }
                 // This replaces the level found by name in the loop above with one built from the
                 // relation's own metadata. When that metadata has no level, the result is null, so
                 // the earlier lookup never decides the final value.
@@ -674,8 +682,8 @@ namespace SolraDex.AlyCE.MetaData.Descriptors
             if (addToCache)
             {
                 // Dictionary.Add throws on a duplicate key, so creating an entity that is already
-                // cached fails. FillEntity avoids this by checking the cache first; GetAllEntities
-                // does not, and throws if an entity is already cached from an earlier fill.
+                // cached fails. FillEntity and GetAllEntities avoid this by checking the cache
+                // first.
                 _cache.Add(descr.EntityName, descr);
             }
 
@@ -801,8 +809,14 @@ namespace SolraDex.AlyCE.MetaData.Descriptors
                 var defaultDescription = entityElement.DefaultDescription;
 
                 // The lookup is by default description on Properties, and the TPH discriminator
-                // property is not in that list. If the discriminator has a default description and
-                // no other property shares it, Find returns null and the assignment throws.
+                // property is not in that list, so it gets its descriptions directly.
+                if (metaEntity.TPHPropertyName != null && metaEntity.TPHPropertyName == entityElement.PropertyName)
+                {
+                    entityDescriptor.TPHPropertyDescriptor.Descriptions =
+                        MetadataDescriptorMapper.CreateDescriptionFromCollectedValues(entityElement, collectedValues);
+                    continue;
+                }
+
                 entityDescriptor.Properties.Find(defaultDescription).Descriptions =
                     MetadataDescriptorMapper.CreateDescriptionFromCollectedValues(entityElement, collectedValues);
             }
@@ -1113,7 +1127,12 @@ namespace SolraDex.AlyCE.MetaData.Descriptors
                 // Entities are cached but are built without base links or relations. So
                 // FixupDerivedEntities only links entities whose base was set by earlier
                 // FillEntity calls on this instance.
-                var ent = CreateEntity(metaEntity, fakeDesc, true);
+                EntityDescriptor ent;
+                if (!TryGetEntityFromCacheByName(metaEntity.EntityName, out ent))
+                {
+                    ent = CreateEntity(metaEntity, fakeDesc, true);
+                }
+
                 result.Add(ent);
             }
 
@@ -1138,10 +1157,9 @@ namespace SolraDex.AlyCE.MetaData.Descriptors
             IEntityDescriptor entityRootDescriptor = descriptorProvider.FindDescriptorsFromRootEntityName(bizDescriptor.EntityRoot.EntityName);
             foreach (var property in entityRootDescriptor.Properties)
             {
-                // Every property is expected to have a database mapping; one without
-                // PropertyDBMapDescriptor throws. Only the root entity is searched, and null is
-                // returned when no column matches.
-                if (columnDbName == property.PropertyDBMapDescriptor.FieldName)
+                // A property without PropertyDBMapDescriptor is skipped. Only the root entity is
+                // searched, and null is returned when no column matches.
+                if (property.PropertyDBMapDescriptor != null && columnDbName == property.PropertyDBMapDescriptor.FieldName)
                 {
                     return property;
                 }
