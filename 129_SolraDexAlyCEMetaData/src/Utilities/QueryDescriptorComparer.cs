@@ -7,13 +7,15 @@ namespace SolraDex.AlyCE.MetaData.Utilities
 	public class QueryDescriptorComparer : IComparer<IQueryDescriptorItemDescriptor>
 	{
 		/// <summary>
-		/// User-defined items sort before everything else and partner-defined ones after,
-		/// regardless of the other argument. Two user-defined items return -1 both ways, so the
-		/// order is not symmetric; arguments must be non-null.
+		/// User-defined items sort before everything else and partner-defined ones after.
+		/// Two items at the same customization level compare equal; arguments must be non-null.
 		/// </summary>
 		public int Compare(IQueryDescriptorItemDescriptor x, IQueryDescriptorItemDescriptor y)
 		{
-			if (x.CustomizationLevel == CustomizationLevel.UserDefined)
+			if (x.CustomizationLevel == y.CustomizationLevel)
+				return 0;
+
+			else if (x.CustomizationLevel == CustomizationLevel.UserDefined)
 				return -1;
 
 			else if (y.CustomizationLevel == CustomizationLevel.UserDefined)
