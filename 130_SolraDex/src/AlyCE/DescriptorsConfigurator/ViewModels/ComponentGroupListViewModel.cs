@@ -66,8 +66,8 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.ViewModels
        public IComponent TreeSelectedItem
        {
            get { return _treeSelectedItem; }
-           // No change notification is raised for this property; only the panel message follows
-           // the new value.
+           // No change notification is raised for this property; the details panel and the panel
+           // message follow the new value.
            set 
            { 
                _treeSelectedItem = value;
@@ -149,15 +149,37 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.ViewModels
        #region Private methods
 
        /// <summary>
-       /// Only the message changes: set when nothing is selected, empty otherwise.
+       /// Hands the selection to the details panel; the message is set when nothing is selected, empty otherwise.
        /// </summary>
        void LoadDetailsPanel(IComponent selectedNode)
         {
             // SHOW EMPTY PANEL
             if (ComponentDetailsViewModel != null)
+            {
+                ComponentDetailsViewModel.Component = selectedNode == null ? null : new SelectedComponent(selectedNode);
                 if (_emptyPropertyInfoViewModel != null)
                     _emptyPropertyInfoViewModel.Message = selectedNode == null ?Strings.ResourceManager.GetString("EntDetVM_EmptyPanelMsg", CultureInfo.CurrentCulture) : string.Empty;
+            }
         } 
+
+       /// <summary>
+       /// The selected component as the details panel reads it; a description edited there is
+       /// written to the component.
+       /// </summary>
+       class SelectedComponent : IComponentDescriptor
+       {
+           readonly IComponent _component;
+
+           public SelectedComponent(IComponent component)
+           {
+               _component = component;
+           }
+
+           public string ComponentName { get { return _component.ComponentName; } set { } }
+           public string Description { get { return _component.Description; } set { _component.Description = value; } }
+           public string GroupName { get { return _component.Group != null ? _component.Group.GroupName : null; } set { } }
+           public byte CustomizationLevel { get; set; }
+       }
         #endregion
     }
 }
