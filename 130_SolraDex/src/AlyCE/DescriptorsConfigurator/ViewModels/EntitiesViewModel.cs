@@ -202,6 +202,7 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.ViewModels
         {
             this.EntityRoot = (EntityDescriptor)entitiyRoot;
             this._entityList = externalEntityList;
+            if (EntityRoot != null) this.BizDescriptor = EntityRoot.BizDescriptor;
             _emptyPropertyInfoViewModel = new EmptyPropertyInfoViewModel(string.Empty);
             if (EntityRoot != null)
             {
@@ -818,7 +819,7 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.ViewModels
                 newProperty.IsKey = false;
             }
             //Se la proprietà appena creata é di una entitá con tph, gli va passato il nome della tabella base
-            if (((EntityDescriptor)SelectedEntity).HierarchyType == HierarchyType.TPH && ((EntityDescriptor)SelectedEntity).TypeInfoDescriptor.BaseClassName != null)
+            if (((EntityDescriptor)SelectedEntity).HierarchyType == HierarchyType.TPH && !string.IsNullOrEmpty(((EntityDescriptor)SelectedEntity).TypeInfoDescriptor.BaseClassName))
                 newProperty.PropertyDBMapDescriptor.TableName = ((EntityDescriptor)SelectedEntity).TypeInfoDescriptor.BaseClassName;
 
 
