@@ -30,10 +30,10 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.ViewModels
                 _entityRoot = value;
                 if (_entityRoot != null)
                 {
-                    // The service namespace is applied first, then the short class name is reset
-                    // from the entity name under that namespace.
+                    // The service namespace is applied first, then the short class name is set
+                    // from the entity name under that namespace when no class name is stored.
                     this.UpdateActivation();
-                    UpdateActivationFullClassName();
+                    UpdateActivationFullClassNameIfUnset();
                 }
 
                 // Every bound property reads through _entityRoot, so all of them are refreshed
@@ -411,7 +411,7 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.ViewModels
             this.EntityRoot = entityDescriptor;
             if (_entityRoot != null)
             {
-                UpdateActivationFullClassName();
+                UpdateActivationFullClassNameIfUnset();
                 UpdateActivation();
             }
         }
@@ -426,6 +426,16 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.ViewModels
         private void UpdateActivationFullClassName()
         {
             ActivationFullClassName = _entityRoot.EntityName;
+        }
+
+        private void UpdateActivationFullClassNameIfUnset()
+        {
+            if (_entityRoot.TypeInfoDescriptor == null
+                || string.IsNullOrEmpty(_entityRoot.TypeInfoDescriptor.Activation.FullClassName)
+                || string.IsNullOrEmpty(ActivationFullClassName))
+            {
+                UpdateActivationFullClassName();
+            }
         }
 
         private void UpdateActivation()
