@@ -143,8 +143,10 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.ViewModels.Environment
 
         public void CopyToClipboard()
         {
-            // Throws if Selector is null, which it is until an entity or record has been chosen in
-            // a dialog; the command's CanExecute is always true and does not guard this.
+            // Selector is null until an entity or record has been chosen in a dialog; the command's
+            // CanExecute is always true, so nothing is copied in that case.
+            if (Selector == null)
+                return;
             Clipboard.SetData(DataFormats.Text, Selector.DeserializationLevel);
         }
 
@@ -217,8 +219,7 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.ViewModels.Environment
         {
             try
             {
-                // The loading state is set here but cleared only in the catch block, so on success
-                // it stays active.
+                // The loading state is set here and cleared on both success and failure.
                 SetLoading(Localizations.Strings.ViewModel_Deleting_Msg);
 
                 //L'anagrafica cancellata non è in creazione
@@ -227,6 +228,7 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.ViewModels.Environment
                 // loaded.
                 this._descriptor = null;
 
+                ResetLoading();
             }
             catch (Exception ex)
             {
@@ -263,9 +265,9 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.ViewModels.Environment
         /// <returns></returns>
         public override bool CanSave()
         {
-            // Both an entity and a non-empty deserialization name are required; the level itself
-            // is not checked.
-            return (!string.IsNullOrEmpty(EntityName) && DeserializationName != null && DeserializationName != string.Empty);
+            // An entity, a selector and a non-empty deserialization name are required; the level
+            // itself is not checked.
+            return (!string.IsNullOrEmpty(EntityName) && Selector != null && DeserializationName != null && DeserializationName != string.Empty);
         }
 
         /// <summary>
@@ -275,8 +277,7 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.ViewModels.Environment
         {
             if (CanSave()) //Si controlla che la entity non sia vuota per poi proseguire con il salvataggio
             {
-                // Reads Selector without a null check; CanSave does not verify that a selector
-                // exists.
+                // Reads Selector without a null check; CanSave verifies that a selector exists.
                 DeserializationLevelDescriptor descr = new DeserializationLevelDescriptor() { EntityName = this.SelectedEntity.EntityName, DeserializationLevel = Selector.DeserializationLevel
                 , DeserializationName = DeserializationName};
 
