@@ -408,12 +408,22 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.ViewModels
                             ContentViewModel = null;
                         }
 
-                        SetLoading(Strings.MainViewModel_LoadComponnetGroupList);
-                        ComponentGroupTreeViewModel componentGroupTreeModel = new ComponentGroupTreeViewModel();
-                        componentGroupTreeModel.PropertyChanged += MainViewModel_PropertyChanged;
-                        await componentGroupTreeModel.Initialize();
+                        try
+                        {
+                            SetLoading(Strings.MainViewModel_LoadComponnetGroupList);
+                            ComponentGroupTreeViewModel componentGroupTreeModel = new ComponentGroupTreeViewModel();
+                            componentGroupTreeModel.PropertyChanged += MainViewModel_PropertyChanged;
+                            await componentGroupTreeModel.Initialize();
 
-                        ResetLoading();
+                            ResetLoading();
+
+                            ContentViewModel = componentGroupTreeModel;
+                        }
+                        catch (Exception ex)
+                        {
+                            ResetLoading();
+                            SetError(ex.ToString());
+                        }
 
                         break;
 
