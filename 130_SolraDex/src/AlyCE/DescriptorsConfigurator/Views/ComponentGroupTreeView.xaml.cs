@@ -11,6 +11,8 @@ using DevExpress.Xpf.Docking;
 using SolraDex.AlyCE.DescriptorsConfigurator.ViewModels;
 using SolraDex.AlyCE.DescriptorsConfigurator.ViewModels.EntityPropertyNamespace;
 using System.Threading;
+using System.Threading.Tasks;
+using System.Windows.Threading;
 using System.Security.Permissions;
 
 
@@ -56,13 +58,20 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.Views
         /// Asks the view model whether the focused node's content may be left; a refusal marks the
         /// refresh as cancelled.
         /// </summary>
-        private async void treeListView_BeforeLayoutRefresh_1(object sender, CancelRoutedEventArgs e)
+        private void treeListView_BeforeLayoutRefresh_1(object sender, CancelRoutedEventArgs e)
         {
             if (this.DataContext != null && treeListView.FocusedNode != null)
             {
                 var model = this.DataContext as ComponentGroupTreeViewModel;
                 var treeview = e.OriginalSource as TreeListView;
-                bool canGo = await model.CanLeaveNode(treeListView.FocusedNode.Content);
+                var canLeave = model.CanLeaveNode(treeListView.FocusedNode.Content);
+                if (!canLeave.IsCompleted)
+                {
+                    var frame = new DispatcherFrame();
+                    canLeave.ContinueWith(t => frame.Continue = false, TaskScheduler.Default);
+                    Dispatcher.PushFrame(frame);
+                }
+                bool canGo = canLeave.Result;
                 if (!canGo)
                 {
                     e.Cancel = true;
