@@ -28,7 +28,7 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.Views
         private void treeListView_FocusedRowChanged(object sender, DevExpress.Xpf.Grid.FocusedRowChangedEventArgs e)
         {
             EntitiesTreeNode node= e.NewRow as EntitiesTreeNode;
-            if (node.ID != 0)
+            if (node != null && node.ID != 0)
             {
             }
         }
