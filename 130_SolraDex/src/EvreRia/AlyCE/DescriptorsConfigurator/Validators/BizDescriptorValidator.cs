@@ -114,9 +114,8 @@ namespace EvreRia.AlyCE.DescriptorsConfigurator.Validators
       {
         foreach (RelationDescriptor rel in entity.InternalRelations)
         {
-          // DependentEntityDescriptor is dereferenced here before the null test on the next check.
-          // A null dependent therefore throws instead of returning a message.
-          if (!(!string.IsNullOrEmpty(rel.PrincipalNavigationPropertyName) && !string.IsNullOrEmpty(rel.PrincipalMultiplicity) && !string.IsNullOrEmpty(rel.DependentMultiplicity) && !string.IsNullOrEmpty(rel.DependentEntityDescriptor.EntityName)))
+          // A null DependentEntityDescriptor is left to the next check, which reports it.
+          if (!(!string.IsNullOrEmpty(rel.PrincipalNavigationPropertyName) && !string.IsNullOrEmpty(rel.PrincipalMultiplicity) && !string.IsNullOrEmpty(rel.DependentMultiplicity) && (rel.DependentEntityDescriptor == null || !string.IsNullOrEmpty(rel.DependentEntityDescriptor.EntityName))))
           {
             return string.Format("Non tutti i campi obbligatori relativi alla relazione interna '{0}' dell'entità '{1}' sono stati definiti correttamente.", rel.PrincipalNavigationPropertyName, entity.EntityName);
           }
@@ -147,7 +146,7 @@ namespace EvreRia.AlyCE.DescriptorsConfigurator.Validators
         {
           // External relations are not checked for DependentMultiplicity,
           // DependentNavigationPropertyName or the dependent's descriptions, unlike internal ones.
-          if (!(!string.IsNullOrEmpty(rel.PrincipalNavigationPropertyName) && !string.IsNullOrEmpty(rel.PrincipalMultiplicity) && !string.IsNullOrEmpty(rel.DependentEntityDescriptor.EntityName)))
+          if (!(!string.IsNullOrEmpty(rel.PrincipalNavigationPropertyName) && !string.IsNullOrEmpty(rel.PrincipalMultiplicity) && rel.DependentEntityDescriptor != null && !string.IsNullOrEmpty(rel.DependentEntityDescriptor.EntityName)))
           {
             return string.Format("Non tutti i campi obbligatori relativi alla relazione esterna '{0}' dell'entità '{1}' sono stati definiti correttamente.", rel.PrincipalNavigationPropertyName, entity.EntityName);
           }
