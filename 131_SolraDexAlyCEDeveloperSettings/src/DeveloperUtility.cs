@@ -181,8 +181,10 @@ namespace SolraDex.AlyCE.DeveloperSettings
 
             string error1;
             string error2;
-            // Throws ArgumentNullException if no catalog or repository folder was found above, for
-            // example when the folder node is missing.
+            // The scripts are compared only if a catalog and a repository folder were found above,
+            // for example not when the folder node is missing.
+            if (string.IsNullOrEmpty(environment) || string.IsNullOrEmpty(rootFolder))
+                return option;
             HandlekWorkingEnvInSQLPowershellScripts(DbPowershellScriptSQL, environment, rootFolder, out error1);
             error += error1;
             HandlekWorkingEnvInSQLPowershellScripts(XmlPowershellScriptSQL, environment, rootFolder, out error2);
