@@ -66,7 +66,7 @@ namespace SolraDex.AlyCE.DomainModel
     public TValue GetOriginalValue<TValue>(string propertyName)
     {
       object values = null;
-      if (OriginalValues.TryGetValue(propertyName, out values) && values == null)
+      if (!OriginalValues.TryGetValue(propertyName, out values) || values == null)
       {
         // Se il nome della proprietà é impostata  con valore null
         // restituisco subito null
