@@ -371,13 +371,14 @@ namespace SolraDex.AlyCE.DomainModel
     /// <param name="item">The entity to add to the end of the collection.</param>
     public virtual void Add(TEntity item)
     {
-      // While mapping, an entity in the Delete state is not added.
+      // While mapping, an entity in the Delete state is recorded as removed instead of added.
       var lp = ((IEntityCollection)this);
       var mm = lp.ParentEntity as IEntityWithMappingCapabilities;
       if (mm != null && mm.IsInMapping)
         if (item.State == State.Delete)
         {
-          var i = RemovedItems.Contains(item);
+          if (!RemovedItems.Contains(item))
+            RemovedItems.Add(item);
           return;
         }
       if (!string.IsNullOrEmpty(_rowNumberPropertyName))
