@@ -66,14 +66,20 @@ namespace SolraDex.AlyCE.DomainModel.Extension
             Type[] argsType = new Type[args.Length];
             for (int argIndex = 0; argIndex < args.Length; argIndex++)
             {
-                // Any null argument throws NullReferenceException here, because its runtime type
-                // is needed.
-                argsType[argIndex] = args[argIndex].GetType();
+                // A null argument has no runtime type, so its slot stays null.
+                argsType[argIndex] = args[argIndex] == null ? null : args[argIndex].GetType();
             }
 
             // The method is found by the exact runtime types of the arguments, so a derived
-            // argument type may match no overload and give null.
-            var mi = typeof(T).GetMethod(memberName, argsType);
+            // argument type may match no overload and give null. With a null argument, the
+            // method is found by name and by parameters that accept the given arguments.
+            var mi = args.Contains(null)
+                ? typeof(T).GetMethods().FirstOrDefault(m => m.Name == memberName
+                    && m.GetParameters().Length == args.Length
+                    && m.GetParameters().Select((p, i) => args[i] == null
+                        ? !p.ParameterType.IsValueType || Nullable.GetUnderlyingType(p.ParameterType) != null
+                        : p.ParameterType.IsInstanceOfType(args[i])).All(ok => ok))
+                : typeof(T).GetMethod(memberName, argsType);
 
             int totalExtender = this.RegisteredExtenders.Count;
             for (int currentExtender = 0; currentExtender < totalExtender; currentExtender++)
