@@ -94,7 +94,7 @@ namespace SolraDex.AlyCE.DomainModel.Validations
 
         public MaxDateTimeValueAttribute(string value)
         {
-            this._accepted = DateTime.Parse(value, System.Globalization.CultureInfo.InvariantCulture);
+            this._accepted = DateTime.Parse(value, System.Globalization.CultureInfo.InvariantCulture).ToUniversalTime();
         }
 
         public override MessageCodes ValidationCode
@@ -105,8 +105,7 @@ namespace SolraDex.AlyCE.DomainModel.Validations
         protected override System.IComparable Convert(string invariantValue)
         {
             var result = DateTime.Parse((invariantValue).ToString(CultureInfo.InvariantCulture), CultureInfo.InvariantCulture);
-            // The value is turned to UTC, while the bound keeps the kind from parsing, so the
-            // comparison can shift by the local offset.
+            // The value is turned to UTC, as the bound is, so both are compared in the same zone.
             result = result.ToUniversalTime();
 
             return result;
@@ -135,7 +134,7 @@ namespace SolraDex.AlyCE.DomainModel.Validations
 
         public MinDateTimeValueAttribute(string value)
         {
-            this._accepted = DateTime.Parse(value, System.Globalization.CultureInfo.InvariantCulture);
+            this._accepted = DateTime.Parse(value, System.Globalization.CultureInfo.InvariantCulture).ToUniversalTime();
         }
 
         public override MessageCodes ValidationCode
