@@ -114,9 +114,9 @@ namespace SolraDex.AlyCE.Export.Fields
                     return 14;
                 }
 
-                // Reads PropertyDomainInfo without a null check, unlike Type. A MaxLength of 5 or
-                // less gives 20; e.g. 40 gives 40.
-                var lunghezza = Property.PropertyDomainInfo.MaxLength;
+                // A missing PropertyDomainInfo gives 20, as does a MaxLength of 5 or
+                // less; e.g. 40 gives 40.
+                var lunghezza = Property.PropertyDomainInfo != null ? Property.PropertyDomainInfo.MaxLength : 0;
                 if (lunghezza > 5)
                 {
                     return (ushort) lunghezza;
