@@ -490,9 +490,8 @@ namespace SolraDex.AlyCE.FW_LorbeZo
 
         /// <summary>
         /// Builds an error text from a failed call. When the body is JSON with "message", it gives
-        /// "code - message", or just the message if there is no code. A non-JSON body makes
-        /// DeserializeObject throw a JSON exception out of the catch block, replacing the
-        /// AlbenixRestException. An empty body gives "status - exception message".
+        /// "code - message", or just the message if there is no code. A non-JSON body is
+        /// returned as it is. An empty body gives "status - exception message".
         /// </summary>
         private string parseAlbenixErrorResponse(WebException e, HttpWebResponse response)
         {
@@ -522,9 +521,17 @@ namespace SolraDex.AlyCE.FW_LorbeZo
 
             if (!string.IsNullOrEmpty(errorMessage))
             {
-                // JSON that is valid but not an object, such as an array, also throws at this
-                // point.
-                var jsObj = JsonConvert.DeserializeObject<JObject>(errorMessage);
+                // JSON that is valid but not an object, such as an array, is also returned as it
+                // is.
+                JObject jsObj;
+                try
+                {
+                    jsObj = JsonConvert.DeserializeObject<JObject>(errorMessage);
+                }
+                catch (JsonException)
+                {
+                    return errorMessage;
+                }
                 if (jsObj["message"] != null)
                 {
                     if (jsObj["code"] != null)
