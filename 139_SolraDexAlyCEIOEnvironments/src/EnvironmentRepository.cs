@@ -99,13 +99,14 @@ namespace SolraDex.AlyCE.IO.Environments
                 throw new InvalidOperationException("Expected model as 'EnvironmentModel'");
             }
 
-            // Only live records are searched, so a model already marked removed is reported as not
-            // present. IndexOf matches by Id only.
-            var records = ReadAll(false)
+            // All records are read so removed ones survive the save, but only live records are
+            // searched, so a model already marked removed is reported as not present. Equals
+            // matches by Id only.
+            var records = ReadAll(true)
                 .OfType<EnvironmentModel>()
                 .ToList();
 
-            var index = records.IndexOf(envModel);
+            var index = records.FindIndex(x => !x.IsRemoved && x.Equals(envModel));
             if (index < 0)
             {
                 var msg = string.Format("Environment '{0}' with id '{1}' is not present in repository", model.Description, model.Id);
@@ -221,6 +222,11 @@ namespace SolraDex.AlyCE.IO.Environments
                 xml = reader.ReadToEnd();
             }
 
+            if (xml.Length == 0)
+            {
+                return new List<IEnvironmentModel>();
+            }
+
             // Content not starting with '<' is treated as encrypted, so a file holding plain XML
             // is read as is. SaveAll always writes it back encrypted.
             if (xml[0] != '<')
@@ -242,10 +248,11 @@ namespace SolraDex.AlyCE.IO.Environments
                     var msg = string.Format("Error deserializing file '{0}'. Exception: {1}", fullPath, ex);
                     Logger.Error(msg);
                 }
+
+                throw;
             }
 
-            // A failed deserialization was only logged, so callers see the same empty list as for
-            // an empty repository.
+            // A file that deserializes to no list is treated as an empty repository.
             if (models == null)
             {
                 return new List<IEnvironmentModel>();
@@ -384,9 +391,9 @@ namespace SolraDex.AlyCE.IO.Environments
                 return false;
             }
 
-            // Unlike insert, removed records also count here, so an update cannot take the scope
-            // of a removed environment.
-            if (records.Any(x => string.Equals(scope, x.Scope, StringComparison.InvariantCultureIgnoreCase) && x.Id != model.Id))
+            // As on insert, only live records block the scope, so an update can keep or take the
+            // scope of a removed environment.
+            if (records.Any(x => !x.IsRemoved && string.Equals(scope, x.Scope, StringComparison.InvariantCultureIgnoreCase) && x.Id != model.Id))
             {
                 if (Logger.IsErrorEnabled())
                 {
