@@ -11,12 +11,16 @@ namespace SolraDex.AlyCE.LongOperationEngine
         [DataMember]
         public string PrinterName { get; set; }
 
+        [DataMember]
         public int FromPage { get; set; }
 
+        [DataMember]
         public int ToPage { get; set; }
 
+        [DataMember]
         public int NumberOfCopies { get; set; }
 
+        [DataMember]
         public bool IsCollatingRequest { get; set; }
     }
 }
