@@ -60,6 +60,9 @@ namespace SolraDex.AlyCE.LongOperationEngine
         private WorkingPool _highPriorityWorkerPool;
         private WorkingPool _lowPriorityWorkerPool;
 
+        [ThreadStatic]
+        private static bool _noWorkingPoolForNextWork;
+
         #endregion
 
         /// <summary>
@@ -183,8 +186,8 @@ namespace SolraDex.AlyCE.LongOperationEngine
         }
 
         /// <summary>
-        /// Keeps dequeuing while a free slot and queued work both exist; a failure on one item is
-        /// logged and the loop tries again.
+        /// Keeps dequeuing while a free slot and queued work both exist and the next work has a
+        /// pool to run in; a failure on one item is logged and the loop tries again.
         /// </summary>
         internal void TryDequeWork()
         {
@@ -192,6 +195,7 @@ namespace SolraDex.AlyCE.LongOperationEngine
             {
                 while (HasEnqueuedWork)
                 {
+                    _noWorkingPoolForNextWork = false;
                     try
                     {
                         InternalTryDequeWork();
@@ -199,6 +203,10 @@ namespace SolraDex.AlyCE.LongOperationEngine
                     catch (Exception ex)
                     {
                         if (Logger.IsWarnEnabled()) Logger.Warn("InternalTryDequeWork exception (ignored)", ex);
+                    }
+                    if (_noWorkingPoolForNextWork)
+                    {
+                        break;
                     }
                 }
             }
@@ -228,6 +236,7 @@ namespace SolraDex.AlyCE.LongOperationEngine
             if (workingPool == null)
             {
                 if (Logger.IsWarnEnabled()) Logger.Warn("No WorkingPool available: Work not executed");
+                _noWorkingPoolForNextWork = true;
                 return;
             }
 
