@@ -47,7 +47,7 @@ namespace SolraDex.AlyCE.LongOperationEngine
 
         /// <summary>
         /// The session is destroyed after every tick, even when creation or the action fails;
-        /// exceptions from the action are not caught here.
+        /// exceptions from the tick are logged and suppressed.
         /// </summary>
         private static void OnTimerElapsed(object state)
         {
@@ -58,6 +58,11 @@ namespace SolraDex.AlyCE.LongOperationEngine
                 InternalCreateSession(data);
 
                 data.Action.Invoke();
+            }
+            catch (Exception ex)
+            {
+                if (Logger.IsErrorEnabled())
+                    Logger.Error("ITimer.OnTimerElapsed: exception '{0}' suppressed", ex.Message);
             }
             finally
             {
