@@ -80,7 +80,7 @@ namespace SolraDex.AlyCE.MetaData.Descriptors
         {
             //obbera anche il search in Biz, perchè se sto richiedendo una root giù risolta dal framework, non devo cercarla obbligatoriamente in EntityRoot
             //quindi faccio un doppio check root/biz.name to be sure i should
-            var foundBizFromRootEntityName = GetBizDescriptorMemoryRepository().Values.FirstOrDefault(bd => string.Equals(bd.EntityRoot.EntityName, rootEntityName));
+            var foundBizFromRootEntityName = Session.Current.UserConfiguration != null ? FindCurrentTenantBizByRootEntityName(rootEntityName) : null;
 
             if (foundBizFromRootEntityName != null)
                 return foundBizFromRootEntityName.EntityRoot;
@@ -151,9 +151,9 @@ namespace SolraDex.AlyCE.MetaData.Descriptors
 
         internal IDTODescriptor FindDescriptorsFromDTOName(string dtoName)
         {
-            // Like the biz scan above, this checks controllers of every tenant and prefers the DTO
+            // Like the biz scan above, this checks the current tenant's controllers and prefers the DTO
             // that a controller carries over the DTO cache.
-            var foundDTOFromController = GetControllerDescriptorMemoryRepository().Values.FirstOrDefault(cd => cd.ManagerDescriptor.DTOName.Equals(dtoName));
+            var foundDTOFromController = Session.Current.UserConfiguration != null ? FindCurrentTenantControllerByDTOName(dtoName) : null;
 
             if (foundDTOFromController != null)
                 return foundDTOFromController.ManagerDescriptor.DTODescriptor;
@@ -193,7 +193,7 @@ namespace SolraDex.AlyCE.MetaData.Descriptors
             {
                 // An entity that is already the root of a cached biz is skipped, because adding a
                 // biz already fills the entity cache from its root.
-                var alreadyIntoBiz = GetBizDescriptorMemoryRepository().Values.FirstOrDefault(bd => bd.EntityRoot.EntityName.Equals(entityDescriptor.EntityName));
+                var alreadyIntoBiz = FindCurrentTenantBizByRootEntityName(entityDescriptor.EntityName);
 
                 if (alreadyIntoBiz == null)
                     PopulateEntityCache(entityDescriptor);
@@ -250,7 +250,7 @@ namespace SolraDex.AlyCE.MetaData.Descriptors
         {
             if (Session.Current.UserConfiguration != null)
             {
-                var alreadyIntoController = GetControllerDescriptorMemoryRepository().Values.FirstOrDefault(cd => cd.ManagerDescriptor.DTOName.Equals(dtoDescriptor.DTOName));
+                var alreadyIntoController = FindCurrentTenantControllerByDTOName(dtoDescriptor.DTOName);
 
                 if (alreadyIntoController == null)
                     PopulateDTOCache(dtoDescriptor);
@@ -328,6 +328,32 @@ namespace SolraDex.AlyCE.MetaData.Descriptors
             // go into the cache with this one.
             foreach (var rel in dtoDescriptor.Relations.Where(r => r.IsExternal == false))
                 PopulateDTOCache(rel.RelatedDTO);
+        }
+
+        private IBizDescriptor FindCurrentTenantBizByRootEntityName(string rootEntityName)
+        {
+            foreach (var bd in GetBizDescriptorMemoryRepository().Values.Where(b => string.Equals(b.EntityRoot.EntityName, rootEntityName)))
+            {
+                var key = new MemoryRepositoryKey();
+                key.InitializeKeyWithBizName(Session.Current.UserConfiguration.TenantCode, bd.BizName);
+                IBizDescriptor tenantBiz;
+                if (GetBizDescriptorMemoryRepository().TryGet(key.ToString(), out tenantBiz) && tenantBiz != null && string.Equals(tenantBiz.EntityRoot.EntityName, rootEntityName))
+                    return tenantBiz;
+            }
+            return null;
+        }
+
+        private IControllerDescriptor FindCurrentTenantControllerByDTOName(string dtoName)
+        {
+            foreach (var cd in GetControllerDescriptorMemoryRepository().Values.Where(c => c.ManagerDescriptor.DTOName.Equals(dtoName)))
+            {
+                var key = new MemoryRepositoryKey();
+                key.InitializeKeyWithControllerName(Session.Current.UserConfiguration.TenantCode, cd.ControllerName);
+                IControllerDescriptor tenantController;
+                if (GetControllerDescriptorMemoryRepository().TryGet(key.ToString(), out tenantController) && tenantController != null && string.Equals(tenantController.ManagerDescriptor.DTOName, dtoName))
+                    return tenantController;
+            }
+            return null;
         }
 
         internal bool TryRemoveBizDescriptor(string bizName)
