@@ -6,6 +6,7 @@ namespace SolraDex.AlyCE.MetaData.Descriptors
     [DataContract(IsReference = true)]
     public class NamedQueryDescriptorItemDescriptor : QueryDescriptorItemDescriptor, INamedQueryDescriptorItemDescriptor
     {
+        [DataMember]
         public string QueryName { get; set; }
 
         public override string ToString()
