@@ -51,6 +51,8 @@ namespace SolraDex.AlyCE.Presentation
                 StatusManager.StartLoading(loadingMessage);
 
                 result = await function();
+
+                StatusManager.StopLoading();
             }
             catch (Exception exc)
             {
@@ -106,6 +108,8 @@ namespace SolraDex.AlyCE.Presentation
                 StatusManager.StartLoading(loadingMessage);
 
                 result = function();
+
+                StatusManager.StopLoading();
             }
             catch (Exception exc)
             {
