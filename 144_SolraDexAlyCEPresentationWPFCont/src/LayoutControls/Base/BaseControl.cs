@@ -257,16 +257,21 @@ namespace SolraDex.AlyCE.Presentation.WPF.Controls.LayoutControls.Base
                 foreach (var prop in props)
                 {
                     // Each segment must be a public property of the current object's type; an
-                    // unknown name leaves propInfo null and the next call throws.
+                    // unknown name yields empty.
                     propInfo = objType.GetProperty(prop);
+                    if (propInfo == null)
+                        return string.Empty;
                     object resultPropInfo = propInfo.GetValue(result, null);
                     if (resultPropInfo == null)
                         return string.Empty;
-                    // A list step continues with its first element only; an empty list throws
-                    // here.
+                    // A list step continues with its first element only; an empty list yields
+                    // empty.
                     if (resultPropInfo is System.Collections.IList)
                     {
-                        result = (resultPropInfo as System.Collections.IList)[0];
+                        var list = resultPropInfo as System.Collections.IList;
+                        if (list.Count == 0 || list[0] == null)
+                            return string.Empty;
+                        result = list[0];
                         objType = result.GetType();
                     }
                     else
