@@ -244,6 +244,7 @@ namespace SolraDex.AlyCE.Presentation.WPF.Controls.LayoutControls
 
         private void View_Loaded(object sender, RoutedEventArgs e)
         {
+            this.Loaded -= View_Loaded;
             View.LayoutUpdated += View_LayoutUpdated;
 
 
@@ -263,8 +264,8 @@ namespace SolraDex.AlyCE.Presentation.WPF.Controls.LayoutControls
             }
 
             // The new style is based on the existing CellStyle so its setters still apply, and it
-            // takes cells out of the tab order. The settings that follow are forced at load: the
-            // auto-filter row is shown whatever AutoFilterRowVisible holds, and the group panel is
+            // takes cells out of the tab order. The settings that follow are applied at load: the
+            // auto-filter row follows AutoFilterRowVisible, and the group panel is
             // hidden.
             Style cellStyle = new Style(typeof(CellContentPresenter), (View as TableView).CellStyle);
 
@@ -276,7 +277,7 @@ namespace SolraDex.AlyCE.Presentation.WPF.Controls.LayoutControls
 
             (View as TableView).AllowHorizontalScrollingVirtualization = false;
 
-            (View as TableView).ShowAutoFilterRow = true;
+            (View as TableView).ShowAutoFilterRow = AutoFilterRowVisible;
 
             (View as GridViewBase).ShowGroupPanel = false;
 
@@ -397,9 +398,9 @@ namespace SolraDex.AlyCE.Presentation.WPF.Controls.LayoutControls
 
         private void ExtendedGridControl_PreviewGotKeyboardFocus(object sender, KeyboardFocusChangedEventArgs e)
         {
-            // ItemsSource must be an IEnumerable of a reference type, and a null source throws.
+            // A null or non-enumerable source never counts as empty.
             // The flag is set only when focus enters from outside while the list is empty.
-            if ((((IEnumerable<object>)ItemsSource).Count() == 0)
+            if ((ItemsSource is IEnumerable && !((IEnumerable)ItemsSource).Cast<object>().Any())
                 && !IsKeyboardFocusWithin)
             {
 
