@@ -294,8 +294,8 @@ namespace SolraDex.AlyCE.Presentation.WPF.Controls.Markup
 
         /// <summary>
         /// Returns a placeholder that fits the target's type: Visibility.Visible, true, 0 for int
-        /// and int?, an empty string, and null for anything else. A null cannot be stored in a
-        /// value-type property such as Visibility or bool.
+        /// and int?, an empty string, the property's default value for other value types, and null
+        /// for anything else. A null cannot be stored in a value-type property such as Visibility or bool.
         /// </summary>
         public override object ProvideValue(IServiceProvider provider)
         {
@@ -328,6 +328,10 @@ namespace SolraDex.AlyCE.Presentation.WPF.Controls.Markup
             else if (_targetProperty.PropertyType == typeof(string))
             {
                 return "";
+            }
+            else if (_targetProperty.PropertyType.IsValueType)
+            {
+                return _targetProperty.GetMetadata(_targetObject).DefaultValue;
             }
             else return null;
         }
