@@ -161,8 +161,8 @@ namespace SolraDex.AlyCE.Presentation.WPF.Controls
         {
         }
         /// <summary>
-        /// Each change of BizPropName subscribes the handlers again. Setting it twice attaches
-        /// every handler twice, and the Delete prompt then appears once per subscription.
+        /// Each change of BizPropName subscribes the handlers again. Earlier subscriptions are
+        /// removed first, so each handler stays attached once.
         /// </summary>
         private static void OnBizPropNameChanged(DependencyObject o, DependencyPropertyChangedEventArgs e)
         {
@@ -223,14 +223,21 @@ namespace SolraDex.AlyCE.Presentation.WPF.Controls
         {
             if (view != null)
             {
+                view.ShowingEditor -= new ShowingEditorEventHandler(ShowingEditor);
                 view.ShowingEditor += new ShowingEditorEventHandler(ShowingEditor);
+                view.KeyUp -= new KeyEventHandler(Grid_KeyUp);
                 view.KeyUp += new KeyEventHandler(Grid_KeyUp);
+                view.InitNewRow -= new InitNewRowEventHandler(InitNewRow);
                 view.InitNewRow += new InitNewRowEventHandler(InitNewRow);
                 // These three subscriptions use this.View, not the view argument. Passing a
                 // different view splits the handlers between the two.
+                view.ValidateRow -= new GridRowValidationEventHandler(ValidateRow);
                 view.ValidateRow += new GridRowValidationEventHandler(ValidateRow);
+                (this.View as TableView).CellValueChanged -= new CellValueChangedEventHandler(this.CellValueChanged);
                 (this.View as TableView).CellValueChanged += new CellValueChangedEventHandler(this.CellValueChanged);
+                (this.View as TableView).RowUpdated -= new RowEventHandler(this.RowUpdated);
                 (this.View as TableView).RowUpdated += new RowEventHandler(this.RowUpdated);
+                (this.View as TableView).FocusedRowChanged -= new FocusedRowChangedEventHandler(FocusedRowChanged);
                 (this.View as TableView).FocusedRowChanged += new FocusedRowChangedEventHandler(FocusedRowChanged);
             }
         }
