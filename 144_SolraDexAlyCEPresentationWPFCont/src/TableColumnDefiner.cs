@@ -149,7 +149,7 @@ namespace SolraDex.AlyCE.Presentation.WPF.Controls
         }
 
         /// <summary>
-        /// The new value must not be null, since ToString is called on it. The comparison is
+        /// A null value selects Default. The comparison is
         /// case-sensitive, so "checkedlist" falls through to Default.
         /// </summary>
         private static void OnFilterColumnPopupModeChanged(DependencyObject o, DependencyPropertyChangedEventArgs e)
@@ -157,9 +157,9 @@ namespace SolraDex.AlyCE.Presentation.WPF.Controls
             TableColumnDefiner control = o as TableColumnDefiner;
             if (control.DataGridColumn != null)
             {
-                if (e.NewValue.ToString() == FilterPopupMode.CheckedList.ToString())
+                if ((string)e.NewValue == FilterPopupMode.CheckedList.ToString())
                     control.DataGridColumn.FilterPopupMode = FilterPopupMode.CheckedList;
-                else if (e.NewValue.ToString() == FilterPopupMode.List.ToString())
+                else if ((string)e.NewValue == FilterPopupMode.List.ToString())
                     control.DataGridColumn.FilterPopupMode = FilterPopupMode.List;
                 else
                     control.DataGridColumn.FilterPopupMode = FilterPopupMode.Default;
@@ -328,7 +328,7 @@ namespace SolraDex.AlyCE.Presentation.WPF.Controls
         #region EventHandlers
 
         /// <summary>
-        /// The new value must not be null, because it is unboxed to bool. The column is hidden
+        /// A null value leaves the column hidden. The column is hidden
         /// first and shown again only for true.
         /// </summary>
         private static void OnIsColumnVisibleChanged(DependencyObject o, DependencyPropertyChangedEventArgs e)
@@ -337,7 +337,7 @@ namespace SolraDex.AlyCE.Presentation.WPF.Controls
             if (control.DataGridColumn != null)
             {
                 control.DataGridColumn.Visible = false;
-                if ((bool)e.NewValue)
+                if ((bool?)e.NewValue == true)
                     control.DataGridColumn.Visible = true;
             }
 
