@@ -138,7 +138,7 @@ namespace SolraDex.AlyCE.ProjectGenerator.CodeGeneration.Code
         }
 
         /// <summary>
-        /// Turns a string constant into an int member; a null Value becomes a static readonly int?
+        /// Turns a string constant into an int member; a null or empty Value becomes a static readonly int?
         /// field, since a const int cannot hold null.
         /// </summary>
         private static void SetUpFieldForIntValue(SolraDex.AlyCE.Protocol.RangeValueItem indicatorItems, FieldAssignmentInfo field)
@@ -152,8 +152,8 @@ namespace SolraDex.AlyCE.ProjectGenerator.CodeGeneration.Code
                 field.Value = string.Format("{0}", valueAsInt);
             }
 
-            // This checks null only, so an empty Value stays a const int with the value null.
-            if (indicatorItems.Value == null)
+            // A null or empty Value becomes a static readonly int? holding null.
+            if (string.IsNullOrEmpty(indicatorItems.Value))
             {
                 field.IsConst = false;
                 field.IsStatic = true;
