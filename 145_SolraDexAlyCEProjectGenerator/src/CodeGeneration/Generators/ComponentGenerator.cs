@@ -135,10 +135,10 @@ namespace SolraDex.AlyCE.ProjectGenerator.CodeGeneration.Generators
                     foreach (BizHolder bh in component.Objects)
                     {
                         IBizDescriptor bizDescriptor = bh.Biz;
-                        // break leaves the whole foreach, so no tests are generated for this
-                        // object or any object listed after it.
+                        // continue skips only this object, so no tests are generated for it
+                        // while objects listed after it are still handled.
                         if (bizDescriptor.EmbeddedBizType == EmbeddedBizTypeEnum.LongOperation)
-                            break;
+                            continue;
                         GenerateCode(new UnitTestServerCompilationUnitGenerator(bizDescriptor, fileSystemStructure, SourceType.ServerBiz));
                         GenerateCode(new UnitTestServerCompilationUnitGenerator(bizDescriptor, fileSystemStructure, SourceType.Entity));
                     }
