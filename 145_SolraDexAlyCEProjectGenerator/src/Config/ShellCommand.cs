@@ -201,7 +201,7 @@ namespace SolraDex.AlyCE.ProjectGenerator.Config
         #region Overriden Members
         public override string ToString()
         {
-            return Description ?? (Program + " " + Parameters);
+            return string.IsNullOrEmpty(Description) ? (Program + " " + Parameters) : Description;
         }
         #endregion
 
