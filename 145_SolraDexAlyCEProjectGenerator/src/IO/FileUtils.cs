@@ -26,14 +26,17 @@ namespace SolraDex.AlyCE.ProjectGenerator.IO
         /// <returns></returns>
         public static bool BuildDirectoryTree(IFileSystemStructure structure)
         {
-            // Only the base folder is created; fragment sub-folders are left to whoever writes
-            // into them. Returns true only when this call created it.
+            // The base folder and every fragment folder are created. Returns true only when this
+            // call created the base folder.
+            var created = false;
             if (!ExistLocation(structure.BaseLocation))
             {
                 Directory.CreateDirectory(structure.BaseLocation);
-                return true;
+                created = true;
             }
-            return false;
+            foreach (var mapping in structure.MappingFragments)
+                CreateDir(Combine(structure.BaseLocation, mapping.FragmentLocation));
+            return created;
         }
 
         /// <summary>
@@ -67,9 +70,8 @@ namespace SolraDex.AlyCE.ProjectGenerator.IO
 
         public static void RemoveReadonly(IFileSystemStructure appSlnDirectoryStructure)
         {
-            // Works from the parent of the base folder, so the flag is cleared on the base
-            // folder's siblings as well.
-            RemoveReadonly(GetParentDirectory(appSlnDirectoryStructure.BaseLocation));
+            // Works from the base folder, so the flag is cleared on its whole tree only.
+            RemoveReadonly(appSlnDirectoryStructure.BaseLocation);
         }
 
         public static string GetRelativePath(string startLocation, string endLocation)
