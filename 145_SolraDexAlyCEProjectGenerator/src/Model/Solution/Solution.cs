@@ -313,13 +313,14 @@ namespace SolraDex.AlyCE.ProjectGenerator.Model.Solution
     public class SolutionHeader
     {
         /// <summary>
-        /// Collects every line up to the first Project line as the manifest, which is written back
-        /// verbatim.
+        /// Collects every line up to the first Project or Global line as the manifest, which is
+        /// written back verbatim.
         /// </summary>
         public SolutionHeader(ParseContext context)
         {
             var sb = new StringBuilder();
-            while (!context.IsEnd && !context.PredictLine().StartsWith(Project.startToken))
+            while (!context.IsEnd && !context.PredictLine().StartsWith(Project.startToken) &&
+                   !SolraDex.AlyCE.ProjectGenerator.Model.Solution.Sections.Global.CanParse(context.PredictLine()))
             {
                 sb.AppendLine(context.ReadLine());
             }
