@@ -79,6 +79,8 @@ namespace SolraDex.AlyCE.ProjectGenerator.Statistics.Providers
             // Starting the minimum at History means any series minimum below it, including -1,
             // wins.
             _xAxisMinValue = History;
+            _xAxisMaxValue = 0;
+            _graph = new GraphData<TX, TY>();
             foreach (var rule in _rules)
             {
                 foreach (var serie in rule.CreateSeries(testSuites))
@@ -157,7 +159,7 @@ namespace SolraDex.AlyCE.ProjectGenerator.Statistics.Providers
             }
         }
 
-        private readonly GraphData<TX, TY> _graph;
+        private GraphData<TX, TY> _graph;
         private readonly HashSet<IStatisticsRule<TX, TY>> _rules;
         private int _history;
         private bool _seriesComputed;
