@@ -136,6 +136,11 @@ namespace SolraDex.AlyCE.ProjectGenerator.Tasks {
 			}
 			// end views generation
 
+			// The generated files are listed while the temporary tree still exists.
+			var fileList = context.Options.SourceControlOptions.DisableTfsIntegration
+				? null
+				: paths.Distinct().SelectMany(p => FileUtils.GetFiles(p, false, "*.cs|*.csproj|*.sln|*.edmx|*.xml")).Distinct().ToArray();
+
 			try {
 				// A failed delete only warns, so leftover temporary files never fail an otherwise
 				// complete generation.
@@ -148,8 +153,7 @@ namespace SolraDex.AlyCE.ProjectGenerator.Tasks {
 
 			if (!context.Options.SourceControlOptions.DisableTfsIntegration) {
 				// submit all generated files
-				var fileList = paths.Distinct().SelectMany(p => FileUtils.GetFiles(p, false, "*.cs|*.csproj|*.sln|*.edmx|*.xml"));
-				TfsService.AddPendingAsync(context.Workspaces.ApplicationWorkspace, fileList.Distinct().ToArray(), false);
+				TfsService.AddPendingAsync(context.Workspaces.ApplicationWorkspace, fileList, false);
 			}
 		}
 
