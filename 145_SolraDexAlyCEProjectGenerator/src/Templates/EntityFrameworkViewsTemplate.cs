@@ -55,7 +55,7 @@ namespace SolraDex.AlyCE.ProjectGenerator.Templates {
             
             #line default
             #line hidden
-            this.Write(" : DbMappingViewCache\r\n\t{\r\n\t\tprivate static Dictionary<string, DbMappingView> ext" +
+            this.Write(" : DbMappingViewCache\r\n\t{\r\n\t\tprivate static volatile Dictionary<string, DbMappingView> ext" +
                     "entViews = null;\r\n\t\tprivate readonly static object lockObject = new object();\r\n\r\n\t" +
                     "\tpublic override string MappingHashValue \r\n\t\t{ \r\n\t\t\tget { return \"");
             
@@ -83,7 +83,7 @@ namespace SolraDex.AlyCE.ProjectGenerator.Templates {
                     "Value(GetExtentFullName(extent), out view);\r\n\t\t\treturn view;\r\n\t\t}\r\n\r\n\t\tprivate " +
                     "static string GetExtentFullName(EntitySetBase entitySet)\r\n\t\t{\r\n\t\t\treturn string" +
                     ".Format(\"{0}.{1}\", entitySet.EntityContainer.Name, entitySet.Name);\r\n\t\t}\r\n\r\n\t\tpri" +
-                    "vate static void LoadViews()\r\n\t\t{\r\n\t\t\textentViews = new Dictionary<string, DbMap" +
+                    "vate static void LoadViews()\r\n\t\t{\r\n\t\t\tvar views = new Dictionary<string, DbMap" +
                     "pingView>();\r\n\r\n\t\t\tusing (var stream = Assembly.GetExecutingAssembly().GetManifestRes" +
                     "ourceStream(\"");
             
@@ -102,9 +102,9 @@ namespace SolraDex.AlyCE.ProjectGenerator.Templates {
             #line default
             #line hidden
             this.Write("\"))\r\n\t\t\t{\r\n\t\t\t\tusing (var reader = XmlReader.Create(stream))\r\n\t\t\t\t{\r\n\t\t\t\t\twhil" +
-                    "e (reader.ReadToFollowing(\"view\"))\r\n\t\t\t\t\t{\r\n\t\t\t\t\t\textentViews.Add(reader[\"extent\"]" +
+                    "e (reader.ReadToFollowing(\"view\"))\r\n\t\t\t\t\t{\r\n\t\t\t\t\t\tviews.Add(reader[\"extent\"]" +
                     ", new DbMappingView(reader.ReadElementContentAsString()));\r\n\t\t\t\t\t}\r\n\t\t\t\t}\r\n\t\t\t}\r" +
-                    "\n\t\t}\r\n\t}\r\n}\r\n");
+                    "\n\t\t\textentViews = views;\r\n\t\t}\r\n\t}\r\n}\r\n");
             return this.GenerationEnvironment.ToString();
         }
         
