@@ -78,9 +78,9 @@ namespace SolraDex.AlyCE.ProjectGenerator.UnitTesting.Executors.MsTest
 
         private MsTestOption CloneTestRun(string testAssembly, int i)
         {
-            // Assigning TestSettings goes through its setter, so the settings file is checked
-            // again for each cloned run.
-            var option = new MsTestOption {_category = Category, TestSettings = TestSettings, NoIsolation = NoIsolation, NoLogo = NoLogo};
+            // The settings path is copied straight to the field, so it is not checked again for
+            // each cloned run.
+            var option = new MsTestOption {_category = Category, _testSettings = TestSettings, NoIsolation = NoIsolation, NoLogo = NoLogo};
             // Keeps only the file name of ResultsFile, without its folder, so "out/res.trx" gives
             // "res_run_2.trx" for the second assembly.
             option.ResultsFile = String.Format("{0}_run_{1}.trx", FileUtils.GetFileNameWithoutExtension(ResultsFile), i);
