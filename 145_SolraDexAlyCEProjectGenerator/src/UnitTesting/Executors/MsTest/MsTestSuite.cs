@@ -54,7 +54,8 @@ namespace SolraDex.AlyCE.ProjectGenerator.UnitTesting.Executors.MsTest
         public void AddTestAssembly(string assembly)
         {
             if (!File.Exists(assembly)) throw new FileNotFoundException("MsTest, cannot find assembly " + assembly);
-            _testAssemblies.Add(assembly);
+            if (_testAssemblies.Count == 1 && string.IsNullOrEmpty(_testAssemblies[0])) _testAssemblies[0] = assembly;
+            else _testAssemblies.Add(assembly);
         }
 
         public string AssemblyName
@@ -73,8 +74,8 @@ namespace SolraDex.AlyCE.ProjectGenerator.UnitTesting.Executors.MsTest
 
 
         /// <summary>
-        /// Starts with one empty entry so AssemblyName can write index 0; AddTestAssembly appends
-        /// after it, and SingleOrDefault then throws on two entries.
+        /// Starts with one empty entry so AssemblyName can write index 0; AddTestAssembly fills
+        /// that empty entry first and appends only once it is taken.
         /// </summary>
         private readonly List<string> _testAssemblies = new List<string>() { string.Empty };
         private string _category;
