@@ -135,7 +135,7 @@ namespace SolraDex.AlyCE.ProjectGenerator.Utils
                         if (list != null)
                         {
                             foreach (object item in ((IList) finfo.GetValue(input)))
-                                list.Add(CloneObject(item));
+                                list.Add(CloneItem(item));
                         }
                     }
                 }
@@ -144,6 +144,18 @@ namespace SolraDex.AlyCE.ProjectGenerator.Utils
             }
 
             return null;
+        }
+
+        /// <summary>
+        /// Clones a list item using its runtime type; null and value-type items are returned as is.
+        /// </summary>
+        private static object CloneItem(object item)
+        {
+            if (item == null || item.GetType().IsValueType) return item;
+            MethodInfo method = typeof (ObjectCloner).GetMethods(BindingFlags.Public | BindingFlags.Static)
+                                                    .First(m => m.Name == "CloneObject" &&
+                                                                m.GetGenericArguments().Length == 1);
+            return method.MakeGenericMethod(item.GetType()).Invoke(null, new object[] {item, null});
         }
 
         /// <summary>
@@ -174,7 +186,7 @@ namespace SolraDex.AlyCE.ProjectGenerator.Utils
                             if (list != null)
                             {
                                 foreach (object item in ((IList) finfo.GetValue(input)))
-                                    list.Add(CloneObject(item));
+                                    list.Add(CloneItem(item));
                             }
                         }
                     }
