@@ -163,11 +163,11 @@ namespace SolraDex.AlyCE.ProjectGenerator.Utils
     void EventSource_ProjectStarted(object sender, ProjectStartedEventArgs e)
     {
       // Only projects started with exactly the Build target are announced; the Configuration
-      // global property must be present.
+      // global property may be absent.
       if (e.TargetNames == "Build")
       {
         _project = FileUtils.GetFileNameWithoutExtension(e.ProjectFile);
-        _outputManager.Inform(string.Format("Build started in {0} for project {1}...", e.GlobalProperties["Configuration"], _project), PriorityLevel.Info);
+        _outputManager.Inform(string.Format("Build started in {0} for project {1}...", e.GlobalProperties.ContainsKey("Configuration") ? e.GlobalProperties["Configuration"] : string.Empty, _project), PriorityLevel.Info);
       }
     }
 
