@@ -49,11 +49,14 @@ namespace SolraDex.AlyCE.ProjectGenerator.Workflows
             context.Options.ContextGenerationOptions.ShouldGenerateViews = true;
             context.Options.TestOptions.ExecuteUnitTests = true;
             context.Options.SourceControlOptions.CheckInPolicy = ApplicationOptions.GlobalSettings.CheckInCondition;
-            context.Options.BuildOptions.Build = true;
-            context.Options.BuildOptions.IncludeTestProjectInBuild = true;
-            // Server runs turn off the circular dependency check and force a full build that
-            // includes the test projects.
-            context.Options.BuildOptions.VerifyCircularDependency = false; 
+            if (context.Options.BuildOptions != null)
+            {
+                context.Options.BuildOptions.Build = true;
+                context.Options.BuildOptions.IncludeTestProjectInBuild = true;
+                // Server runs turn off the circular dependency check and force a full build that
+                // includes the test projects.
+                context.Options.BuildOptions.VerifyCircularDependency = false; 
+            }
         }
 
         /// <summary>
