@@ -80,8 +80,8 @@ namespace SolraDex.AlyCE.ProjectGenerator.Workflows
                             Context.OutputManager.Inform("Creating a version label after build...");
                             // The label is taken on the path stored by MapWorkspace. When
                             // GetApplication is off and an existing default workspace is reused,
-                            // that path is never assigned.
-                            TfsService.CreateLabel(Context.Workspaces.ApplicationWorkspace.VersionControlServer, this._applicationServerPath, String.Format(ApplicationOptions.CurrentApplicationTeamProject.PostBuildLabelFormat, DateTime.Now), "Label created by a generation tool");
+                            // that path is never assigned, so the branch server path is used instead.
+                            TfsService.CreateLabel(Context.Workspaces.ApplicationWorkspace.VersionControlServer, this._applicationServerPath ?? TfsService.GetServerPath(ApplicationOptions.CurrentApplicationTeamProject.TeamProjectSetting.ProjectName, ApplicationOptions.CurrentApplicationTeamProject.TeamProjectSetting.BranchName), String.Format(ApplicationOptions.CurrentApplicationTeamProject.PostBuildLabelFormat, DateTime.Now), "Label created by a generation tool");
                         }
                     }
                 }
