@@ -60,7 +60,8 @@ namespace SolraDex.AlyCE.ProjectGenerator.UserInterface.Editors
 
     public void Remove(object value)
     {
-      typeof(T).InvokeMember("BaseRemove", BindingFlags.NonPublic | BindingFlags.InvokeMethod | BindingFlags.Instance, null, _backing, new object[] { value });
+      var key = typeof(T).InvokeMember("GetElementKey", BindingFlags.NonPublic | BindingFlags.InvokeMethod | BindingFlags.Instance, null, _backing, new object[] { value });
+      typeof(T).InvokeMember("BaseRemove", BindingFlags.NonPublic | BindingFlags.InvokeMethod | BindingFlags.Instance, null, _backing, new object[] { key });
     }
 
     public void RemoveAt(int index)
