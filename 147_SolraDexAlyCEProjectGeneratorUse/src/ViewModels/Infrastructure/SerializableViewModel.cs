@@ -33,13 +33,24 @@ namespace SolraDex.AlyCE.ProjectGenerator.UserInterface.ViewModels.Infrastructur
         {
             // Serialization runs off the UI thread; the tray menu is refreshed only after it
             // returns, back on the calling context.
-            await Task.Run(() => SerializeCoreAsync<TViewModel>(viewModel));
+            try
+            {
+                await Task.Run(() => SerializeCoreAsync<TViewModel>(viewModel));
+            }
+            catch (IOException)
+            {
+                return;
+            }
+            catch (UnauthorizedAccessException)
+            {
+                return;
+            }
 
             var mainWindow = Application.Current.MainWindow as ApplicationWindow;
             mainWindow?.UpdateTrayIconMenu();
         }
 
-        private async void SerializeCoreAsync<TViewModel>(BaseViewModel viewModel)
+        private void SerializeCoreAsync<TViewModel>(BaseViewModel viewModel)
         {
             // The serializer uses the generic type argument, so a caller passing a base type would
             // write only that type's members.
@@ -53,7 +64,7 @@ namespace SolraDex.AlyCE.ProjectGenerator.UserInterface.ViewModels.Infrastructur
             using (TextWriter textWriter = new StreamWriter(SerializationPath))
             {
                 serializer.Serialize(textWriter, viewModel);
-                await textWriter.FlushAsync();
+                textWriter.Flush();
                 textWriter.Close();
             }
         }
