@@ -33,9 +33,9 @@ namespace SolraDex.AlyCE.ProjectGenerator.UserInterface.Windows.Infrastructure
         private static bool? ShowWindow<TWindow>(TWindow window, bool modal)
             where TWindow : Window
         {
-            // Windows are added but never removed, so closed windows stay in the list and Close
-            // may be called on them again.
+            // Windows are added here and removed from the list once they have closed.
             OpenedWindows.Add(window);
+            window.Closed += (sender, args) => OpenedWindows.Remove(window);
             if (modal)
             {
                 return window.ShowDialog();
