@@ -18,10 +18,10 @@ namespace SolraDex.AlyCE.ProjectGenerator.UserInterface.Workflow
     public class WorkflowInvoker : IWorkflowInvoker
     {
         /// <summary>
-        /// Created once per invoker, so after AbortWorkflow has cancelled it, every later workflow
-        /// from this instance starts with a token that is already cancelled.
+        /// Replaced when a run starts after AbortWorkflow has cancelled it, so every later workflow
+        /// from this instance starts with a token that is not cancelled.
         /// </summary>
-        private readonly CancellationTokenSource _cancellationTokenSource;
+        private CancellationTokenSource _cancellationTokenSource;
         private CommandOptions _cmdGen;
         private CodeGenOptions _codeGen;
         private ContextGenOptions _ctxGen;
@@ -230,6 +230,9 @@ namespace SolraDex.AlyCE.ProjectGenerator.UserInterface.Workflow
         {
             // Guards against running with option objects that were never built.
             if (!_isInitialized) throw new InvalidOperationException();
+
+            if (_cancellationTokenSource.IsCancellationRequested)
+                _cancellationTokenSource = new CancellationTokenSource();
 
             var scheduler = TaskScheduler.FromCurrentSynchronizationContext();
 
