@@ -88,9 +88,16 @@ namespace SolraDex.AlyCE.Protocol
 			// Serialization carries the type as its full name because Type itself is not a data
 			// contract member; Obsolete with error true blocks direct use in code.
 			get { return Type.FullName; }
-			// On deserialization a full name without assembly qualifier may resolve to null for
-			// types outside the core or this assembly.
-			set { Type = System.Type.GetType(value); }
+			// On deserialization a full name without assembly qualifier that does not resolve in the
+			// core or this assembly is looked up in the assemblies loaded in the current domain.
+			set
+			{
+				Type = System.Type.GetType(value);
+				if (Type == null)
+					foreach (var assembly in AppDomain.CurrentDomain.GetAssemblies())
+						if ((Type = assembly.GetType(value)) != null)
+							break;
+			}
 		}
 
 		/// <summary>
