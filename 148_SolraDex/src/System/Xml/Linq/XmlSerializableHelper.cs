@@ -152,8 +152,11 @@ namespace System.Xml.Linq
 				return null;
 
 			// Type.GetType resolves only assembly-qualified names or types in the calling or core
-			// assembly; a FullName written by SetAttribute can come back null.
-			return Type.GetType(att.Value);
+			// assembly; otherwise the loaded assemblies are searched for the FullName.
+			return Type.GetType(att.Value)
+				?? AppDomain.CurrentDomain.GetAssemblies()
+					.Select(a => a.GetType(att.Value))
+					.FirstOrDefault(t => t != null);
 		}
 
 		public static TEnum GetEnumAttribute<TEnum>(this XElement element, XName name) where TEnum : struct
