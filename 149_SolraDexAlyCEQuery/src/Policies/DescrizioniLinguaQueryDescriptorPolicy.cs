@@ -50,18 +50,18 @@ namespace SolraDex.AlyCE.Query.Policies
         {
             foreach (QueryDescriptorNode qdn in childs.Where(n => n.Type == QueryDescriptorNodeType.Entity && n.EntityName.StartsWith("DescrizioneLingua")))
             {
-                // These returns end the whole method, not just this entity, so the recursion
-                // further down is also skipped for this child list.
+                // These continues skip only this entity, so the recursion
+                // further down still runs for this child list.
                 if (!qdn.Childs.Any())
                 {
-                    return;
+                    continue;
                 }
                 // SingleOrDefault throws if more than one child carries this property name.
                 QueryDescriptorNode qdnLang = qdn.Childs.SingleOrDefault(n => string.Equals("CodLinguaMg52", n.PropertyName));
 
                 if (qdnLang == null)
                 {
-                    return;
+                    continue;
                 }
 
                 QueryDescriptorParameter par = new QueryDescriptorParameter
