@@ -282,8 +282,9 @@ namespace SolraDex.AlyCE.Query
         #region metodi XML
 
         /// <summary>
-        /// Attributes are always written; optional sections are written only when they hold data,
-        /// and FromXml treats a missing section as empty.
+        /// Attributes are always written, but PageNumber only when it is set, so a descriptor on the
+        /// first page keeps its stored form; optional sections are written only when they hold data,
+        /// and FromXml treats a missing section or PageNumber as empty.
         /// </summary>
         public XElement ToXml()
         {
@@ -295,6 +296,8 @@ namespace SolraDex.AlyCE.Query
             qdXml.SetAttribute("WithHiddenKey", WithHiddenKey);
             qdXml.SetAttribute("Distinct", Distinct);
             qdXml.SetAttribute("PageSize", PageSize);
+            if (PageNumber != 0)
+                qdXml.SetAttribute("PageNumber", PageNumber);
 
             // user data
             if (!String.IsNullOrEmpty(UserData))
@@ -427,6 +430,7 @@ namespace SolraDex.AlyCE.Query
             WithHiddenKey = xml.GetAttribute<bool>("WithHiddenKey");
             Distinct = xml.GetAttribute<bool>("Distinct");
             PageSize = xml.GetAttribute<int>("PageSize");
+            PageNumber = xml.GetAttribute<int>("PageNumber");
 
             var usserDataXml = xml.Element("UserData");
 
