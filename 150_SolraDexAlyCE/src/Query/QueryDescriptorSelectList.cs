@@ -23,8 +23,9 @@ namespace SolraDex.AlyCE.Query
             }
             // The node is registered on the parent descriptor and the copy takes the returned
             // node, so an element never points at a node outside its own descriptor; ordering
-            // settings are carried over.
-            return new QueryDescriptorSelectElement(Parent.AddElement(item.Node), item.Hidden) {
+            // settings and an alias assigned to the item's node are carried over.
+            QueryDescriptorNode node = Parent.AddElement(item.Node);
+            return new QueryDescriptorSelectElement(node, item.Node.InternalAliasSelect ?? node.InternalAliasSelect, item.Hidden) {
                 OrderType = item.OrderType,
                 OrderPriority = item.OrderPriority
             };
@@ -89,6 +90,7 @@ namespace SolraDex.AlyCE.Query
                 // returned as is.
                 selectElement = new QueryDescriptorSelectElement(node, true);
                 base.Add(selectElement);
+                selectElement = Find(node);
             }
             return selectElement;
         }
