@@ -104,8 +104,8 @@ namespace SolraDex.AlyCE.Query
 
         public object Clone()
         {
-            // The clone shares the same Values list, so adding to one also changes the other.
-            return new QueryDescriptorWhereElementValue(Type, IsParameter) { Values = Values };
+            // The clone gets its own copy of the Values list; the values themselves are not copied.
+            return new QueryDescriptorWhereElementValue(Type, IsParameter) { Values = new List<object>(Values) };
         }
     }
 }
