@@ -108,11 +108,16 @@ namespace SolraDex.AlyCE.Query
                 return null;
             }
 
-            // A single child is returned as is; the Not operators are never applied to it, and the
-            // binary fold below needs at least two items.
+            // A single child is returned on its own, negated for the Not operators, without the
+            // binary fold below.
             if (clause.Children.Count() == 1)
             {
-                return GetWhere(query, parametersValue, clause.Children.First(), entityIstanza);
+                var single = GetWhere(query, parametersValue, clause.Children.First(), entityIstanza);
+                if (single != null && (clauseGroup.LogicalOperator == LogicalOperators.NotAnd || clauseGroup.LogicalOperator == LogicalOperators.NotOr))
+                {
+                    single = Expression.Not(single);
+                }
+                return single;
             }
 
             IList<Expression> expressionList = new List<Expression>();
@@ -125,10 +130,15 @@ namespace SolraDex.AlyCE.Query
                 }
             }
 
+            if (!expressionList.Any())
+            {
+                return null;
+            }
+
             //verifico l'operatore logico del gruppo
             Expression result;
-            // If some children returned null and fewer than two expressions are left, the fold
-            // below indexes past the end of the list.
+            // If some children returned null, only the expressions left are folded; a single one
+            // is used as is.
             switch (clauseGroup.LogicalOperator)
             {
                 case LogicalOperators.And:
@@ -150,8 +160,12 @@ namespace SolraDex.AlyCE.Query
         }
         private static Expression GetMultipleBinaryExpression(IList<Expression> condizioni, Func<Expression, Expression, Expression> exp)
         {
-            // The fold runs from left to right, e.g. [a,b,c] gives ((a && b) && c); the list must
-            // hold at least two items.
+            // The fold runs from left to right, e.g. [a,b,c] gives ((a && b) && c); a single item
+            // is returned as is.
+            if (condizioni.Count == 1)
+            {
+                return condizioni[0];
+            }
             var expressionResult = exp(condizioni[0], condizioni[1]);
             for (var i = 2; i < condizioni.Count; i++)
             {
@@ -222,7 +236,7 @@ namespace SolraDex.AlyCE.Query
                                 var theTrim = typeof(string).GetMethod("TrimEnd", new[] { typeof(char[]) });
                                 // An empty char array makes TrimEnd remove whitespace; the field
                                 // converted above has to be a string for this call to bind.
-                                propertyValue = Expression.Call(propertyValue, theTrim, Expression.Constant(new char[] { }));
+                                propertyValue = Expression.Condition(Expression.Equal(propertyValue, Expression.Constant(null, propertyValue.Type)), propertyValue, Expression.Call(propertyValue, theTrim, Expression.Constant(new char[] { })));
                             }
                             if (node.ClauseType == QueryDescriptorElementTypes.CompareToField)
                             {
@@ -422,7 +436,7 @@ namespace SolraDex.AlyCE.Query
                     // Convert.ChangeType works only for IConvertible targets and cannot target a
                     // Nullable type, so this conversion uses the base field type and the Nullable
                     // wrapping comes after.
-                    parameterRealValue = Convert.ChangeType(parameterValue, fieldType);
+                    parameterRealValue = Convert.ChangeType(parameterValue, Nullable.GetUnderlyingType(fieldType) ?? fieldType);
                 }
                 catch (Exception)
                 {
