@@ -200,7 +200,7 @@ namespace SolraDex.AlyCE.Query
 
 					// The ROW_NUMBER filter does not fix the order of the returned rows, so the
 					// sort is appended again to the outer statement.
-					var condition = GetOrders(query, !query.IsCustomQuery, false);
+					var condition = GetOrders(query, true, false);
 					if (condition.Length > 0)
 					{
 						paginatedSql += condition.ToString();
