@@ -84,9 +84,9 @@ namespace SolraDex.AlyCE.QueryDescriptorChecker
                         output.Inform("Getting DataSet", PriorityLevel.Debug);
                         using (var comm = datamgr.CreateCommand(q.BodyCommand))
                         {
-                            var reader = comm.ExecuteFastReader();
-
-                            DataTable sch = reader.GetSchemaTable();
+                            DataTable sch;
+                            using (var reader = comm.ExecuteFastReader())
+                                sch = reader.GetSchemaTable();
                             var colNames = (from DataColumn col in sch.Columns select col.ColumnName).ToList();
                             foreach (var colName in colNames)
                             {
