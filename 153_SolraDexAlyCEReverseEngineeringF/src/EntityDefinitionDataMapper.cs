@@ -97,8 +97,8 @@ namespace SolraDex.AlyCE.ReverseEngineeringFromDB
        VALUES ('{0}', {1}, {2}, 0)
    END
 ",
-                ed.EntityName,
-                !string.IsNullOrEmpty(ed.BizName) ? ("\'" + ed.BizName + "\'") : "NULL",
+                ed.EntityName.Replace("'", "''"),
+                !string.IsNullOrEmpty(ed.BizName) ? ("\'" + ed.BizName.Replace("'", "''") + "\'") : "NULL",
                 (int)ed.EntityType));
 
             // Runs only after the database command succeeded, and always appends, so the file
