@@ -76,7 +76,7 @@ namespace SolraDex.AlyCE.ReverseEngineeringFromDB
                         string tableName = reader.GetString(1);
                         string fieldName = reader.GetString(2);
 
-                        var fond = ed.Elements.FirstOrDefault(el => el.Mapping.IsMapping(tableName, fieldName) || el.PropertyName.Equals(propertyName));
+                        var fond = ed.Elements.FirstOrDefault(el => (el.Mapping != null && el.Mapping.IsMapping(tableName, fieldName)) || el.PropertyName.Equals(propertyName));
                         if (fond != null) results.Add(fond.PropertyName);
                     }
                 }
@@ -183,11 +183,11 @@ namespace SolraDex.AlyCE.ReverseEngineeringFromDB
                         // default value is quoted. For example, a key, mandatory, no default,
                         // MaxLength 50, no Scale gives 1, 1, NULL, 50, NULL. The script has no
                         // DescriptionId column.
-                        string entityName = ed.EntityName, propertyName = el.PropertyName, propertyType = el.PropertyType;
+                        string entityName = EscapeSqlLiteral(ed.EntityName), propertyName = EscapeSqlLiteral(el.PropertyName), propertyType = EscapeSqlLiteral(el.PropertyType);
                         int isPrimaryKey = el.IsPrimaryKey ? 1 : 0;
                         int mandatory = el.Mandatory ? 1 : 0;
 
-                        string defaultValue = (el.DefaultValue == null) ? "NULL" : ("'" + el.DefaultValue.ToString() + "'");
+                        string defaultValue = (el.DefaultValue == null) ? "NULL" : ("'" + EscapeSqlLiteral(el.DefaultValue.ToString()) + "'");
                         string maxLenth = ((el.MaxLength == null) ? "NULL" : el.MaxLength.ToString()).ToString();
                         string scale = (el.Scale == null) ? "NULL" : el.Scale.ToString();
                         string geType = el.GEType.ToString();
@@ -214,6 +214,11 @@ namespace SolraDex.AlyCE.ReverseEngineeringFromDB
                     sw.WriteLine(script);
                 }
             }
+        }
+
+        private static string EscapeSqlLiteral(string value)
+        {
+            return value == null ? null : value.Replace("'", "''");
         }
 
         private Dictionary<string, string> propertiesByField(SqlConnection connection, IList<string> fields)
