@@ -60,8 +60,8 @@ namespace SolraDex.AlyCE.ReverseEngineeringFromDB
                         using (SqlCommand command = connection.CreateCommand())
                         {
                             // The existence check matches by property name or by table and field,
-                            // but the UPDATE filters only by property name. When a row matches
-                            // only by table and field, nothing is updated and nothing is inserted.
+                            // and the UPDATE uses the same filter, so a row matched only by table
+                            // and field takes the new property name.
                             command.CommandText = "IF EXISTS(SELECT [PropertyName] \r\n" +
                                                           @"                          FROM [FW_ENTITY_MAP]
                                                           WHERE EntityName = @EntityName AND 
@@ -69,14 +69,16 @@ namespace SolraDex.AlyCE.ReverseEngineeringFromDB
                                                                     (TableName = @TableName AND FieldName = @FieldName)))
                                                         BEGIN
                                                             UPDATE FW_ENTITY_MAP 
-                                                                SET TableName = @TableName,
+                                                                SET PropertyName = @PropertyName,
+                                                                    TableName = @TableName,
                                                                     FieldName = @FieldName,
                                                                     PrimaryKey = @PrimaryKey,
                                                                     AllowNull = @AllowNull,
                                                                     TypeName = @TypeName,
                                                                     FieldStoreType = @FieldStoreType
                                                                 WHERE EntityName = @EntityName AND 
-                                                                      PropertyName = @PropertyName
+                                                                      (PropertyName = @PropertyName OR 
+                                                                          (TableName = @TableName AND FieldName = @FieldName))
                                                         END
                                                     ELSE
                                                         BEGIN
