@@ -32,9 +32,9 @@ namespace SolraDex.AlyCE.ReverseEngineeringFromDB
                 return; // trovata riga vuota, ok
 
             var key = pair[0].Trim().ToLower();
-            // A key with no value yields a single token, and reading pair[1] then throws
-            // IndexOutOfRangeException.
-            var value = pair[1];
+            // A key with no value yields a single token, and its value is then taken as
+            // empty.
+            var value = pair.Length > 1 ? pair[1] : string.Empty;
 
             if (string.Equals(key, PhGroupName, StringComparison.InvariantCultureIgnoreCase)) {
                 tr.Group = value.Trim();
