@@ -103,11 +103,13 @@ namespace SolraDex.AlyCE.ReverseEngineeringFromDB
                     Logger("\tStart import Relations...");
                     ImportRelations(tablesAndRelations, entityDefinitionCollection, mdr);
                     Logger("\tEnd import Relations...");
+
+                    tx.Complete();
                 }
                 catch (TransactionException)
                 {
-                    // Complete is never called on the scope, so on dispose the transaction is
-                    // rolled back whether or not an exception occurred.
+                    // Complete is not reached when an exception occurs, so on dispose the
+                    // transaction is rolled back.
                     throw;
                 }
 
