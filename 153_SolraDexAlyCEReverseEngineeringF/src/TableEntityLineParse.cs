@@ -43,9 +43,9 @@ namespace SolraDex.AlyCE.ReverseEngineeringFromDB
 
             //split
             var tokens = line.Split(separators, StringSplitOptions.RemoveEmptyEntries);
-            // At least a table and an entity name are required, so the BuildEntityName fallback
-            // below is never reached.
-            if (tokens.Length < 2)
+            // At least a table name is required; a missing entity name is built from the table name
+            // below.
+            if (tokens.Length < 1)
                 return null;
 
             var tableName = tokens[0];
