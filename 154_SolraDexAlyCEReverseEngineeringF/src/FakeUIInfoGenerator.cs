@@ -33,10 +33,10 @@ namespace SolraDex.AlyCE.ReverseEngineeringFromVB6
             internal void CalculateNextPosition()
             {
 
-                // Only a cursor in the second slot of the left column (Left about 200) can wrap to
-                // the right area; when the next row would pass within 30 of the form height,
-                // layout restarts at Top 0, Left 400.
-                if ((Top + 30 > formHeight - 30) && (Left > 190 && Left < 210))
+                // Only a cursor in the second slot of the left column (Left about 200) of a form
+                // wider than 400 (not a frame) can wrap to the right area; when the next row would
+                // pass within 30 of the form height, layout restarts at Top 0, Left 400.
+                if ((Top + 30 > formHeight - 30) && (Left > 190 && Left < 210) && formWidth > 400)
                 {
                     Left = 400;
                     Top = 0;
