@@ -125,7 +125,8 @@ namespace SolraDex.AlyCE.Services.Common.Resolvers
                 // example, an int value 5 equals a long key 5. A type name that cannot be loaded
                 // throws, and a value that cannot be converted throws from Convert.ChangeType.
                 var typ = Type.GetType(keyDesc.PropertyDomainInfo.SystemTypeName, true);
-                dtoPropValue = Convert.ChangeType(dtoPropValue, typ);
+                if (dtoPropValue != null)
+                    dtoPropValue = Convert.ChangeType(dtoPropValue, typ);
 
                 // check if they are equals
                 if (!object.Equals(entityPropValue, dtoPropValue))
