@@ -30,6 +30,7 @@ using SolraDex.AlyCE.Shared.IoC;
 using SolraDex.AlyCE.Services.Controllers.Helpers;
 using WebApi.Shared;
 using WebApiNancyExtensions;
+using HttpStatusCode = Nancy.HttpStatusCode;
 
 #endregion
 
@@ -921,9 +922,9 @@ namespace SolraDex.AlyCE.Services.Controllers
 
             // ReSharper disable once UseIndexedProperty
             String val = this.Request.Query.utente;
-            if ( val != null )
+            if ( val != null && String.Equals( val, utente, StringComparison.OrdinalIgnoreCase ) )
             {
-                // allow override param !
+                // the param is taken only when it names the claim's user, whatever its letter case
                 if ( Logger.IsInfoEnabled() ) Logger.Info( "Overridden param 'utente' found in 'Request.Query'" );
                 utente = val;
             }
