@@ -47,12 +47,11 @@ namespace SolraDex.AlyCE.Services.Controllers.Serializers
 
       var t = obj.GetType();
       var s = new DataContractSerializer(t);
-      // The XmlTextWriter wraps the shared StreamWriter, so disposing it at the end of the block
-      // also closes the writer and the underlying stream.
-      using (var xw = new XmlTextWriter(writer))
-      {
-        s.WriteObject(xw, obj);
-      }
+      // The XmlTextWriter wraps the shared StreamWriter, so it is flushed rather than disposed
+      // to leave the writer and the underlying stream open.
+      var xw = new XmlTextWriter(writer);
+      s.WriteObject(xw, obj);
+      xw.Flush();
 
       if (Logger.IsDebugEnabled())
         Logger.Debug("DataContractXmlSerializer.InternalSerialize");
