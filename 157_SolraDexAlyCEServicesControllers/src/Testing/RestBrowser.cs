@@ -118,7 +118,7 @@ namespace SolraDex.AlyCE.Services.Controllers.Testing
             if (kv.Length != 2)
               throw new InvalidOperationException("pair.Length == 2");
 
-            request.AddParameter(kv.First(), kv.Last(), ParameterType.GetOrPost);
+            request.AddParameter(System.Net.WebUtility.UrlDecode(kv.First()), System.Net.WebUtility.UrlDecode(kv.Last()), ParameterType.GetOrPost);
           }
         }
         else
