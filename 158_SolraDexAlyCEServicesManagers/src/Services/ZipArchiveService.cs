@@ -28,7 +28,9 @@ namespace SolraDex.AlyCE.Services.Managers.Services {
             // creo il risultato zip-archive: in pratica cambio l'estensione
             //  del nome ottenuto da 'Path.GetTempFileName()' in 'zip'
             //
-            string zipTempFileName = Path.ChangeExtension(Path.GetTempFileName(), "zip");
+            string tempFileName = Path.GetTempFileName();
+            string zipTempFileName = Path.ChangeExtension(tempFileName, "zip");
+            File.Delete(tempFileName);
             // ZipArchiveMode.Create writes entries sequentially. The archive is only complete once
             // it is disposed, at the end of the using block.
             using (ZipArchive zipArchive = ZipFile.Open(zipTempFileName, ZipArchiveMode.Create)) {
@@ -72,7 +74,9 @@ namespace SolraDex.AlyCE.Services.Managers.Services {
             // creo il risultato zip-archive: in pratica cambio l'estensione
             //  del nome ottenuto da 'Path.GetTempFileName()' in 'zip'
             //
-            string zipTempFileName = Path.ChangeExtension(Path.GetTempFileName(), "zip");
+            string tempFileName = Path.GetTempFileName();
+            string zipTempFileName = Path.ChangeExtension(tempFileName, "zip");
+            File.Delete(tempFileName);
             using (ZipArchive zipArchive = ZipFile.Open(zipTempFileName, ZipArchiveMode.Create)) {
                 foreach (string path in paths) {
                     //
