@@ -109,12 +109,17 @@ namespace SolraDex.AlyCE.Common.Authentication
           {
             _inCreationSession = true;
           }
-          ret = Factory();
-          // Both flags are reset together, but not in a finally, so an exception thrown by Factory
-          // leaves the flag set and later reads of Current return null without calling the
-          // factory.
-          _inCreationSession = false;
-          _threadStaticInCreationSession = false;
+          try
+          {
+            ret = Factory();
+          }
+          finally
+          {
+            // Both flags are reset together in a finally, so an exception thrown by Factory
+            // does not leave the flag set and later reads of Current call the factory again.
+            _inCreationSession = false;
+            _threadStaticInCreationSession = false;
+          }
         }
         return ret;
       }
