@@ -17,6 +17,7 @@ namespace SolraDex.AlyCE.Common.Authentication
         [DataMember]
         public SessionID IdSession { get; set; }
 
+        [DataMember]
         public String TenantCode { get; set; }
 
         [DataMember]
