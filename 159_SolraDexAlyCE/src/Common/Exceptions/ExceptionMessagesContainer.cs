@@ -133,6 +133,7 @@ namespace SolraDex.AlyCE.Common.Exceptions
             StreamingContext context)
             : base(info, context)
         {
+            this.Messages = (MessageList)info.GetValue("Messages", typeof(MessageList));
         }
 
         /// <summary>
