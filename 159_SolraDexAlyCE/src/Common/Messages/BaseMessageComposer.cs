@@ -86,7 +86,7 @@ namespace SolraDex.AlyCE.Common.Messages
             if (idVoceTS != null)
             {
                 String cacheKey = String.Format("{0}_{1}", ci.Name, idVoceTS.Value);
-                if (!Cache.ContainsKey(cacheKey)) Cache.Add(cacheKey, result);
+                ((ConcurrentDictionary<String, IDictionary<Int64, String>>)Cache).TryAdd(cacheKey, result);
             }
 
             return result;
