@@ -18,7 +18,7 @@ namespace SolraDex.AlyCE.Shared.Cache
     {
       get
       {
-        return CacheConfigurationTargets.Entity;
+        return CacheConfigurationTargets.EntityViewModel;
       }
     }
 
