@@ -160,7 +160,8 @@ namespace SolraDex.AlyCE.UI.Common.Binders
                     // The command must be a DelegateCommand, otherwise the cast throws
                     // InvalidCastException.
                     var command = (DelegateCommand)bindableCommand.Command;
-                    command.OnCanExecuteChanged(bindableCommand);
+                    if (command != null)
+                        command.OnCanExecuteChanged(bindableCommand);
                 }
             }
 
