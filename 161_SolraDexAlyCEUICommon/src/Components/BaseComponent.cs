@@ -219,7 +219,9 @@ namespace SolraDex.AlyCE.UI.Common.Components
         protected virtual void TrySetValue(DependencyProperty dp, object value, bool avoidEqualityCheck = false)
         {
             var binding = BindingOperations.GetBinding(this, dp);
-            if ((binding != null) && (binding.Mode == BindingMode.OneWay))
+            var metadata = dp.GetMetadata(this) as FrameworkPropertyMetadata;
+            if ((binding != null) && ((binding.Mode == BindingMode.OneWay) ||
+                ((binding.Mode == BindingMode.Default) && (metadata == null || !metadata.BindsTwoWayByDefault))))
             {
                 if (Logger.IsWarnEnabled()) Logger.Warn("'SetValue' called for DependencyProperty '{0}' with 'BindingMode.OneWay'", dp.Name);
                 return;
