@@ -73,24 +73,29 @@ namespace SolraDex.AlyCE.UI.Common.Components {
                 }
 
                 // Each collected message is sent on its own unless it is the same as the form's
-                // controller message. Then every part of every collected message is copied into
+                // controller message. Otherwise every part of it is copied into
                 // that controller message under a key made unique by a running counter. For
                 // example, two messages that both carry "value" become "value__0" and "value__1".
-                // The merged controller message always goes out last.
+                // The merged controller message goes out last, when at least one was merged.
                 IMessageBroker broker = _form.Host;
                 int i = 0;
+                bool merged = false;
                 var message = _form.Host.CreateController(_form).CreateMessage();
                 foreach (var msg in collected) {
                     if (!Utils.AreSame(message, msg)) {
                         broker.SendMessage(msg);
+                        continue;
                     }
+                    merged = true;
                     var parts = msg.Parts;
                     foreach (var key in parts.Keys) {
                         string newKey = string.Format("{0}__{1}", key, i++);
                         message.AddPart(newKey, parts[key]);
                     }
                 }
-                broker.SendMessage(message);
+                if (merged) {
+                    broker.SendMessage(message);
+                }
             }
         }
 
