@@ -272,9 +272,9 @@ namespace SolraDex.AlyCE.UI.Common.Components.Controls.Grid.Columns
 			{
 				if (_editable != value)
 				{
-					// The test uses the old value, so it throws only when switching editing off
-					// while the grid is not editable; switching it on is not blocked here.
-					if (_editable && Grid != null && !Grid.Editable)
+					// The test uses the new value, so it throws only when switching editing on
+					// while the grid is not editable; switching it off is not blocked here.
+					if (value && Grid != null && !Grid.Editable)
 					{
 						throw new NotImplementedException($"Attivazione edit colonna con griglia NON editabile, colonna FieldName:{FieldName}");
 					}
