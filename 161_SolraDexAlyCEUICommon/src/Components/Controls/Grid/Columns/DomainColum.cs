@@ -16,16 +16,14 @@ namespace SolraDex.AlyCE.UI.Common.Components.Controls.Grid.Columns {
             }
 
             PropertyDescriptor = propertyDescriptor;
-            // Editable is still at its default when the type is chosen here, because it is
-            // assigned below; boolean columns therefore get their type before their real
-            // editability is known.
+            // Editable is assigned before the type is chosen here, so boolean columns
+            // get their type from their real editability.
+            Editable = propertyDescriptor.SetModifier == Modifier.None;
             Utility.SetColumnType(this, propertyDescriptor);
             Title = propertyDescriptor.Descriptions.ShortDescription;
             FieldName = propertyDescriptor.PropertyName;
             // A property order of 0 keeps the column hidden.
             Visible = propertyDescriptor.Order != 0;
-
-            Editable = propertyDescriptor.SetModifier == Modifier.None;
         }
     }
 }
