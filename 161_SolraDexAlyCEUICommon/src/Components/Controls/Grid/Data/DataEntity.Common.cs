@@ -196,8 +196,9 @@ namespace SolraDex.AlyCE.UI.Common.Components.Controls.Grid.Data {
             foreach (var ent in dati) {
                 var row = CreateRow(++id, ent, 0);
                 outList.Add(row);
-                // Subscribes on every call, so each further PrepareData adds another handler to
-                // the same entity.
+                // Any earlier subscription is removed first, so each further PrepareData keeps a
+                // single handler on the same entity.
+                ent.PropertyChanged -= OnPropertyChanged;
                 ent.PropertyChanged += OnPropertyChanged;
             }
 
@@ -230,6 +231,9 @@ namespace SolraDex.AlyCE.UI.Common.Components.Controls.Grid.Data {
 
         private IList<DomainColum> GetColumns() {
             IList<DomainColum> columns = new List<DomainColum>();
+            if (this.EntityDescriptor == null) {
+                return columns;
+            }
             foreach (SolraDex.AlyCE.MetaData.Descriptors.IPropertyDescriptor desc in this.EntityDescriptor.Properties) {
                 var col = new DomainColum(desc);
                 columns.Add(col);
