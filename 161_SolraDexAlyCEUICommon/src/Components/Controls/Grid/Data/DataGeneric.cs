@@ -137,8 +137,8 @@ namespace SolraDex.AlyCE.UI.Common.Components.Controls.Grid.Data
 
             if (_datiAttuali != null)
             {
-                // First throws when the data is empty.
-                var primaRiga = _datiAttuali.First();
+                // FirstOrDefault returns null when the data is empty.
+                var primaRiga = _datiAttuali.FirstOrDefault();
                 if (primaRiga != null)
                 {
                     var riga = (primaRiga as RowGeneric);
