@@ -194,6 +194,9 @@ namespace SolraDex.AlyCE.UI.Common.Components.Controls.Grid.Data
         /// </summary>
         private void SetupInit()
         {
+            // Rows of a cached full load are reused and keep their subscriptions.
+            if (_datiTotali == null)
+                ClearEvents();
             Rowids = new Dictionary<long, IRow>();
             DatiAttuali = new List<RowQuery>();
             PagesRequests.Clear();
@@ -342,6 +345,7 @@ namespace SolraDex.AlyCE.UI.Common.Components.Controls.Grid.Data
             }
             else
             {
+                int sortPriority = 0;
                 foreach (int actualSort in Grid.SortOrdering)
                 {
                     var col = Grid.Columns.GetColumnById(actualSort);
@@ -361,8 +365,9 @@ namespace SolraDex.AlyCE.UI.Common.Components.Controls.Grid.Data
 
                     if (nodeColumn == null)
                         throw new Exception(string.Format("fieldName della colonna in ordinamento non trovato nel queryDescriptor, fieldName:{0}", fieldName));
-                    // The column id from SortOrdering is used as the sort priority.
-                    nodeColumn.SetOrder(orderType, actualSort);
+                    // The position in SortOrdering is used as the sort priority.
+                    nodeColumn.SetOrder(orderType, sortPriority);
+                    sortPriority++;
                 }
             }
         }        
