@@ -341,9 +341,9 @@ namespace SolraDex.AlyCE.UI.Common.Components.Controls.Grid
         {
             var lastRow = BottomRow + 1;
             var lastFindedRow = NumRows;
-            // Example: rows 51-100 visible out of 120 gives 101 < 120, so next is enabled; with
-            // rows 71-119 visible, 120 < 120 is false.
-            return lastRow < lastFindedRow;
+            // Example: rows 51-100 visible out of 120 gives 101 <= 120, so next is enabled; with
+            // rows 71-119 visible, 120 <= 120 is true.
+            return lastRow <= lastFindedRow;
         }
 
         public void GoToLastRows()
@@ -356,10 +356,10 @@ namespace SolraDex.AlyCE.UI.Common.Components.Controls.Grid
 
         public bool CanGoToLastRows()
         {
-            // Example: top 1, page 50, NumRows 120 gives 51 < 120, so last is enabled.
+            // Example: top 1, page 50, NumRows 120 gives 51 <= 120, so last is enabled.
             var lastRow = TopRow + RowsInPage; 
             var lastFindedRow = NumRows;
-            return lastRow < lastFindedRow;
+            return lastRow <= lastFindedRow;
         }
 
         public long TopRowToSend
