@@ -109,7 +109,7 @@ namespace SolraDex.AlyCE.UI.Common.Controllers
             System.Windows.Point location = Component.LayoutInfo.Pos;
             vbc.SetAttribute("Left", Round(location.X));
             vbc.SetAttribute("Top", Round(location.Y));
-            System.Windows.Size size = Component.LayoutInfo.Size;
+            System.Windows.Size size = this.ComplexSize;
             vbc.SetAttribute("Width", Round(size.Width));
             vbc.SetAttribute("Height", Round(size.Height));
             yield return vbc;
