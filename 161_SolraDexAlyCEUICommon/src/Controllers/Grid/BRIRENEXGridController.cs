@@ -1284,12 +1284,15 @@ namespace SolraDex.AlyCE.UI.Common.Controllers.Grid
             }
             else if (keyCode == Key.F3)
             {
-                if (ModifierKeys.Control != (ModifierKeys)Enum.ToObject(typeof(ModifierKeys), shiftCode))
+                // shiftCode is the client's mask (Shift 1, Ctrl 2, Alt 4, as in ToRvbModifier), so
+                // Shift is masked out by its own bit before Ctrl is tested.
+                var shiftMask = ModifierKeys.Shift.ToRvbModifier();
+                if (ModifierKeys.Control.ToRvbModifier() != (shiftCode & ~shiftMask))
                 {
                     // ctrl non premuto avanti :D
                     position++;
                 }
-                else if (ModifierKeys.Shift == (ModifierKeys)Enum.ToObject(typeof(ModifierKeys), shiftCode))
+                else if ((shiftCode & shiftMask) != 0)
                 {
                     // shift PLUS ctrl premuto indietro
                     position--;
