@@ -42,9 +42,9 @@ namespace SolraDex.AlyCE.UI.Common.Descriptors.Base {
 			var menuControl = control as BaseMenuWithSelectedItem;
 			var noBindingValue = binding.NoBindingValue;
 
-			// Only active-item bindings are handled here; everything else, including a null
-			// control, goes to the base.
-			if (binding is ActiveItemPropertyBindingConfigDescriptor && control != null) {
+			// Only active-item bindings are handled here; everything else, including a null or
+			// non-menu control, goes to the base.
+			if (binding is ActiveItemPropertyBindingConfigDescriptor && menuControl != null) {
 				// Riesco a convertire il valore prescelto di default?
 				int init;
 				// The default must parse as Int32; an empty or missing value throws instead of
@@ -53,8 +53,6 @@ namespace SolraDex.AlyCE.UI.Common.Descriptors.Base {
 					throw new ArgumentException(string.Format("Valore 'activeItem' non valido: '{0}'. Occorre specificare un valore Int32 valido.", noBindingValue));
 				}
 
-				// menuControl is the result of an as-cast, so a control that is not a
-				// BaseMenuWithSelectedItem gives null here.
 				menuControl.SelectedItem = init;
 			} else {
 				base.CreateDefaultValue(control, binding);
