@@ -403,7 +403,7 @@ namespace SolraDex.AlyCE.UI.Common.Descriptors.Base
                 // Numerici
                 case "System.Decimal":
                 case "System.Double":
-                case "System.Float":
+                case "System.Single":
                 case "System.Int64":
                 case "System.Int32":
                 case "System.Int16":
