@@ -237,9 +237,12 @@ namespace SolraDex.AlyCE.UI.Common.Forms {
     }
 
     public void ResetLookupFilter() {
+      foreach (SearchNode filter in UserDefinedFilters) {
+        LayProvider.CurrentGridLayout.FiltriAggiuntivi.Remove(filter);
+      }
       UserDefinedFilters.Clear();
       // Assigning through the setter also removes the earlier search filter and pushes the layout.
-      // The user filters are cleared only in the collection here.
+      // The user filters are taken out of the layout above, before the collection is cleared.
       SearchText = String.Empty;
     }
 
