@@ -353,7 +353,8 @@ namespace SolraDex.AlyCE.UI.Common.Forms.MetadataViewerNext
 				{
 // ReSharper disable StringLiteralTypo
 					const string get_valore_decodificato = "CO5A_DESCR";
-					DbCommand cmd = provider.Connection.CreateCommand();
+					using (DbCommand cmd = provider.Connection.CreateCommand())
+					{
 					// The column name is a constant built into the SQL text and the type id goes
 					// in as the @IdTipo parameter; the reader looks the column up by that same
 					// constant, so both uses must change together.
@@ -363,7 +364,8 @@ namespace SolraDex.AlyCE.UI.Common.Forms.MetadataViewerNext
 					prm.Value = EntitySelected.ExtendedAttributesType.Value;
 					cmd.Parameters.Add(prm);
 
-					IDataReader reader = cmd.ExecuteReader();
+					using (IDataReader reader = cmd.ExecuteReader())
+					{
 					// Only the first row matters: the loop returns on its first pass, and a DB
 					// null or zero rows both give null.
 					while (reader.Read())
@@ -374,8 +376,10 @@ namespace SolraDex.AlyCE.UI.Common.Forms.MetadataViewerNext
 						}
 						return reader.GetString(reader.GetOrdinal(get_valore_decodificato));
 					}
+					}
 
 					return null;
+					}
 				}
 			}
 		}
