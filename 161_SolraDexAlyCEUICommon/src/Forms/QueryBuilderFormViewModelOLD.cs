@@ -261,6 +261,10 @@ namespace SolraDex.AlyCE.UI.Common.Forms
             {
                 var item = SelectedItem;
 
+                if (VisibleSelectedItems.Contains(item))
+                {
+                    VisibleSelectedItems.Remove(item);
+                }
                 SelectedItems.Remove(item);
                 SelectedItem = null;
             }
