@@ -98,7 +98,11 @@ namespace SolraDex.AlyCE.UI.Common.Helpers
             }
 
             //find start of the value, skipping the separator after the property name
-            var start = serializedKey.IndexOf(keyPropertyName, StringComparison.InvariantCulture);
+            var start = ("," + serializedKey).IndexOf("," + keyPropertyName + "=", StringComparison.InvariantCulture);
+            if (start == -1)
+            {
+                throw new ArgumentException("keyPropertyName not found in serializedKey", "keyPropertyName");
+            }
             // The + 1 assumes the separator between the name and the value is exactly one
             // character.
             start += keyPropertyName.Length + 1;
@@ -499,18 +503,17 @@ namespace SolraDex.AlyCE.UI.Common.Helpers
 
             var relations = parentDescriptor.InternalRelations.Concat(parentDescriptor.ExternalRelations);
 
-            // Entity is only replaced when a relation matches. The unmapped-property fallback runs
-            // only while Entity is still null.
+            // Entity is replaced when a relation matches and cleared otherwise. The unmapped-property
+            // fallback runs only while Entity is still null.
             for (int i = 0; i < split.Length - 1; i++)
             {
                 string currentRelation = split[i];
 
                 eppInfo.Relation = relations.FirstOrDefault(r => string.Equals(currentRelation, r.PrincipalNavigationPropertyName));
 
-                if (eppInfo.Relation != null)
-                {
-                    eppInfo.Entity = provider.FindDescriptorsFromEntityName(eppInfo.Relation.DependentEntityDescriptor.EntityName);
-                }
+                eppInfo.Entity = eppInfo.Relation != null
+                    ? provider.FindDescriptorsFromEntityName(eppInfo.Relation.DependentEntityDescriptor.EntityName)
+                    : null;
 
                 if (eppInfo.Entity == null)
                 {
@@ -817,7 +820,7 @@ AND FormName = @formName;";
             }
 
             // The current UI culture sets how numbers and dates in the stored text are parsed.
-            return Convert.ChangeType(defaultValue, type, CultureInfo.CurrentUICulture);
+            return Convert.ChangeType(defaultValue, Nullable.GetUnderlyingType(type) ?? type, CultureInfo.CurrentUICulture);
         }
     }
 }
