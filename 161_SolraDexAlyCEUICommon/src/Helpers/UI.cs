@@ -297,8 +297,8 @@ namespace SolraDex.AlyCE.UI.Common.Helpers
 			}
 
 			var values = Utils.FromJSON<string[]>(response.RetVal);
-			// Unlike the view-model overload, Single also throws on an empty array.
-			data = values.Single();
+			// As in the view-model overload, SingleOrDefault throws only on more than one element.
+			data = values.SingleOrDefault();
 			if (!string.IsNullOrEmpty(data))
 				// exiting with 'success'
 				return true;
