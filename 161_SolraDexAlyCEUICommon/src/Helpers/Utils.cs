@@ -93,8 +93,9 @@ namespace SolraDex.AlyCE.UI.Common.Helpers
 				using (XmlWriter xmlWriter = new XmlTextWriter(writer))
 				{
 					serializer.WriteObject(xmlWriter, obj);
-					// The string is read before the writers are disposed, so anything still
-					// buffered in the XML writer may be missing.
+					// The XML writer is flushed before the string is read, so nothing
+					// buffered in it is missing.
+					xmlWriter.Flush();
 					return str.ToString();
 				}
 			}
