@@ -114,11 +114,11 @@ namespace SolraDex.AlyCE.UI.Common.Layouts
 				// calcoliamo il posizionamento a seconda se dobbiamo posizionare dalla fine o dall'inizio
 				if (invert)
 				{
-					linfo.Pos = new System.Windows.Point(margin.Left, top - margin.Top - h);
+					linfo.Pos = new System.Windows.Point(margin.Left, top - h + margin.Top);
 
 					// For example, with height 600, Dim 100 and top margin 10, the first child
-					// goes at y = 490, and the next one ends at 490.
-					top = top - margin.Top - h;
+					// goes at y = 510, and the next one ends at 500.
+					top = top - h;
 				}
 				else
 				{
@@ -162,11 +162,11 @@ namespace SolraDex.AlyCE.UI.Common.Layouts
 				// calcoliamo il posizionamento a seconda se dobbiamo posizionare dalla fine o dall'inizio
 				if (invert)
 				{
-					linfo.Pos = new System.Windows.Point(left - margin.Left - w, margin.Top);
+					linfo.Pos = new System.Windows.Point(left - w + margin.Left, margin.Top);
 
 					// For example, with width 800, Dim 150 and left margin 5, the first child goes
-					// at x = 645, and the next one ends there.
-					left = left - margin.Left - w;
+					// at x = 655, and the next one ends at 650.
+					left = left - w;
 				}
 				else
 				{
