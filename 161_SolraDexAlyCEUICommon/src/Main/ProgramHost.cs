@@ -278,9 +278,10 @@ namespace SolraDex.AlyCE.UI.Common.Main
 					{
 						try
 						{
-							// InternalCreateSession logs and swallows its own errors, so this
-							// catch only sees failures in reading the part. InitProtocol runs only
-							// when this call returns without throwing.
+							// InternalCreateSession logs its own errors and passes on those up to
+							// the creation of the session, so this catch also sees invalid session
+							// data and a failed creation. InitProtocol runs only when this call
+							// returns without throwing.
 							ProcessSessionData(msg);
 						}
 						catch (Exception ex)
@@ -554,10 +555,12 @@ namespace SolraDex.AlyCE.UI.Common.Main
 
 		private void InternalCreateSession(string json)
 		{
-			// Errors thrown below are all caught and logged at the end of this method, so invalid
-			// session data leaves the caller running.
+			// Errors thrown below are logged at the end of this method. Those up to the creation of
+			// the session are passed on to the caller; a failure of the COM wrapper after it leaves
+			// the new session in place.
 			if (string.IsNullOrEmpty(json)) throw new ArgumentNullException("json");
 
+			bool sessionCreated = false;
 			try
 			{
 				Stopwatch watch = Stopwatch.StartNew();
@@ -620,6 +623,7 @@ namespace SolraDex.AlyCE.UI.Common.Main
 				//creation
 				_sessionService.DestroyCurrentSession();
 				_sessionService.CreateCurrentSession(userAccount, userConfig);
+				sessionCreated = true;
 
 				// A wrapper is already set when session data arrives a second time. The old one is
 				// released before its field is overwritten.
@@ -641,6 +645,7 @@ namespace SolraDex.AlyCE.UI.Common.Main
 			{
 				Logger.Error("InternalCreateSession error");
 				Logger.Error(ex);
+				if (!sessionCreated) throw;
 			}
 		}
 
