@@ -217,8 +217,8 @@ namespace SolraDex.AlyCE.UI.Common.Programs
         public bool IsInstanceWaitingForProposals(Guid instanceId)
         {
             WorkflowApplication instance = this.LoadInstance(instanceId);
-            // Throws NullReferenceException for an unknown id, because LoadInstance returns null.
-            return instance.GetBookmarks().Count > 0;
+            // An unknown id yields false, because LoadInstance returns null.
+            return instance != null && instance.GetBookmarks().Count > 0;
         }
 
         public WorkflowApplication LoadInstance(Guid instanceId)
