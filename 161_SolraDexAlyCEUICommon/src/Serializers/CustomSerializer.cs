@@ -242,13 +242,13 @@ namespace SolraDex.AlyCE.UI.Common.Serializers
                         break;
 
                     case "creationdate":
-                        // Parsed with the current culture, so the sender's date format must match
+                        // String values are parsed with the current culture, so the sender's date format must match
                         // the receiver's culture settings.
-                        result.CreationDate = DateTime.Parse(property.Value.ToString());
+                        result.CreationDate = property.Value.Type == JTokenType.Date ? (DateTime)property.Value : DateTime.Parse(property.Value.ToString());
                         break;
 
                     case "completiondate":
-                        result.CompletionDate = DateTime.Parse(property.Value.ToString());
+                        result.CompletionDate = property.Value.Type == JTokenType.Date ? (DateTime)property.Value : DateTime.Parse(property.Value.ToString());
                         break;
 
                     case "title":
