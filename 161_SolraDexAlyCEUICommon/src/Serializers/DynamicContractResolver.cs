@@ -53,9 +53,8 @@ namespace SolraDex.AlyCE.UI.Common.Serializers
                 return this._enumConverter;
             }
 
-            // Inverted test: matches ProteoMessage and its base types, such as object, not
-            // subclasses of ProteoMessage.
-            if (objectType.IsAssignableFrom(this._proteoMessageType))
+            // Matches ProteoMessage and its subclasses, not its base types such as object.
+            if (this._proteoMessageType.IsAssignableFrom(objectType))
             {
                 return this._customConverter;
             }
