@@ -260,6 +260,7 @@ namespace SolraDex.AlyCE.UI.Common.ViewModels
                 {
                     // The last segment counts as a property validation if it names either a
                     // property or a relation of the entity reached.
+                    if (validationPath.Contains('|')) { validationPath = validationPath.Substring(0, validationPath.LastIndexOf('|')); }
                     isPropertyValidation = entity.FindPropertyDescriptor(validationPath) != null;
 
                     // cerco anche tra le relazioni: in alcuni casi mi viene richiesto di validare anche le relazioni
@@ -374,7 +375,7 @@ namespace SolraDex.AlyCE.UI.Common.ViewModels
                 // through the bag are handled right after the call instead.
                 action();
 
-                if (bag.ContainsWarningsTreatAsError)
+                if (bag.ContainsWarningsTreatAsError && !bag.ContainsErrors)
                 {
                     // The whole batch of treat-as-error warnings is taken here, but only the first
                     // is shown. If the user confirms, all of them are marked to be bypassed before
@@ -397,11 +398,26 @@ namespace SolraDex.AlyCE.UI.Common.ViewModels
                                 if (Logger.IsInfoEnabled()) { Logger.Info("Riesecuzione operazione su richiesta dell'utente"); }
 
                                 bag.AddWarningsToByPass(warns.OfType<Warning>());
-                                // The rerun happens inside the message box callback. It does not
-                                // clear the bag first and does not check the bag again afterwards,
-                                // so errors or new warnings from the second run are left in the
-                                // bag and are not shown here.
-                                action();
+                                // The rerun happens inside the message box callback. Errors and
+                                // exceptions from the second run are reported here.
+                                try
+                                {
+                                    action();
+                                }
+                                catch (Exception ex)
+                                {
+                                    if (Logger.IsErrorEnabled()) { Logger.Error(ex); }
+                                    MessageBox(ex);
+                                    return;
+                                }
+
+                                if (bag.ContainsErrors)
+                                {
+                                    var err = bag.TakeErrors().First();
+                                    if (Logger.IsErrorEnabled()) { Logger.Error("Operazione fallita: {0}", err); }
+                                    MessageBox((long)MessageCodesUI.Error, err, TMSMessageBox.Style.Critical, e => { });
+                                    return;
+                                }
 
                                 if (Logger.IsDebugEnabled()) { Logger.Debug("Riesecuzione completata"); }
                             }
@@ -411,9 +427,8 @@ namespace SolraDex.AlyCE.UI.Common.ViewModels
                             }
                         });
 
-                    // While the question is pending, the method returns without looking at errors.
-                    // Errors produced together with the warnings in the first run are therefore
-                    // never reported by this path.
+                    // The question is asked only when the first run produced no errors; errors
+                    // are reported by the path below.
                     return;
                 }
 
