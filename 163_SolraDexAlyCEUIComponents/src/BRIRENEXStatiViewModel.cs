@@ -598,7 +598,7 @@ namespace SolraDex.AlyCE.UI.Components
 
                 // An invalid or null date is replaced by today's short date before it is stored,
                 // so the edit is never left empty.
-                if (!IsValidDate(value.Value))
+                if (value != null && !IsValidDate(value.Value))
                     value.Value = DateTime.Today.ToShortDateString();
 
                 _cellEdited = value;
