@@ -56,8 +56,8 @@ namespace SolraDex.AlyCE.UI.Components
 
             MultiTextPart part = Parts[index];
             // PreviousValue keeps the value before the last real change; a re-entry differing only
-            // in case leaves it as is. A null value throws here.
-            if (part.PreviousValue == null || !value.Equals(part.Value, StringComparison.InvariantCultureIgnoreCase))
+            // in case leaves it as is.
+            if (part.PreviousValue == null || !string.Equals(value, part.Value, StringComparison.InvariantCultureIgnoreCase))
                 part.PreviousValue = part.Value;
             part.Value = value ?? string.Empty;
 
@@ -100,7 +100,7 @@ namespace SolraDex.AlyCE.UI.Components
             // change.
             bool oldValid = Valid;
 
-            base.TrySetValue(dp, value);
+            base.TrySetValue(dp, value, avoidEqualityCheck);
 
             bool newValid = Valid;
 
