@@ -82,10 +82,20 @@ namespace SolraDex.AlyCE.UI.Components
                 }
 
                 var rootPath = this.GetRootPathFromVisibility(pathVisibility.Value, splittedValuesSelectedPath[1]);
+                if (string.IsNullOrEmpty(rootPath))
+                {
+                    if (Logger.IsWarnEnabled())
+                    {
+                        Logger.Warn("Cannot find rootPath from RangeValue code {0}", selectedPath.Code);
+                    }
+
+                    return null;
+                }
+
                 var stringValue = (string)value;
-                // Contains is a substring test, so the root can match anywhere in the value and
-                // not only at its start.
-                if (!stringValue.Contains(rootPath))
+                // The root must be a prefix of the value that ends at a folder boundary.
+                if (!stringValue.StartsWith(rootPath, StringComparison.Ordinal)
+                    || (stringValue.Length > rootPath.Length && !rootPath.EndsWith("\\", StringComparison.Ordinal) && stringValue[rootPath.Length] != '\\'))
                 {
                     if (Logger.IsWarnEnabled())
                     {
@@ -96,9 +106,9 @@ namespace SolraDex.AlyCE.UI.Components
                     return value;
                 }
 
-                // Replace removes every copy of the root, not only the first one. For root
-                // "C:\Data" and value "C:\Data\a.txt" the result is "\a.txt".
-                stringValue = stringValue.Replace(rootPath, string.Empty);
+                // Only the leading root is removed. For root "C:\Data" and value "C:\Data\a.txt"
+                // the result is "\a.txt".
+                stringValue = stringValue.Substring(rootPath.Length);
 
                 // Drops the single leading separator left by the removal, so "\a.txt" becomes
                 // "a.txt".
@@ -220,6 +230,14 @@ namespace SolraDex.AlyCE.UI.Components
                     }
 
                     return null;
+                }
+
+                // A full path, such as a stored value outside the root shown in full, is kept as
+                // it is.
+                var editedPath = (string)value;
+                if (editedPath.IndexOf(':') >= 0 || editedPath.StartsWith("\\\\", StringComparison.Ordinal))
+                {
+                    return value;
                 }
 
                 // Adds a separator only when the root does not already end with one. "C:\Data\"
