@@ -159,11 +159,11 @@ namespace SolraDex.AlyCE.UI.Components
                 layoutToSaveText
             );
 
-            // Footer docked to the bottom, 120 high; the close button at y 125 with height 25 ends
-            // at 150, below that height.
+            // Footer docked to the bottom, 155 high; the close button at y 125 with height 25 ends
+            // at 150, within that height.
             var footerPanel = new TMSFrame(false)
             {
-                LayoutInfo = new DockLayoutInfo(DockStyle.Bottom, 120),
+                LayoutInfo = new DockLayoutInfo(DockStyle.Bottom, 155),
                 LayoutManager = new AbsoluteLayoutManager()
             };
 
