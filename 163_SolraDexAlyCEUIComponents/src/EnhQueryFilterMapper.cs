@@ -293,13 +293,13 @@ namespace SolraDex.AlyCE.UI.Components
 
                 between.AddSearch(searchElementU);
 
-                // If either bound is missing, betweenGroup stays out of doneGroup, so a null
-                // element added to it below is lost and the result is an empty group.
+                // If either bound is missing, betweenGroup stays out of doneGroup, so the null
+                // element below is added to doneGroup directly.
                 betweenGroup.Add(between);
                 doneGroup.Add(betweenGroup);
             }
 
-            MapNullHandling(item, betweenGroup);
+            MapNullHandling(item, doneGroup.Count > 0 ? betweenGroup : doneGroup);
 
             return doneGroup;
         }
