@@ -193,7 +193,7 @@ namespace SolraDex.AlyCE.UI.Components
         protected bool Equals(EnhQueryProvider other)
         {
             if (!string.Equals(Identifier, other.Identifier)) return false;
-            if (QueryNodes.Equals(other.QueryNodes)) return false;
+            if (QueryNodes.Equals(other.QueryNodes)) return true;
 
             if (!QueryNodes.SequenceEqual(other.QueryNodes)) return false;
 
