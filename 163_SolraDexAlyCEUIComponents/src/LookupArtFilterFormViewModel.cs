@@ -856,17 +856,17 @@ namespace SolraDex.AlyCE.UI.Components {
                 }
             }
 
-            // Every comparer starts at SmallerThan, stored as its integer text, the same format
+            // Every comparer starts at Like, stored as its integer text, the same format
             // the combobox items use.
-            SelectedComparer01 = Convert.ToString((int)SearchComparer.SmallerThan, CultureInfo.InvariantCulture);
-            SelectedComparer10 = Convert.ToString((int)SearchComparer.SmallerThan, CultureInfo.InvariantCulture);
-            SelectedComparer11 = Convert.ToString((int)SearchComparer.SmallerThan, CultureInfo.InvariantCulture);
-            SelectedComparer20 = Convert.ToString((int)SearchComparer.SmallerThan, CultureInfo.InvariantCulture);
-            SelectedComparer21 = Convert.ToString((int)SearchComparer.SmallerThan, CultureInfo.InvariantCulture);
-            SelectedComparer22 = Convert.ToString((int)SearchComparer.SmallerThan, CultureInfo.InvariantCulture);
-            SelectedComparer23 = Convert.ToString((int)SearchComparer.SmallerThan, CultureInfo.InvariantCulture);
-            SelectedComparer24 = Convert.ToString((int)SearchComparer.SmallerThan, CultureInfo.InvariantCulture);
-            SelectedComparer30 = Convert.ToString((int)SearchComparer.SmallerThan, CultureInfo.InvariantCulture);
+            SelectedComparer01 = Convert.ToString((int)SearchComparer.Like, CultureInfo.InvariantCulture);
+            SelectedComparer10 = Convert.ToString((int)SearchComparer.Like, CultureInfo.InvariantCulture);
+            SelectedComparer11 = Convert.ToString((int)SearchComparer.Like, CultureInfo.InvariantCulture);
+            SelectedComparer20 = Convert.ToString((int)SearchComparer.Like, CultureInfo.InvariantCulture);
+            SelectedComparer21 = Convert.ToString((int)SearchComparer.Like, CultureInfo.InvariantCulture);
+            SelectedComparer22 = Convert.ToString((int)SearchComparer.Like, CultureInfo.InvariantCulture);
+            SelectedComparer23 = Convert.ToString((int)SearchComparer.Like, CultureInfo.InvariantCulture);
+            SelectedComparer24 = Convert.ToString((int)SearchComparer.Like, CultureInfo.InvariantCulture);
+            SelectedComparer30 = Convert.ToString((int)SearchComparer.Like, CultureInfo.InvariantCulture);
         }
 
         /// <summary>
