@@ -62,6 +62,7 @@ namespace SolraDex.AlyCE.UI.Components
 			// Guards against activating twice.
 			if (IsActive) return;
 			base.Activate();
+			InternalInit();
 		}
 
 		/// <summary>
