@@ -80,6 +80,7 @@ namespace SolraDex.AlyCE.UI.Components {
                 throw new ArgumentNullException("args");
             }
 
+            IsDisplayedIdKnos = true;
             SetDmsValue(args.Pubblicazione, true);
             NotifyPropertiesChanged();
         }
