@@ -612,7 +612,7 @@ dscrLanguageField);
                     // Selected rows are assumed to be RowQuery; another IRow type throws
                     // InvalidCastException.
                     var rowSelect = (RowQuery)value;
-                    DescrizioneAttributoSelezionato = rowSelect.GetValueByField("CO5B_DESCR").ToString();
+                    DescrizioneAttributoSelezionato = rowSelect.GetValueByField(_isItalianCulture ? "CO5B_DESCR" : "CO5C_DESCR").ToString();
                 }
             }
         }
