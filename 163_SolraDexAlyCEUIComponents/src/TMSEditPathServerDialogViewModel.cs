@@ -90,7 +90,8 @@ namespace SolraDex.AlyCE.UI.Components
                 // Trailing backslash case: strips it, then cuts at the previous backslash, so
                 // "C:\a\b\" gives "C:\a" and a drive root "C:\" gives null, back to the drive
                 // list.
-                return removedLastSlashValue.Substring(0, removedLastSlashValue.LastIndexOf("\\"));
+                int indexPrevSlash = removedLastSlashValue.LastIndexOf("\\");
+                return removedLastSlashValue.Substring(0, number == 2 ? indexPrevSlash + 1 : indexPrevSlash);
             }
 
             // A path with one non-trailing backslash, e.g. "C:\a", keeps its backslash and goes to
@@ -839,10 +840,13 @@ namespace SolraDex.AlyCE.UI.Components
 
             return filters.Split(';').Any(x =>
             {
-                // A pattern matches when the text after its '*' equals the extension exactly,
-                // case-sensitive: "*.csv" accepts ".csv" but not ".CSV".
+                // A pattern matches when the text after its '*' is ".*" or equals the extension
+                // exactly, case-sensitive: "*.csv" accepts ".csv" but not ".CSV".
                 if (x.Contains('*'))
-                    return string.Equals(x.Substring(x.IndexOf('*') + 1), extension);
+                {
+                    string patternExtension = x.Substring(x.IndexOf('*') + 1).Trim();
+                    return patternExtension == ".*" || string.Equals(patternExtension, extension);
+                }
 
                 return false;
             });
