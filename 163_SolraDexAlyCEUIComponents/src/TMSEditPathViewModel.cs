@@ -436,9 +436,10 @@ namespace SolraDex.AlyCE.UI.Components
         /// </summary>
         private void HandleFolderFilePath(string fileFolderPath, string comboPath)
         {
-            if (!string.IsNullOrEmpty(comboPath) && fileFolderPath.Contains(comboPath))
+            if (!string.IsNullOrEmpty(comboPath) && fileFolderPath.StartsWith(comboPath, StringComparison.Ordinal)
+                && (fileFolderPath.Length == comboPath.Length || comboPath.EndsWith("\\") || fileFolderPath[comboPath.Length] == '\\'))
             {
-                fileFolderPath = fileFolderPath.Replace(comboPath, string.Empty);
+                fileFolderPath = fileFolderPath.Substring(comboPath.Length);
                 if (!string.IsNullOrEmpty(fileFolderPath) && fileFolderPath.IndexOf('\\') == 0)
                 {
                     fileFolderPath = fileFolderPath.Substring(1);
@@ -541,9 +542,9 @@ namespace SolraDex.AlyCE.UI.Components
                 {
                     return Path;
                 }
-                // Assumes a file Path holds a '\'; with none, LastIndexOf returns -1 and Substring
-                // throws.
-                return Path.Substring(0, Path.LastIndexOf('\\'));
+                // A file Path with no '\' has no parent folder part, so an empty directory is given.
+                int separatorIndex = Path.LastIndexOf('\\');
+                return separatorIndex < 0 ? string.Empty : Path.Substring(0, separatorIndex);
             }
 
             if (Path.IndexOf(':') >= 0)
