@@ -175,9 +175,9 @@ namespace SolraDex.AlyCE.UI.Components
 				}
 				InternalInit();
 			}
-			// The event is hooked on the provider passed in, not on QueryProvider. When a stored
-			// layout was chosen, these are different objects.
-			var gvreQp = queryProvider as ICanHandleGetRuntimeValueRequest;
+			// The event is hooked on the active QueryProvider. When a stored layout was chosen,
+			// that is not the provider passed in.
+			var gvreQp = QueryProvider as ICanHandleGetRuntimeValueRequest;
 			if (gvreQp != null)
 			{
 				gvreQp.GetRuntimeValueRequest += OnGetRuntimeValueRequest;
@@ -796,7 +796,7 @@ namespace SolraDex.AlyCE.UI.Components
 			// Retrieve IEnhQueryProvider from serialized json and start with initialization
 			IEnhQueryProvider enhQueryProvider = Utils.FromJSON<EnhQueryProvider>(settingsLayout.SerializedData);
 			// The old provider's handler is detached here because ResetAll does not detach it.
-			// Note that InternalInit does not re-attach the handler for the new provider.
+			// InternalInit does not attach the handler to the new provider, so that is done below.
 			var oldgvreQp = QueryProvider as ICanHandleGetRuntimeValueRequest;
 			if (oldgvreQp != null)
 			{
@@ -807,6 +807,11 @@ namespace SolraDex.AlyCE.UI.Components
 			{
 				QueryProvider = enhQueryProvider;
 				InternalInit();
+			}
+			var newgvreQp = QueryProvider as ICanHandleGetRuntimeValueRequest;
+			if (newgvreQp != null)
+			{
+				newgvreQp.GetRuntimeValueRequest += OnGetRuntimeValueRequest;
 			}
 		}
 
