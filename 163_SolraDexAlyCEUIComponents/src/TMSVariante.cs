@@ -401,8 +401,8 @@ namespace SolraDex.AlyCE.UI.Components
             {
                 case Identifiers.CurrentCodVar:
                     // The four "Current" identifiers index Parts with the last focused index. Its
-                    // starting value is 1, so a control with fewer than two parts throws here
-                    // until a part has taken focus.
+                    // starting value is 0, so the first part is used until a part has taken
+                    // focus.
                     MultiTextVariante currentCodicePart = (MultiTextVariante)Parts[_lastFocusedIndex];
                     args.Result = currentCodicePart.CodiceVariante;
                     break;
@@ -808,7 +808,7 @@ namespace SolraDex.AlyCE.UI.Components
         /// <summary>
         /// Memorizza l'ultimo indice utilizzato
         /// </summary>        
-        private int _lastFocusedIndex = 1;
+        private int _lastFocusedIndex = 0;
 
         TipoVariante _tipoVariante;
         IArticoloServiceContract _articoloService;
