@@ -92,7 +92,7 @@ namespace SolraDex.AlyCE.UI.Components
         /// </summary>
         public override object ConvertBack(object value, Type targetType, object parameter, CultureInfo culture)
         {
-            var val = System.Convert.ToString(value, culture);
+            var val = value == null ? null : System.Convert.ToString(value, culture);
             var key = CreateKey(val, culture);
             var returnedEntity = Decode(key);
             return returnedEntity;
