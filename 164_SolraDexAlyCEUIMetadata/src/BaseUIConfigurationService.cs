@@ -205,9 +205,9 @@ namespace SolraDex.AlyCE.UI.Metadata
 				var ctrl = pair.Key;
 				foreach (var link in pair.Value)
 				{
-					// GetComponent throws for a key that was never registered; a null result only
-					// means the host did not return the registered id.
-					var dest = GetComponent(link.To);
+					// GetComponent throws for a key that was never registered, so such a key yields
+					// null here, as does a registered id the host did not return.
+					var dest = HasComponent(link.To) ? GetComponent(link.To) : null;
 					if (dest == null)
 					{
 						var msg = string.Format("Cannot find the control with ID {0} inside form! The link for {1} is not finalized.", link.To, ctrl.Id);
