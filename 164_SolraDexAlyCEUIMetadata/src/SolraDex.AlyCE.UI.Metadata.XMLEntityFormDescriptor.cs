@@ -98,9 +98,9 @@ namespace SolraDex.AlyCE.UI.Metadata
 
             IPropertyDescriptor propertyDescriptor = Common.Helpers.Metadata.GetDescriptor(EntityDescriptor, eppAttribute.Value);
 
-            // The type attribute is read without a null check, so a property descriptor that fails
-            // to resolve on an element with no type attribute throws here.
-            if (propertyDescriptor == null && xElement.Attribute("type").Value.Equals("TMSButton"))
+            // An element with no type attribute is treated as not being a TMSButton, so a property
+            // descriptor that fails to resolve on it is not logged.
+            if (propertyDescriptor == null && "TMSButton".Equals((string)xElement.Attribute("type")))
             {
                 var message = String.Format("Descrittore non trovato per il widget: {0}", xElement.Attribute("id"));
                 ControlDescriptor.Logger.Debug(message);
