@@ -6,6 +6,7 @@ namespace SolraDex.AlyCE.UI.Shared.Exceptions
     /// <summary>
     /// Faults collected on a ProteoMessage are of this type.
     /// </summary>
+    [Serializable]
     public class ProteoException : Exception
     {
         public ProteoException()
