@@ -59,8 +59,8 @@ namespace SolraDex.EasyCRM.EasyLink.Implementors.Proxies
         /// <returns>Ids of filtered business objects.</returns>
         public async Task<Int64[]> FindIdsByPhone(string phone, int skip = ((int)0), int top = ((int)100))
         {
-            // Phone values go into the filter as given, with only single quotes doubled.
-            return await HttpUtils.ExecuteRequest<Int64[]>(GetServiceUri(Controller, null, "SearchIds", null, $"$filter=phones eq '{phone?.Replace("'", "''")}'&$orderby=id desc&$top={top}&$skip={skip}"), HttpMethod.Get, ApplicationName, Options, GetAuthTokenContainer());
+            // Phone values have single quotes doubled and are then escaped for the query string.
+            return await HttpUtils.ExecuteRequest<Int64[]>(GetServiceUri(Controller, null, "SearchIds", null, $"$filter=phones eq '{EscapeODataLiteral(phone)}'&$orderby=id desc&$top={top}&$skip={skip}"), HttpMethod.Get, ApplicationName, Options, GetAuthTokenContainer());
         }
 
         /// <summary>
