@@ -320,7 +320,8 @@ namespace SolraDex.AlyCE.InstallationUtilities
                 // sc.exe expects "option= value", with the space after the equals sign; every
                 // value is single-quoted for PowerShell.
                 string cmd = string.Format("sc.exe \\\\. create '{0}' binPath= '", EscapeForPowershell(name));
-                cmd += string.Format("{0}' DisplayName= '{1}' start= '{2}'", EscapeForPowershell(fullpath), EscapeForPowershell(parameters.ServiceDisplayName), EscapeForPowershell(parameters.ServiceStartMode));
+                // The image path carries escaped double quotes so that it is stored quoted.
+                cmd += string.Format("\\\\\\\"{0}\\\\\\\"' DisplayName= '{1}' start= '{2}'", EscapeForPowershell(fullpath), EscapeForPowershell(parameters.ServiceDisplayName), EscapeForPowershell(parameters.ServiceStartMode));
                 cmd += string.Format(" obj= '{0}'", EscapeForPowershell(parameters.ServiceAccount));
                 // The password switch is added only when one was given, so built-in accounts such
                 // as LocalSystem need none.
