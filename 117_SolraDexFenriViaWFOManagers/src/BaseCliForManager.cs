@@ -270,25 +270,25 @@ namespace SolraDex.FenriVia.WFO.Managers
                     SetStato(entity, actionParams);
                     break;
                 case ServicePublishDMS:
-                    // PublishDMS returns null when the entity has no Guid, and the Value call
-                    // below then throws.
+                    // PublishDMS returns null when the entity has no Guid; that case is saved as
+                    // a failure with an empty identifier.
                     var jsonResult = PublishDMS(entity);
-                    var idknos = jsonResult.Value<string>("IDKNOS");
+                    var idknos = jsonResult != null ? jsonResult.Value<string>("IDKNOS") : null;
                     var errorMsg = string.Empty;
                     // Both an empty identifier and "-1" count as failure, and only then is the ERR
                     // text copied into the response.
                     if (string.IsNullOrEmpty(idknos) || idknos.Equals("-1"))
                     {
-                        errorMsg = jsonResult.Value<string>("ERR");
+                        errorMsg = jsonResult != null ? jsonResult.Value<string>("ERR") : string.Empty;
                     }
                     
-                    // The response JSON is built by string formatting, so the identifier and error
-                    // text go in unescaped, while the entity XML is HTML encoded inside a CDATA
-                    // marker.
+                    // The response JSON is built by string formatting: the identifier and error
+                    // text are escaped as JSON string content, while the entity XML is HTML encoded
+                    // inside a CDATA marker.
                     this.SaveResponse(
                         entity: entity,
                         actionName: azione,
-                        serializedData: string.Format("{{\"servicename\":\"{0}\", \"idknos\": \"{1}\", \"xmlEntita\":\"<![CDATA[{2}]]>\", \"errorMessage\": \"{3}\"}}", ServicePublishDMS, idknos, HttpUtility.HtmlEncode(entity.ToStringWithDeclaration()), errorMsg));
+                        serializedData: string.Format("{{\"servicename\":\"{0}\", \"idknos\": \"{1}\", \"xmlEntita\":\"<![CDATA[{2}]]>\", \"errorMessage\": \"{3}\"}}", ServicePublishDMS, HttpUtility.JavaScriptStringEncode(idknos), HttpUtility.HtmlEncode(entity.ToStringWithDeclaration()), HttpUtility.JavaScriptStringEncode(errorMsg)));
                     break;
                 // Unknown actions are logged and ignored rather than rejected.
                 default:
