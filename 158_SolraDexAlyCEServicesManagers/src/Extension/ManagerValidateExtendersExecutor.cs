@@ -21,8 +21,8 @@ namespace SolraDex.AlyCE.Services.Managers.Extension {
                 return result;
             }
             var retVal = new List<ValidationResult>();
-            // An extender that throws is logged and skipped, so its results are lost while the
-            // others still contribute. A null return counts as no results.
+            // An extender that throws is logged and reported as a validation error, so the
+            // validation cannot pass. A null return counts as no results.
             foreach (var executor in executors) {
                 try {
                     var validate = executor.Validate(validationContext);
@@ -30,6 +30,7 @@ namespace SolraDex.AlyCE.Services.Managers.Extension {
                     retVal.AddRange(validate != null ? validate : result);
                 }
                 catch(Exception ex) {
+                    retVal.Add(new ValidationResult("ManagerValidateExtenderExecutor.Validate error"));
                     var logger = FrameworkServices.FwLogger;
                     if(logger.IsErrorEnabled()){
                         logger.Error("ManagerValidateExtenderExecutor.Validate error", ex);
