@@ -1,6 +1,9 @@
 using System;
+using System.Collections.Generic;
+using System.ComponentModel.DataAnnotations;
 using System.Linq;
 using SolraDex.AlyCE.Biz;
+using SolraDex.AlyCE.Biz.Extension;
 using SolraDex.AlyCE.Common.Exceptions;
 using SolraDex.AlyCE.DomainModel;
 using SolraDex.Alyante.Test;
@@ -70,6 +73,33 @@ namespace Domain.Tests
 
             Assert.False(biz.Publish(nuovo));
             Assert.Empty(FakeDatabase.CommandsOn("INSERT"));
+        }
+
+        [Fact]
+        public void BaseBiz_AValidateExtensionThatFails_StopsThePublish()
+        {
+            var biz = new BizFactory().CreateBiz<IOrdineBiz>();
+            // A validate extension registered for the biz, whose own run fails.
+            var known = Guid.NewGuid();
+            FakeDatabase.Answer("FW_ExtensionDetails",
+                new object[] { "Id:Guid", "ExtendedInterfaceFullName", "TargetType", "AssemblyName", "FullClassName", "ExtensibleKnownInterfaceId:Guid",
+                    "Priority:Int16", "IsRemoved:Boolean", "KnownId:Guid", "ObjectTypeId:Int32", "InterfaceFullName", "TargetGroupCode" },
+                new object[] { Guid.NewGuid(), typeof(IBizValidateExtender<Ordine>).ToString(), biz.GetType().ToString(), typeof(FailingOrdineValidator).Assembly.GetName().Name,
+                    typeof(FailingOrdineValidator).FullName, known, (short)0, false, known, 0, typeof(IBizValidateExtender<>).FullName, "BIZ" });
+            var nuovo = biz.CreateEntity();
+            nuovo.Numero = 8;
+            nuovo.Cliente = "BIANCHI";
+
+            Assert.False(biz.Publish(nuovo));
+            Assert.Empty(FakeDatabase.CommandsOn("INSERT"));
+        }
+    }
+
+    public class FailingOrdineValidator : IBizValidateExtender<Ordine>
+    {
+        public IEnumerable<ValidationResult> Validate(BizExtenderArgs<Ordine> validationContext)
+        {
+            throw new InvalidOperationException("validator down");
         }
     }
 }
