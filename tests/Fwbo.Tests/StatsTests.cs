@@ -2,6 +2,7 @@ using System;
 using System.IO;
 using System.Linq;
 using System.Reflection;
+using System.Text;
 using System.Threading;
 using Solradex.Alyante.Stats.InfoSender;
 using Solradex.Alyante.Stats.Sender.Response;
@@ -61,6 +62,21 @@ namespace Fwbo.Tests
             string text = File.ReadAllText(TodayLog(Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", ".."))));
             Assert.Contains("\"Start\" \"2023\" \"0000000007\"", text);
             Assert.Contains("Stringa inviata: \"solo un argomento\"", text);
+        }
+
+        [Fact]
+        public void SenderRunLogsTheArgumentsButNotTheConnectionString()
+        {
+            MethodInfo main = typeof(StatSender).Assembly.GetType("Solradex.Alyante.Stats.Sender.Program").GetMethod("Main", BindingFlags.NonPublic | BindingFlags.Static);
+            string log = TodayLog(Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..")));
+            int start = File.Exists(log) ? (int)new FileInfo(log).Length : 0;
+
+            main.Invoke(null, new object[] { new[] { NoServer, "Start", "2023", "0000000007" } });
+
+            byte[] bytes = File.ReadAllBytes(log);
+            string text = Encoding.UTF8.GetString(bytes, start, bytes.Length - start);
+            Assert.DoesNotContain("Password=x", text);
+            Assert.Contains("Stringa inviata: \"Start\" \"2023\" \"0000000007\"", text);
         }
 
         [Fact]
