@@ -114,6 +114,38 @@ namespace Wfo.Tests
         }
 
         [Fact]
+        public void ElaboraEventi_ConditionOnAnotherArgumentAndOnTheAfternoonTime_IsMet()
+        {
+            using (var db = new FakeSqlServer())
+            using (var wfo = new FakeWfo { Handler = Wfo })
+            {
+                Services(db, wfo);
+                var same = Event(1, "<CLI_COD=C001/><FOR_COD=C001/>", 9);
+                var other = Event(2, "<CLI_COD=C001/><FOR_COD=F002/>", 9);
+                same[3] = other[3] = new DateTime(2024, 3, 5, 15, 30, 0);
+                Events(db, same, other);
+                // CLI_COD = FOR_COD (the compared argument's code stored lower-case and padded) and TIME_INS > 12:00:00.
+                db.Answer("FW8T_MONREGCOND",
+                    new object[] { "FW8T_ARGOMENTO", "FW8J_DATATYPE:Byte", "FW8T_INDOPERATORE:Byte", "FW8T_INDTIPOCONFR:Byte", "FW8T_VALCONFR", "FW8T_ARGCONFR", "FW8T_INDANDOR:Byte" },
+                    new object[] { "CLI_COD", (byte)0, (byte)0, (byte)1, null, "for_cod ", (byte)1 },
+                    new object[] { "TIME_INS", (byte)2, (byte)1, (byte)0, "12:00:00", null, (byte)0 });
+                db.Answer("FW8Z_KEYARGSWFO",
+                    new object[] { "FW8J_ARG_FW8M", "FW8J_COMANDOSQL", "FW8J_ORDER:Int16", "FW8Z_PROPERTYNAME", "FW8Z_DEFAULT" },
+                    new object[] { "CLI_COD", null, (short)0, "Codice", null },
+                    new object[] { "FOR_COD", null, (short)0, null, null },
+                    new object[] { "TIME_INS", null, (short)0, null, null });
+                var worker = new BackWorker(db.ConnectionString);
+
+                Assert.Equal(0, worker.Initialize());
+                Assert.Equal(1, worker.ElaboraEventi());
+
+                var marks = db.Executed("UPDATE FW8I_MONLOGATT");
+                Assert.Equal(new object[] { 1, 0, 0 }, new[] { marks[0]["id"], marks[0]["flgElab"], marks[0]["indValida"] });
+                Assert.Equal(new object[] { 2, 0, 1 }, new[] { marks[1]["id"], marks[1]["flgElab"], marks[1]["indValida"] });
+            }
+        }
+
+        [Fact]
         public void Initialize_InactiveServiceOrUnreachableDatabase_ReportsItsCode()
         {
             using (var db = new FakeSqlServer())
