@@ -76,5 +76,18 @@ namespace Soap.Tests
                         body.TsRegistry.EnvironmentCode, body.UserCode, body.Subject, body.Message, body.RecipientList });
             }
         }
+
+        /// <summary>Each call gives its connection back: two callers one after the other log in to the database once.</summary>
+        [Fact]
+        public void EachCall_ReleasesItsConnection()
+        {
+            using (var db = LicenceDatabase())
+            {
+                var pooled = Connection(db) + ";Pooling=true";
+                SentBody<VerifyStatusBody>(() => new TSIDclient().VerifyStatus("user@example.it", "U1", "tok", pooled));
+                SentBody<VerifyStatusBody>(() => new TSIDclient().VerifyStatus("user@example.it", "U1", "tok", pooled));
+                Assert.Single(db.Logins);
+            }
+        }
     }
 }
