@@ -371,10 +371,10 @@ and DATAINIZIOVALIDITA <= @data and DATAFINEVALIDITA >= @data";
 
                 cmdPriming = dbConnection.CreateCommand();
                 cmdPriming.CommandType = CommandType.Text;
-                // This ALTER runs every time without an existence check, so it fails if the column
-                // is already on a temp table that survived on this connection.
+                // The column is added only when a temp table that survived on this connection
+                // does not have it yet.
                 cmdPriming.CommandText =
-@"ALTER TABLE #CO4H_STATIATTUALI ADD CO4H_SESSIONE VARCHAR(50) NULL DEFAULT ''";
+@"if COL_LENGTH('tempdb..#CO4H_STATIATTUALI', 'CO4H_SESSIONE') IS NULL ALTER TABLE #CO4H_STATIATTUALI ADD CO4H_SESSIONE VARCHAR(50) NULL DEFAULT ''";
                 cmdPriming.ExecuteNonQuery();
 
                 cmdPriming = dbConnection.CreateCommand();
