@@ -136,6 +136,17 @@ namespace Domain.Tests
         }
 
         [Fact]
+        public void Read_WithLevelNamingAnUnknownRelation_ReadsTheKnownOnes()
+        {
+            FakeDatabase.Answer("ORD_TESTATA", OrdineColumns, new object[] { 7m, "ROSSI", 12.5m });
+            FakeDatabase.Answer("ORD_RIGHE", RigaColumns, new object[] { 7m, 1, "VITE" });
+
+            var ordine = new OrdineBizDal().Read(new Ordine.OrdineKey { Numero = 7 }, new ExplicitDlevel("[Righe, Note]"));
+
+            Assert.Equal(new[] { "VITE" }, ordine.Righe.Select(r => r.Articolo));
+        }
+
+        [Fact]
         public void Read_WithMalformedLevel_IsRefusedWithTheDalsMessage()
         {
             FakeDatabase.Answer("ORD_TESTATA", OrdineColumns, new object[] { 7m, "ROSSI", 12.5m });

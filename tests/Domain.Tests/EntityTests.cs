@@ -65,6 +65,21 @@ namespace Domain.Tests
         }
 
         [Fact]
+        public void Mapping_ARowInTheDeleteState_IsKeptForTheDelete()
+        {
+            var ordine = ReadOrdine();
+            var riga = new RigaOrdine { NumeroOrdine = 7, Riga = 2, Articolo = "DADO" };
+            riga.State = State.Delete;
+
+            ((IEntityWithMappingCapabilities)ordine).IsInMapping = true;
+            ordine.Righe.Add(riga);
+            ((IEntityWithMappingCapabilities)ordine).IsInMapping = false;
+
+            Assert.DoesNotContain(riga, ordine.Righe);
+            Assert.Contains(riga, ordine.Righe.RemovedItems);
+        }
+
+        [Fact]
         public void Validate_AppliesTheEntitysAttributes()
         {
             var ordine = ReadOrdine();

@@ -148,6 +148,28 @@ namespace Utilities.Tests
         }
 
         [Fact]
+        public void OptionalStringParameter_IsWrittenAsAStringLiteral()
+        {
+            var titolo = Fake("TLI.ParameterInfo", new Dictionary<string, object>
+                { { "Name", "Titolo" }, { "VarTypeInfo", VarType(TliVarType.VT_BSTR) }, { "Default", true }, { "DefaultValue", "Copia" } });
+            var stampa = Interface("_CLSDOC", MemberList(Member("Stampa", Func, TliVarType.VT_VOID, titolo)));
+            var types = new List<object> { Type("CLSDOC", TypeKinds.TKIND_COCLASS, MemberList(), stampa) };
+            var executor = COMWrapperGeneratorExecutor.GetInstance();
+            executor.TypeLibInfo = InterfaceFake.Of<TypeLibInfo>(new Dictionary<string, object>
+            {
+                { "Name", "DOCUMENTI" }, { "TypeInfoCount", (short)types.Count },
+                { "TypeInfos", Fake("TLI.TypeInfos", new Dictionary<string, object> { { "Item", types } }) },
+            });
+            executor.BuildModel();
+            executor.Model.ClassType.Elements.Single().IsChecked = true;
+
+            var added = new List<string>();
+            executor.GetType().GetMethod("GenerateCode", new[] { Generator.GetType("EnvDTE.Project") }).Invoke(executor, new[] { Project(added) });
+
+            Assert.Contains("void Stampa(string Titolo = \"Copia\");", File.ReadAllText(added.Single()));
+        }
+
+        [Fact]
         public void InitModel_MissingLibraryOrNoTypeLibraryReader_Fails()
         {
             var executor = COMWrapperGeneratorExecutor.GetInstance();
