@@ -259,7 +259,7 @@ namespace AltaBex.Utilities
                     return;
                 
                 string script = $"sc.exe \\\\. create '{EscapeArgument(service)}' binPath= '";
-                script += $"{Common.GetNormalizeVBRPath()}RdpClient\\RdpService.exe ' DisplayName= '{EscapeArgument(service)}' start= delayed-auto\n";
+                script += $"\\\\\\\"{Common.GetNormalizeVBRPath()}RdpClient\\RdpService.exe\\\\\\\" ' DisplayName= '{EscapeArgument(service)}' start= delayed-auto\n";
                 ProcessStartInfo psi = new ProcessStartInfo("powershell.exe", script)
                 { 
                     Verb = "runas"
