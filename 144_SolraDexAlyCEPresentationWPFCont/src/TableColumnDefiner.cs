@@ -344,8 +344,7 @@ namespace SolraDex.AlyCE.Presentation.WPF.Controls
         }
         /// <summary>
         /// The column is editable only when the parent grid's view allows editing and the new value
-        /// is true. Otherwise it is set to False. The column's Parent must be a Table. When the
-        /// view allows editing, a null value fails at the bool unbox.
+        /// is true. Otherwise it is set to False. The column's Parent must be a Table.
         /// </summary>
         private static void OnIsColumnEnabledChanged(DependencyObject o, DependencyPropertyChangedEventArgs e)
         {
@@ -359,7 +358,7 @@ namespace SolraDex.AlyCE.Presentation.WPF.Controls
                 else
                 {
                     control.DataGridColumn.AllowEditing = DefaultBoolean.False;
-                    if ((bool)e.NewValue)
+                    if ((bool?)e.NewValue == true)
                         control.DataGridColumn.AllowEditing = DefaultBoolean.True;
                 }
             }
