@@ -33,9 +33,8 @@ namespace SolnoVio
 
     /// <summary>
     /// Starts the engine; once it runs, repeats its checks at each of its rounds. The engine's timer
-    /// thread throws a refusal or a database error of a later round where nothing catches it:
-    /// under App.config's legacyUnhandledExceptionPolicy that ends the round only and is reported
-    /// nowhere, so the same checks here log it.
+    /// skips a round that a refusal or a database error ends, and logs only the error's text, so the
+    /// same checks here log it as a skipped round.
     /// </summary>
     private static void Check(string userName)
     {
