@@ -95,5 +95,38 @@ namespace Utilities.Tests
             Assert.Equal("p2", stored.Password);
             Assert.False(repository.Publish(new EnvironmentModel { Id = 99, Scope = "NONE" }));
         }
+
+        [Fact]
+        public void Delete_KeepsTheRemovedEnvironments_AlsoWhenAScopeWasReused()
+        {
+            var repository = Repository();
+            var first = new EnvironmentModel { Scope = "TEST", Database = "T1" };
+            repository.Publish(first);
+            Assert.True(repository.Delete(first.Id));
+            var again = new EnvironmentModel { Scope = "TEST", Database = "T2" };
+            repository.Publish(again);
+            var qa = new EnvironmentModel { Scope = "QA", Database = "Q" };
+            repository.Publish(qa);
+
+            Assert.True(repository.Delete(again.Id));
+            Assert.True(repository.Delete(qa));
+
+            var all = repository.ReadAll(true).Cast<IEnvironmentModel>().ToList();
+            Assert.Equal(new[] { first.Id, again.Id, qa.Id }, all.Select(e => e.Id));
+            Assert.All(all, e => Assert.True(e.IsRemoved));
+        }
+
+        [Fact]
+        public void EmptyFile_ReadsAsNoEnvironments_AndAnUnreadableOneIsNotOverwritten()
+        {
+            File.WriteAllText(_file, "");
+            Assert.Empty(Repository().ReadAll().Cast<IEnvironmentModel>());
+            Assert.True(Repository().Publish(new EnvironmentModel { Scope = "DEV" }));
+
+            const string unreadable = "<?xml version=\"1.0\"?><ArrayOfEnvironmentModel><EnvironmentModel><Id>3</Id><Scope>PROD";
+            File.WriteAllText(_file, unreadable);
+            Assert.Throws<InvalidOperationException>(() => Repository().Publish(new EnvironmentModel { Scope = "NEW" }));
+            Assert.Equal(unreadable, File.ReadAllText(_file));
+        }
     }
 }

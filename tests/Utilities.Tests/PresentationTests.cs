@@ -76,6 +76,19 @@ namespace Utilities.Tests
         }
 
         [Fact]
+        public void StatusManagementBehaviour_StopsLoadingWhenAFunctionReturns()
+        {
+            var behaviour = StatusManagementBehaviour.Create();
+
+            Assert.Equal(5, behaviour.Execute(() => 5, "Loading"));
+            Assert.False(behaviour.StatusManager.IsStarted(AvailableStatus.Load));
+
+            Assert.Equal(7, behaviour.Execute(() => System.Threading.Tasks.Task.FromResult(7), "Loading").Result);
+            Assert.False(behaviour.StatusManager.IsStarted(AvailableStatus.Load));
+            Assert.False(behaviour.StatusManager.IsStarted(AvailableStatus.Error));
+        }
+
+        [Fact]
         public void DescriptiveBehaviour_UsesFallbackAndRejectsTypesNotAllowed()
         {
             var descriptions = DescriptiveBehaviour.Create(new[] { DescriptionType.ShortDescription });

@@ -58,6 +58,8 @@ namespace Utilities.Tests
                     return Tuple.Create(200, "{\"hubId\":\"H42\",\"cctId\":0,\"currentStatus\":{\"statusCode\":\"Firmato\"}," +
                         "\"extStatus\":{\"statusCode\":\"CCT_KO\",\"errorDescription\":\"archivio chiuso\"}," +
                         "\"documentStatus\":{\"code\":\"SIGNED\"},\"statusHistory\":[{\"statusCode\":\"Caricato\"},{\"statusCode\":\"Firmato\"}]}");
+                case "/read/v1/documents/GW":
+                    return Tuple.Create(502, "<html><body>Bad Gateway</body></html>");
                 case "/read/v1/documentTypes/inUse":
                     return Tuple.Create(200, "[{\"code\":\"FT\",\"title\":\"Fattura\"}]");
                 default:
@@ -135,6 +137,14 @@ namespace Utilities.Tests
             var notFound = Assert.Throws<AlbenixRestException>(() => service.GetDocumentStatus("nope"));
             Assert.Equal("404 - not found", notFound.Message);
             Assert.Throws<FileNotFoundException>(() => service.SignSync("pades", _file + ".missing", null, null, null, null, null, "T"));
+        }
+
+        [Fact]
+        public void ServerErrorWithAPlainBody_BecomesAnAlbenixRestException()
+        {
+            var gateway = Assert.Throws<AlbenixRestException>(() => Service().GetDocumentStatus("GW"));
+            Assert.Equal(AlbenixRestException.GENERIC_WEB_EXCEPTION, gateway.returnCode);
+            Assert.Equal("<html><body>Bad Gateway</body></html>", gateway.Message);
         }
     }
 }
