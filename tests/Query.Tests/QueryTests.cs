@@ -1,5 +1,7 @@
 using System;
+using System.IO;
 using System.Linq;
+using System.Runtime.Serialization;
 using Domain.Tests;
 using SolraDex.AlyCE.Common;
 using SolraDex.AlyCE.Protocol;
@@ -160,6 +162,29 @@ namespace Query.Tests
             Assert.Equal(executor.BuildSql(query, new QueryDescriptorParams(), false, out values),
                 executor.BuildSql(loaded, new QueryDescriptorParams(), false, out loadedValues));
             Assert.Equal(new object[] { 100m, "%ros%", 3 }, new[] { loadedValues["v_1"], loadedValues["v_2"], loadedValues["escluso"] });
+        }
+
+        [Fact]
+        public void Copy_KeepsThePageNumber()
+        {
+            var query = DocumentiDiRossi();
+            query.PageSize = 10;
+            query.PageNumber = 2;
+
+            Assert.Equal(2, query.Copy().PageNumber);
+        }
+
+        [Fact]
+        public void ResultColumn_TypedInAnotherAssembly_KeepsItsTypeThroughTheDataContract()
+        {
+            var serializer = new DataContractSerializer(typeof(QueryIdentifierColumn));
+            var stream = new MemoryStream();
+            serializer.WriteObject(stream, new QueryIdentifierColumn("Documento_Ordine", "Ordine", typeof(OrderTypes), null));
+            stream.Position = 0;
+
+            var column = (QueryIdentifierColumn)serializer.ReadObject(stream);
+
+            Assert.Equal(typeof(OrderTypes), column.Type);
         }
     }
 }
