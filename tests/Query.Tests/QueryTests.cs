@@ -68,6 +68,23 @@ namespace Query.Tests
         }
 
         [Fact]
+        public void InMemoryQuery_NegatesAGroupOfOneCondition_AndFoldsAGroupLeftWithOne()
+        {
+            var rows = new[] { Row(1, 3, "Rossi", 150m), Row(1, 7, "Rossini", 120m), Row(1, 9, "Rosa", 130m) };
+            var query = DocumentiDiRossi();
+            query.ClauseRoot.AddGroup(LogicalOperators.NotAnd).AddCompareToValue(query.Root.Childs.Find("Numero"), CompareOperators.EqualTo, 3);
+            query.Data = rows;
+            Assert.Equal(new[] { 9, 7 }, FrameworkServices.QueryManager.Execute(query).Data.Select(r => (int)r["Numero"]));
+
+            query = DocumentiDiRossi();
+            var or = query.ClauseRoot.AddGroup(LogicalOperators.Or);
+            or.AddCompareToValue(query.Root.Childs.Find("Numero"), CompareOperators.EqualTo, 7);
+            or.AddGroup(LogicalOperators.And);
+            query.Data = rows;
+            Assert.Equal(new[] { 7 }, FrameworkServices.QueryManager.Execute(query).Data.Select(r => (int)r["Numero"]));
+        }
+
+        [Fact]
         public void SqlExecutor_BuildsTheTSql_WithTheValuesAsParameters()
         {
             var query = DocumentiDiRossi();
