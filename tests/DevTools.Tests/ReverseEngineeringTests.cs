@@ -62,6 +62,17 @@ Cliente 1:* CLIENTI ORD_TESTATA CLI_CODICE ORD_CLIENTE
         }
 
         [Fact]
+        public void MappingFile_WithAnEmptyGlobalValueAndATableOnlyLine_NamesTheEntityAfterTheTable()
+        {
+            var file = WriteMapping("%Global\nGroupName=\n%Entity\nORD_TESTATA\n");
+            var tr = new TablesAndRelations();
+            tr.Load(file);
+
+            Assert.Equal("", tr.Group);
+            Assert.Equal("OrdTestata", tr.TableEntityPairs.Single().EntityName);
+        }
+
+        [Fact]
         public void MappingFile_WithBadRelationLine_NamesFileAndLine()
         {
             var file = WriteMapping("%InternalRelations\nRighe 1:* ORD_TESTATA ORD_RIGHE ORD_NUMERO\n");
