@@ -125,7 +125,7 @@ namespace SolraDex.AlyCE.ReverseEngineeringFromDB
                             command.ExecuteNonQuery();
                         }
                         
-                        string entityName = ed.EntityName, EntityElementPropertyName = el.PropertyName;
+                        string entityName = ed.EntityName.Replace("'", "''"), EntityElementPropertyName = el.PropertyName.Replace("'", "''");
                         string tableName = elMap.TableName, fieldName = elMap.FieldName;
                         int isPrimaryKey = elMap.Features.PrimaryKey ? 1 : 0;
                         int allowNull = elMap.Features.Nullable ? 1 : 0;

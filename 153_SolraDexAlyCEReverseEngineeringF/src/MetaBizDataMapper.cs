@@ -120,7 +120,7 @@ namespace SolraDex.AlyCE.ReverseEngineeringFromDB
          INSERT INTO [FW_META_BIZ] (BizName, RootEntityName, IsRemoved, ComponentName, BaseClassName, EmbeddedBizType)
          VALUES  ('{0}', '{1}', 0, '{2}', NULL, 0)
      END
-", ed.BizName, ed.EntityName, ed.Component));
+", ed.BizName.Replace("'", "''"), ed.EntityName.Replace("'", "''"), ed.Component));
 
             using (var sw = new StreamWriter(_generationPath, true))
             {

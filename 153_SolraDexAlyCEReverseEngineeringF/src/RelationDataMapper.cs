@@ -150,7 +150,7 @@ namespace SolraDex.AlyCE.ReverseEngineeringFromDB
        INSERT INTO [FW_ENTITY_INTERNAL_RELATIONS] (PrincipalEntityName, DependentEntityName, InternalRelationName, PrincipalMultiplicity, DependentMultiplicity, PrincipalNavigationPropertyName, IsRemoved, IsFreeExtension)
        VALUES ('{0}', '{1}', '{2}', '{3}', '{4}', '{5}', 0, 0)
    END
-", relation.PrincipalEntityName, relation.RelatedEntityName, relation.RelationName, relation.PrincipalCardinality, relation.RelatedCardinality, relation.NavigationPropertyName));
+", relation.PrincipalEntityName.EntityName.Replace("'", "''"), relation.RelatedEntityName.EntityName.Replace("'", "''"), relation.RelationName.Replace("'", "''"), relation.PrincipalCardinality, relation.RelatedCardinality, relation.NavigationPropertyName));
             AppendPropertiesScript(script, relation, "FW_INTERNAL_RELATIONS_PROPS", "DependentEntityName", "InternalRelationName", "DependentPropertyName");
             WriteScript(script);
         }
@@ -176,7 +176,7 @@ namespace SolraDex.AlyCE.ReverseEngineeringFromDB
        INSERT INTO [FW_ENTITY_EXTERNAL_RELATIONS] (PrincipalEntityName, ExternalEntityName, ExternalRelationName, Multiplicity, IsRemoved, IsTyped, PrincipalNavigationPropertyName, IsFreeExtension)
        VALUES ('{0}', '{1}', '{2}', '{3}', 0, 0, '{4}', 0)
    END
-", relation.PrincipalEntityName, relation.RelatedEntityName, relation.RelationName, relation.PrincipalCardinality, relation.NavigationPropertyName));
+", relation.PrincipalEntityName.EntityName.Replace("'", "''"), relation.RelatedEntityName.EntityName.Replace("'", "''"), relation.RelationName.Replace("'", "''"), relation.PrincipalCardinality, relation.NavigationPropertyName));
             AppendPropertiesScript(script, relation, "FW_EXTERNAL_RELATIONS_PROPS", "ExternalEntityName", "ExternalRelationName", "ExternalPropertyName");
             WriteScript(script);
         }
@@ -222,7 +222,7 @@ namespace SolraDex.AlyCE.ReverseEngineeringFromDB
        VALUES ('{4}', '{5}', '{6}', '{7}', '{8}', 0)
    END
 ", table, relatedEntityColumn, relationColumn, relatedPropertyColumn,
-                    relation.PrincipalEntityName, relation.RelatedEntityName, relation.RelationName, pair.Item1, pair.Item2);
+                    relation.PrincipalEntityName.EntityName.Replace("'", "''"), relation.RelatedEntityName.EntityName.Replace("'", "''"), relation.RelationName.Replace("'", "''"), pair.Item1, pair.Item2);
             }
         }
 
