@@ -153,6 +153,18 @@ namespace Services.Tests
         }
 
         [Fact]
+        public void A_user_named_in_the_query_does_not_replace_the_claims_user()
+        {
+            _db.Answer("FW63_LICENZE", new object[] { "R0:Int32", "R1", "R2", "R3:DateTime" },
+                new object[] { 0, "0000000001", "NON-VALIDA", new DateTime(2020, 1, 1) });
+
+            Send(HttpMethod.Get, "/api/v1/" + Scope + "/Ordine/7?utente=anna");
+
+            Assert.Contains(_db.Executed("FW07_APPUSER"), s => "mario".Equals(s["userName"]));
+            Assert.DoesNotContain(_db.Executed("FW07_APPUSER"), s => "anna".Equals(s["userName"]));
+        }
+
+        [Fact]
         public void Requests_without_credentials_or_for_an_unknown_resource_are_refused()
         {
             Assert.Equal(HttpStatusCode.Unauthorized, _host.Send(HttpMethod.Get, "/api/v1/" + Scope + "/Ordine/7").StatusCode);
