@@ -79,6 +79,20 @@ namespace UI.Tests
             Assert.Equal(userFilter.ToString(), Assert.Single(_form.CurrentGridLayout.FiltriAggiuntivi).ToString());
         }
 
+        [Fact]
+        public void ResetTakesTheFilterDialogsFiltersOffTheGrid()
+        {
+            // As the filter dialog's answer leaves them: in the lookup's user filters and in the layout.
+            _vm.UserDefinedFilters.AddSearch("Totale", SearchComparer.GreaterThan, 100m);
+            foreach (SearchNode filter in _vm.UserDefinedFilters)
+            {
+                _form.CurrentGridLayout.FiltriAggiuntivi.Add(filter);
+            }
+
+            _vm.ResetLookupFilter();
+            Assert.Empty(_form.CurrentGridLayout.FiltriAggiuntivi);
+        }
+
         private sealed class Documento : IGetPropertyValue
         {
             private readonly Dictionary<string, object> _values;

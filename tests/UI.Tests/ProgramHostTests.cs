@@ -107,6 +107,14 @@ namespace UI.Tests
         }
 
         [Fact]
+        public void SessionDataWithoutConnectionStringStartsNoProtocol()
+        {
+            Receive(FromService(ProteoMessageType.Response, ServiceToProteoCommands.GetSessionData, "sessionresponsedata",
+                SessionData.Replace("\"connectionstring\"", "\"unused\"")));
+            Assert.Equal(0, _host.ProtocolStarts);
+        }
+
+        [Fact]
         public void StartProcessPartIsRead()
         {
             var info = (StartProcessInfo)_host.DeserializePart("StartProcessInfo",
