@@ -97,6 +97,7 @@ namespace SolraDex.AlyCE.UI.Components
             this.CreateControls();
 
             base.Activate();
+            InternalInit();
         }
 
         #endregion
@@ -119,7 +120,7 @@ namespace SolraDex.AlyCE.UI.Components
 
             TMSStati statoAttualeCtrl = (TMSStati)sender;
             // Before activation the controls and bindings do not exist yet, so initialisation is
-            // skipped and a later state change triggers it.
+            // skipped; Activate runs it with the entity set by then.
             if (!statoAttualeCtrl.IsActive)
             {
                 return;
