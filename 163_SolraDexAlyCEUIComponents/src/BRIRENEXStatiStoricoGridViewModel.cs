@@ -105,7 +105,7 @@ namespace SolraDex.AlyCE.UI.Components
             set
             {
                 // An empty or null edited value is ignored and the previous edit is kept.
-                string newDate = (string)value.Value;
+                string newDate = value == null ? null : (string)value.Value;
                 if (String.IsNullOrEmpty(newDate))
                     return;
 
