@@ -3,6 +3,7 @@ using System.Runtime.Serialization;
 
 namespace SolraDex.Proteo.Shared.Exceptions
 {
+    [Serializable]
     public class ProteoException : Exception
     {
         public ProteoException()
