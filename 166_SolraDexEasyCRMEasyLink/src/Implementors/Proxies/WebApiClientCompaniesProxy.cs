@@ -25,7 +25,7 @@ namespace SolraDex.EasyCRM.EasyLink.Implementors.Proxies
             // literal, so a VAT number such as O'1 becomes 'O''1' and cannot end the literal
             // early. A null value leaves the quotes empty, giving vatId eq ''. Results come newest
             // id first; skip and top page through them, 100 per call by default.
-            return await HttpUtils.ExecuteRequest<Int64[]>(GetServiceUri(Controller, null, "SearchIds", null, $"$filter=vatId eq '{vat?.Replace("'", "''")}'&$orderby=id desc&$top={top}&$skip={skip}"), HttpMethod.Get, ApplicationName, Options, GetAuthTokenContainer());
+            return await HttpUtils.ExecuteRequest<Int64[]>(GetServiceUri(Controller, null, "SearchIds", null, $"$filter=vatId eq '{EscapeODataLiteral(vat)}'&$orderby=id desc&$top={top}&$skip={skip}"), HttpMethod.Get, ApplicationName, Options, GetAuthTokenContainer());
         }
 
         /// <summary>
@@ -37,7 +37,7 @@ namespace SolraDex.EasyCRM.EasyLink.Implementors.Proxies
         {
             // Quotes are doubled as in FindIdsByVat. The descending id order keeps paging with
             // skip stable: with top 100, skip 100 asks for the second hundred ids.
-            return await HttpUtils.ExecuteRequest<Int64[]>(GetServiceUri(Controller, null, "SearchIds", null, $"$filter=code eq '{code?.Replace("'", "''")}'&$orderby=id desc&$top={top}&$skip={skip}"), HttpMethod.Get, ApplicationName, Options, GetAuthTokenContainer());
+            return await HttpUtils.ExecuteRequest<Int64[]>(GetServiceUri(Controller, null, "SearchIds", null, $"$filter=code eq '{EscapeODataLiteral(code)}'&$orderby=id desc&$top={top}&$skip={skip}"), HttpMethod.Get, ApplicationName, Options, GetAuthTokenContainer());
         }
 
         /// <summary>
@@ -49,7 +49,7 @@ namespace SolraDex.EasyCRM.EasyLink.Implementors.Proxies
         {
             // The filter compares against the 'emails' property with eq. A null e-mail yields
             // emails eq '', not an omitted filter.
-            return await HttpUtils.ExecuteRequest<Int64[]>(GetServiceUri(Controller, null, "SearchIds", null, $"$filter=emails eq '{email?.Replace("'", "''")}'&$orderby=id desc&$top={top}&$skip={skip}"), HttpMethod.Get, ApplicationName, Options, GetAuthTokenContainer());
+            return await HttpUtils.ExecuteRequest<Int64[]>(GetServiceUri(Controller, null, "SearchIds", null, $"$filter=emails eq '{EscapeODataLiteral(email)}'&$orderby=id desc&$top={top}&$skip={skip}"), HttpMethod.Get, ApplicationName, Options, GetAuthTokenContainer());
         }
 
         /// <summary>

@@ -24,7 +24,7 @@ namespace SolraDex.EasyCRM.EasyLink.Implementors.Proxies
             // Doubling single quotes keeps a description like Buyer's list inside its literal:
             // 'Buyer''s list'. A null description filters on an empty string. Ids come newest
             // first and are paged by skip and top, 100 by default.
-            return await HttpUtils.ExecuteRequest<Int64[]>(GetServiceUri(Controller, null, "SearchIds", null, $"$filter=description eq '{description?.Replace("'", "''")}'&$orderby=id desc&$top={top}&$skip={skip}"), HttpMethod.Get, ApplicationName, Options, GetAuthTokenContainer());
+            return await HttpUtils.ExecuteRequest<Int64[]>(GetServiceUri(Controller, null, "SearchIds", null, $"$filter=description eq '{EscapeODataLiteral(description)}'&$orderby=id desc&$top={top}&$skip={skip}"), HttpMethod.Get, ApplicationName, Options, GetAuthTokenContainer());
         }
 
         /// <summary>

@@ -23,7 +23,7 @@ namespace SolraDex.EasyCRM.EasyLink.Implementors.Proxies
         {
             // Single quotes are doubled so the e-mail stays one filter literal. A null e-mail
             // filters on ''. Paging uses skip and top over ids in descending order.
-            return await HttpUtils.ExecuteRequest<Int64[]>(GetServiceUri(Controller, null, "SearchIds", null, $"$filter=emails eq '{email?.Replace("'", "''")}'&$orderby=id desc&$top={top}&$skip={skip}"), HttpMethod.Get, ApplicationName, Options, GetAuthTokenContainer());
+            return await HttpUtils.ExecuteRequest<Int64[]>(GetServiceUri(Controller, null, "SearchIds", null, $"$filter=emails eq '{EscapeODataLiteral(email)}'&$orderby=id desc&$top={top}&$skip={skip}"), HttpMethod.Get, ApplicationName, Options, GetAuthTokenContainer());
         }
 
         /// <summary>
@@ -34,7 +34,7 @@ namespace SolraDex.EasyCRM.EasyLink.Implementors.Proxies
         public async Task<Int64[]> FindIdsByCode(string code, int skip = ((int)0), int top = ((int)100))
         {
             // A null code filters on an empty string, not on no code at all.
-            return await HttpUtils.ExecuteRequest<Int64[]>(GetServiceUri(Controller, null, "SearchIds", null, $"$filter=code eq '{code?.Replace("'", "''")}'&$orderby=id desc&$top={top}&$skip={skip}"), HttpMethod.Get, ApplicationName, Options, GetAuthTokenContainer());
+            return await HttpUtils.ExecuteRequest<Int64[]>(GetServiceUri(Controller, null, "SearchIds", null, $"$filter=code eq '{EscapeODataLiteral(code)}'&$orderby=id desc&$top={top}&$skip={skip}"), HttpMethod.Get, ApplicationName, Options, GetAuthTokenContainer());
         }
 
         /// <summary>
@@ -48,7 +48,7 @@ namespace SolraDex.EasyCRM.EasyLink.Implementors.Proxies
             // Both parts must match, joined by 'and'. Each value has its quotes doubled on its
             // own, so O'Neil becomes 'O''Neil'. A null name or surname makes that part compare
             // with ''.
-            return await HttpUtils.ExecuteRequest<Int64[]>(GetServiceUri(Controller, null, "SearchIds", null, $"$filter=name eq '{name?.Replace("'", "''")}' and surname eq '{surname?.Replace("'", "''")}'&$orderby=id desc&$top={top}&$skip={skip}"), HttpMethod.Get, ApplicationName, Options, GetAuthTokenContainer());
+            return await HttpUtils.ExecuteRequest<Int64[]>(GetServiceUri(Controller, null, "SearchIds", null, $"$filter=name eq '{EscapeODataLiteral(name)}' and surname eq '{EscapeODataLiteral(surname)}'&$orderby=id desc&$top={top}&$skip={skip}"), HttpMethod.Get, ApplicationName, Options, GetAuthTokenContainer());
         }
 
         /// <summary>

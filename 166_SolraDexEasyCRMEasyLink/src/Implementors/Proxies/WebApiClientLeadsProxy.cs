@@ -21,7 +21,7 @@ namespace SolraDex.EasyCRM.EasyLink.Implementors.Proxies
         /// <returns>Ids of filtered business objects.</returns>
         public async Task<Int64[]> FindIdsByEmail(string email, int skip = ((int)0), int top = ((int)100))
         {
-            return await HttpUtils.ExecuteRequest<Int64[]>(GetServiceUri(Controller, null, "SearchIds", null, $"$filter=emails eq '{email?.Replace("'", "''")}'&$orderby=id desc&$top={top}&$skip={skip}"), HttpMethod.Get, ApplicationName, Options, GetAuthTokenContainer());
+            return await HttpUtils.ExecuteRequest<Int64[]>(GetServiceUri(Controller, null, "SearchIds", null, $"$filter=emails eq '{EscapeODataLiteral(email)}'&$orderby=id desc&$top={top}&$skip={skip}"), HttpMethod.Get, ApplicationName, Options, GetAuthTokenContainer());
         }
 
         /// <summary>
@@ -31,7 +31,7 @@ namespace SolraDex.EasyCRM.EasyLink.Implementors.Proxies
         /// <returns>Ids of filtered business objects.</returns>
         public async Task<Int64[]> FindIdsByCode(string code, int skip = ((int)0), int top = ((int)100))
         {
-            return await HttpUtils.ExecuteRequest<Int64[]>(GetServiceUri(Controller, null, "SearchIds", null, $"$filter=code eq '{code?.Replace("'", "''")}'&$orderby=id desc&$top={top}&$skip={skip}"), HttpMethod.Get, ApplicationName, Options, GetAuthTokenContainer());
+            return await HttpUtils.ExecuteRequest<Int64[]>(GetServiceUri(Controller, null, "SearchIds", null, $"$filter=code eq '{EscapeODataLiteral(code)}'&$orderby=id desc&$top={top}&$skip={skip}"), HttpMethod.Get, ApplicationName, Options, GetAuthTokenContainer());
         }
 
         /// <summary>
@@ -42,7 +42,7 @@ namespace SolraDex.EasyCRM.EasyLink.Implementors.Proxies
         /// <returns>Ids of filtered business objects.</returns>
         public async Task<Int64[]> FindIdsByNameAndSurname(string name, string surname, int skip = ((int)0), int top = ((int)100))
         {
-            return await HttpUtils.ExecuteRequest<Int64[]>(GetServiceUri(Controller, null, "SearchIds", null, $"$filter=name eq '{name?.Replace("'", "''")}' and surname eq '{surname?.Replace("'", "''")}'&$orderby=id desc&$top={top}&$skip={skip}"), HttpMethod.Get, ApplicationName, Options, GetAuthTokenContainer());
+            return await HttpUtils.ExecuteRequest<Int64[]>(GetServiceUri(Controller, null, "SearchIds", null, $"$filter=name eq '{EscapeODataLiteral(name)}' and surname eq '{EscapeODataLiteral(surname)}'&$orderby=id desc&$top={top}&$skip={skip}"), HttpMethod.Get, ApplicationName, Options, GetAuthTokenContainer());
         }
 
         /// <summary>

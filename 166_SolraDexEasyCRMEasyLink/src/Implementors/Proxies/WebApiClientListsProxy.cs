@@ -24,7 +24,7 @@ namespace SolraDex.EasyCRM.EasyLink.Implementors.Proxies
         {
             // Single quotes in the title are doubled, and a null title filters on ''. Ids come
             // newest first, 100 per page by default.
-            return await HttpUtils.ExecuteRequest<Int64[]>(GetServiceUri(Controller, null, "SearchIds", null, $"$filter=title eq '{title?.Replace("'", "''")}'&$orderby=id desc&$top={top}&$skip={skip}"), HttpMethod.Get, ApplicationName, Options, GetAuthTokenContainer());
+            return await HttpUtils.ExecuteRequest<Int64[]>(GetServiceUri(Controller, null, "SearchIds", null, $"$filter=title eq '{EscapeODataLiteral(title)}'&$orderby=id desc&$top={top}&$skip={skip}"), HttpMethod.Get, ApplicationName, Options, GetAuthTokenContainer());
         }
 
         /// <summary>

@@ -31,7 +31,7 @@ namespace SolraDex.EasyCRM.EasyLink.Implementors.Proxies
             // becomes O''Brien. A null name formats as an empty literal.
             return await HttpUtils.ExecuteRequest<long[]>(
                 GetServiceUri(Controller, action: "SearchIds",
-                    query: string.Format("$filter=name eq '{0}'&$orderby=id desc&$top={1}&$skip={2}", name?.Replace("'", "''"), top, skip)),
+                    query: string.Format("$filter=name eq '{0}'&$orderby=id desc&$top={1}&$skip={2}", EscapeODataLiteral(name), top, skip)),
                 HttpMethod.Get, ApplicationName, Options, GetAuthTokenContainer());
         }
     }

@@ -54,7 +54,7 @@ namespace SolraDex.EasyCRM.EasyLink.Implementors.Proxies
         public async Task<JObject> GetUser(string crmUsername)
         {
             return await HttpUtils.ExecuteRequest<JObject>(
-                GetServiceUri(Controller, action: "GetByUsername", query: "username=" + crmUsername),
+                GetServiceUri(Controller, action: "GetByUsername", query: "username=" + EscapeQueryValue(crmUsername)),
                 HttpMethod.Get, ApplicationName, Options,
                 GetAuthTokenContainer());
         }
@@ -72,7 +72,7 @@ namespace SolraDex.EasyCRM.EasyLink.Implementors.Proxies
         public async Task<JObject> GetMappedUser(string clientUsername)
         {
             return await HttpUtils.ExecuteRequest<JObject>(
-                GetServiceUri(Controller, action: "GetMappedExternalUser", query: "externalUsername=" + clientUsername),
+                GetServiceUri(Controller, action: "GetMappedExternalUser", query: "externalUsername=" + EscapeQueryValue(clientUsername)),
                 HttpMethod.Get, ApplicationName, Options, GetAuthTokenContainer());
         }
 
@@ -84,7 +84,7 @@ namespace SolraDex.EasyCRM.EasyLink.Implementors.Proxies
         {
             await HttpUtils.ExecuteRequest(
                 GetServiceUri(Controller, action: "MapExternalUser",
-                    query: "externalUsername=" + clientUsername + "&internalUsername=" + crmUsername),
+                    query: "externalUsername=" + EscapeQueryValue(clientUsername) + "&internalUsername=" + EscapeQueryValue(crmUsername)),
                 HttpMethod.Get, ApplicationName, Options, GetAuthTokenContainer());
         }
 
@@ -95,7 +95,7 @@ namespace SolraDex.EasyCRM.EasyLink.Implementors.Proxies
         {
             await HttpUtils.ExecuteRequest(
                 GetServiceUri(Controller, action: "UnmapExternalUser",
-                    query: "externalUsername=" + clientUsername + "&internalUsername=" + crmUsername),
+                    query: "externalUsername=" + EscapeQueryValue(clientUsername) + "&internalUsername=" + EscapeQueryValue(crmUsername)),
                 HttpMethod.Get, ApplicationName, Options, GetAuthTokenContainer());
         }
 
@@ -106,7 +106,7 @@ namespace SolraDex.EasyCRM.EasyLink.Implementors.Proxies
         {
             await HttpUtils.ExecuteRequest(
                 GetServiceUri(Controller, action: "ResetExternalUsersMappings",
-                    query: "internalUsername=" + crmUsername),
+                    query: "internalUsername=" + EscapeQueryValue(crmUsername)),
                 HttpMethod.Get, ApplicationName, Options, GetAuthTokenContainer());
         }
 
