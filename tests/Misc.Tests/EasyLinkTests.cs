@@ -107,6 +107,20 @@ namespace Misc.Tests
         }
 
         [Fact]
+        public void A_plus_or_an_ampersand_in_a_searched_value_reaches_the_filter()
+        {
+            _server.Handler = r => new FakeHttpServer.Reply(200, "[]");
+            var client = Client();
+
+            client.Companies.FindIdsByPhone("+39 02 1234").Wait();
+            client.Contacts.FindIdsByEmail("a+b&c@x.it").Wait();
+
+            var r = _server.Take();
+            Assert.Equal("phones eq '+39 02 1234'", r[0].Query("$filter"));
+            Assert.Equal("emails eq 'a+b&c@x.it'", r[1].Query("$filter"));
+        }
+
+        [Fact]
         public void Users_and_lists_reach_their_actions()
         {
             _server.Handler = r => new FakeHttpServer.Reply(200, r.PathAndQuery.Contains("Search") ? "[]" : r.PathAndQuery.Contains("Insert") ? "3" : "{}");

@@ -102,6 +102,18 @@ namespace UI.Tests
             Assert.False(_vm.QueryProvider.QueryNodes.Single(n => n.Alias == cliente).Hidden);
         }
 
+        [Fact]
+        public void BetweenWithOneBoundKeepsItsNullCondition()
+        {
+            string numero = Alias("Numero");
+            var numeri = _vm.FiltersDict[numero];
+            numeri.Comparer = EnhQueryComparer.Between;
+            numeri.Value = 3;
+            numeri.NullHandling = EnhQueryNullHandling.Yes;
+
+            Assert.Contains(Elements(_vm.SearchFilter), e => e.PropertyName == numero && e.Comparer == SearchComparer.Equal && e.Value == null);
+        }
+
         private sealed class FakeButton : ICommandParameter
         {
             public FakeButton(object parameter) { CommandParameter = parameter; }
