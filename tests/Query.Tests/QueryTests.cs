@@ -1,5 +1,7 @@
 using System;
+using System.IO;
 using System.Linq;
+using System.Runtime.Serialization;
 using Domain.Tests;
 using SolraDex.AlyCE.Common;
 using SolraDex.AlyCE.Protocol;
@@ -63,6 +65,23 @@ namespace Query.Tests
             Assert.Equal(new[] { "Documento_Numero", "Documento_Cliente" }, result.Columns.Select(c => c.Alias));
             Assert.Equal(typeof(int), result.Columns[0].Type);
             Assert.Equal(2, FrameworkServices.QueryManager.ExecuteCount(query));
+        }
+
+        [Fact]
+        public void InMemoryQuery_NegatesAGroupOfOneCondition_AndFoldsAGroupLeftWithOne()
+        {
+            var rows = new[] { Row(1, 3, "Rossi", 150m), Row(1, 7, "Rossini", 120m), Row(1, 9, "Rosa", 130m) };
+            var query = DocumentiDiRossi();
+            query.ClauseRoot.AddGroup(LogicalOperators.NotAnd).AddCompareToValue(query.Root.Childs.Find("Numero"), CompareOperators.EqualTo, 3);
+            query.Data = rows;
+            Assert.Equal(new[] { 9, 7 }, FrameworkServices.QueryManager.Execute(query).Data.Select(r => (int)r["Numero"]));
+
+            query = DocumentiDiRossi();
+            var or = query.ClauseRoot.AddGroup(LogicalOperators.Or);
+            or.AddCompareToValue(query.Root.Childs.Find("Numero"), CompareOperators.EqualTo, 7);
+            or.AddGroup(LogicalOperators.And);
+            query.Data = rows;
+            Assert.Equal(new[] { 7 }, FrameworkServices.QueryManager.Execute(query).Data.Select(r => (int)r["Numero"]));
         }
 
         [Fact]
@@ -160,6 +179,29 @@ namespace Query.Tests
             Assert.Equal(executor.BuildSql(query, new QueryDescriptorParams(), false, out values),
                 executor.BuildSql(loaded, new QueryDescriptorParams(), false, out loadedValues));
             Assert.Equal(new object[] { 100m, "%ros%", 3 }, new[] { loadedValues["v_1"], loadedValues["v_2"], loadedValues["escluso"] });
+        }
+
+        [Fact]
+        public void Copy_KeepsThePageNumber()
+        {
+            var query = DocumentiDiRossi();
+            query.PageSize = 10;
+            query.PageNumber = 2;
+
+            Assert.Equal(2, query.Copy().PageNumber);
+        }
+
+        [Fact]
+        public void ResultColumn_TypedInAnotherAssembly_KeepsItsTypeThroughTheDataContract()
+        {
+            var serializer = new DataContractSerializer(typeof(QueryIdentifierColumn));
+            var stream = new MemoryStream();
+            serializer.WriteObject(stream, new QueryIdentifierColumn("Documento_Ordine", "Ordine", typeof(OrderTypes), null));
+            stream.Position = 0;
+
+            var column = (QueryIdentifierColumn)serializer.ReadObject(stream);
+
+            Assert.Equal(typeof(OrderTypes), column.Type);
         }
     }
 }
