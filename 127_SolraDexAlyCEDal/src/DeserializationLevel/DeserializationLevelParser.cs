@@ -80,11 +80,12 @@ namespace SolraDex.AlyCE.Dal.DeserializationLevel
                 return relations.Select(rel => new RelationChainDescriptor(rel, chain.First()));
             }
 
-            // Each link is matched by navigation property name. An unknown name yields a null
-            // relation, and two relations with the same name make SingleOrDefault throw.
+            // Each link is matched by navigation property name. A link with an unknown name is
+            // skipped, and two relations with the same name make SingleOrDefault throw.
             return chain.Select(link => new RelationChainDescriptor(
                         relations.SingleOrDefault(rel => rel.PrincipalNavigationPropertyName == link.EntityName), 
-                        link));
+                        link))
+                        .Where(rcd => rcd.RelationDescriptor != null);
         }
 
         /// <summary>
@@ -134,11 +135,6 @@ namespace SolraDex.AlyCE.Dal.DeserializationLevel
             {
                 foreach (var link in GetRelationFromDeserializationChain(entityDescriptor.InternalRelations, chain.InternalRelationChain))
                 {
-                    if (link.RelationDescriptor == null)
-                    {
-                        continue;
-                    }
-
                     // Records reached through internal relations are always flagged typed,
                     // whatever the parent's flag.
                     entityDescriptionList.Add(new KeyValuePair<IEntityDescriptor, bool>(link.RelationDescriptor.DependentEntityDescriptor, true));
@@ -159,11 +155,6 @@ namespace SolraDex.AlyCE.Dal.DeserializationLevel
             {
                 foreach (var link in GetRelationFromDeserializationChain(entityDescriptor.ExternalRelations, chain.ExternalRelationChain))
                 {
-                    if (link.RelationDescriptor == null)
-                    {
-                        continue;
-                    }
-
                     var descriptorProvider = DescriptorProvider.Instance;
                     // External targets are resolved through the provider by name, and the
                     // relation's own IsTyped flag is carried down to the next level.
