@@ -118,6 +118,7 @@ namespace Solradex.LU
             }
             catch (Exception)
             {
+                throw;
             }
         }
     }
