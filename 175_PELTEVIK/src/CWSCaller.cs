@@ -555,6 +555,8 @@ namespace PELTEVIK
 
 				// run !!!
 				bool started = wmsSyncProc.Start();
+				// read the redirected output so the synchronizer never blocks on a full pipe
+				wmsSyncProc.StandardOutput.ReadToEnd();
 				// This blocks the calling thread until the synchronizer exits, with no time limit.
 				// Its exit code is not inspected, so SynchronizationFailed is set only when
 				// starting or waiting throws.
