@@ -6,9 +6,10 @@ namespace SolraDex.LogisticaNext.Services.LO_CommonData.DTO.Import
 	#region Alternative Parts
 
 	/// <summary>
-	/// This class has no DataContract attribute, so its DataMember attributes are not applied the
-	/// way they are on the attributed classes.
+	/// This class carries a DataContract attribute, so its DataMember attributes are applied the
+	/// way they are on the other attributed classes.
 	/// </summary>
+	[DataContract(Namespace = "")]
 	public class AlternativePartsCOImportDTO : BaseImportDTO
 	{
 		#region Properties
