@@ -20,7 +20,9 @@ namespace SolraDex.LogisticaNext.Services.LO_CommonData.DTO.Import
     [DataContract(Namespace = "")]
     public enum ImportOperationType
     {
+        [EnumMember]
         Write = 10,
+        [EnumMember]
         Delete = 20
     }
 }
