@@ -7,7 +7,9 @@ namespace SolraDex.LogisticaNext.Services.LO_CommonData.DTO.Import
     [DataContract(Namespace = "")]
     public enum ImportOperationResult
     {
+        [EnumMember]
         OK = 10, 
+        [EnumMember]
         Error = 20
     }
 }
