@@ -6,8 +6,9 @@ namespace SolraDex.LogisticaNext.Services.LO_CommonData.DTO.Import
 	#region Replacement Parts
 
 	/// <summary>
-	/// Like the alternative parts row, this class has no DataContract attribute.
+	/// Like the batch container, this class carries a DataContract attribute.
 	/// </summary>
+	[DataContract(Namespace = "")]
 	public class ReplacementPartsCOImportDTO : BaseImportDTO
 	{
 		#region Properties
