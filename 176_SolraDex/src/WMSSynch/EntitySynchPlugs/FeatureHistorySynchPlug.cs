@@ -57,8 +57,7 @@ namespace WMSSynch.EntitySynchPlugs
 
         public System.Data.SqlClient.SqlCommand getDTOCommand(string code, System.Data.SqlClient.SqlConnection connection)
         {
-            // Only the first four key parts are used, so the lookup can match several rows when a
-            // lot has more than one value for the same element.
+            // All six key parts are used, so each code matches the row it was built from.
             var primaryKeyParts = code.Split('|');
             var part = primaryKeyParts[0];
             var partConfig = primaryKeyParts[1];
@@ -66,6 +65,8 @@ namespace WMSSynch.EntitySynchPlugs
             // int.Parse throws when the element segment is empty or not numeric, which an
             // ISNULL-ed null element would produce.
             var codeelement = int.Parse(primaryKeyParts[3]);
+            var featureCode = primaryKeyParts[4];
+            var progrValue = primaryKeyParts[5];
 
             string sCommand = @"
                 SELECT 
@@ -83,9 +84,11 @@ namespace WMSSynch.EntitySynchPlugs
                 WHERE
 	                MG4P_DITTA_CG18 = @company
 	                AND MG4P_CODART_MG66 = @part
-	                AND MG4P_OPZIONE_MG5E = @partConfig
+	                AND ISNULL(CONVERT(NVARCHAR(20), MG4P_OPZIONE_MG5E), '') = @partConfig
 	                AND MG4P_CODLOTTO_MG4G = @lot
 	                AND MG4P_CODELEM_MG4I = @codeelement
+	                AND ISNULL(CONVERT(NVARCHAR(20), MG4P_CODICE_MG4L), '') = @featureCode
+	                AND ISNULL(CONVERT(NVARCHAR(18), MG4P_VALPROGR), '') = @progrValue
                 ORDER BY
 	                MG4P_CODLOTTO_MG4G
 	                , MG4P_CODART_MG66
@@ -98,6 +101,8 @@ namespace WMSSynch.EntitySynchPlugs
             command.Parameters.AddWithValue("@partConfig", partConfig);
             command.Parameters.AddWithValue("@lot", lot);
             command.Parameters.AddWithValue("@codeelement", codeelement);
+            command.Parameters.AddWithValue("@featureCode", featureCode);
+            command.Parameters.AddWithValue("@progrValue", progrValue);
             
             return command;
         }
