@@ -43,6 +43,16 @@ namespace Gdpr.Tests
         }
 
         [Fact]
+        public void ContractReceipt_WriteToAMissingFolder_Throws()
+        {
+            var receipt = new PDFContractReceipt();
+            string base64 = receipt.GetEndUserContractReceipt(new DateTime(2024, 3, 5, 10, 30, 0), "Mario Rossi S.r.l.", false);
+            var path = Path.Combine(Path.GetTempPath(), "no-folder-" + Guid.NewGuid(), "receipt.pdf");
+
+            Assert.ThrowsAny<IOException>(() => receipt.WritePDFFile(base64, path));
+        }
+
+        [Fact]
         public void PCInfo_ReadsComputerAndUserAndTellsConsoleFromRemoteSession()
         {
             var info = new PCInfo();
