@@ -15,7 +15,7 @@ using Xunit;
 namespace ModuleCG.Tests
 {
     /// <summary>
-    /// A price list is valid on its first and on its last day (issue 66).
+    /// A price list is valid on its first and on its last day.
     /// </summary>
     [Collection("Session")]
     public class ListinoValidityDayTests : IDisposable

@@ -4,7 +4,7 @@ using Xunit;
 namespace ModuleMG.Tests
 {
     /// <summary>
-    /// The == and != operators of the MG entities that declare their own (issue 66): a comparison
+    /// The == and != operators of the MG entities that declare their own: a comparison
     /// with null answers without calling the operator again.
     /// </summary>
     public class EntityOperatorTests

@@ -10,7 +10,7 @@ namespace Wfo.Tests
 {
     /// <summary>
     /// The menu that InstallaFlussi uploads with the flows stays well-formed XML whatever the flow's
-    /// name holds (issue 66).
+    /// name holds.
     /// </summary>
     public class WFOClientMenuTests
     {

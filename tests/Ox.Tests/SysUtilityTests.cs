@@ -15,7 +15,7 @@ using Xunit;
 
 namespace Ox.Tests
 {
-    public class MendsETests
+    public class SysUtilityTests
     {
         [Fact]
         public void ASpecificCultureMapsToItsLanguage()
@@ -56,7 +56,7 @@ namespace Ox.Tests
         [Fact]
         public void AReturnTypeWithTwoTypeArgumentsIsDescribed()
         {
-            string text = ReflexionUtils.GetSignature_MethodeInfo(typeof(MendsETests).GetMethod("Counts"), InfosTargetSite.ReturnDescription);
+            string text = ReflexionUtils.GetSignature_MethodeInfo(typeof(SysUtilityTests).GetMethod("Counts"), InfosTargetSite.ReturnDescription);
             Assert.StartsWith("Dictionary<String,Int32> ", text);
         }
 
@@ -98,11 +98,11 @@ namespace Ox.Tests
     }
 
     [Collection("WebServices")]
-    public class MendsEAuthenticationTests
+    public class TokenSignInTests
     {
         private readonly FakeWebServices services;
 
-        public MendsEAuthenticationTests(FakeWebServices services)
+        public TokenSignInTests(FakeWebServices services)
         {
             this.services = services;
         }

@@ -9,7 +9,7 @@ using Xunit;
 
 namespace Ox.Tests
 {
-    /// <summary>Entities and validators as a caller uses them (issue 66).</summary>
+    /// <summary>Entities and validators as a caller uses them.</summary>
     public class EntityEditTests
     {
         /// <summary>Reads the array, adds one item and assigns it back, the way items are added.</summary>
@@ -74,7 +74,7 @@ namespace Ox.Tests
         }
     }
 
-    public class MendedValidatorTests
+    public class EntityValidatorTests
     {
         [Fact]
         public void TooLongPasswordIsRefusedWithoutShowingIt()
