@@ -37,7 +37,7 @@ namespace SolnoVio.Core.Authentication.Infrastructure.DataBase.Model
         [JsonProperty("timestamp")]
         public DateTime TimeStamp { get; set; }
 
-        // Fields of the sample accounts of the in-memory demo data (AuthStorageInMemory.23); they are
+        // Fields of the sample accounts of the in-memory demo data (AuthStorageInMemory.DemoData.cs); they are
         // not part of the JSON of the API.
         public int UserId { get; set; }
         public string Username { get; set; }
