@@ -76,8 +76,7 @@ namespace FenriVia.Configurator
         {
             if (obj == null) return null;
             PasswordBox pb = (PasswordBox)obj;
-            var passWord = pb.Password;
-            return passWord;
+            return pb.Password;
         }
 
         #region Implement INotifyPropertyChanged

@@ -37,8 +37,7 @@ namespace FenriVia.Configurator.ViewModels
 			UIService.Async(
 				() =>
 				{
-					var itemsDTO = _repository.List();
-					return itemsDTO;
+					return _repository.List();
 				}, 
 				(result) =>
 				{

@@ -334,8 +334,7 @@ ELSE
         {
             // Scope must be unique ignoring case among entries with a different Id. For example,
             // "prod" is rejected when "PROD" exists under another Id.
-            var isValid = !Environments.Any(x => string.Equals(x.Scope, scope, StringComparison.InvariantCultureIgnoreCase) && x.Id != id);
-            return isValid;
+            return !Environments.Any(x => string.Equals(x.Scope, scope, StringComparison.InvariantCultureIgnoreCase) && x.Id != id);
         }
     }
 }

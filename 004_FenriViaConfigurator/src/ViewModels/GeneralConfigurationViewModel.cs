@@ -219,8 +219,7 @@ namespace FenriVia.Configurator.ViewModels
                     return null;
 
                 var arr = value.Split(new[] { ' ' });
-                var outputValue = string.Join("\n", arr);
-                return outputValue;
+                return string.Join("\n", arr);
             }
             set
             {

@@ -285,8 +285,7 @@ namespace FenriVia.Configurator.ViewModels
                 UIService.Async(() =>
                     {
                         var userId = loadUser.Id;
-                        var rep = _repository.Get(userId);
-                        return rep;
+                        return _repository.Get(userId);
 
                     },
                     (result) =>

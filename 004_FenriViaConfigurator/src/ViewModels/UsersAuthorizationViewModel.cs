@@ -335,8 +335,7 @@ namespace FenriVia.Configurator.ViewModels
                 {
                     var claims = userClaimsDto?.claims == null ? new List<AuthClaimsEnvsModel>() : userClaimsDto.claims.Where(x => x.env_id == g.Id).Select(x => new AuthClaimsEnvsModel(x)).ToList();
                     // Every other environment gets the fixed role "user".
-                    var model = new UserPermissionsModel(SelectedUser, new UserClaimsModelForEnv(g, claims), _claims, AllEnvClaims, "user");
-                    return model;
+                    return new UserPermissionsModel(SelectedUser, new UserClaimsModelForEnv(g, claims), _claims, AllEnvClaims, "user");
                 })
                 .ToList();
 
@@ -404,8 +403,7 @@ namespace FenriVia.Configurator.ViewModels
             {
                 UIService.Async(() =>
                 {
-                    var result = _userRepository.Del(selected.Id);
-                    return result;
+                    return _userRepository.Del(selected.Id);
                 }, removeUiAction);
             }
             else removeUiAction(true);

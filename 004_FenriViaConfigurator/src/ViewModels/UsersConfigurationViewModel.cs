@@ -54,8 +54,7 @@ namespace FenriVia.Configurator.ViewModels
             UIService.Async(
                 () =>
                 {
-                    var result = _repository.List();
-                    return result;
+                    return _repository.List();
                 },
                 result =>
                 {
@@ -161,8 +160,7 @@ namespace FenriVia.Configurator.ViewModels
                 UIService.Async(
                     () =>
                     {
-                        var result = _repository.Del(item.Id);
-                        return result;
+                        return _repository.Del(item.Id);
                     },
                     onDeleted,
                     null

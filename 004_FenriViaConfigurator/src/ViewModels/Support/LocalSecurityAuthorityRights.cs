@@ -24,8 +24,7 @@ namespace FenriVia.Configurator.ViewModels.Support
         public static IList<string> GetRights(string accountName)
         {
             var lsaAuth = new LocalSecurityAuthorityController();
-            var rights = lsaAuth.GetRights(accountName);
-            return rights;
+            return lsaAuth.GetRights(accountName);
         }
 
         /// <summary>

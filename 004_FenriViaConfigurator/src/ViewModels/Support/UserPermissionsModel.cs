@@ -95,8 +95,7 @@ namespace FenriVia.Configurator.ViewModels.Support
                 // Counts default claims with id 10 or 9 and requires exactly two. One of each
                 // gives true; a single matching row gives false.
                 var count = this._allEnvsClaims.Count(x => x.ClaimId == 10 || x.ClaimId == 9);
-                var isInherited = count == 2;
-                return isInherited;
+                return count == 2;
             }
         }
 
@@ -128,8 +127,7 @@ namespace FenriVia.Configurator.ViewModels.Support
         {
             get
             {
-                var idCompany = _claimsForEnv.GetIdCompany(_claims, _allEnvsClaims);
-                return idCompany;
+                return _claimsForEnv.GetIdCompany(_claims, _allEnvsClaims);
             }
             set
             {
@@ -144,8 +142,7 @@ namespace FenriVia.Configurator.ViewModels.Support
         {
             get
             {
-                var inherited = _claimsForEnv.IsIdCompanyInherited(_claims, _allEnvsClaims);
-                return inherited;
+                return _claimsForEnv.IsIdCompanyInherited(_claims, _allEnvsClaims);
             }
         }
         public string IsIdCompanyInheritedText { get { return _claimsForEnv.GetIdCompanyInheritedText(_claims, _allEnvsClaims); } }
@@ -157,8 +154,7 @@ namespace FenriVia.Configurator.ViewModels.Support
         {
             get
             {
-                var result = string.IsNullOrEmpty(IdCompany) && Allowed && _claimsForEnv.IsProduction;
-                return result;
+                return string.IsNullOrEmpty(IdCompany) && Allowed && _claimsForEnv.IsProduction;
             }
         }
 
@@ -181,8 +177,7 @@ namespace FenriVia.Configurator.ViewModels.Support
             
             get
             {
-                var idUser = _claimsForEnv.GetIdUser(_claims, _allEnvsClaims);
-                return idUser;
+                return _claimsForEnv.GetIdUser(_claims, _allEnvsClaims);
             }
             set
             {
@@ -198,8 +193,7 @@ namespace FenriVia.Configurator.ViewModels.Support
         {
             get
             {
-                var inherited = _claimsForEnv.IsIdUserInherited(_claims, _allEnvsClaims);
-                return inherited;
+                return _claimsForEnv.IsIdUserInherited(_claims, _allEnvsClaims);
             }
         }
 
@@ -213,8 +207,7 @@ namespace FenriVia.Configurator.ViewModels.Support
         {
             get
             {
-                var result = string.IsNullOrEmpty(IdUser) && Allowed && _claimsForEnv.IsProduction;
-                return result;
+                return string.IsNullOrEmpty(IdUser) && Allowed && _claimsForEnv.IsProduction;
             }
         }
 
