@@ -185,8 +185,7 @@ namespace FenriVia.Configurator.Models
                 {
                     return ReadByKeys()?.DataSource ?? "Matching error";
                 }
-                var result = match.Groups[1].Value;
-                return result;
+                return match.Groups[1].Value;
             }
             set
             {
@@ -218,8 +217,7 @@ namespace FenriVia.Configurator.Models
                 {
                     return ReadByKeys()?.InitialCatalog ?? "Matching error";
                 }
-                var result = match.Groups[2].Value;
-                return result;
+                return match.Groups[2].Value;
             }
             set
             {
@@ -245,8 +243,7 @@ namespace FenriVia.Configurator.Models
                 {
                     return ReadByKeys()?.UserID ?? "Matching error";
                 }
-                var result = match.Groups[3].Value;
-                return result;
+                return match.Groups[3].Value;
             }
             set
             {
@@ -272,8 +269,7 @@ namespace FenriVia.Configurator.Models
                 {
                     return ReadByKeys()?.Password ?? "Matching error";
                 }
-                var result = match.Groups[4].Value;
-                return result;
+                return match.Groups[4].Value;
             }
             set
             {
