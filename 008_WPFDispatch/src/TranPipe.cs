@@ -124,8 +124,7 @@ namespace WPF_Dispatch
             {
                 try
                 {
-                    JObject ac = JObject.Parse(f);
-                    return ac;
+                    return JObject.Parse(f);
                 }
                 catch
                 {
