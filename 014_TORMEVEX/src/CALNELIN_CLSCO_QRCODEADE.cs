@@ -147,8 +147,7 @@ namespace TORMEVEX
         {
             // Throws FormatException if the value is not valid Base64.
             byte[] data = Convert.FromBase64String(value);
-            string decodedString = Encoding.UTF8.GetString(data, 0, data.Length);
-            return decodedString;
+            return Encoding.UTF8.GetString(data, 0, data.Length);
         }
 
         private static void RitardoRandom(int numTentativo)
