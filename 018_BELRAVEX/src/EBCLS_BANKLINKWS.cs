@@ -107,8 +107,7 @@ namespace BELRAVEX
         public string DecodeBase64(string value)
         {
             byte[] data = Convert.FromBase64String(value);
-            string utf8String = Encoding.UTF8.GetString(data, 0, data.Length);
-            return utf8String;
+            return Encoding.UTF8.GetString(data, 0, data.Length);
         }
 
         /// <summary>
@@ -125,8 +124,7 @@ namespace BELRAVEX
             // InflaterInputStream expects zlib-wrapped deflate data after base64 decoding. Raw
             // deflate or gzip input fails to read.
             Stream stream = new InflaterInputStream(new MemoryStream(data));
-            string str = new StreamReader(stream).ReadToEnd();
-            return str;
+            return new StreamReader(stream).ReadToEnd();
         }
 
         /// <summary>The get current method.</summary>
@@ -205,8 +203,7 @@ namespace BELRAVEX
                 uri = client.BuildUri(request),
             };
 
-            string outputLog = string.Format("Request: {0}", JsonConvert.SerializeObject(requestToLogDto));
-            return outputLog;
+            return string.Format("Request: {0}", JsonConvert.SerializeObject(requestToLogDto));
         }
 
         /// <summary>
