@@ -377,8 +377,7 @@ namespace EsbServiceCore
             {
                 fastJSON.JSON.Parameters.UseExtensions = false;
                 jObj = fastJSON.JSON.ToDynamic(sessionData);
-                CSession session = new CSession(jObj);
-                return session;
+                return new CSession(jObj);
             }
             catch (Exception ex)
             {
