@@ -69,7 +69,7 @@ namespace AlterCollation
         /* an array */
         public void CopyTo(ScriptStep[] array, int arrayIndex)
         {
-            this.InnerList.CopyTo(array, (int)arrayIndex);
+            this.InnerList.CopyTo(array, arrayIndex);
         }
 
         /* Perform any additional checks on value before adding to list */
