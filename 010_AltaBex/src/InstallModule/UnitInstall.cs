@@ -471,8 +471,8 @@ namespace AltaBex.InstallModule
                 // again never overwrites existing entries.
                 if (string.IsNullOrEmpty(keyvalue))
                 {
-                    reg.Write("CommandLineSetting", (int)1, RegistryValueKind.DWord);
-                    reg.Write("IconIndex", (int)0, RegistryValueKind.DWord);
+                    reg.Write("CommandLineSetting", 1, RegistryValueKind.DWord);
+                    reg.Write("IconIndex", 0, RegistryValueKind.DWord);
                     reg.Write("IconPath", Common.GetNormalizeVBRPath() + "RdpController\\rdpapp.ico", RegistryValueKind.String);
                     reg.Write("Name", "RdpController", RegistryValueKind.String);
                     reg.Write("Path", Common.GetNormalizeVBRPath() + "RdpController\\RdpController.exe", RegistryValueKind.String);
@@ -485,8 +485,8 @@ namespace AltaBex.InstallModule
                 keyvalue = reg.Read("NAME");
                 if (string.IsNullOrEmpty(keyvalue))
                 {
-                    reg.Write("CommandLineSetting", (int)1, RegistryValueKind.DWord);
-                    reg.Write("IconIndex", (int)0, RegistryValueKind.DWord);
+                    reg.Write("CommandLineSetting", 1, RegistryValueKind.DWord);
+                    reg.Write("IconIndex", 0, RegistryValueKind.DWord);
                     reg.Write("IconPath", Common.GetNormalizeVBRPath() + "RdpController\\rdpapp.ico", RegistryValueKind.String);
                     reg.Write("Name", "tscon", RegistryValueKind.String);
                     reg.Write("Path", Environment.SystemDirectory + "\\tscon.exe", RegistryValueKind.String);
@@ -500,8 +500,8 @@ namespace AltaBex.InstallModule
                 keyvalue = reg.Read("NAME");
                 if (string.IsNullOrEmpty(keyvalue))
                 {
-                    reg.Write("CommandLineSetting", (int)1, RegistryValueKind.DWord);
-                    reg.Write("IconIndex", (int)0, RegistryValueKind.DWord);
+                    reg.Write("CommandLineSetting", 1, RegistryValueKind.DWord);
+                    reg.Write("IconIndex", 0, RegistryValueKind.DWord);
                     reg.Write("IconPath", Common.GetNormalizeVBRPath() + "Dispatcher\\rdpapp.ico", RegistryValueKind.String);
                     reg.Write("Name", "PellaLor", RegistryValueKind.String);
                     reg.Write("Path", Common.GetNormalizeVBRPath() + "Dispatcher\\Configurator.exe", RegistryValueKind.String);
