@@ -97,28 +97,28 @@ namespace FenriVia.Configurator
             };
             DockPanel.SetDock(stackPanel, Dock.Bottom);
             dockPanel.Children.Add(stackPanel);
-            var btn1 = new Button
+            var deleteButton = new Button
             {
                 Width = 80,
                 Content = "Elimina",
                 Margin = new System.Windows.Thickness(2)
             };
-            stackPanel.Children.Add(btn1);
+            stackPanel.Children.Add(deleteButton);
             // The commands come from the tab's row, so each tab's buttons act on their own
             // environment.
-            btn1.SetBinding(Button.CommandProperty, new Binding
+            deleteButton.SetBinding(Button.CommandProperty, new Binding
             {
                 Path = new PropertyPath(nameof(UserClaimsModelForEnv.DeleteRowCommand))
             });
-            var btn2 = new Button
+            var deleteAllButton = new Button
             {
                 Width = 80,
                 Content = "Elimina tutto",
                 Margin = new System.Windows.Thickness(2)
 
             };
-            stackPanel.Children.Add(btn2);
-            btn2.SetBinding(Button.CommandProperty, new Binding
+            stackPanel.Children.Add(deleteAllButton);
+            deleteAllButton.SetBinding(Button.CommandProperty, new Binding
             {
                 Path = new PropertyPath(nameof(UserClaimsModelForEnv.DeleteAllCommand))
             });
