@@ -57,8 +57,8 @@ namespace WPF_Dispatch
 
                             // mObj is the form passed to the thread; the pipe receives it along
                             // with the socket.
-                            var port1 = MPipePool.GetFreePipe(ws, mObj);
-                            port1.Start();
+                            var pipe = MPipePool.GetFreePipe(ws, mObj);
+                            pipe.Start();
                         }
                         catch (Exception exception)
                         {
@@ -166,8 +166,8 @@ namespace WPF_Dispatch
                                 ws.RemoteEndpoint.Port);
                             ((Form1)mObj).LogMessage(s);
 
-                            var port1 = MPipePool.GetFreePipe(ws, mObj);
-                            port1.Start();
+                            var pipe = MPipePool.GetFreePipe(ws, mObj);
+                            pipe.Start();
                         }
                         catch (Exception exception)
                         {
