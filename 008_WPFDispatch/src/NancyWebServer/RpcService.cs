@@ -219,8 +219,8 @@ namespace WPF_Dispatch.NancyWebServer
                                 CGlobalLog.Globallog.Log(NLog.LogLevel.Debug, "Execute RPC command SaveLogCfg");
                                 try
                                 {
-                                    string par1 = System.Net.WebUtility.UrlDecode(context.Request.Query["savelogcfg"]); 
-                                    File.WriteAllText(AppDomain.CurrentDomain.BaseDirectory + "NLog.config",par1);
+                                    string logConfig = System.Net.WebUtility.UrlDecode(context.Request.Query["savelogcfg"]); 
+                                    File.WriteAllText(AppDomain.CurrentDomain.BaseDirectory + "NLog.config",logConfig);
                                     retval = "OK - Configuration Logger saved";
                                 }
                                 catch (Exception ex)
