@@ -79,8 +79,8 @@ namespace DORBERIA
             {
                 foreach (com.solradex.anagrafe.thrift.Azienda a in p.Aziende)
                 {
-                    HUBAzienda a1 = new HUBAzienda(a);
-                    aziende.Add(a1);
+                    HUBAzienda hubAzienda = new HUBAzienda(a);
+                    aziende.Add(hubAzienda);
                 }
             }
             Aziende = aziende;
