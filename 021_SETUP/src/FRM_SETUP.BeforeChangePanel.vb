@@ -314,13 +314,9 @@ Partial Class FRM_SETUP
             ' the procedure exits.
             On Error Resume Next
 
-            Dim tmp As Boolean
-
             DisableButtons()
 
             If InstallMode = tsEnumInstallType.tsInstallServer Or InstallMode = tsEnumInstallType.tsInstallDatabase Then
-
-                tmp = False
 
                 Me.Cursor = Cursors.AppStarting
                 DisableButtons()
