@@ -967,7 +967,7 @@ ERR_SETUP:
     Private Sub UpgradeFile(ByVal SourceFilePath As String, ByVal DestinationFilePath As String, Optional ByVal isNet As Boolean = False)
         Dim FileInfoOri As IO.FileInfo
         Dim FileInfoDest As IO.FileInfo
-        Dim ready_four_lunch As Boolean
+        Dim fileChanged As Boolean
 
         Err.Clear()
 
@@ -1014,16 +1014,16 @@ ERR_SETUP:
             ' destination written at 11:00.
             Select Case (FileInfoOri.LastWriteTime)
                 Case Is > FileInfoDest.LastWriteTime
-                    ready_four_lunch = True
+                    fileChanged = True
                 Case Is < FileInfoDest.LastWriteTime
-                    ready_four_lunch = True
+                    fileChanged = True
                 Case Is = FileInfoDest.LastWriteTime
-                    ready_four_lunch = False
+                    fileChanged = False
             End Select
 
             On Error GoTo ERR_SETUP_4
 
-            If ready_four_lunch = True Then
+            If fileChanged = True Then
 
                 ' An ActiveX component is unregistered before it is overwritten, while the old
                 ' file is still in place.
@@ -1152,7 +1152,7 @@ ERR_SETUP_4:
 
         Dim FileInfoDest As IO.FileInfo
         Dim myDtUnzipDest As Date
-        Dim ready_four_lunch As Boolean
+        Dim fileChanged As Boolean
         Dim DestinationFilePath As String
 
 
@@ -1199,12 +1199,12 @@ ERR_SETUP_4:
             ' field. Times on the same day that differ by whole hours, such as 09:15:30 and
             ' 10:15:30, count as equal and the entry is not extracted. Any other difference, older
             ' or newer, triggers extraction.
-            ready_four_lunch = (myDtUnzipOri.ToString("d/MM/yyyy mm:ss") <> myDtUnzipDest.ToString("d/MM/yyyy mm:ss"))
+            fileChanged = (myDtUnzipOri.ToString("d/MM/yyyy mm:ss") <> myDtUnzipDest.ToString("d/MM/yyyy mm:ss"))
 
 
             On Error GoTo ERR_SETUP_accident
 
-            If ready_four_lunch = True Then
+            If fileChanged = True Then
                 If Not isNet Then
                     If IsActiveXComponent(FileInfoDest.Name) Then
                         UnregisterActiveXComponent(FileInfoDest.FullName, (FileInfoDest.Extension.ToUpper = "EXE"))
