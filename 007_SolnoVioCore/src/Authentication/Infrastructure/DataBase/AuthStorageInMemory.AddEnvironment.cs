@@ -29,7 +29,7 @@ namespace SolnoVio.Core.Authentication.Infrastructure.DataBase
                 }
                 _db.Environments.Insert(objAuthEnv);
                 UpdateStorage();
-                RealodEnvironments();
+                ReloadEnvironments();
                 transaction.Commit();
             }
             // Re-reads by scope after commit, so the returned record is the stored one with its

@@ -39,7 +39,7 @@ namespace SolnoVio.Core.Authentication.Infrastructure.DataBase
                 // Storage refresh and cache reload run inside the transaction, before commit. A
                 // failure in either skips the commit.
                 UpdateStorage();
-                RealodEnvironments();
+                ReloadEnvironments();
 
                 _db.Commit();
             }
@@ -73,7 +73,7 @@ namespace SolnoVio.Core.Authentication.Infrastructure.DataBase
                 _db.Environments.Update(env);
 
                 UpdateStorage();
-                RealodEnvironments();
+                ReloadEnvironments();
 
                 _db.Commit();
             }

@@ -10,7 +10,7 @@ namespace SolnoVio.Core.Authentication.Infrastructure.DataBase
         {
             // The reload replaces the in-memory table before the query, so results reflect the
             // backing store.
-            if (reload) RealodEnvironments();
+            if (reload) ReloadEnvironments();
 
             // An id of 0 returns every environment instead of matching on id.
             return 0 == id
@@ -20,7 +20,7 @@ namespace SolnoVio.Core.Authentication.Infrastructure.DataBase
 
         public IEnumerable<AuthEnv> GetEnvironments(string scope, bool reload = false)
         {
-            if (reload) RealodEnvironments();
+            if (reload) ReloadEnvironments();
 
             // A null, empty or whitespace-only scope returns every environment rather than
             // filtering.
@@ -29,7 +29,7 @@ namespace SolnoVio.Core.Authentication.Infrastructure.DataBase
                 : _db.Environments.FindAllByScope(scope).ToList<AuthEnv>();
         }
 
-        private void RealodEnvironments()
+        private void ReloadEnvironments()
         {
             _storage.LoadEnvironments();
 

@@ -106,7 +106,7 @@ namespace SolnoVio.Core.Authentication.Infrastructure.DataBase
                 // Storage and the environment cache are refreshed before the commit, inside the
                 // transaction.
                 UpdateStorage();
-                RealodEnvironments();
+                ReloadEnvironments();
 
                 t.Commit();                
             }
