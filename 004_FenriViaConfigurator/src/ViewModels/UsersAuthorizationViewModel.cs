@@ -528,9 +528,8 @@ namespace FenriVia.Configurator.ViewModels
 
             // A non-null SelectedUser has passed through SetUserPermission, so
             // InfrastructureUserPermission is already set.
-            var canSave2 = SelectedUser.Changed || SelectedUser.NewItem ||
+            return SelectedUser.Changed || SelectedUser.NewItem ||
                            (SelectedUserPermissions != null && SelectedUserPermissions.Any(i => i.CanSave)) || InfrastructureUserPermission.Changed;
-            return canSave2;
         }
 
         public ICommand RefreshAllItemsCommand { get { return _refreshAllItemsCommand; } }

@@ -220,11 +220,10 @@ namespace FenriVia.Configurator.ViewModels.Support
         {
             get
             {
-                var result = (this.Changed == true
+                return (this.Changed == true
                         || this._allEnvsClaims.Any(x => x.Changed))
                         && !IsIdUserNotSpecified
                         && !IsIdCompanyNotSpecified;
-                return result;
             }
         }
 
