@@ -881,7 +881,7 @@ Public Class DrameliaWS
         End Get
         Set(ByVal Value As Integer)
             'rendo divisibile il timeout per 1000 (che considero come unità di misura base espressa in secondi)
-            Me.mTimeout = CInt(Value * 1000)
+            Me.mTimeout = Value * 1000
         End Set
 
     End Property
