@@ -31,7 +31,7 @@ namespace SolnoVio.Core.Authentication.Infrastructure.DataBase
                 };
 
                 // Prende i claim di questo utente per l'ambiente associato
-                var userClaims = _db.UserClaims.FindAllByUserIdAndEnvId((int)user.Id, 0);
+                var userClaims = _db.UserClaims.FindAllByUserIdAndEnvId(user.Id, 0);
                 
                 foreach (UserClaims uc in userClaims)
                 {

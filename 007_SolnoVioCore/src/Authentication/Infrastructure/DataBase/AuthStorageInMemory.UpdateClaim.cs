@@ -33,7 +33,7 @@ namespace SolnoVio.Core.Authentication.Infrastructure.DataBase
 
                 if (jclaim["type"] != null)
                 {
-                    var Type = ((JToken)jclaim["type"]).ToString();
+                    var Type = jclaim["type"].ToString();
 
                     if (String.IsNullOrEmpty(Type.Trim()))
                         throw new InvalidOperationException(string.Format("Update Claims {0} new value of Type is Null or Empty !", Id));
@@ -53,7 +53,7 @@ namespace SolnoVio.Core.Authentication.Infrastructure.DataBase
                     json[jitem.Name] = jitem.Value;
                 }
 
-                c = ((JToken)json).ToObject<AuthClaim>();
+                c = json.ToObject<AuthClaim>();
                 c.TimeStamp = DateTime.UtcNow;
 
                 int i = _db.Claims.Update(c);
