@@ -1,4 +1,0 @@
-Partial Public Class frmConfigurazione
-    Inherits System.Windows.Forms.Form
-
-End Class
