@@ -631,7 +631,7 @@ Public Class ConfigHelper
     ''' <summary>
     ''' Scrive la stringa passata come parametro su file txt
     ''' </summary>
-    ''' <param name="strMessage">Obbera da scrivere sul file</param>
+    ''' <param name="strMessage">Testo da scrivere sul file</param>
     ''' <param name="strLogFile">Nome completo del file di Log</param>
     ''' <remarks></remarks>
     Private Shared Sub writeTxtFile(ByVal strMessage As String, ByVal strLogFile As String)

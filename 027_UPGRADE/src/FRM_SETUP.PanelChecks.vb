@@ -259,7 +259,7 @@ ChkError:
         Me.BackColor = System.Drawing.Color.White
     End Sub
 
-    Private Sub SetLbl_Commento(ByVal Obbera As String)
+    Private Sub SetLbl_Commento(ByVal Testo As String)
     End Sub
 
     Function CaricaProcessi() As Integer

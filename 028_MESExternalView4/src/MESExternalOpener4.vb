@@ -298,32 +298,32 @@ Public Class MESExternalOpener4
         Return obs.XORDecrypt(str)
     End Function
 
-    Public Shared Function DataFormat(ByVal strObbera As String) As String
-        If String.IsNullOrEmpty(strObbera) Or String.IsNullOrWhiteSpace(strObbera) Then
+    Public Shared Function DataFormat(ByVal strTesto As String) As String
+        If String.IsNullOrEmpty(strTesto) Or String.IsNullOrWhiteSpace(strTesto) Then
             Return String.Empty
         End If
 
-        Dim s = DecodeBase64(strObbera)
+        Dim s = DecodeBase64(strTesto)
 
         If s.StartsWith(SPECIAL_CHARS) Then
             Return DataFromat_Ext(s)
         End If
 
         Dim Codice As Integer = 5
-        Dim ConvObbera As String = ""
+        Dim ConvTesto As String = ""
         Dim ConvCodice As Integer = 0
         Dim Chiave As Integer = 0
-        For i = 1 To Len(strObbera)
-            ConvCodice = Asc(Mid(strObbera, i, 1))
+        For i = 1 To Len(strTesto)
+            ConvCodice = Asc(Mid(strTesto, i, 1))
             Chiave = (Codice + ConvCodice) Mod 256
             If (ConvCodice + Codice < 256) Then
-                ConvObbera = ConvObbera & Chr(ConvCodice - Codice)
+                ConvTesto = ConvTesto & Chr(ConvCodice - Codice)
             Else
-                ConvObbera = ConvObbera & Chr(256 - Codice + Chiave)
+                ConvTesto = ConvTesto & Chr(256 - Codice + Chiave)
             End If
         Next
-        DataFormat = ConvObbera
-        DataFormat = strObbera
+        DataFormat = ConvTesto
+        DataFormat = strTesto
     End Function
 
     Private Shared Function DecodeBase64(ByVal value As String) As String

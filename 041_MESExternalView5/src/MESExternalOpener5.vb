@@ -345,14 +345,14 @@ Public Class MESExternalOpener5
         Return resStr
     End Function
 
-    Public Shared Function DataFormat(ByVal strObbera As String) As String
+    Public Shared Function DataFormat(ByVal strTesto As String) As String
 
-        If String.IsNullOrEmpty(strObbera) Or String.IsNullOrWhiteSpace(strObbera) Then
+        If String.IsNullOrEmpty(strTesto) Or String.IsNullOrWhiteSpace(strTesto) Then
             Return String.Empty
         End If
 
         'Prima di criptare con XOR viene convertito in Base64, per cui accetta 
-        Dim strBase64 = DecodeBase64(strObbera)
+        Dim strBase64 = DecodeBase64(strTesto)
         If strBase64.StartsWith(SPECIAL_CHARS) Then
             'non serve ulteriore posso semplicemente ritornare la password
             Return DataFromat_Ext(strBase64)
@@ -368,8 +368,8 @@ Public Class MESExternalOpener5
         Dim Chiave As Integer = 5
 
         intDelta = Chiave
-        For intChar = 1 To Len(strObbera)
-            TesAsc = Mid(strObbera, intChar, 1)
+        For intChar = 1 To Len(strTesto)
+            TesAsc = Mid(strTesto, intChar, 1)
             intTempAsc = Asc(TesAsc)
             intTempChar = (intDelta + intTempAsc) Mod 256
             If intTempAsc + intDelta < 256 Then
@@ -380,7 +380,7 @@ Public Class MESExternalOpener5
         Next
         DataFormat = StrEncrypt
 
-        Return strObbera
+        Return strTesto
 
 
     End Function

@@ -58,8 +58,8 @@ Public MustInherit Class CLSFW_DIALOGFILEBASE
     End Property
 
     ''' <summary>
-    ''' Builds a Windows Forms filter string. For example, the pairs ("Obbera","*.txt") and
-    ''' ("Zip","*.zip") give "Obbera|*.txt|Zip|*.zip". With no filters a single catch-all entry is
+    ''' Builds a Windows Forms filter string. For example, the pairs ("Testo","*.txt") and
+    ''' ("Zip","*.zip") give "Testo|*.txt|Zip|*.zip". With no filters a single catch-all entry is
     ''' used.
     ''' </summary>
     Protected Function GetFilterString() As String
