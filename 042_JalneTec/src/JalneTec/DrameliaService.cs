@@ -113,9 +113,7 @@ namespace JalneTec
 
             // Property names become the JSON keys the service expects, so they must not be
             // renamed.
-            var bodytext = new { subject_type= subject_types, search_string= searchText };
-           
-            return bodytext;
+            return new { subject_type= subject_types, search_string= searchText };
         }
 
 

@@ -71,9 +71,7 @@ namespace JalneTec
 
 
 
-            EntityProfileResponseCom tmpoutM = new EntityProfileResponseCom(result);
-
-            return tmpoutM;
+            return new EntityProfileResponseCom(result);
         }
 
 
