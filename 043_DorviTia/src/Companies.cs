@@ -64,8 +64,7 @@ namespace DorviTia
 
             using (var context = new ConnectedByGlobalCredentialsContext(authToken))
             {
-                var id = await context.Client.Companies.Create(company);
-                newId = id;
+                newId = await context.Client.Companies.Create(company);
                 Logger.Log.Info("CreateCompany: newId: " + newId);
 
             }
@@ -103,8 +102,7 @@ namespace DorviTia
             long[] retVal;
             using (var context = new ConnectedByGlobalCredentialsContext(authToken))
             {
-                var foundCompaniesByVat = await context.Client.Companies.FindIdsByExternalReference(externalReference, true);
-                retVal = foundCompaniesByVat;
+                retVal = await context.Client.Companies.FindIdsByExternalReference(externalReference, true);
             }
             return retVal;
         }
@@ -172,8 +170,7 @@ namespace DorviTia
 
             using (var context = new ConnectedByGlobalCredentialsContext(authToken))
             {
-                var id = await context.Client.Companies.Update(company);
-                newId = id;
+                newId = await context.Client.Companies.Update(company);
                 Logger.Log.Info("UpdateCompany: Id: " + newId);
 
             }
@@ -186,9 +183,7 @@ namespace DorviTia
         /// </summary>
         public bool DeleteCompanyByExternalReference(string authToken, string externalReference)
         {
-            bool retVal = WebApiDeleteCompanyByExternalReference(authToken, externalReference).GetAwaiter().GetResult();
-
-            return retVal;
+            return WebApiDeleteCompanyByExternalReference(authToken, externalReference).GetAwaiter().GetResult();
         }
         private async Task<bool> WebApiDeleteCompanyByExternalReference(string authToken, string externalReference)
         {
@@ -211,9 +206,7 @@ namespace DorviTia
             var foundCompanyByIdJArray = WebApiGetCompany(authToken, (long)id).GetAwaiter().GetResult();
             // Builds the update wrapper straight from the JSON, so the result can be edited and
             // passed to UpdateCompany.
-            IWebApiCompanyUpdateWrap updateCmp = new WebApiCompanyUpdateWrap(foundCompanyByIdJArray);
-
-            return updateCmp;
+            return new WebApiCompanyUpdateWrap(foundCompanyByIdJArray);
         }
         private async Task<JObject> WebApiGetCompany(string authToken, long id)
         {
@@ -233,9 +226,7 @@ namespace DorviTia
         /// </summary>
         public bool DeleteCompany(string authToken, double id)
         {
-            bool retVal = WebApiDeleteCompany(authToken, (long)id).GetAwaiter().GetResult();
-
-            return retVal;
+            return WebApiDeleteCompany(authToken, (long)id).GetAwaiter().GetResult();
         }
         private async Task<bool> WebApiDeleteCompany(string authToken, long id)
         {
@@ -279,9 +270,7 @@ namespace DorviTia
                     skip = skip + top;
                 }
             }
-            IListCompaniesLookup listCompanies = new ListCompaniesLookup(companies);
-            
-            return listCompanies;
+            return new ListCompaniesLookup(companies);
         }
         /// <summary>
         /// Opens a new client for every page; the default top of 100 is overridden by the caller's
@@ -343,8 +332,7 @@ namespace DorviTia
                     skip = skip + top;
                 }
             }
-            IListCompaniesLookup listCompanies = new ListCompaniesLookup(companies);
-            return listCompanies;
+            return new ListCompaniesLookup(companies);
         }
         private async Task<List<IWebApiCompanyLookupWrap>> WebApiGetNotMappedItems(string authToken, DateTime? from, bool excludeDeleted, string[] select, int skip = 0, int top = 100)
         {

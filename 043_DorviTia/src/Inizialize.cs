@@ -51,9 +51,7 @@ namespace DorviTia
             // Replaces the library-wide handler factory on each connect, so every later client in
             // the process also gets non-redirecting handlers.
             HttpUtils.HttpClientHandlerFactory = GetHttpClientHandlerFactory();
-            var client = await DefaultClientFactory.ConnectByApiKey(Globals.WebServiceAddress, Globals.ApplicationName, Globals.WebApiVersion, apiKey, true);
-
-            return client;
+            return await DefaultClientFactory.ConnectByApiKey(Globals.WebServiceAddress, Globals.ApplicationName, Globals.WebApiVersion, apiKey, true);
         }
         private static Func<HttpClientHandler> GetHttpClientHandlerFactory()
         {
