@@ -21,7 +21,7 @@ namespace ZENVOLIN.SpreadSheet
                 // does not become A plus a zero.
                 modulo = (dividend - 1) % 26;
                 columnName = Convert.ToChar(65 + modulo).ToString() + columnName;
-                dividend = (int)((dividend - modulo) / 26);
+                dividend = (dividend - modulo) / 26;
             }
 
             return columnName;
