@@ -341,8 +341,7 @@ Public Class MESExternalOpener5
 
     Private Shared Function DataFromat_Ext(ByVal str As String) As String
         Dim p As New Alyante.PasswordStorage()
-        Dim resStr = p.XORDecrypt(str)
-        Return resStr
+        Return p.XORDecrypt(str)
     End Function
 
     Public Shared Function DataFormat(ByVal strTesto As String) As String
