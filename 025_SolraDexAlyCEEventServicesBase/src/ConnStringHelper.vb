@@ -96,7 +96,7 @@ Public Class ConnStringHelper
 
         Return ( _
             From x In connString.Split(";".ToCharArray()) _
-            Let token = x.Split("=".ToCharArray()) Where If(CBool(token.Any() AndAlso token.Count() <> 2), False, String.Equals(token(0), element, StringComparison.InvariantCultureIgnoreCase)) _
+            Let token = x.Split("=".ToCharArray()) Where If(token.Any() AndAlso token.Count() <> 2, False, String.Equals(token(0), element, StringComparison.InvariantCultureIgnoreCase)) _
             Select token(1) _
             ).SingleOrDefault()
     End Function
