@@ -1304,13 +1304,13 @@ ErrTrap:
                     Dim NuovoProgressivo As Double
                     ' The prefix is compared as a string, so it works only while each field is two
                     ' zero-padded digits. Example: "05.02.03" sorts before "06.01.00".
-                    If CStr(VersioneApp.ToString().Substring(0, 8)) < "06.01.00" Then
+                    If VersioneApp.ToString().Substring(0, 8) < "06.01.00" Then
                         ' Patch fino alla release 1420.00.00
                         NuovoProgressivo = Progressivo + 1.0
                         cInd = NuovoProgressivo.ToString("".PadLeft(2, "0"c))
                     Else
                         ' Patch dopo la versione 1420.00.00
-                        NuovoProgressivo = Progressivo + IIf(CStr(VersioneApp.ToString().Substring(0, 8)) > "07.00.01" OrElse Progressivo >= 100, 1, 100)
+                        NuovoProgressivo = Progressivo + IIf(VersioneApp.ToString().Substring(0, 8) > "07.00.01" OrElse Progressivo >= 100, 1, 100)
                         cInd = NuovoProgressivo.ToString("".PadLeft(4, "0"c))
                     End If
 
