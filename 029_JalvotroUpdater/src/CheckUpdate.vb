@@ -273,7 +273,7 @@ Public Class CheckUpdate
                 ' two-digit format for the comparison below to hold.
                 versionString = containo.ProductMajorPart.ToString("00") & "." & containo.ProductMinorPart.ToString("00") & "." & containo.ProductBuildPart.ToString("00")
 
-                result = CBool(String.Compare(updaterServerVersion, versionString) <= 0)
+                result = String.Compare(updaterServerVersion, versionString) <= 0
             End If
 
         Catch ex As Exception
