@@ -327,11 +327,11 @@ namespace QUARINIA
 
              OpenConnection();
 
-             using (SqlCommand aaa = new SqlCommand(StrSQL, this.Gcon_Connect))
+             using (SqlCommand cmd = new SqlCommand(StrSQL, this.Gcon_Connect))
              {
-                 aaa.Parameters.AddWithValue("@Params", StrParams ?? "");
-                 aaa.Parameters.AddWithValue("@Token", ProcessToken ?? "");
-                 aaa.ExecuteNonQuery();
+                 cmd.Parameters.AddWithValue("@Params", StrParams ?? "");
+                 cmd.Parameters.AddWithValue("@Token", ProcessToken ?? "");
+                 cmd.ExecuteNonQuery();
              }
 
              CloseConnection();
