@@ -179,12 +179,12 @@ Public Class JalvotroUpdater
             'Prende il nome del modulo
             item = commmanderText.Split(":")(0).ToUpper.Substring(1)
 
-            Dim a As Decimal
+            Dim valore As Decimal
             ' A non-numeric value becomes 0. A message without ":" throws here and is dropped.
-            If (Decimal.TryParse(commmanderText.Split(":")(1), a)) Then
-                a = CType(commmanderText.Split(":")(1), Decimal)
+            If (Decimal.TryParse(commmanderText.Split(":")(1), valore)) Then
+                valore = CType(commmanderText.Split(":")(1), Decimal)
             Else
-                a = 0
+                valore = 0
             End If
 
 
@@ -192,7 +192,7 @@ Public Class JalvotroUpdater
             Select Case (commmanderText.Chars(0))
                 Case "0" 'Impostazione della barra di avanzamento generale
                     ' Values outside 0..100 throw, and the bar keeps its previous value.
-                    Me.ProgressBar1.Value = CType(a, Integer)
+                    Me.ProgressBar1.Value = CType(valore, Integer)
                     Me.Label2.Text = item
                 Case "1" 'Messaggio d'inizio aggiornamento
                     ' Image indexes follow ImageList1: 0 loading, 1 question mark, 2 done, 3
@@ -205,7 +205,7 @@ Public Class JalvotroUpdater
                     Me.ListView1.EnsureVisible(Me.ListView1.Items(item).Index)
 
                 Case "2" 'Modulo aggiornato
-                    Me.ProgressBar2.Value = CType(a, Integer)
+                    Me.ProgressBar2.Value = CType(valore, Integer)
                     Me.ListView1.Items(item).ImageIndex = 2
                     Me.Label3.Text = "Modulo " & item & " aggiornato"
                     Me.Label3.Refresh()
@@ -214,13 +214,13 @@ Public Class JalvotroUpdater
                     Me.ListView1.Refresh()
 
                 Case "3" 'Modulo aggiornato parzialmente
-                    Me.ProgressBar1.Value = CType(a, Integer)
+                    Me.ProgressBar1.Value = CType(valore, Integer)
                     Me.Label2.Text = item
                     Me.ListView1.Items(Me.ListView1.Items.IndexOfKey(item)).ToolTipText = "Il modulo  ha riscontrato degli errori durante l'aggiornamento, consultare il report"
                     Me.ListView1.Items(item).ImageIndex = 3
 
                 Case "4" 'Errore
-                    Me.ProgressBar2.Value = CType(a, Integer)
+                    Me.ProgressBar2.Value = CType(valore, Integer)
                     Me.Label3.Text = item
                     Me.ListView1.Items(Me.ListView1.Items.IndexOfKey(item)).ToolTipText = "Modulo non trovato"
                     Me.ListView1.Items(Me.Label3.Text).ImageIndex = 1

@@ -133,7 +133,7 @@ Public Class Notify
     End Sub
     Private Sub linkLabel1_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles linkLabel1.LinkClicked
 
-        Dim aa As String = ""
+        Dim sessioniAperte As String = ""
 
         ' Rebuilds tsExeNames from CHECKSETUP on every click. Names are compared
         ' case-insensitively, and this process is excluded.
@@ -144,15 +144,15 @@ Public Class Notify
             For Each proc As Process In Process.GetProcesses
                 For Each pname As Object In tsExeNames
                     If proc.ProcessName.ToLower = pname.ToString.ToLower And Not proc.Id = Process.GetCurrentProcess.Id Then
-                        aa = aa & " " & proc.ProcessName
+                        sessioniAperte = sessioniAperte & " " & proc.ProcessName
                     End If
                 Next
             Next
             
         End If
 
-        If aa <> "" Then
-            Dim msgres As DialogResult = MessageBox.Show("Attenzione: sono state rilevati le seguenti sessioni aperte: " & aa & ", è consigliabile chiuderle tutte prima di effettuare l'aggiornamento" & vbCrLf & " procedere comunque ?", "Attenzione", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation)
+        If sessioniAperte <> "" Then
+            Dim msgres As DialogResult = MessageBox.Show("Attenzione: sono state rilevati le seguenti sessioni aperte: " & sessioniAperte & ", è consigliabile chiuderle tutte prima di effettuare l'aggiornamento" & vbCrLf & " procedere comunque ?", "Attenzione", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation)
             If msgres = DialogResult.No Then
                 Exit Sub
             End If
@@ -286,10 +286,10 @@ ErrHndlr:
         End Try
        
         Try
-            Dim gu As Form = New JalvotroUpdater(ipserv, port)
+            Dim updater As Form = New JalvotroUpdater(ipserv, port)
             ' Hidden while the modal updater runs, and closed once it returns.
             Me.HideMe()
-            gu.ShowDialog()
+            updater.ShowDialog()
             Me.CloseMe()
         Catch ex As Exception
             MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
