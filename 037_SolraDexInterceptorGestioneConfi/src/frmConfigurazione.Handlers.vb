@@ -6,7 +6,7 @@ Imports System.Xml.Serialization
 Partial Public Class frmConfigurazione
     Inherits System.Windows.Forms.Form
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmConfigurazione_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         tcdt = New DataTable("TipiOsservatore")
         tcdt.Columns.Add("Codice")
         tcdt.Columns.Add("Descrizione")
