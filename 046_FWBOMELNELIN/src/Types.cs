@@ -1,6 +1,5 @@
 using Dapper;
 using Dapper.Contrib.Extensions;
-using OWSSDK;
 using System;
 using System.Collections.Generic;
 using System.Data.SqlClient;
