@@ -77,17 +77,17 @@ namespace DorviTia
 
             try
             {
-                List<long> p_Meta = new List<long>();
+                List<long> ids = new List<long>();
                 // Blocks on the lookup; any failure, including connecting, becomes status 1 with
                 // the exception message.
                 var foundCompaniesByVat = WebApiFindCompanyIdsByExternalReference(authToken, externalReference).GetAwaiter().GetResult();
                 foreach (var item in foundCompaniesByVat)
                 {
-                    p_Meta.Add(item);
+                    ids.Add(item);
                     Logger.Log.Info("FindCompanyIdsByExternalReference: id: " + item);
                 }
                 response.Status = 0;
-                response.Data = p_Meta;
+                response.Data = ids;
             }
             catch (Exception ex)
             {
