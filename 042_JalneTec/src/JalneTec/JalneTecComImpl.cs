@@ -86,8 +86,7 @@ namespace JalneTec
                 List<SicCodingCom> sic = new List<SicCodingCom>();
                 foreach (SicCoding item in ateco_Info.codifiche_sic)
                 {
-                    SicCodingCom tmpSIC = new SicCodingCom(item);
-                    sic.Add(tmpSIC);
+                    sic.Add(new SicCodingCom(item));
                 }
                 this.CodificheSic = sic;
             }
