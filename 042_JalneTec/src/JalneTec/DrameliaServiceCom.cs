@@ -100,19 +100,19 @@ namespace JalneTec
             }
 
 
-            EntitySearchResponseCom tmpoutM = new EntitySearchResponseCom();
+            EntitySearchResponseCom response = new EntitySearchResponseCom();
 
             // The service returns one total, so it is assigned to companies by default and moved
             // to people under PEOPLE_ONLY.
-            tmpoutM.CompaniesTotalNumber = result.subjects_total_number;
-            tmpoutM.PeopleTotalNumber = 0;
+            response.CompaniesTotalNumber = result.subjects_total_number;
+            response.PeopleTotalNumber = 0;
 
             if (wrapkeyFilter != null)
             {
                 if (Convert.ToString(wrapkeyFilter) == "PEOPLE_ONLY")
                 {
-                    tmpoutM.PeopleTotalNumber = result.subjects_total_number;
-                    tmpoutM.CompaniesTotalNumber = 0;
+                    response.PeopleTotalNumber = result.subjects_total_number;
+                    response.CompaniesTotalNumber = 0;
                 }
                    
             }
@@ -122,7 +122,7 @@ namespace JalneTec
             // Only one of the two lists gets filled; the other stays null rather than empty.
             if (result.subjects_total_number > 0)
             {
-                if (tmpoutM.CompaniesTotalNumber > 0)
+                if (response.CompaniesTotalNumber > 0)
                 {
                     List<CompanyCom> companies = new List<CompanyCom>();
                     // Every subject is mapped as a company here; no subject_type check is made.
@@ -133,10 +133,10 @@ namespace JalneTec
                         companies.Add(company);
                     }
 
-                    tmpoutM.Companies = companies;
+                    response.Companies = companies;
                 }
 
-                if (tmpoutM.PeopleTotalNumber > 0)
+                if (response.PeopleTotalNumber > 0)
                 {
                     List<PeopleCom> peoples = new List<PeopleCom>();
                     foreach (Subject item in result.Subjects)
@@ -145,12 +145,12 @@ namespace JalneTec
                         PeopleCom people = new PeopleCom(item);
                         peoples.Add(people);
                     }
-                    tmpoutM.Peoples = peoples;
+                    response.Peoples = peoples;
 
                 }
             }
 
-            return tmpoutM;
+            return response;
         }
        
         /// <summary>
