@@ -129,8 +129,7 @@ namespace JalneTec
                     foreach (Subject item in result.Subjects)
                     {
 
-                        CompanyCom company = new CompanyCom(item);
-                        companies.Add(company);
+                        companies.Add(new CompanyCom(item));
                     }
 
                     response.Companies = companies;
@@ -142,8 +141,7 @@ namespace JalneTec
                     foreach (Subject item in result.Subjects)
                     {
 
-                        PeopleCom people = new PeopleCom(item);
-                        peoples.Add(people);
+                        peoples.Add(new PeopleCom(item));
                     }
                     response.Peoples = peoples;
 
