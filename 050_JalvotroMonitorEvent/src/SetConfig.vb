@@ -38,11 +38,7 @@ Public Class SetConfig
         Catch ex As Exception
         End Try
 
-        Dim value As Integer
-
-        value = xmlDoc.DocumentElement(elementParent).ChildNodes.Count
-
-        Return value
+        Return xmlDoc.DocumentElement(elementParent).ChildNodes.Count
     End Function
 
     ''' <summary>
