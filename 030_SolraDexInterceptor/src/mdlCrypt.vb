@@ -333,9 +333,9 @@ EncryptDecrypt_Error:
     Public Function IsCrypted(ByVal strKey As String) As Boolean
 
         Dim blnRet As Boolean = False
-        Dim strDeadCode As String = RecuperaPassword(strKey)
+        Dim strDecrypted As String = RecuperaPassword(strKey)
 
-        If strDeadCode <> strKey Then blnRet = True
+        If strDecrypted <> strKey Then blnRet = True
 
         Return blnRet
 
