@@ -941,7 +941,7 @@ Public Class CLSFW_PRINTER
         'define structure that allow to comunicate with the server
         Dim req As New CLSFW_JSONPARSER.CMD_WebSGDGetMedia(Me.Handle, GetNewReqID(), Me.PrinterName, Me.Port)
         Dim rsp As CLSFW_JSONPARSER.WebSGDResponseGetMedia
-        Dim assex As Dictionary(Of Integer, String)
+        Dim trayNamesByIndex As Dictionary(Of Integer, String)
         Try
             'connect to the client
             ConnectWebMode()
@@ -957,7 +957,7 @@ Public Class CLSFW_PRINTER
             End If
 
             'Create a dictionary
-            assex = New Dictionary(Of Integer, String)
+            trayNamesByIndex = New Dictionary(Of Integer, String)
             Dim tryIdx As Integer = 0
             'First Add tray names
             Dim traysNames As List(Of String) = rsp.ret.trayNames
@@ -967,7 +967,7 @@ Public Class CLSFW_PRINTER
             ' instead. For example, names [A, B] with ids [1, 1, 2] give 1→A and 2→B.
             For Each tryName As String In traysNames
                 LogDebug("PRINTER", "GetRemoteAvaiblePaperSource: trayName: " & tryName)
-                assex.Add(tryIdx, tryName)
+                trayNamesByIndex.Add(tryIdx, tryName)
                 tryIdx = tryIdx + 1
             Next
             'Then in the same order add the trays
@@ -978,8 +978,8 @@ Public Class CLSFW_PRINTER
                 Try
                     If Not pAvaiblePaperSource.ContainsKey(t) Then
                         Dim traySourceDesc As String
-                        If assex.ContainsKey(tryIdx) Then
-                            traySourceDesc = assex.Item(tryIdx)
+                        If trayNamesByIndex.ContainsKey(tryIdx) Then
+                            traySourceDesc = trayNamesByIndex.Item(tryIdx)
                             tryIdx = tryIdx + 1
                         Else
                             ' When there are more ids than names, the remaining trays get an empty
