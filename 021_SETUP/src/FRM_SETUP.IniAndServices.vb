@@ -181,10 +181,10 @@ Loc_err:
         Return ""
     End Function
 
-    Private Sub SetLbl_Commento(ByVal Obbera As String)
-        _Lbl_Commento_0.Text = Obbera
+    Private Sub SetLbl_Commento(ByVal Testo As String)
+        _Lbl_Commento_0.Text = Testo
         ' Both labels always show the same text.
-        _Lbl_Commento_1.Text = Obbera
+        _Lbl_Commento_1.Text = Testo
     End Sub
 
     Private Function GetDateFormatCLI(ByVal NomeServer As String, ByVal UtenteSQL As String, ByVal PwdUtenteSQL As String) As String
