@@ -17,7 +17,7 @@ namespace BRALAZA.FEPA_ServizioFEAttiva {
         [global::System.Runtime.Serialization.DataMemberAttribute(IsRequired=true, EmitDefaultValue=false)]
         internal string SecurityToken {
             get {
-                return ((string)(this.SecurityTokenField));
+                return this.SecurityTokenField;
             }
             set {
                 if ((object.ReferenceEquals(this.SecurityTokenField, value) != true)) {

@@ -20,7 +20,7 @@ namespace BRALAZA.FEPA_UserAuthentication {
         [global::System.Runtime.Serialization.DataMemberAttribute(IsRequired=true, EmitDefaultValue=false)]
         internal string ClientIPAddress {
             get {
-                return ((string)(this.ClientIPAddressField));
+                return this.ClientIPAddressField;
             }
             set {
                 if ((object.ReferenceEquals(this.ClientIPAddressField, value) != true)) {
@@ -33,7 +33,7 @@ namespace BRALAZA.FEPA_UserAuthentication {
         [global::System.Runtime.Serialization.DataMemberAttribute(IsRequired=true, EmitDefaultValue=false)]
         internal string Ticket {
             get {
-                return ((string)(this.TicketField));
+                return this.TicketField;
             }
             set {
                 if ((object.ReferenceEquals(this.TicketField, value) != true)) {
