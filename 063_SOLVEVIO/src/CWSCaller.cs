@@ -1077,8 +1077,7 @@ namespace SOLVEVIO
 		private string DecodeBase64ToString(string value)
 		{
 			byte[] data = Convert.FromBase64String(value);
-			string decodedString = Encoding.UTF8.GetString(data, 0, data.Length);
-			return decodedString;
+			return Encoding.UTF8.GetString(data, 0, data.Length);
 		} 
 	}
 }
