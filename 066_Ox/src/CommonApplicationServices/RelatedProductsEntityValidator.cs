@@ -22,8 +22,7 @@ namespace Ox.CommonApplicationServices
 		/// </summary>
 		private static EntityValidateHandlers<IRelatedProductEntity> init()
 		{
-			EntityValidateHandlers<IRelatedProductEntity> retval = new EntityValidateHandlers<IRelatedProductEntity>();
-			return retval;
+			return new EntityValidateHandlers<IRelatedProductEntity>();
 		}
 
 		/// <summary>

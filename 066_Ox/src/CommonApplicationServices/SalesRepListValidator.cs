@@ -13,9 +13,7 @@ namespace Ox.CommonApplicationServices
         private static readonly EntityValidateHandlers<ISalesRepListEntity> handlers = init();
         private static EntityValidateHandlers<ISalesRepListEntity> init()
         {
-            EntityValidateHandlers<ISalesRepListEntity> retval = new EntityValidateHandlers<ISalesRepListEntity>();
-            
-            return retval;
+            return new EntityValidateHandlers<ISalesRepListEntity>();
         }
 
         protected override EntityValidateHandlers<ISalesRepListEntity> ValidateHandlers

@@ -1050,8 +1050,7 @@ namespace Ox.CommonApplicationServices
 			// objects as this user; changing a category's members through either object shows in
 			// both. Strings, nullable numbers and dates are values or immutable, so reassigning
 			// them on the copy leaves this user unchanged.
-			UserEntity u = (UserEntity)this.MemberwiseClone();
-			return u;
+			return this.MemberwiseClone();
 		}
 		#endregion
 	}

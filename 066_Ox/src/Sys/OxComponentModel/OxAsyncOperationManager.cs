@@ -265,8 +265,7 @@ namespace Ox.Sys.OxComponentModel
                 
 
             // This uses whatever ambient context is current after the steps above.
-            AsyncOperation packet = AsyncOperationManager.CreateOperation(userSuppliedState);
-            return packet;
+            return AsyncOperationManager.CreateOperation(userSuppliedState);
         }
         #endregion
     }

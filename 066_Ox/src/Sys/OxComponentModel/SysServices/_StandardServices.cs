@@ -24,9 +24,7 @@ namespace Ox.Sys.OxComponentModel.SysServices
             // The entry domain gets the real service; every other domain gets a proxy to it.
             if ( context.AppDomainIdentity.IsEntryAppDomain )
             {
-                IOxRemoteRegistrationService  _Result = new _OxRemoteRegistrationService ( context );
-
-                return _Result;
+                return new _OxRemoteRegistrationService ( context );
             }
 
             return new _OxProxyRemoteRegistrationService ( context );
