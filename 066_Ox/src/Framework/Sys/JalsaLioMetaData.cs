@@ -51,7 +51,7 @@ namespace Ox.Framework.Sys
 
       // An explicit MetadataNameAttribute takes precedence over the Type or Assembly full name.
       if (tmp!=null)
-        return ((MetadataNameAttribute)tmp).DataName;
+        return tmp.DataName;
 
       if (metaData is Type)
         return ((Type)metaData).FullName;

@@ -114,38 +114,36 @@ namespace Ox.ProxyApplicationServices.Configuration
         private static void InitProductBundlesPropertiesService(Hashtable methods)
         {
             InnerURLServices._P_BundlesPropertiesService = new WebPropertyInfos<BundleEntity>((BundleEntity)null, ServicePropertyOptions.None, ModeSendValue.Form);
-            // The descriptor is cast to the non-generic WebPropertyInfos that WebMethodInfo takes.
-            // The typed field stays available in this class.
-            WebMethodInfo webMethodInfo = new WebMethodInfo("ProductUpdateBundledItems", ContextUrl.Url("URL_ProductBundleServices"), (WebPropertyInfos)InnerURLServices._P_BundlesPropertiesService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo.NameMethod, (object)webMethodInfo);
+            WebMethodInfo webMethodInfo = new WebMethodInfo("ProductUpdateBundledItems", ContextUrl.Url("URL_ProductBundleServices"), InnerURLServices._P_BundlesPropertiesService, ModeSendValue.Form);
+            methods.Add(webMethodInfo.NameMethod, webMethodInfo);
         }
 
         private static void InitProductRemoteURLServices(Hashtable methods)
         {
             InnerURLServices._P_ProductRemoteURLEntityService = new WebPropertyInfos<ProductRemoteURLEntity>();
-            WebMethodInfo webMethodInfo = new WebMethodInfo("ProductRemoteURLUpdate", ContextUrl.Url("URL_ProductRemoteURLServices"), (WebPropertyInfos)InnerURLServices._P_ProductRemoteURLEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo.NameMethod, (object)webMethodInfo);
+            WebMethodInfo webMethodInfo = new WebMethodInfo("ProductRemoteURLUpdate", ContextUrl.Url("URL_ProductRemoteURLServices"), InnerURLServices._P_ProductRemoteURLEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo.NameMethod, webMethodInfo);
         }
 
         private static void InitProductCharacteristicsServices(Hashtable methods)
         {
             InnerURLServices._P_CharacteristicsPropertiesService = new WebPropertyInfos<CharacteristicsEntity>((CharacteristicsEntity)null, ServicePropertyOptions.None, ModeSendValue.Form);
-            WebMethodInfo webMethodInfo = new WebMethodInfo("ProductCharacteristicsUpdate", ContextUrl.Url("URL_ProductCharacteristicServices"), (WebPropertyInfos)InnerURLServices._P_CharacteristicsPropertiesService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo.NameMethod, (object)webMethodInfo);
+            WebMethodInfo webMethodInfo = new WebMethodInfo("ProductCharacteristicsUpdate", ContextUrl.Url("URL_ProductCharacteristicServices"), InnerURLServices._P_CharacteristicsPropertiesService, ModeSendValue.Form);
+            methods.Add(webMethodInfo.NameMethod, webMethodInfo);
         }
 
         private static void InitModuleInfoPropertiesService(Hashtable methods)
         {
             InnerURLServices._P_ModuleInfoPropertiesService = new WebPropertyInfos<OxAccountModules>((OxAccountModules)null, ServicePropertyOptions.None, ModeSendValue.Form);
-            WebMethodInfo webMethodInfo = new WebMethodInfo("ModulesGet", ContextUrl.Url("URL_ModuleInfoServices"), (WebPropertyInfos)InnerURLServices._P_ModuleInfoPropertiesService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo.NameMethod, (object)webMethodInfo);
+            WebMethodInfo webMethodInfo = new WebMethodInfo("ModulesGet", ContextUrl.Url("URL_ModuleInfoServices"), InnerURLServices._P_ModuleInfoPropertiesService, ModeSendValue.Form);
+            methods.Add(webMethodInfo.NameMethod, webMethodInfo);
         }
 
         private static void InitAccountIdentityServices(Hashtable methods)
         {
             InnerURLServices._P_AccountIdentityPropertiesService = new WebPropertyInfos<OxAccountIdentityProperties>((OxAccountIdentityProperties)null, ServicePropertyOptions.None, ModeSendValue.Form);
-            WebMethodInfo webMethodInfo = new WebMethodInfo("AccountPropertiesGet", ContextUrl.Url("URL_AccountIdentityServices"), (WebPropertyInfos)InnerURLServices._P_AccountIdentityPropertiesService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo.NameMethod, (object)webMethodInfo);
+            WebMethodInfo webMethodInfo = new WebMethodInfo("AccountPropertiesGet", ContextUrl.Url("URL_AccountIdentityServices"), InnerURLServices._P_AccountIdentityPropertiesService, ModeSendValue.Form);
+            methods.Add(webMethodInfo.NameMethod, webMethodInfo);
         }
 
         /// <summary>
@@ -156,31 +154,31 @@ namespace Ox.ProxyApplicationServices.Configuration
         {
             InnerURLServices._P_ProductPackagingEntityService = new WebPropertyInfos<ProductPackagingEntity>();
             InnerURLServices._P_ProductPackagingPerPriceEntity = new WebPropertyInfos<ProductPackagingPerPriceEntity>();
-            WebMethodInfo webMethodInfo1 = new WebMethodInfo("ProductUpdatePackaging", ContextUrl.Url("URL_ProductPackagingServices"), (WebPropertyInfos)InnerURLServices._P_ProductPackagingEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo1.NameMethod, (object)webMethodInfo1);
-            WebMethodInfo webMethodInfo2 = new WebMethodInfo("ProductDeletePackaging", ContextUrl.Url("URL_ProductPackagingServices"), (WebPropertyInfos)InnerURLServices._P_ProductPackagingPerPriceEntity, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo2.NameMethod, (object)webMethodInfo2);
+            WebMethodInfo webMethodInfo1 = new WebMethodInfo("ProductUpdatePackaging", ContextUrl.Url("URL_ProductPackagingServices"), InnerURLServices._P_ProductPackagingEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo1.NameMethod, webMethodInfo1);
+            WebMethodInfo webMethodInfo2 = new WebMethodInfo("ProductDeletePackaging", ContextUrl.Url("URL_ProductPackagingServices"), InnerURLServices._P_ProductPackagingPerPriceEntity, ModeSendValue.Form);
+            methods.Add(webMethodInfo2.NameMethod, webMethodInfo2);
         }
 
         private static void InitTaxeRateServices(Hashtable methods)
         {
             InnerURLServices._P_TaxRateListEntityService = new WebPropertyInfos<TaxRateListEntity>((TaxRateListEntity)null, ServicePropertyOptions.None, ModeSendValue.Form);
-            WebMethodInfo webMethodInfo = new WebMethodInfo("TaxRateGetList", ContextUrl.Url("URL_TaxRateSServices"), (WebPropertyInfos)InnerURLServices._P_TaxRateListEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo.NameMethod, (object)webMethodInfo);
+            WebMethodInfo webMethodInfo = new WebMethodInfo("TaxRateGetList", ContextUrl.Url("URL_TaxRateSServices"), InnerURLServices._P_TaxRateListEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo.NameMethod, webMethodInfo);
         }
 
         private static void InitProductWebBlockServices(Hashtable methods)
         {
             InnerURLServices._P_ProductWebBlockEntityService = new WebPropertyInfos<ProductWebBlockEntity>();
-            WebMethodInfo webMethodInfo = new WebMethodInfo("ProductWebBlockUpdate", ContextUrl.Url("URL_ProductWebBlockServices"), (WebPropertyInfos)InnerURLServices._P_ProductWebBlockEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo.NameMethod, (object)webMethodInfo);
+            WebMethodInfo webMethodInfo = new WebMethodInfo("ProductWebBlockUpdate", ContextUrl.Url("URL_ProductWebBlockServices"), InnerURLServices._P_ProductWebBlockEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo.NameMethod, webMethodInfo);
         }
 
         private static void InitProductAttributeServices(Hashtable methods)
         {
             InnerURLServices._ProductAttributesEntityService = new WebPropertyInfos<ProductAttributesEntity>();
-            WebMethodInfo webMethodInfo = new WebMethodInfo("ProductAttributesUpdate", ContextUrl.Url("URL_ProductAttributeService"), (WebPropertyInfos)InnerURLServices._ProductAttributesEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo.NameMethod, (object)webMethodInfo);
+            WebMethodInfo webMethodInfo = new WebMethodInfo("ProductAttributesUpdate", ContextUrl.Url("URL_ProductAttributeService"), InnerURLServices._ProductAttributesEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo.NameMethod, webMethodInfo);
         }
 
         /// <summary>
@@ -191,30 +189,30 @@ namespace Ox.ProxyApplicationServices.Configuration
         {
             InnerURLServices._P_ImagesListService = new WebPropertyInfos<ImagesListEntity>();
             InnerURLServices._P_ImagesListIdService = new WebPropertyInfos<ImagesListIdEntity>();
-            WebMethodInfo webMethodInfo1 = new WebMethodInfo("ImageImportFromUrl", ContextUrl.Url("URL_ImagesListServices"), (WebPropertyInfos)InnerURLServices._P_ImagesListService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo1.NameMethod, (object)webMethodInfo1);
-            WebMethodInfo webMethodInfo2 = new WebMethodInfo("ImageDelete", ContextUrl.Url("URL_ImagesListServices"), (WebPropertyInfos)InnerURLServices._P_ImagesListIdService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo2.NameMethod, (object)webMethodInfo2);
+            WebMethodInfo webMethodInfo1 = new WebMethodInfo("ImageImportFromUrl", ContextUrl.Url("URL_ImagesListServices"), InnerURLServices._P_ImagesListService, ModeSendValue.Form);
+            methods.Add(webMethodInfo1.NameMethod, webMethodInfo1);
+            WebMethodInfo webMethodInfo2 = new WebMethodInfo("ImageDelete", ContextUrl.Url("URL_ImagesListServices"), InnerURLServices._P_ImagesListIdService, ModeSendValue.Form);
+            methods.Add(webMethodInfo2.NameMethod, webMethodInfo2);
         }
 
         private static void InitProgressStateServices(Hashtable methods)
         {
             InnerURLServices._P_ProgressStateEntityService = new WebPropertyInfos<ProgressStateEntity>();
             InnerURLServices._P_ProgressStateListEntityService = new WebPropertyInfos<ProgressStateListEntity>();
-            WebMethodInfo webMethodInfo1 = new WebMethodInfo("ProgressStateGet", ContextUrl.Url("URL_ProgressStateSServices"), (WebPropertyInfos)InnerURLServices._P_ProgressStateEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo1.NameMethod, (object)webMethodInfo1);
-            WebMethodInfo webMethodInfo2 = new WebMethodInfo("ProgressStateGetList", ContextUrl.Url("URL_ProgressStateSServices"), (WebPropertyInfos)InnerURLServices._P_ProgressStateListEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo2.NameMethod, (object)webMethodInfo2);
+            WebMethodInfo webMethodInfo1 = new WebMethodInfo("ProgressStateGet", ContextUrl.Url("URL_ProgressStateSServices"), InnerURLServices._P_ProgressStateEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo1.NameMethod, webMethodInfo1);
+            WebMethodInfo webMethodInfo2 = new WebMethodInfo("ProgressStateGetList", ContextUrl.Url("URL_ProgressStateSServices"), InnerURLServices._P_ProgressStateListEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo2.NameMethod, webMethodInfo2);
         }
 
         private static void InitShippingTypeServices(Hashtable methods)
         {
             InnerURLServices._P_ShippingTypeEntityService = new WebPropertyInfos<ShippingTypeEntity>();
             InnerURLServices._P_ShippingTypeListEntityService = new WebPropertyInfos<ShippingTypeListEntity>();
-            WebMethodInfo webMethodInfo1 = new WebMethodInfo("ShippingTypeGet", ContextUrl.Url("URL_ShippingTypeServices"), (WebPropertyInfos)InnerURLServices._P_ShippingTypeEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo1.NameMethod, (object)webMethodInfo1);
-            WebMethodInfo webMethodInfo2 = new WebMethodInfo("ShippingTypeGetList", ContextUrl.Url("URL_ShippingTypeServices"), (WebPropertyInfos)InnerURLServices._P_ShippingTypeListEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo2.NameMethod, (object)webMethodInfo2);
+            WebMethodInfo webMethodInfo1 = new WebMethodInfo("ShippingTypeGet", ContextUrl.Url("URL_ShippingTypeServices"), InnerURLServices._P_ShippingTypeEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo1.NameMethod, webMethodInfo1);
+            WebMethodInfo webMethodInfo2 = new WebMethodInfo("ShippingTypeGetList", ContextUrl.Url("URL_ShippingTypeServices"), InnerURLServices._P_ShippingTypeListEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo2.NameMethod, webMethodInfo2);
         }
 
         /// <summary>
@@ -226,18 +224,18 @@ namespace Ox.ProxyApplicationServices.Configuration
             InnerURLServices._P_SalesRepEntityService = new WebPropertyInfos<SalesRepEntity>();
             InnerURLServices._P_SalesRepIdEntityService = new WebPropertyInfos<SalesRepIdEntity>();
             InnerURLServices._P_SalesRepListEntityService = new WebPropertyInfos<SalesRepListEntity>();
-            WebMethodInfo webMethodInfo1 = new WebMethodInfo("SalesRepAdd", ContextUrl.Url("URL_SalesRepServices"), (WebPropertyInfos)InnerURLServices._P_SalesRepEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo1.NameMethod, (object)webMethodInfo1);
-            WebMethodInfo webMethodInfo2 = new WebMethodInfo("SalesRepImport", ContextUrl.Url("URL_SalesRepServices"), (WebPropertyInfos)InnerURLServices._P_SalesRepEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo2.NameMethod, (object)webMethodInfo2);
-            WebMethodInfo webMethodInfo3 = new WebMethodInfo("SalesRepUpdate", ContextUrl.Url("URL_SalesRepServices"), (WebPropertyInfos)InnerURLServices._P_SalesRepEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo3.NameMethod, (object)webMethodInfo3);
-            WebMethodInfo webMethodInfo4 = new WebMethodInfo("SalesRepGet", ContextUrl.Url("URL_SalesRepServices"), (WebPropertyInfos)InnerURLServices._P_SalesRepIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo4.NameMethod, (object)webMethodInfo4);
-            WebMethodInfo webMethodInfo5 = new WebMethodInfo("SalesRepDelete", ContextUrl.Url("URL_SalesRepServices"), (WebPropertyInfos)InnerURLServices._P_SalesRepIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo5.NameMethod, (object)webMethodInfo5);
-            WebMethodInfo webMethodInfo6 = new WebMethodInfo("SalesRepGetList", ContextUrl.Url("URL_SalesRepServices"), (WebPropertyInfos)InnerURLServices._P_SalesRepListEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo6.NameMethod, (object)webMethodInfo6);
+            WebMethodInfo webMethodInfo1 = new WebMethodInfo("SalesRepAdd", ContextUrl.Url("URL_SalesRepServices"), InnerURLServices._P_SalesRepEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo1.NameMethod, webMethodInfo1);
+            WebMethodInfo webMethodInfo2 = new WebMethodInfo("SalesRepImport", ContextUrl.Url("URL_SalesRepServices"), InnerURLServices._P_SalesRepEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo2.NameMethod, webMethodInfo2);
+            WebMethodInfo webMethodInfo3 = new WebMethodInfo("SalesRepUpdate", ContextUrl.Url("URL_SalesRepServices"), InnerURLServices._P_SalesRepEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo3.NameMethod, webMethodInfo3);
+            WebMethodInfo webMethodInfo4 = new WebMethodInfo("SalesRepGet", ContextUrl.Url("URL_SalesRepServices"), InnerURLServices._P_SalesRepIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo4.NameMethod, webMethodInfo4);
+            WebMethodInfo webMethodInfo5 = new WebMethodInfo("SalesRepDelete", ContextUrl.Url("URL_SalesRepServices"), InnerURLServices._P_SalesRepIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo5.NameMethod, webMethodInfo5);
+            WebMethodInfo webMethodInfo6 = new WebMethodInfo("SalesRepGetList", ContextUrl.Url("URL_SalesRepServices"), InnerURLServices._P_SalesRepListEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo6.NameMethod, webMethodInfo6);
         }
 
         /// <summary>
@@ -281,7 +279,7 @@ namespace Ox.ProxyApplicationServices.Configuration
             // The token method is registered without a property descriptor, so it has no entity
             // schema.
             WebMethodInfo webMethodInfo = new WebMethodInfo("TokenServices", ContextUrl.Url("URL_TokenService"), (WebPropertyInfos)null, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo.NameMethod, (object)webMethodInfo);
+            methods.Add(webMethodInfo.NameMethod, webMethodInfo);
             return methods;
         }
 
@@ -289,7 +287,7 @@ namespace Ox.ProxyApplicationServices.Configuration
         {
             // The Hashtable indexer returns null for a missing key, so an unregistered name ends
             // in a NullReferenceException when .Url is read, not in a null URL.
-            return ((WebMethodInfo)InnerURLServices._WebMethods[(object)nameService]).Url;
+            return ((WebMethodInfo)InnerURLServices._WebMethods[nameService]).Url;
         }
 
         public static KeyValuePair<string, string> NewToken(IWSIdentity identity)
@@ -446,7 +444,7 @@ namespace Ox.ProxyApplicationServices.Configuration
         {
             // An unknown nameMethod yields null from the table, and the call then fails with a
             // NullReferenceException.
-            return ((WebMethodInfo)InnerURLServices._WebMethods[(object)nameMethod]).CallMethodService<TResult>(owner, nameMethod, identity, (object[])null);
+            return ((WebMethodInfo)InnerURLServices._WebMethods[nameMethod]).CallMethodService<TResult>(owner, nameMethod, identity, (object[])null);
         }
 
         /// <summary>
@@ -454,7 +452,7 @@ namespace Ox.ProxyApplicationServices.Configuration
         /// </summary>
         internal static TResult CallWebMethodService<TResult, TEntity>(BaseProxyApplicationService owner, string nameMethod, IWSIdentity identity, TEntity value) where TResult : ResultService where TEntity : IEntity
         {
-            return ((WebMethodInfo)InnerURLServices._WebMethods[(object)nameMethod]).CallMethodService<TResult>(owner, nameMethod, identity, (object)value);
+            return ((WebMethodInfo)InnerURLServices._WebMethods[nameMethod]).CallMethodService<TResult>(owner, nameMethod, identity, (object)value);
         }
 
         /// <summary>
@@ -462,7 +460,7 @@ namespace Ox.ProxyApplicationServices.Configuration
         /// </summary>
         internal static WebMethodInfo GetWebMethodInfo(string nameMethod)
         {
-            return (WebMethodInfo)InnerURLServices._WebMethods[(object)nameMethod];
+            return (WebMethodInfo)InnerURLServices._WebMethods[nameMethod];
         }
 
         /// <summary>
@@ -474,12 +472,12 @@ namespace Ox.ProxyApplicationServices.Configuration
             InnerURLServices._P_ImageGalleryService = new WebPropertyInfos<ImageGalleryEntity>();
             InnerURLServices._P_ImageGalleryUrlService = new WebPropertyInfos<ImageGalleryUrlEntity>();
             InnerURLServices._P_ImageIdGalleryService = new WebPropertyInfos<ImageGalleryIdEntity>();
-            WebMethodInfo webMethodInfo1 = new WebMethodInfo("ImageImportFromStrBytes", ContextUrl.Url("URL_ImageGalleryServices"), (WebPropertyInfos)InnerURLServices._P_ImageGalleryService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo1.NameMethod, (object)webMethodInfo1);
-            WebMethodInfo webMethodInfo2 = new WebMethodInfo("ImageImportFromUrl", ContextUrl.Url("URL_ImageGalleryServices"), (WebPropertyInfos)InnerURLServices._P_ImageGalleryUrlService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo2.NameMethod, (object)webMethodInfo2);
-            WebMethodInfo webMethodInfo3 = new WebMethodInfo("ImageDelete", ContextUrl.Url("URL_ImageGalleryServices"), (WebPropertyInfos)InnerURLServices._P_ImageIdGalleryService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo3.NameMethod, (object)webMethodInfo3);
+            WebMethodInfo webMethodInfo1 = new WebMethodInfo("ImageImportFromStrBytes", ContextUrl.Url("URL_ImageGalleryServices"), InnerURLServices._P_ImageGalleryService, ModeSendValue.Form);
+            methods.Add(webMethodInfo1.NameMethod, webMethodInfo1);
+            WebMethodInfo webMethodInfo2 = new WebMethodInfo("ImageImportFromUrl", ContextUrl.Url("URL_ImageGalleryServices"), InnerURLServices._P_ImageGalleryUrlService, ModeSendValue.Form);
+            methods.Add(webMethodInfo2.NameMethod, webMethodInfo2);
+            WebMethodInfo webMethodInfo3 = new WebMethodInfo("ImageDelete", ContextUrl.Url("URL_ImageGalleryServices"), InnerURLServices._P_ImageIdGalleryService, ModeSendValue.Form);
+            methods.Add(webMethodInfo3.NameMethod, webMethodInfo3);
         }
 
         /// <summary>
@@ -496,28 +494,28 @@ namespace Ox.ProxyApplicationServices.Configuration
             InnerURLServices._P_OrderBO = new WebPropertyInfos<OrderBO>();
             InnerURLServices._P_OrderProgressStateLogEntity = new WebPropertyInfos<OrderProgressStateLogEntity>();
             InnerURLServices._P_OrderPeriodEntity = new WebPropertyInfos<OrderPeriodEntity>();
-            WebMethodInfo webMethodInfo1 = new WebMethodInfo("OrderGet", ContextUrl.Url("URL_OrderServices"), (WebPropertyInfos)InnerURLServices._P_OrderIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo1.NameMethod, (object)webMethodInfo1);
-            WebMethodInfo webMethodInfo2 = new WebMethodInfo("OrderUpdateTracking", ContextUrl.Url("URL_OrderServices"), (WebPropertyInfos)InnerURLServices._P_OrderProgressStateLogEntity, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo2.NameMethod, (object)webMethodInfo2);
-            WebMethodInfo webMethodInfo3 = new WebMethodInfo("OrderDelete", ContextUrl.Url("URL_OrderServices"), (WebPropertyInfos)InnerURLServices._P_OrderIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo3.NameMethod, (object)webMethodInfo3);
-            WebMethodInfo webMethodInfo4 = new WebMethodInfo("OrderGetDetails", ContextUrl.Url("URL_OrderServices"), (WebPropertyInfos)InnerURLServices._P_OrderIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo4.NameMethod, (object)webMethodInfo4);
-            WebMethodInfo webMethodInfo5 = new WebMethodInfo("OrderGetList", ContextUrl.Url("URL_OrderServices"), (WebPropertyInfos)InnerURLServices._P_OrderListService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo5.NameMethod, (object)webMethodInfo5);
-            WebMethodInfo webMethodInfo6 = new WebMethodInfo("OrderGetSummaryList", ContextUrl.Url("URL_OrderServices"), (WebPropertyInfos)InnerURLServices._P_OrderSummaryListService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo6.NameMethod, (object)webMethodInfo6);
-            WebMethodInfo webMethodInfo7 = new WebMethodInfo("OrderCount", ContextUrl.Url("URL_OrderServices"), (WebPropertyInfos)InnerURLServices._P_OrderListService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo7.NameMethod, (object)webMethodInfo7);
-            WebMethodInfo webMethodInfo8 = new WebMethodInfo("OrderUpdateLogisticsServiceProvider", ContextUrl.Url("URL_OrderServices"), (WebPropertyInfos)InnerURLServices._P_OrderLogisticsServiceProviderEntity, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo8.NameMethod, (object)webMethodInfo8);
-            WebMethodInfo webMethodInfo9 = new WebMethodInfo("OrderAdd", ContextUrl.Url("URL_OrderServices"), (WebPropertyInfos)InnerURLServices._P_OrderBO, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo9.NameMethod, (object)webMethodInfo9);
-            WebMethodInfo webMethodInfo10 = new WebMethodInfo("OrderGetMoreDetails", ContextUrl.Url("URL_OrderServices"), (WebPropertyInfos)InnerURLServices._P_OrderIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo10.NameMethod, (object)webMethodInfo10);
-            WebMethodInfo webMethodInfo11 = new WebMethodInfo("OrderGetManuallyConfirmed", ContextUrl.Url("URL_OrderServices"), (WebPropertyInfos)InnerURLServices._P_OrderPeriodEntity, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo11.NameMethod, (object)webMethodInfo11);
+            WebMethodInfo webMethodInfo1 = new WebMethodInfo("OrderGet", ContextUrl.Url("URL_OrderServices"), InnerURLServices._P_OrderIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo1.NameMethod, webMethodInfo1);
+            WebMethodInfo webMethodInfo2 = new WebMethodInfo("OrderUpdateTracking", ContextUrl.Url("URL_OrderServices"), InnerURLServices._P_OrderProgressStateLogEntity, ModeSendValue.Form);
+            methods.Add(webMethodInfo2.NameMethod, webMethodInfo2);
+            WebMethodInfo webMethodInfo3 = new WebMethodInfo("OrderDelete", ContextUrl.Url("URL_OrderServices"), InnerURLServices._P_OrderIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo3.NameMethod, webMethodInfo3);
+            WebMethodInfo webMethodInfo4 = new WebMethodInfo("OrderGetDetails", ContextUrl.Url("URL_OrderServices"), InnerURLServices._P_OrderIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo4.NameMethod, webMethodInfo4);
+            WebMethodInfo webMethodInfo5 = new WebMethodInfo("OrderGetList", ContextUrl.Url("URL_OrderServices"), InnerURLServices._P_OrderListService, ModeSendValue.Form);
+            methods.Add(webMethodInfo5.NameMethod, webMethodInfo5);
+            WebMethodInfo webMethodInfo6 = new WebMethodInfo("OrderGetSummaryList", ContextUrl.Url("URL_OrderServices"), InnerURLServices._P_OrderSummaryListService, ModeSendValue.Form);
+            methods.Add(webMethodInfo6.NameMethod, webMethodInfo6);
+            WebMethodInfo webMethodInfo7 = new WebMethodInfo("OrderCount", ContextUrl.Url("URL_OrderServices"), InnerURLServices._P_OrderListService, ModeSendValue.Form);
+            methods.Add(webMethodInfo7.NameMethod, webMethodInfo7);
+            WebMethodInfo webMethodInfo8 = new WebMethodInfo("OrderUpdateLogisticsServiceProvider", ContextUrl.Url("URL_OrderServices"), InnerURLServices._P_OrderLogisticsServiceProviderEntity, ModeSendValue.Form);
+            methods.Add(webMethodInfo8.NameMethod, webMethodInfo8);
+            WebMethodInfo webMethodInfo9 = new WebMethodInfo("OrderAdd", ContextUrl.Url("URL_OrderServices"), InnerURLServices._P_OrderBO, ModeSendValue.Form);
+            methods.Add(webMethodInfo9.NameMethod, webMethodInfo9);
+            WebMethodInfo webMethodInfo10 = new WebMethodInfo("OrderGetMoreDetails", ContextUrl.Url("URL_OrderServices"), InnerURLServices._P_OrderIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo10.NameMethod, webMethodInfo10);
+            WebMethodInfo webMethodInfo11 = new WebMethodInfo("OrderGetManuallyConfirmed", ContextUrl.Url("URL_OrderServices"), InnerURLServices._P_OrderPeriodEntity, ModeSendValue.Form);
+            methods.Add(webMethodInfo11.NameMethod, webMethodInfo11);
         }
 
         /// <summary>
@@ -531,156 +529,156 @@ namespace Ox.ProxyApplicationServices.Configuration
             InnerURLServices._P_ProductListEntityService = new WebPropertyInfos<ProductListEntity>();
             InnerURLServices._P_QuantityProductListEntityService = new WebPropertyInfos<UpdateItemStockListEntity>();
             InnerURLServices._P_RelatedProductEntityService = new WebPropertyInfos<RelatedProductEntity>();
-            WebMethodInfo webMethodInfo1 = new WebMethodInfo("ProductUpdateLongDescription", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo1.NameMethod, (object)webMethodInfo1);
-            WebMethodInfo webMethodInfo2 = new WebMethodInfo("ProductAdd", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo2.NameMethod, (object)webMethodInfo2);
-            WebMethodInfo webMethodInfo3 = new WebMethodInfo("ProductV2Add", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo3.NameMethod, (object)webMethodInfo3);
-            WebMethodInfo webMethodInfo4 = new WebMethodInfo("ProductImport", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo4.NameMethod, (object)webMethodInfo4);
-            WebMethodInfo webMethodInfo5 = new WebMethodInfo("ProductV2Import", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo5.NameMethod, (object)webMethodInfo5);
-            WebMethodInfo webMethodInfo6 = new WebMethodInfo("ProductUpdate", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo6.NameMethod, (object)webMethodInfo6);
-            WebMethodInfo webMethodInfo7 = new WebMethodInfo("ProductDuplicate", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo7.NameMethod, (object)webMethodInfo7);
-            WebMethodInfo webMethodInfo8 = new WebMethodInfo("ProductGet", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo8.NameMethod, (object)webMethodInfo8);
-            WebMethodInfo webMethodInfo9 = new WebMethodInfo("ProductDelete", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo9.NameMethod, (object)webMethodInfo9);
-            WebMethodInfo webMethodInfo10 = new WebMethodInfo("ProductGetCategories", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo10.NameMethod, (object)webMethodInfo10);
-            WebMethodInfo webMethodInfo11 = new WebMethodInfo("ProductGetAllPrices", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo11.NameMethod, (object)webMethodInfo11);
-            WebMethodInfo webMethodInfo12 = new WebMethodInfo("ProductGetAvailability", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo12.NameMethod, (object)webMethodInfo12);
-            WebMethodInfo webMethodInfo13 = new WebMethodInfo("ProductGetBrand", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo13.NameMethod, (object)webMethodInfo13);
-            WebMethodInfo webMethodInfo14 = new WebMethodInfo("ProductGetDescriptions", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo14.NameMethod, (object)webMethodInfo14);
-            WebMethodInfo webMethodInfo15 = new WebMethodInfo("ProductGetHandling", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo15.NameMethod, (object)webMethodInfo15);
-            WebMethodInfo webMethodInfo16 = new WebMethodInfo("ProductGetImageFilesName", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo16.NameMethod, (object)webMethodInfo16);
-            WebMethodInfo webMethodInfo17 = new WebMethodInfo("ProductGetItemCode", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo17.NameMethod, (object)webMethodInfo17);
-            WebMethodInfo webMethodInfo18 = new WebMethodInfo("ProductGetPrice", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo18.NameMethod, (object)webMethodInfo18);
-            WebMethodInfo webMethodInfo19 = new WebMethodInfo("ProductGetPrice1", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo19.NameMethod, (object)webMethodInfo19);
-            WebMethodInfo webMethodInfo20 = new WebMethodInfo("ProductGetPrice2", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo20.NameMethod, (object)webMethodInfo20);
-            WebMethodInfo webMethodInfo21 = new WebMethodInfo("ProductGetPrice3", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo21.NameMethod, (object)webMethodInfo21);
-            WebMethodInfo webMethodInfo22 = new WebMethodInfo("ProductGetPrice4", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo22.NameMethod, (object)webMethodInfo22);
-            WebMethodInfo webMethodInfo23 = new WebMethodInfo("ProductGetQuantityInStock", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo23.NameMethod, (object)webMethodInfo23);
-            WebMethodInfo webMethodInfo24 = new WebMethodInfo("ProductGetQuantityReorder", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo24.NameMethod, (object)webMethodInfo24);
-            WebMethodInfo webMethodInfo25 = new WebMethodInfo("ProductGetSEOProperties", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo25.NameMethod, (object)webMethodInfo25);
-            WebMethodInfo webMethodInfo26 = new WebMethodInfo("ProductGetShipPrice", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo26.NameMethod, (object)webMethodInfo26);
-            WebMethodInfo webMethodInfo27 = new WebMethodInfo("ProductGetTaxRate", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo27.NameMethod, (object)webMethodInfo27);
-            WebMethodInfo webMethodInfo28 = new WebMethodInfo("ProductGetWeightAndDimensions", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo28.NameMethod, (object)webMethodInfo28);
-            WebMethodInfo webMethodInfo29 = new WebMethodInfo("ProductGetLanguage", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo29.NameMethod, (object)webMethodInfo29);
-            WebMethodInfo webMethodInfo30 = new WebMethodInfo("ProductGetName", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo30.NameMethod, (object)webMethodInfo30);
-            WebMethodInfo webMethodInfo31 = new WebMethodInfo("ProductGetItemInStock", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo31.NameMethod, (object)webMethodInfo31);
-            WebMethodInfo webMethodInfo32 = new WebMethodInfo("ProductGetEcoTaxTI", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo32.NameMethod, (object)webMethodInfo32);
-            WebMethodInfo webMethodInfo33 = new WebMethodInfo("ProductGetEANCode", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo33.NameMethod, (object)webMethodInfo32);
-            WebMethodInfo webMethodInfo34 = new WebMethodInfo("ProductGetItemCondition", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo34.NameMethod, (object)webMethodInfo32);
-            WebMethodInfo webMethodInfo35 = new WebMethodInfo("ProductGetGuarantee", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo35.NameMethod, (object)webMethodInfo32);
-            WebMethodInfo webMethodInfo36 = new WebMethodInfo("ProductGetUnitsForSale", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo36.NameMethod, (object)webMethodInfo32);
-            WebMethodInfo webMethodInfo37 = new WebMethodInfo("ProductGetCost", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo37.NameMethod, (object)webMethodInfo32);
-            WebMethodInfo webMethodInfo38 = new WebMethodInfo("ProductGetDiscountGridCode", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo38.NameMethod, (object)webMethodInfo38);
-            WebMethodInfo webMethodInfo39 = new WebMethodInfo("ProductUpdateName", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo39.NameMethod, (object)webMethodInfo39);
-            WebMethodInfo webMethodInfo40 = new WebMethodInfo("ProductUpdateDescriptions", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo40.NameMethod, (object)webMethodInfo40);
-            WebMethodInfo webMethodInfo41 = new WebMethodInfo("ProductUpdateImagesFileName", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo41.NameMethod, (object)webMethodInfo41);
-            WebMethodInfo webMethodInfo42 = new WebMethodInfo("ProductUpdateBrand", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo42.NameMethod, (object)webMethodInfo42);
-            WebMethodInfo webMethodInfo43 = new WebMethodInfo("ProductUpdateSEOProperties", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo43.NameMethod, (object)webMethodInfo43);
-            WebMethodInfo webMethodInfo44 = new WebMethodInfo("ProductUpdateHandling", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo44.NameMethod, (object)webMethodInfo44);
-            WebMethodInfo webMethodInfo45 = new WebMethodInfo("ProductUpdateWeightAndDimensions", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo45.NameMethod, (object)webMethodInfo45);
-            WebMethodInfo webMethodInfo46 = new WebMethodInfo("ProductUpdateQuantityInStock", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo46.NameMethod, (object)webMethodInfo46);
-            WebMethodInfo webMethodInfo47 = new WebMethodInfo("ProductUpdateQuantityReorder", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo47.NameMethod, (object)webMethodInfo47);
-            WebMethodInfo webMethodInfo48 = new WebMethodInfo("ProductUpdateTaxRate", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo48.NameMethod, (object)webMethodInfo48);
-            WebMethodInfo webMethodInfo49 = new WebMethodInfo("ProductUpdatePrice", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo49.NameMethod, (object)webMethodInfo49);
-            WebMethodInfo webMethodInfo50 = new WebMethodInfo("ProductUpdatePrice1", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo50.NameMethod, (object)webMethodInfo50);
-            WebMethodInfo webMethodInfo51 = new WebMethodInfo("ProductUpdatePrice2", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo51.NameMethod, (object)webMethodInfo51);
-            WebMethodInfo webMethodInfo52 = new WebMethodInfo("ProductUpdatePrice3", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo52.NameMethod, (object)webMethodInfo52);
-            WebMethodInfo webMethodInfo53 = new WebMethodInfo("ProductUpdatePrice4", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo53.NameMethod, (object)webMethodInfo53);
-            WebMethodInfo webMethodInfo54 = new WebMethodInfo("ProductUpdateAllPrices", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo54.NameMethod, (object)webMethodInfo54);
-            WebMethodInfo webMethodInfo55 = new WebMethodInfo("ProductUpdateCategories", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo55.NameMethod, (object)webMethodInfo55);
-            WebMethodInfo webMethodInfo56 = new WebMethodInfo("ProductUpdateItemInStock", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo56.NameMethod, (object)webMethodInfo56);
-            WebMethodInfo webMethodInfo57 = new WebMethodInfo("ProductUpdateAvailability", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo57.NameMethod, (object)webMethodInfo57);
-            WebMethodInfo webMethodInfo58 = new WebMethodInfo("ProductUpdateShipPrice", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo58.NameMethod, (object)webMethodInfo58);
-            WebMethodInfo webMethodInfo59 = new WebMethodInfo("ProductUpdateLanguage", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo59.NameMethod, (object)webMethodInfo59);
-            WebMethodInfo webMethodInfo60 = new WebMethodInfo("ProductUpdateItemCode", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo60.NameMethod, (object)webMethodInfo60);
-            WebMethodInfo webMethodInfo61 = new WebMethodInfo("ProductUpdateEcoTaxTI", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo61.NameMethod, (object)webMethodInfo61);
-            WebMethodInfo webMethodInfo62 = new WebMethodInfo("ProductUpdateDiscountGridCode", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo62.NameMethod, (object)webMethodInfo62);
-            WebMethodInfo webMethodInfo63 = new WebMethodInfo("ProductGetList", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductListEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo63.NameMethod, (object)webMethodInfo63);
-            WebMethodInfo webMethodInfo64 = new WebMethodInfo("ProductUpdateEANCode", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo64.NameMethod, (object)webMethodInfo61);
-            WebMethodInfo webMethodInfo65 = new WebMethodInfo("ProductUpdateItemCondition", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo65.NameMethod, (object)webMethodInfo61);
-            WebMethodInfo webMethodInfo66 = new WebMethodInfo("ProductUpdateGuarantee", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo66.NameMethod, (object)webMethodInfo61);
-            WebMethodInfo webMethodInfo67 = new WebMethodInfo("ProductUpdateUnitsForSale", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo67.NameMethod, (object)webMethodInfo61);
-            WebMethodInfo webMethodInfo68 = new WebMethodInfo("ProductUpdateCost", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo68.NameMethod, (object)webMethodInfo61);
-            WebMethodInfo webMethodInfo69 = new WebMethodInfo("ProductUpdateItemQtyList", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_QuantityProductListEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo69.NameMethod, (object)webMethodInfo69);
-            WebMethodInfo webMethodInfo70 = new WebMethodInfo("ProductAddCrossSellItem", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_RelatedProductEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo70.NameMethod, (object)webMethodInfo70);
-            WebMethodInfo webMethodInfo71 = new WebMethodInfo("ProductAddUpSellItem", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_RelatedProductEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo71.NameMethod, (object)webMethodInfo71);
-            WebMethodInfo webMethodInfo72 = new WebMethodInfo("ProductDeleteCrossSellItem", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_RelatedProductEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo72.NameMethod, (object)webMethodInfo72);
-            WebMethodInfo webMethodInfo73 = new WebMethodInfo("ProductDeleteUpSellItem", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_RelatedProductEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo73.NameMethod, (object)webMethodInfo73);
-            WebMethodInfo webMethodInfo74 = new WebMethodInfo("ProductDeleteAllCrossSellItems", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo74.NameMethod, (object)webMethodInfo74);
-            WebMethodInfo webMethodInfo75 = new WebMethodInfo("ProductDeleteAllUpSellItems", ContextUrl.Url("URL_ProductServices"), (WebPropertyInfos)InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo75.NameMethod, (object)webMethodInfo75);
+            WebMethodInfo webMethodInfo1 = new WebMethodInfo("ProductUpdateLongDescription", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo1.NameMethod, webMethodInfo1);
+            WebMethodInfo webMethodInfo2 = new WebMethodInfo("ProductAdd", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo2.NameMethod, webMethodInfo2);
+            WebMethodInfo webMethodInfo3 = new WebMethodInfo("ProductV2Add", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo3.NameMethod, webMethodInfo3);
+            WebMethodInfo webMethodInfo4 = new WebMethodInfo("ProductImport", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo4.NameMethod, webMethodInfo4);
+            WebMethodInfo webMethodInfo5 = new WebMethodInfo("ProductV2Import", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo5.NameMethod, webMethodInfo5);
+            WebMethodInfo webMethodInfo6 = new WebMethodInfo("ProductUpdate", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo6.NameMethod, webMethodInfo6);
+            WebMethodInfo webMethodInfo7 = new WebMethodInfo("ProductDuplicate", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo7.NameMethod, webMethodInfo7);
+            WebMethodInfo webMethodInfo8 = new WebMethodInfo("ProductGet", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo8.NameMethod, webMethodInfo8);
+            WebMethodInfo webMethodInfo9 = new WebMethodInfo("ProductDelete", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo9.NameMethod, webMethodInfo9);
+            WebMethodInfo webMethodInfo10 = new WebMethodInfo("ProductGetCategories", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo10.NameMethod, webMethodInfo10);
+            WebMethodInfo webMethodInfo11 = new WebMethodInfo("ProductGetAllPrices", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo11.NameMethod, webMethodInfo11);
+            WebMethodInfo webMethodInfo12 = new WebMethodInfo("ProductGetAvailability", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo12.NameMethod, webMethodInfo12);
+            WebMethodInfo webMethodInfo13 = new WebMethodInfo("ProductGetBrand", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo13.NameMethod, webMethodInfo13);
+            WebMethodInfo webMethodInfo14 = new WebMethodInfo("ProductGetDescriptions", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo14.NameMethod, webMethodInfo14);
+            WebMethodInfo webMethodInfo15 = new WebMethodInfo("ProductGetHandling", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo15.NameMethod, webMethodInfo15);
+            WebMethodInfo webMethodInfo16 = new WebMethodInfo("ProductGetImageFilesName", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo16.NameMethod, webMethodInfo16);
+            WebMethodInfo webMethodInfo17 = new WebMethodInfo("ProductGetItemCode", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo17.NameMethod, webMethodInfo17);
+            WebMethodInfo webMethodInfo18 = new WebMethodInfo("ProductGetPrice", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo18.NameMethod, webMethodInfo18);
+            WebMethodInfo webMethodInfo19 = new WebMethodInfo("ProductGetPrice1", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo19.NameMethod, webMethodInfo19);
+            WebMethodInfo webMethodInfo20 = new WebMethodInfo("ProductGetPrice2", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo20.NameMethod, webMethodInfo20);
+            WebMethodInfo webMethodInfo21 = new WebMethodInfo("ProductGetPrice3", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo21.NameMethod, webMethodInfo21);
+            WebMethodInfo webMethodInfo22 = new WebMethodInfo("ProductGetPrice4", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo22.NameMethod, webMethodInfo22);
+            WebMethodInfo webMethodInfo23 = new WebMethodInfo("ProductGetQuantityInStock", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo23.NameMethod, webMethodInfo23);
+            WebMethodInfo webMethodInfo24 = new WebMethodInfo("ProductGetQuantityReorder", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo24.NameMethod, webMethodInfo24);
+            WebMethodInfo webMethodInfo25 = new WebMethodInfo("ProductGetSEOProperties", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo25.NameMethod, webMethodInfo25);
+            WebMethodInfo webMethodInfo26 = new WebMethodInfo("ProductGetShipPrice", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo26.NameMethod, webMethodInfo26);
+            WebMethodInfo webMethodInfo27 = new WebMethodInfo("ProductGetTaxRate", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo27.NameMethod, webMethodInfo27);
+            WebMethodInfo webMethodInfo28 = new WebMethodInfo("ProductGetWeightAndDimensions", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo28.NameMethod, webMethodInfo28);
+            WebMethodInfo webMethodInfo29 = new WebMethodInfo("ProductGetLanguage", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo29.NameMethod, webMethodInfo29);
+            WebMethodInfo webMethodInfo30 = new WebMethodInfo("ProductGetName", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo30.NameMethod, webMethodInfo30);
+            WebMethodInfo webMethodInfo31 = new WebMethodInfo("ProductGetItemInStock", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo31.NameMethod, webMethodInfo31);
+            WebMethodInfo webMethodInfo32 = new WebMethodInfo("ProductGetEcoTaxTI", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo32.NameMethod, webMethodInfo32);
+            WebMethodInfo webMethodInfo33 = new WebMethodInfo("ProductGetEANCode", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo33.NameMethod, webMethodInfo32);
+            WebMethodInfo webMethodInfo34 = new WebMethodInfo("ProductGetItemCondition", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo34.NameMethod, webMethodInfo32);
+            WebMethodInfo webMethodInfo35 = new WebMethodInfo("ProductGetGuarantee", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo35.NameMethod, webMethodInfo32);
+            WebMethodInfo webMethodInfo36 = new WebMethodInfo("ProductGetUnitsForSale", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo36.NameMethod, webMethodInfo32);
+            WebMethodInfo webMethodInfo37 = new WebMethodInfo("ProductGetCost", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo37.NameMethod, webMethodInfo32);
+            WebMethodInfo webMethodInfo38 = new WebMethodInfo("ProductGetDiscountGridCode", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo38.NameMethod, webMethodInfo38);
+            WebMethodInfo webMethodInfo39 = new WebMethodInfo("ProductUpdateName", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo39.NameMethod, webMethodInfo39);
+            WebMethodInfo webMethodInfo40 = new WebMethodInfo("ProductUpdateDescriptions", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo40.NameMethod, webMethodInfo40);
+            WebMethodInfo webMethodInfo41 = new WebMethodInfo("ProductUpdateImagesFileName", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo41.NameMethod, webMethodInfo41);
+            WebMethodInfo webMethodInfo42 = new WebMethodInfo("ProductUpdateBrand", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo42.NameMethod, webMethodInfo42);
+            WebMethodInfo webMethodInfo43 = new WebMethodInfo("ProductUpdateSEOProperties", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo43.NameMethod, webMethodInfo43);
+            WebMethodInfo webMethodInfo44 = new WebMethodInfo("ProductUpdateHandling", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo44.NameMethod, webMethodInfo44);
+            WebMethodInfo webMethodInfo45 = new WebMethodInfo("ProductUpdateWeightAndDimensions", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo45.NameMethod, webMethodInfo45);
+            WebMethodInfo webMethodInfo46 = new WebMethodInfo("ProductUpdateQuantityInStock", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo46.NameMethod, webMethodInfo46);
+            WebMethodInfo webMethodInfo47 = new WebMethodInfo("ProductUpdateQuantityReorder", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo47.NameMethod, webMethodInfo47);
+            WebMethodInfo webMethodInfo48 = new WebMethodInfo("ProductUpdateTaxRate", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo48.NameMethod, webMethodInfo48);
+            WebMethodInfo webMethodInfo49 = new WebMethodInfo("ProductUpdatePrice", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo49.NameMethod, webMethodInfo49);
+            WebMethodInfo webMethodInfo50 = new WebMethodInfo("ProductUpdatePrice1", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo50.NameMethod, webMethodInfo50);
+            WebMethodInfo webMethodInfo51 = new WebMethodInfo("ProductUpdatePrice2", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo51.NameMethod, webMethodInfo51);
+            WebMethodInfo webMethodInfo52 = new WebMethodInfo("ProductUpdatePrice3", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo52.NameMethod, webMethodInfo52);
+            WebMethodInfo webMethodInfo53 = new WebMethodInfo("ProductUpdatePrice4", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo53.NameMethod, webMethodInfo53);
+            WebMethodInfo webMethodInfo54 = new WebMethodInfo("ProductUpdateAllPrices", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo54.NameMethod, webMethodInfo54);
+            WebMethodInfo webMethodInfo55 = new WebMethodInfo("ProductUpdateCategories", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo55.NameMethod, webMethodInfo55);
+            WebMethodInfo webMethodInfo56 = new WebMethodInfo("ProductUpdateItemInStock", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo56.NameMethod, webMethodInfo56);
+            WebMethodInfo webMethodInfo57 = new WebMethodInfo("ProductUpdateAvailability", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo57.NameMethod, webMethodInfo57);
+            WebMethodInfo webMethodInfo58 = new WebMethodInfo("ProductUpdateShipPrice", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo58.NameMethod, webMethodInfo58);
+            WebMethodInfo webMethodInfo59 = new WebMethodInfo("ProductUpdateLanguage", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo59.NameMethod, webMethodInfo59);
+            WebMethodInfo webMethodInfo60 = new WebMethodInfo("ProductUpdateItemCode", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo60.NameMethod, webMethodInfo60);
+            WebMethodInfo webMethodInfo61 = new WebMethodInfo("ProductUpdateEcoTaxTI", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo61.NameMethod, webMethodInfo61);
+            WebMethodInfo webMethodInfo62 = new WebMethodInfo("ProductUpdateDiscountGridCode", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo62.NameMethod, webMethodInfo62);
+            WebMethodInfo webMethodInfo63 = new WebMethodInfo("ProductGetList", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductListEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo63.NameMethod, webMethodInfo63);
+            WebMethodInfo webMethodInfo64 = new WebMethodInfo("ProductUpdateEANCode", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo64.NameMethod, webMethodInfo61);
+            WebMethodInfo webMethodInfo65 = new WebMethodInfo("ProductUpdateItemCondition", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo65.NameMethod, webMethodInfo61);
+            WebMethodInfo webMethodInfo66 = new WebMethodInfo("ProductUpdateGuarantee", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo66.NameMethod, webMethodInfo61);
+            WebMethodInfo webMethodInfo67 = new WebMethodInfo("ProductUpdateUnitsForSale", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo67.NameMethod, webMethodInfo61);
+            WebMethodInfo webMethodInfo68 = new WebMethodInfo("ProductUpdateCost", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo68.NameMethod, webMethodInfo61);
+            WebMethodInfo webMethodInfo69 = new WebMethodInfo("ProductUpdateItemQtyList", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_QuantityProductListEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo69.NameMethod, webMethodInfo69);
+            WebMethodInfo webMethodInfo70 = new WebMethodInfo("ProductAddCrossSellItem", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_RelatedProductEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo70.NameMethod, webMethodInfo70);
+            WebMethodInfo webMethodInfo71 = new WebMethodInfo("ProductAddUpSellItem", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_RelatedProductEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo71.NameMethod, webMethodInfo71);
+            WebMethodInfo webMethodInfo72 = new WebMethodInfo("ProductDeleteCrossSellItem", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_RelatedProductEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo72.NameMethod, webMethodInfo72);
+            WebMethodInfo webMethodInfo73 = new WebMethodInfo("ProductDeleteUpSellItem", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_RelatedProductEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo73.NameMethod, webMethodInfo73);
+            WebMethodInfo webMethodInfo74 = new WebMethodInfo("ProductDeleteAllCrossSellItems", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo74.NameMethod, webMethodInfo74);
+            WebMethodInfo webMethodInfo75 = new WebMethodInfo("ProductDeleteAllUpSellItems", ContextUrl.Url("URL_ProductServices"), InnerURLServices._P_ProductIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo75.NameMethod, webMethodInfo75);
         }
 
         /// <summary>
@@ -695,106 +693,106 @@ namespace Ox.ProxyApplicationServices.Configuration
             InnerURLServices._P_UserAddressEntityService = new WebPropertyInfos<UserShippingAddressEntity>();
             InnerURLServices._P_UserAddressLabelsEntityService = new WebPropertyInfos<UserShippingAddressLabelsEntity>();
             InnerURLServices._P_UserAddressIdEntityService = new WebPropertyInfos<UserAddressIdEntity>();
-            WebMethodInfo webMethodInfo1 = new WebMethodInfo("UserImport", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo1.NameMethod, (object)webMethodInfo1);
-            WebMethodInfo webMethodInfo2 = new WebMethodInfo("UserUpdate", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo2.NameMethod, (object)webMethodInfo2);
-            WebMethodInfo webMethodInfo3 = new WebMethodInfo("UserAdd", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo3.NameMethod, (object)webMethodInfo3);
-            WebMethodInfo webMethodInfo4 = new WebMethodInfo("UserGet", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo4.NameMethod, (object)webMethodInfo4);
-            WebMethodInfo webMethodInfo5 = new WebMethodInfo("UserDelete", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo5.NameMethod, (object)webMethodInfo5);
-            WebMethodInfo webMethodInfo6 = new WebMethodInfo("UserGetBillingAddress", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo6.NameMethod, (object)webMethodInfo6);
-            WebMethodInfo webMethodInfo7 = new WebMethodInfo("UserGetBillingAddressLines", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo7.NameMethod, (object)webMethodInfo7);
-            WebMethodInfo webMethodInfo8 = new WebMethodInfo("UserGetShippingAddress", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo8.NameMethod, (object)webMethodInfo8);
-            WebMethodInfo webMethodInfo9 = new WebMethodInfo("UserGetShippingAddressLines", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo9.NameMethod, (object)webMethodInfo9);
+            WebMethodInfo webMethodInfo1 = new WebMethodInfo("UserImport", ContextUrl.Url("URL_UserServices"), InnerURLServices._P_UserEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo1.NameMethod, webMethodInfo1);
+            WebMethodInfo webMethodInfo2 = new WebMethodInfo("UserUpdate", ContextUrl.Url("URL_UserServices"), InnerURLServices._P_UserEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo2.NameMethod, webMethodInfo2);
+            WebMethodInfo webMethodInfo3 = new WebMethodInfo("UserAdd", ContextUrl.Url("URL_UserServices"), InnerURLServices._P_UserEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo3.NameMethod, webMethodInfo3);
+            WebMethodInfo webMethodInfo4 = new WebMethodInfo("UserGet", ContextUrl.Url("URL_UserServices"), InnerURLServices._P_UserIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo4.NameMethod, webMethodInfo4);
+            WebMethodInfo webMethodInfo5 = new WebMethodInfo("UserDelete", ContextUrl.Url("URL_UserServices"), InnerURLServices._P_UserIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo5.NameMethod, webMethodInfo5);
+            WebMethodInfo webMethodInfo6 = new WebMethodInfo("UserGetBillingAddress", ContextUrl.Url("URL_UserServices"), InnerURLServices._P_UserIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo6.NameMethod, webMethodInfo6);
+            WebMethodInfo webMethodInfo7 = new WebMethodInfo("UserGetBillingAddressLines", ContextUrl.Url("URL_UserServices"), InnerURLServices._P_UserIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo7.NameMethod, webMethodInfo7);
+            WebMethodInfo webMethodInfo8 = new WebMethodInfo("UserGetShippingAddress", ContextUrl.Url("URL_UserServices"), InnerURLServices._P_UserIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo8.NameMethod, webMethodInfo8);
+            WebMethodInfo webMethodInfo9 = new WebMethodInfo("UserGetShippingAddressLines", ContextUrl.Url("URL_UserServices"), InnerURLServices._P_UserIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo9.NameMethod, webMethodInfo9);
             // The name string must match the service's method name exactly as written, so it is
             // kept as is.
-            WebMethodInfo webMethodInfo10 = new WebMethodInfo("UserGetFisrtName", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo10.NameMethod, (object)webMethodInfo10);
-            WebMethodInfo webMethodInfo11 = new WebMethodInfo("UserGetLastName", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo11.NameMethod, (object)webMethodInfo11);
-            WebMethodInfo webMethodInfo12 = new WebMethodInfo("UserGetPassword", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo12.NameMethod, (object)webMethodInfo12);
-            WebMethodInfo webMethodInfo13 = new WebMethodInfo("UserGetCompanyName", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo13.NameMethod, (object)webMethodInfo13);
-            WebMethodInfo webMethodInfo14 = new WebMethodInfo("UserGetCompanyVATNumber", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo14.NameMethod, (object)webMethodInfo14);
-            WebMethodInfo webMethodInfo15 = new WebMethodInfo("UserGetCategories", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo15.NameMethod, (object)webMethodInfo15);
-            WebMethodInfo webMethodInfo16 = new WebMethodInfo("UserGetLanguage", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo16.NameMethod, (object)webMethodInfo16);
-            WebMethodInfo webMethodInfo17 = new WebMethodInfo("UserGetPriceIndex", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo17.NameMethod, (object)webMethodInfo17);
-            WebMethodInfo webMethodInfo18 = new WebMethodInfo("UserGetDiscount", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo18.NameMethod, (object)webMethodInfo18);
-            WebMethodInfo webMethodInfo19 = new WebMethodInfo("UserGetDiscountGridCode", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo19.NameMethod, (object)webMethodInfo19);
-            WebMethodInfo webMethodInfo20 = new WebMethodInfo("UserGetCustomerAccount", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo20.NameMethod, (object)webMethodInfo20);
-            WebMethodInfo webMethodInfo21 = new WebMethodInfo("UserGetSubscribeToNewletters", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo21.NameMethod, (object)webMethodInfo21);
-            WebMethodInfo webMethodInfo22 = new WebMethodInfo("UserGetSalesCodeRep", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo22.NameMethod, (object)webMethodInfo22);
-            WebMethodInfo webMethodInfo23 = new WebMethodInfo("UserGetEmail", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo23.NameMethod, (object)webMethodInfo23);
-            WebMethodInfo webMethodInfo24 = new WebMethodInfo("UserGetBirthDate", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo24.NameMethod, (object)webMethodInfo24);
-            WebMethodInfo webMethodInfo25 = new WebMethodInfo("UserGetFiscalCode", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo25.NameMethod, (object)webMethodInfo25);
-            WebMethodInfo webMethodInfo26 = new WebMethodInfo("UserUpdateBillingAddress", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo26.NameMethod, (object)webMethodInfo26);
-            WebMethodInfo webMethodInfo27 = new WebMethodInfo("UserUpdateBillingAddressLines", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo27.NameMethod, (object)webMethodInfo27);
-            WebMethodInfo webMethodInfo28 = new WebMethodInfo("UserUpdateShippingAddress", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo28.NameMethod, (object)webMethodInfo28);
-            WebMethodInfo webMethodInfo29 = new WebMethodInfo("UserUpdateShippingAddressLines", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo29.NameMethod, (object)webMethodInfo29);
-            WebMethodInfo webMethodInfo30 = new WebMethodInfo("UserUpdateFisrtName", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo30.NameMethod, (object)webMethodInfo30);
-            WebMethodInfo webMethodInfo31 = new WebMethodInfo("UserUpdateLastName", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo31.NameMethod, (object)webMethodInfo31);
-            WebMethodInfo webMethodInfo32 = new WebMethodInfo("UserUpdatePassword", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo32.NameMethod, (object)webMethodInfo32);
-            WebMethodInfo webMethodInfo33 = new WebMethodInfo("UserUpdateCompanyName", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo33.NameMethod, (object)webMethodInfo33);
-            WebMethodInfo webMethodInfo34 = new WebMethodInfo("UserUpdateCompanyVATNumber", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo34.NameMethod, (object)webMethodInfo34);
-            WebMethodInfo webMethodInfo35 = new WebMethodInfo("UserUpdateCategories", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo35.NameMethod, (object)webMethodInfo35);
-            WebMethodInfo webMethodInfo36 = new WebMethodInfo("UserUpdateLanguage", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo36.NameMethod, (object)webMethodInfo36);
-            WebMethodInfo webMethodInfo37 = new WebMethodInfo("UserUpdatePriceIndex", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo37.NameMethod, (object)webMethodInfo37);
-            WebMethodInfo webMethodInfo38 = new WebMethodInfo("UserUpdateDiscount", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo38.NameMethod, (object)webMethodInfo38);
-            WebMethodInfo webMethodInfo39 = new WebMethodInfo("UserUpdateDiscountGridCode", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo39.NameMethod, (object)webMethodInfo39);
-            WebMethodInfo webMethodInfo40 = new WebMethodInfo("UserUpdateCustomerAccount", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo40.NameMethod, (object)webMethodInfo40);
-            WebMethodInfo webMethodInfo41 = new WebMethodInfo("UserUpdateSubscribeToNewletters", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo41.NameMethod, (object)webMethodInfo41);
-            WebMethodInfo webMethodInfo42 = new WebMethodInfo("UserUpdateSalesCodeRep", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo42.NameMethod, (object)webMethodInfo42);
-            WebMethodInfo webMethodInfo43 = new WebMethodInfo("UserUpdateEmail", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo43.NameMethod, (object)webMethodInfo43);
-            WebMethodInfo webMethodInfo44 = new WebMethodInfo("UserUpdateFiscalCode", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo44.NameMethod, (object)webMethodInfo44);
-            WebMethodInfo webMethodInfo45 = new WebMethodInfo("UserUpdateBirthDate", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo45.NameMethod, (object)webMethodInfo45);
-            WebMethodInfo webMethodInfo46 = new WebMethodInfo("UserGetList", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserListEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo46.NameMethod, (object)webMethodInfo46);
-            WebMethodInfo webMethodInfo47 = new WebMethodInfo("UserUpdateAdditionalShippingAddress", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserAddressEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo47.NameMethod, (object)webMethodInfo47);
-            WebMethodInfo webMethodInfo48 = new WebMethodInfo("UserSyncShippingAddresses", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserAddressLabelsEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo48.NameMethod, (object)webMethodInfo48);
-            WebMethodInfo webMethodInfo49 = new WebMethodInfo("UserDeleteShippingAddress", ContextUrl.Url("URL_UserServices"), (WebPropertyInfos)InnerURLServices._P_UserAddressIdEntityService, ModeSendValue.Form);
-            methods.Add((object)webMethodInfo49.NameMethod, (object)webMethodInfo49);
+            WebMethodInfo webMethodInfo10 = new WebMethodInfo("UserGetFisrtName", ContextUrl.Url("URL_UserServices"), InnerURLServices._P_UserIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo10.NameMethod, webMethodInfo10);
+            WebMethodInfo webMethodInfo11 = new WebMethodInfo("UserGetLastName", ContextUrl.Url("URL_UserServices"), InnerURLServices._P_UserIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo11.NameMethod, webMethodInfo11);
+            WebMethodInfo webMethodInfo12 = new WebMethodInfo("UserGetPassword", ContextUrl.Url("URL_UserServices"), InnerURLServices._P_UserIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo12.NameMethod, webMethodInfo12);
+            WebMethodInfo webMethodInfo13 = new WebMethodInfo("UserGetCompanyName", ContextUrl.Url("URL_UserServices"), InnerURLServices._P_UserIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo13.NameMethod, webMethodInfo13);
+            WebMethodInfo webMethodInfo14 = new WebMethodInfo("UserGetCompanyVATNumber", ContextUrl.Url("URL_UserServices"), InnerURLServices._P_UserIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo14.NameMethod, webMethodInfo14);
+            WebMethodInfo webMethodInfo15 = new WebMethodInfo("UserGetCategories", ContextUrl.Url("URL_UserServices"), InnerURLServices._P_UserIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo15.NameMethod, webMethodInfo15);
+            WebMethodInfo webMethodInfo16 = new WebMethodInfo("UserGetLanguage", ContextUrl.Url("URL_UserServices"), InnerURLServices._P_UserIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo16.NameMethod, webMethodInfo16);
+            WebMethodInfo webMethodInfo17 = new WebMethodInfo("UserGetPriceIndex", ContextUrl.Url("URL_UserServices"), InnerURLServices._P_UserIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo17.NameMethod, webMethodInfo17);
+            WebMethodInfo webMethodInfo18 = new WebMethodInfo("UserGetDiscount", ContextUrl.Url("URL_UserServices"), InnerURLServices._P_UserIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo18.NameMethod, webMethodInfo18);
+            WebMethodInfo webMethodInfo19 = new WebMethodInfo("UserGetDiscountGridCode", ContextUrl.Url("URL_UserServices"), InnerURLServices._P_UserIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo19.NameMethod, webMethodInfo19);
+            WebMethodInfo webMethodInfo20 = new WebMethodInfo("UserGetCustomerAccount", ContextUrl.Url("URL_UserServices"), InnerURLServices._P_UserIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo20.NameMethod, webMethodInfo20);
+            WebMethodInfo webMethodInfo21 = new WebMethodInfo("UserGetSubscribeToNewletters", ContextUrl.Url("URL_UserServices"), InnerURLServices._P_UserIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo21.NameMethod, webMethodInfo21);
+            WebMethodInfo webMethodInfo22 = new WebMethodInfo("UserGetSalesCodeRep", ContextUrl.Url("URL_UserServices"), InnerURLServices._P_UserIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo22.NameMethod, webMethodInfo22);
+            WebMethodInfo webMethodInfo23 = new WebMethodInfo("UserGetEmail", ContextUrl.Url("URL_UserServices"), InnerURLServices._P_UserIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo23.NameMethod, webMethodInfo23);
+            WebMethodInfo webMethodInfo24 = new WebMethodInfo("UserGetBirthDate", ContextUrl.Url("URL_UserServices"), InnerURLServices._P_UserIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo24.NameMethod, webMethodInfo24);
+            WebMethodInfo webMethodInfo25 = new WebMethodInfo("UserGetFiscalCode", ContextUrl.Url("URL_UserServices"), InnerURLServices._P_UserIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo25.NameMethod, webMethodInfo25);
+            WebMethodInfo webMethodInfo26 = new WebMethodInfo("UserUpdateBillingAddress", ContextUrl.Url("URL_UserServices"), InnerURLServices._P_UserEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo26.NameMethod, webMethodInfo26);
+            WebMethodInfo webMethodInfo27 = new WebMethodInfo("UserUpdateBillingAddressLines", ContextUrl.Url("URL_UserServices"), InnerURLServices._P_UserEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo27.NameMethod, webMethodInfo27);
+            WebMethodInfo webMethodInfo28 = new WebMethodInfo("UserUpdateShippingAddress", ContextUrl.Url("URL_UserServices"), InnerURLServices._P_UserEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo28.NameMethod, webMethodInfo28);
+            WebMethodInfo webMethodInfo29 = new WebMethodInfo("UserUpdateShippingAddressLines", ContextUrl.Url("URL_UserServices"), InnerURLServices._P_UserEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo29.NameMethod, webMethodInfo29);
+            WebMethodInfo webMethodInfo30 = new WebMethodInfo("UserUpdateFisrtName", ContextUrl.Url("URL_UserServices"), InnerURLServices._P_UserEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo30.NameMethod, webMethodInfo30);
+            WebMethodInfo webMethodInfo31 = new WebMethodInfo("UserUpdateLastName", ContextUrl.Url("URL_UserServices"), InnerURLServices._P_UserEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo31.NameMethod, webMethodInfo31);
+            WebMethodInfo webMethodInfo32 = new WebMethodInfo("UserUpdatePassword", ContextUrl.Url("URL_UserServices"), InnerURLServices._P_UserEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo32.NameMethod, webMethodInfo32);
+            WebMethodInfo webMethodInfo33 = new WebMethodInfo("UserUpdateCompanyName", ContextUrl.Url("URL_UserServices"), InnerURLServices._P_UserEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo33.NameMethod, webMethodInfo33);
+            WebMethodInfo webMethodInfo34 = new WebMethodInfo("UserUpdateCompanyVATNumber", ContextUrl.Url("URL_UserServices"), InnerURLServices._P_UserEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo34.NameMethod, webMethodInfo34);
+            WebMethodInfo webMethodInfo35 = new WebMethodInfo("UserUpdateCategories", ContextUrl.Url("URL_UserServices"), InnerURLServices._P_UserEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo35.NameMethod, webMethodInfo35);
+            WebMethodInfo webMethodInfo36 = new WebMethodInfo("UserUpdateLanguage", ContextUrl.Url("URL_UserServices"), InnerURLServices._P_UserEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo36.NameMethod, webMethodInfo36);
+            WebMethodInfo webMethodInfo37 = new WebMethodInfo("UserUpdatePriceIndex", ContextUrl.Url("URL_UserServices"), InnerURLServices._P_UserEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo37.NameMethod, webMethodInfo37);
+            WebMethodInfo webMethodInfo38 = new WebMethodInfo("UserUpdateDiscount", ContextUrl.Url("URL_UserServices"), InnerURLServices._P_UserEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo38.NameMethod, webMethodInfo38);
+            WebMethodInfo webMethodInfo39 = new WebMethodInfo("UserUpdateDiscountGridCode", ContextUrl.Url("URL_UserServices"), InnerURLServices._P_UserEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo39.NameMethod, webMethodInfo39);
+            WebMethodInfo webMethodInfo40 = new WebMethodInfo("UserUpdateCustomerAccount", ContextUrl.Url("URL_UserServices"), InnerURLServices._P_UserEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo40.NameMethod, webMethodInfo40);
+            WebMethodInfo webMethodInfo41 = new WebMethodInfo("UserUpdateSubscribeToNewletters", ContextUrl.Url("URL_UserServices"), InnerURLServices._P_UserEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo41.NameMethod, webMethodInfo41);
+            WebMethodInfo webMethodInfo42 = new WebMethodInfo("UserUpdateSalesCodeRep", ContextUrl.Url("URL_UserServices"), InnerURLServices._P_UserEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo42.NameMethod, webMethodInfo42);
+            WebMethodInfo webMethodInfo43 = new WebMethodInfo("UserUpdateEmail", ContextUrl.Url("URL_UserServices"), InnerURLServices._P_UserEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo43.NameMethod, webMethodInfo43);
+            WebMethodInfo webMethodInfo44 = new WebMethodInfo("UserUpdateFiscalCode", ContextUrl.Url("URL_UserServices"), InnerURLServices._P_UserEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo44.NameMethod, webMethodInfo44);
+            WebMethodInfo webMethodInfo45 = new WebMethodInfo("UserUpdateBirthDate", ContextUrl.Url("URL_UserServices"), InnerURLServices._P_UserEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo45.NameMethod, webMethodInfo45);
+            WebMethodInfo webMethodInfo46 = new WebMethodInfo("UserGetList", ContextUrl.Url("URL_UserServices"), InnerURLServices._P_UserListEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo46.NameMethod, webMethodInfo46);
+            WebMethodInfo webMethodInfo47 = new WebMethodInfo("UserUpdateAdditionalShippingAddress", ContextUrl.Url("URL_UserServices"), InnerURLServices._P_UserAddressEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo47.NameMethod, webMethodInfo47);
+            WebMethodInfo webMethodInfo48 = new WebMethodInfo("UserSyncShippingAddresses", ContextUrl.Url("URL_UserServices"), InnerURLServices._P_UserAddressLabelsEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo48.NameMethod, webMethodInfo48);
+            WebMethodInfo webMethodInfo49 = new WebMethodInfo("UserDeleteShippingAddress", ContextUrl.Url("URL_UserServices"), InnerURLServices._P_UserAddressIdEntityService, ModeSendValue.Form);
+            methods.Add(webMethodInfo49.NameMethod, webMethodInfo49);
         }
     }
 }
