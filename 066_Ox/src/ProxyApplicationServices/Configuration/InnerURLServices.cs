@@ -99,16 +99,16 @@ namespace Ox.ProxyApplicationServices.Configuration
             InnerURLServices._P_DiscountRuleComputeModeEntity = new WebPropertyInfos<DiscountRuleComputeModeEntity>((DiscountRuleComputeModeEntity)null, ServicePropertyOptions.None, ModeSendValue.Form);
             // The key in the table is NameMethod, so the string given here must match the name
             // callers pass to CallMethodService.
-            WebMethodInfo @value1 = new WebMethodInfo("DiscountRuleLinkToProductPriceUpdate", ContextUrl.Url("URL_DiscountRuleServices"), InnerURLServices._P_DiscountRuleProductPropertiesService, ModeSendValue.Form);
-            methods.Add(@value1.NameMethod, @value1);
-            WebMethodInfo @value2 = new WebMethodInfo("DiscountRuleCustomPriceUpdate", ContextUrl.Url("URL_DiscountRuleServices"), InnerURLServices._P_DiscountRuleCustomPropertiesPriceService, ModeSendValue.Form);
-            methods.Add(@value2.NameMethod, @value2);
-            WebMethodInfo @value3 = new WebMethodInfo("DiscountRuleProductFamilyCustomPriceUpdate", ContextUrl.Url("URL_DiscountRuleServices"), InnerURLServices._P_DiscountRuleProductFamilyCustomPricePropertiesService, ModeSendValue.Form);
-            methods.Add(@value3.NameMethod, @value3);
-            WebMethodInfo @value4 = new WebMethodInfo("DiscountRuleDelete", ContextUrl.Url("URL_DiscountRuleServices"), InnerURLServices._P_DiscountRuleIdPropertiesService, ModeSendValue.Form);
-            methods.Add(@value4.NameMethod, @value4);
-            WebMethodInfo @value5 = new WebMethodInfo("DiscountRuleUpdateComputeMode", ContextUrl.Url("URL_DiscountRuleServices"), InnerURLServices._P_DiscountRuleComputeModeEntity, ModeSendValue.Form);
-            methods.Add(@value5.NameMethod, @value5);
+            WebMethodInfo webMethodInfo1 = new WebMethodInfo("DiscountRuleLinkToProductPriceUpdate", ContextUrl.Url("URL_DiscountRuleServices"), InnerURLServices._P_DiscountRuleProductPropertiesService, ModeSendValue.Form);
+            methods.Add(webMethodInfo1.NameMethod, webMethodInfo1);
+            WebMethodInfo webMethodInfo2 = new WebMethodInfo("DiscountRuleCustomPriceUpdate", ContextUrl.Url("URL_DiscountRuleServices"), InnerURLServices._P_DiscountRuleCustomPropertiesPriceService, ModeSendValue.Form);
+            methods.Add(webMethodInfo2.NameMethod, webMethodInfo2);
+            WebMethodInfo webMethodInfo3 = new WebMethodInfo("DiscountRuleProductFamilyCustomPriceUpdate", ContextUrl.Url("URL_DiscountRuleServices"), InnerURLServices._P_DiscountRuleProductFamilyCustomPricePropertiesService, ModeSendValue.Form);
+            methods.Add(webMethodInfo3.NameMethod, webMethodInfo3);
+            WebMethodInfo webMethodInfo4 = new WebMethodInfo("DiscountRuleDelete", ContextUrl.Url("URL_DiscountRuleServices"), InnerURLServices._P_DiscountRuleIdPropertiesService, ModeSendValue.Form);
+            methods.Add(webMethodInfo4.NameMethod, webMethodInfo4);
+            WebMethodInfo webMethodInfo5 = new WebMethodInfo("DiscountRuleUpdateComputeMode", ContextUrl.Url("URL_DiscountRuleServices"), InnerURLServices._P_DiscountRuleComputeModeEntity, ModeSendValue.Form);
+            methods.Add(webMethodInfo5.NameMethod, webMethodInfo5);
         }
 
         private static void InitProductBundlesPropertiesService(Hashtable methods)
