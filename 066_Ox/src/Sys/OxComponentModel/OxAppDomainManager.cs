@@ -81,10 +81,10 @@ namespace Ox.Sys.OxComponentModel
 		[ReflectionPermission(SecurityAction.Assert, Flags = ReflectionPermissionFlag.MemberAccess)]
 		static private bool GetIsPlugIn()
 		{
-			object obj2 = System.AppDomain.CurrentDomain.GetData(OxAppDomainManager.IdentityRemoteMessage_IsPlugIn);
+			object isPlugIn = System.AppDomain.CurrentDomain.GetData(OxAppDomainManager.IdentityRemoteMessage_IsPlugIn);
 			// A missing key means not a plug-in. A stored non-bool value throws
 			// InvalidCastException.
-			return ((obj2 != null) && ((bool)obj2));
+			return ((isPlugIn != null) && ((bool)isPlugIn));
 		}
 
 		[ReflectionPermission(SecurityAction.Assert, Flags = ReflectionPermissionFlag.MemberAccess)]

@@ -284,15 +284,15 @@ namespace Ox.Sys.OxComponentModel
 		{
 			if (InnerIsAuthorizedMessageType(type))
 			{
-				Type type2 = GetUnderlyingType(type);
+				Type underlyingType = GetUnderlyingType(type);
 
 				MessageTypeInfo typeById = InnerGetType(id);
 
 				// Only user message types get the full two-way check. Other authorized types are
 				// checked against the id alone.
-				if (InnerIsUserMessageType(type2))
+				if (InnerIsUserMessageType(underlyingType))
 				{
-					MessageTypeInfo typeByType = InnerGetType(type2);
+					MessageTypeInfo typeByType = InnerGetType(underlyingType);
 
 					if (typeByType != null || typeById != null)
 					{
@@ -304,20 +304,20 @@ namespace Ox.Sys.OxComponentModel
 							}
 							else
 							{
-								throw new RegisterMessagesException("incoherent type and Id --> " + id + " : " + type2.FullName);
+								throw new RegisterMessagesException("incoherent type and Id --> " + id + " : " + underlyingType.FullName);
 							}
 						}
 						else
 						{
 							if (typeByType != null)
 							{
-								throw new DuplicateIdMessageException(id + " : " + type2.FullName);
+								throw new DuplicateIdMessageException(id + " : " + underlyingType.FullName);
 							}
 							else
 							{
 								if (typeById != null)
 								{
-									throw new DuplicateTypeMessageException(id + " : " + type2.FullName);
+									throw new DuplicateTypeMessageException(id + " : " + underlyingType.FullName);
 								}
 								else
 								{
@@ -331,9 +331,9 @@ namespace Ox.Sys.OxComponentModel
 				{
 					if (typeById != null)
 					{
-						if (!typeById.Equals(InnerGetType(type2)))
+						if (!typeById.Equals(InnerGetType(underlyingType)))
 						{
-							throw new RegisterMessagesException("incoherent type and Id --> " + id + " : " + type2.FullName);
+							throw new RegisterMessagesException("incoherent type and Id --> " + id + " : " + underlyingType.FullName);
 						}
 						return typeById;
 					}
@@ -342,7 +342,7 @@ namespace Ox.Sys.OxComponentModel
 				// The factory attribute supplies the handler type and NullSupported. The entry is
 				// keyed by the underlying type, so a nullable wrapper and its inner type share one
 				// entry.
-				MessageTypeInfo result = factory.NewMessageTypeInfo(new OxIdentityMessage(id, type2), enabledDispatchMessage);
+				MessageTypeInfo result = factory.NewMessageTypeInfo(new OxIdentityMessage(id, underlyingType), enabledDispatchMessage);
 
 				registerMessageTypeInfo.Add(result);
 
@@ -752,16 +752,16 @@ namespace Ox.Sys.OxComponentModel
 				throw new NotUserMessageTypeException(type.FullName);
 			}
 
-			Type type2 = GetUnderlyingType(type);
+			Type underlyingType = GetUnderlyingType(type);
 
-			MessageTypeInfo mti = InnerGetType(type2);
+			MessageTypeInfo mti = InnerGetType(underlyingType);
 
 			if (mti != null)
 			{
 				return mti.DispatcherDefined;
 			}
 
-			throw new UnRegisteredMessageException(type2.FullName);
+			throw new UnRegisteredMessageException(underlyingType.FullName);
 		}
 
 		/// <summary>
@@ -928,11 +928,11 @@ namespace Ox.Sys.OxComponentModel
 		#region Bbb
 		private static bool InnerIsUserMessageType(Type type)
 		{
-			System.Type type2 = GetUnderlyingType(type);
+			System.Type underlyingType = GetUnderlyingType(type);
 
 			foreach (Type item in _UserMessageTypeAuthorized)
 			{
-				if (ClassUtils.ClassIs(item, type2))
+				if (ClassUtils.ClassIs(item, underlyingType))
 				{
 					return true;
 				}
