@@ -24,7 +24,7 @@ namespace OBRILOR
         /// </summary>
         private void SetObjectProperty(dynamic obj, string propertyName, object value)
         {
-            dynamic obj2 = obj;
+            dynamic target = obj;
             // Computed before the group prefix is stripped, so the recorded key keeps it, e.g.
             // "SoggettoProduttore.Nome" becomes "SoggettoProduttore-Nome".
             string metadataKey = propertyName.Replace(".", "-");
@@ -32,7 +32,7 @@ namespace OBRILOR
             {
                 string NomeGruppo = propertyName.Substring(0, propertyName.IndexOf("."));
                 propertyName = propertyName.Substring(propertyName.IndexOf(".") + 1);
-                // An unlisted group leaves obj2 as obj, so the remaining name is looked up on the
+                // An unlisted group leaves target as obj, so the remaining name is looked up on the
                 // document itself.
                 switch (NomeGruppo)
                 {
@@ -41,17 +41,17 @@ namespace OBRILOR
                         // fields fill the same record.
                         if (obj.SoggettoProduttore == null)
                             obj.SoggettoProduttore = new OBRILOR.FileTransfer.SoggettoDC();
-                        obj2 = obj.SoggettoProduttore;
+                        target = obj.SoggettoProduttore;
                         break;
                     case "SoggettoDestinatario":
                         if (obj.SoggettoDestinatario == null)
                             obj.SoggettoDestinatario = new OBRILOR.FileTransfer.SoggettoDC();
-                        obj2 = obj.SoggettoDestinatario;
+                        target = obj.SoggettoDestinatario;
                         break;
                     case "SoggettoFornitore":
                         if (obj.SoggettoFornitore == null)
                             obj.SoggettoFornitore = new OBRILOR.FileTransfer.SoggettoDC();
-                        obj2 = obj.SoggettoFornitore;
+                        target = obj.SoggettoFornitore;
                         break;
                     default:
                         break;
@@ -59,7 +59,7 @@ namespace OBRILOR
             }
 
             // Lookup is by exact, case-sensitive name, and non-public members are included.
-            PropertyInfo property = obj2.GetType().GetProperty(propertyName, BindingFlags.Instance | BindingFlags.Static | BindingFlags.Public | BindingFlags.NonPublic);
+            PropertyInfo property = target.GetType().GetProperty(propertyName, BindingFlags.Instance | BindingFlags.Static | BindingFlags.Public | BindingFlags.NonPublic);
             if (property != null && value != null)
             {
                 // These numbered fields are wrapped in name/value records whose name is the
@@ -98,11 +98,11 @@ namespace OBRILOR
                     case "Int32":
                         // Values are converted through their string form, so a numeric string is
                         // accepted as well as an int.
-                        property.SetValue(obj2, Int32.Parse(value.ToString()), null);
+                        property.SetValue(target, Int32.Parse(value.ToString()), null);
                         metadataCct.Add(metadataKey, Int32.Parse(value.ToString()).ToString());
                         break;
                     case "DateTime":
-                        property.SetValue(obj2, DateTime.Parse(value.ToString()), null);
+                        property.SetValue(target, DateTime.Parse(value.ToString()), null);
                         // The recorded text has a fixed sortable format independent of the culture
                         // used to parse the value.
                         metadataCct.Add(metadataKey, DateTime.Parse(value.ToString()).ToString("yyyy-MM-ddTHH:mm:ss"));
@@ -112,7 +112,7 @@ namespace OBRILOR
                     case "IntegerNameValueDC":
                     case "NameValueDC":
                         // The numbered fields take the name/value record built above.
-                        property.SetValue(obj2, value, null);
+                        property.SetValue(target, value, null);
                         metadataCct.Add(metadataKey, ((dynamic)value).Value.ToString());
                         break;
                     default:
@@ -120,7 +120,7 @@ namespace OBRILOR
                         // its previous value.
                         if (value.ToString() != "")
                         {
-                            property.SetValue(obj2, value.ToString(), null);
+                            property.SetValue(target, value.ToString(), null);
                             // Dictionary-style Add throws if the same key was already recorded.
                             metadataCct.Add(metadataKey, value.ToString());
                         }
