@@ -6,7 +6,7 @@ using MSTSCLib;
 using Cassia;
 
 namespace RdpClient {
-    public partial class Form1 : Form {
+    public partial class RdpClientForm : Form {
         public System.Timers.Timer ConnectionTimeout = new System.Timers.Timer();
         string[] ConnectionInfo = new string[4];
         /// <summary>
@@ -15,11 +15,11 @@ namespace RdpClient {
         /// </summary>
         bool _connectionFail = true;
 
-        public Form1() {
+        public RdpClientForm() {
             InitializeComponent();
         }
 
-        private void Form1_Load(object sender, EventArgs e) {
+        private void RdpClientForm_Load(object sender, EventArgs e) {
             rdpClient = new AxMsRdpClient5NotSafeForScripting();
             ((System.ComponentModel.ISupportInitialize)(rdpClient)).BeginInit();
             rdpClient.Enabled = true;
@@ -151,7 +151,7 @@ namespace RdpClient {
             }
         }
 
-        private void Form1_FormClosed(object sender, FormClosedEventArgs e)
+        private void RdpClientForm_FormClosed(object sender, FormClosedEventArgs e)
         {
             ConnectionTimeout.Enabled = false;
             // Code 2 is returned only when login never completed; otherwise the process exits

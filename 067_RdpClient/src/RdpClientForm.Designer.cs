@@ -3,7 +3,7 @@ using System.Windows.Forms;
 using System.Drawing;
 
 namespace RdpClient {
-    partial class Form1 : Form {
+    partial class RdpClientForm : Form {
         private System.ComponentModel.IContainer components = null;
         private AxMSTSCLib.AxMsRdpClient5NotSafeForScripting rdpClient;
 
@@ -19,13 +19,13 @@ namespace RdpClient {
             AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font;
             ClientSize = new System.Drawing.Size(800, 600);
             FormBorderStyle = System.Windows.Forms.FormBorderStyle.None;
-            Name = "Form1";
+            Name = "RdpClientForm";
             ShowIcon = false;
             ShowInTaskbar = false;
             StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen;
             Text = "RDPClient";
-            FormClosed += Form1_FormClosed;
-            Load += new EventHandler(this.Form1_Load);
+            FormClosed += RdpClientForm_FormClosed;
+            Load += new EventHandler(this.RdpClientForm_Load);
             ResumeLayout(false);
         }
     }
