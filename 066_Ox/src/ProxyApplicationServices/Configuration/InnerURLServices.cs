@@ -381,7 +381,7 @@ namespace Ox.ProxyApplicationServices.Configuration
                 // The first evaluation happens when the counter reaches exactly 20. After that,
                 // one happens every 100 calls after the last evaluation, at 120, 220 and so on,
                 // because _CountEvaluation holds the count at the last evaluation.
-                if (InnerURLServices._Counter.Count == 20 || InnerURLServices._Counter.Count - InnerURLServices._CountEvaluation >= 100)
+                if (InnerURLServices._Counter.Count == cst_MinEvaluation || InnerURLServices._Counter.Count - InnerURLServices._CountEvaluation >= cst_Step)
                 {
                     InnerURLServices._CountEvaluation = InnerURLServices._Counter.Count;
                     double second = InnerURLServices._Counter.Average(EvaluateTimeCounter.Second);
