@@ -61,35 +61,35 @@ namespace Ox.CommonApplicationServices
             }
             else
             {
-                string str = null;
-                // Only codes 1, 2 and 3 have a resource key; any other code leaves str null and
+                string resourceKey = null;
+                // Only codes 1, 2 and 3 have a resource key; any other code leaves resourceKey null and
                 // returns null before the language switch.
                 switch (titleID)
                 {
                     case 1:
-                        str = "TitleMr";
+                        resourceKey = "TitleMr";
                         break;
                     case 2:
-                        str = "TitleMrs";
+                        resourceKey = "TitleMrs";
                         break;
                     case 3:
-                        str = "TitleMs";
+                        resourceKey = "TitleMs";
                         break;
                     default:
-                        return str;
+                        return resourceKey;
                 }
                 // Language 0 maps to French, 2 to Spanish, 4 to Italian; every other value,
                 // including 1 and 3, falls back to English.
                 switch (Language)
                 {
                     case 0:
-                        return this.resourceManager.GetString(str, new CultureInfo("fr"));
+                        return this.resourceManager.GetString(resourceKey, new CultureInfo("fr"));
                     case 2:
-                        return this.resourceManager.GetString(str, new CultureInfo("es"));
+                        return this.resourceManager.GetString(resourceKey, new CultureInfo("es"));
                     case 4:
-                        return this.resourceManager.GetString(str, new CultureInfo("it"));
+                        return this.resourceManager.GetString(resourceKey, new CultureInfo("it"));
                     default:
-                        return this.resourceManager.GetString(str, new CultureInfo("en"));
+                        return this.resourceManager.GetString(resourceKey, new CultureInfo("en"));
                 }
             }
         }

@@ -562,13 +562,13 @@ namespace Ox.Framework.Sys.Utils
             if (error == null)
                 return string.Empty;
             StringBuilder builder = new StringBuilder();
-            int num = 0;
+            int depth = 0;
             for (Exception current = error; current != null; current = current.InnerException)
             {
-                if (num > 0)
+                if (depth > 0)
                     builder.AppendLine();
                 if (Has(members, ExceptionMemberToString.IncludeNumException))
-                    builder.AppendLine("[" + num + "]");
+                    builder.AppendLine("[" + depth + "]");
                 if (Has(members, ExceptionMemberToString.ExceptionTypeFullName))
                     builder.AppendLine(current.GetType().FullName);
                 else if (Has(members, ExceptionMemberToString.ExceptionTypeName))
@@ -587,7 +587,7 @@ namespace Ox.Framework.Sys.Utils
                     builder.AppendLine(current.TargetSite.Name);
                 if (Has(members, ExceptionMemberToString.Stack) && current.StackTrace != null)
                     builder.AppendLine(current.StackTrace);
-                num++;
+                depth++;
             }
             return builder.ToString().TrimEnd();
         }
