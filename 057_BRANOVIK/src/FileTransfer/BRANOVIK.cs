@@ -58,7 +58,7 @@ namespace BRANOVIK.FileTransfer
             }
             set
             {
-                if (!object.ReferenceEquals((object) this.FileDescrField, (object) value))
+                if (!object.ReferenceEquals(this.FileDescrField, value))
                 {
                     this.FileDescrField = value;
                     this.RaisePropertyChanged("FileDescr");
@@ -75,7 +75,7 @@ namespace BRANOVIK.FileTransfer
             }
             set
             {
-                if (!object.ReferenceEquals((object) this.FileMD5Field, (object) value))
+                if (!object.ReferenceEquals(this.FileMD5Field, value))
                 {
                     this.FileMD5Field = value;
                     this.RaisePropertyChanged("FileMD5");
@@ -92,7 +92,7 @@ namespace BRANOVIK.FileTransfer
             }
             set
             {
-                if (!object.ReferenceEquals((object) this.FileNameField, (object) value))
+                if (!object.ReferenceEquals(this.FileNameField, value))
                 {
                     this.FileNameField = value;
                     this.RaisePropertyChanged("FileName");
@@ -174,7 +174,7 @@ namespace BRANOVIK.FileTransfer
         {
             var propertyChanged = this.PropertyChanged;
             if (propertyChanged != null)
-                propertyChanged((object) this, new PropertyChangedEventArgs(propertyName));
+                propertyChanged(this, new PropertyChangedEventArgs(propertyName));
         }
     }
 
@@ -242,7 +242,7 @@ namespace BRANOVIK.FileTransfer
         {
             var propertyChanged = this.PropertyChanged;
             if (propertyChanged != null)
-                propertyChanged((object) this, new PropertyChangedEventArgs(propertyName));
+                propertyChanged(this, new PropertyChangedEventArgs(propertyName));
         }
     }
 
@@ -355,7 +355,7 @@ namespace BRANOVIK.FileTransfer
         private object[] OnEndUploadEsitoCommittente(IAsyncResult result)
         {
             UploadEsitoCommittenteOutputDC retVal = this.EndUploadEsitoCommittente(result);
-            return new object[1] {(object) retVal};
+            return new object[1] {retVal};
         }
 
         private void OnUploadEsitoCommittenteCompleted(object state)
@@ -364,12 +364,12 @@ namespace BRANOVIK.FileTransfer
             if (uploadEsitoCommittenteCompleted == null)
                 return;
             ClientBase<IFileTransfer>.InvokeAsyncCompletedEventArgs invokeAsyncCompletedEventArgs = (ClientBase<IFileTransfer>.InvokeAsyncCompletedEventArgs) state;
-            uploadEsitoCommittenteCompleted((object) this, new UploadEsitoCommittenteCompletedEventArgs(invokeAsyncCompletedEventArgs.Results, invokeAsyncCompletedEventArgs.Error, invokeAsyncCompletedEventArgs.Cancelled, invokeAsyncCompletedEventArgs.UserState));
+            uploadEsitoCommittenteCompleted(this, new UploadEsitoCommittenteCompletedEventArgs(invokeAsyncCompletedEventArgs.Results, invokeAsyncCompletedEventArgs.Error, invokeAsyncCompletedEventArgs.Cancelled, invokeAsyncCompletedEventArgs.UserState));
         }
 
         public void UploadEsitoCommittenteAsync(UserIdentityInputDC UserIdentity, UploadEsitoCommittenteInputDC UploadEsitoCommittente)
         {
-            this.UploadEsitoCommittenteAsync(UserIdentity, UploadEsitoCommittente, (object) null);
+            this.UploadEsitoCommittenteAsync(UserIdentity, UploadEsitoCommittente, null);
         }
 
         public void UploadEsitoCommittenteAsync(UserIdentityInputDC UserIdentity, UploadEsitoCommittenteInputDC UploadEsitoCommittente, object userState)
@@ -415,7 +415,7 @@ namespace BRANOVIK.FileTransfer
         private object[] OnEndDownloadFile(IAsyncResult result)
         {
             DownloadFileOutputDC retVal = this.EndDownloadFile(result);
-            return new object[1] {(object) retVal};
+            return new object[1] {retVal};
         }
 
         private void OnDownloadFileCompleted(object state)
@@ -424,12 +424,12 @@ namespace BRANOVIK.FileTransfer
             if (downloadFileCompleted == null)
                 return;
             ClientBase<IFileTransfer>.InvokeAsyncCompletedEventArgs invokeAsyncCompletedEventArgs = (ClientBase<IFileTransfer>.InvokeAsyncCompletedEventArgs) state;
-            downloadFileCompleted((object) this, new DownloadFileCompletedEventArgs(invokeAsyncCompletedEventArgs.Results, invokeAsyncCompletedEventArgs.Error, invokeAsyncCompletedEventArgs.Cancelled, invokeAsyncCompletedEventArgs.UserState));
+            downloadFileCompleted(this, new DownloadFileCompletedEventArgs(invokeAsyncCompletedEventArgs.Results, invokeAsyncCompletedEventArgs.Error, invokeAsyncCompletedEventArgs.Cancelled, invokeAsyncCompletedEventArgs.UserState));
         }
 
         public void DownloadFileAsync(UserIdentityInputDC UserIdentity, DownloadFileInputDC DownloadFile)
         {
-            this.DownloadFileAsync(UserIdentity, DownloadFile, (object) null);
+            this.DownloadFileAsync(UserIdentity, DownloadFile, null);
         }
 
         public void DownloadFileAsync(UserIdentityInputDC UserIdentity, DownloadFileInputDC DownloadFile, object userState)
