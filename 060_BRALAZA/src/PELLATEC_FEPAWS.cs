@@ -202,7 +202,7 @@ namespace BRALAZA
                 IServizioFEAttiva client = factory.CreateChannel();
 
                 //Definizione criteri di ricerca
-                SearchClauseDC arg1 = new SearchClauseDC
+                SearchClauseDC fileNameClause = new SearchClauseDC
                 {
                     Op = SearchClauseOperator.Equal,
                     Args = new SearchClauseArgumentDC[2] {
@@ -211,8 +211,8 @@ namespace BRALAZA
                     }
                 };
 
-                // IdStatus >= 0 is joined by AND with the file-name match in arg3.
-                SearchClauseDC arg2 = new SearchClauseDC
+                // IdStatus >= 0 is joined by AND with the file-name match in searchExpression.
+                SearchClauseDC statusClause = new SearchClauseDC
                 {
                     Op = SearchClauseOperator.GreaterEqual,
                     Args = new SearchClauseArgumentDC[2] {
@@ -221,14 +221,14 @@ namespace BRALAZA
                     }
                 };
 
-                SearchExpressionDC arg3 = new SearchExpressionDC
+                SearchExpressionDC searchExpression = new SearchExpressionDC
                 {
                     SearchClause = new SearchClauseDC
                     {
                         Op = SearchClauseOperator.AND,
                         Args = new SearchClauseArgumentDC[2] {
-                            new SearchClauseArgumentDC {ArgType = SearchClauseArgType.InnerSearchClause, ArgValue = arg1},
-                            new SearchClauseArgumentDC {ArgType = SearchClauseArgType.InnerSearchClause, ArgValue = arg2}
+                            new SearchClauseArgumentDC {ArgType = SearchClauseArgType.InnerSearchClause, ArgValue = fileNameClause},
+                            new SearchClauseArgumentDC {ArgType = SearchClauseArgType.InnerSearchClause, ArgValue = statusClause}
                         }
                     }
                 };
@@ -237,7 +237,7 @@ namespace BRALAZA
                 // read.
                 SearchFEInputDC inputSearchFE = new SearchFEInputDC 
                 {
-                    SearchExpression = arg3,
+                    SearchExpression = searchExpression,
                     PageSize=10,
                     PageNumber=1
                 };
@@ -296,7 +296,7 @@ namespace BRALAZA
                 IServizioFEAttiva client = factory.CreateChannel();
 
                 //Definizione criteri di ricerca
-                SearchClauseDC arg1 = new SearchClauseDC
+                SearchClauseDC changedSinceClause = new SearchClauseDC
                 {
                     Op = SearchClauseOperator.GreaterEqual,
                     Args = new SearchClauseArgumentDC[2] {
@@ -305,10 +305,10 @@ namespace BRALAZA
                     }
                 };
 
-                // The DateChangeStatus bound in arg1 is rebuilt from its parts. This drops
+                // The DateChangeStatus bound in changedSinceClause is rebuilt from its parts. This drops
                 // milliseconds and gives DateTimeKind.Unspecified, e.g. 10:15:30.750 is sent as
                 // 10:15:30.
-                SearchClauseDC arg2 = new SearchClauseDC
+                SearchClauseDC statusClause = new SearchClauseDC
                 {
                     Op = SearchClauseOperator.GreaterEqual,
                     Args = new SearchClauseArgumentDC[2] {
@@ -317,21 +317,21 @@ namespace BRALAZA
                     }
                 };
 
-                SearchExpressionDC arg3 = new SearchExpressionDC
+                SearchExpressionDC searchExpression = new SearchExpressionDC
                 {
                     SearchClause = new SearchClauseDC
                     {
                         Op = SearchClauseOperator.AND,
                         Args = new SearchClauseArgumentDC[2] {
-                            new SearchClauseArgumentDC {ArgType = SearchClauseArgType.InnerSearchClause, ArgValue = arg1},
-                            new SearchClauseArgumentDC {ArgType = SearchClauseArgType.InnerSearchClause, ArgValue = arg2}
+                            new SearchClauseArgumentDC {ArgType = SearchClauseArgType.InnerSearchClause, ArgValue = changedSinceClause},
+                            new SearchClauseArgumentDC {ArgType = SearchClauseArgType.InnerSearchClause, ArgValue = statusClause}
                         }
                     }
                 };
 
                 SearchFEInputDC inputSearchFE = new SearchFEInputDC
                 {
-                    SearchExpression = arg3,
+                    SearchExpression = searchExpression,
                     PageSize = 10,
                     PageNumber = 1
                 };
@@ -359,7 +359,7 @@ namespace BRALAZA
                 {
                     SearchFEInputDC pageInputSearchFE = new SearchFEInputDC
                     {
-                        SearchExpression = arg3,
+                        SearchExpression = searchExpression,
                         PageSize = 10,
                         PageNumber = index
                     };                    
