@@ -440,8 +440,8 @@ namespace SOLVEVIO
 					throw new Exception(errore);
 				}
 
-				string json1 = nonceResult.Content;
-				NonceObject nonceObj = JsonConvert.DeserializeObject<NonceObject>(json1);
+				string nonceJson = nonceResult.Content;
+				NonceObject nonceObj = JsonConvert.DeserializeObject<NonceObject>(nonceJson);
 
 				// Calculates the Password
 				string pwd = getHashSha256(getHashSha256(initParameters.UserName.ToLower() + initParameters.Password.ToLower()) + nonceObj.nonce);
@@ -458,8 +458,8 @@ namespace SOLVEVIO
 					throw new Exception(errore);
 				}
 
-				string json2 = tokenResult.Content;
-				TokenObject tokenObj = JsonConvert.DeserializeObject<TokenObject>(json2);
+				string tokenJson = tokenResult.Content;
+				TokenObject tokenObj = JsonConvert.DeserializeObject<TokenObject>(tokenJson);
 
 				string error = "";
 				this.RegV3(this.initParameters.CompanyCF, tokenObj.accessToken, this.initParameters.EndPointRegistry, this.initParameters.XCorrelationID, this.initParameters.XRequestID, ref this.albenixId, error);
