@@ -11,7 +11,7 @@ namespace Ox.CommonApplicationServices
 	/// </summary>
 	internal sealed class ImageGalleryIdValidator : AbstractServiceValidatorBase<IImageGalleryIdEntity>
 	{
-		// static const used to avoid unnecessary  reoccurring delegate construction row #1121609
+		// static const used to avoid unnecessary  reoccurring delegate construction
 		private static readonly EntityValidateHandlers<IImageGalleryIdEntity> handlers = init();
 		private static EntityValidateHandlers<IImageGalleryIdEntity> init()
 		{

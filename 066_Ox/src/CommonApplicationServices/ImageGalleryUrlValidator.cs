@@ -12,7 +12,7 @@ namespace Ox.CommonApplicationServices
     /// </summary>
     internal sealed class ImageGalleryUrlValidator : AbstractServiceValidatorBase<IImageGalleryUrlEntity>
     {
-        // static const used to avoid unnecessary  reoccurring delegate construction row #1121609
+        // static const used to avoid unnecessary  reoccurring delegate construction
         private static readonly EntityValidateHandlers<IImageGalleryUrlEntity> handlers = init();
         /// <summary>
         /// The FileObject checks run first. CheckMediaType reads FileObject.MediaType without a

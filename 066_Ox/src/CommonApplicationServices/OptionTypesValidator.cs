@@ -12,7 +12,7 @@ namespace Ox.CommonApplicationServices
     /// </summary>
     internal sealed class OptionTypesValidator : AbstractServiceValidatorBase<IOptionTypesEntity>
     {
-        // static const used to avoid unnecessary  reoccurring delegate construction row #1121609
+        // static const used to avoid unnecessary  reoccurring delegate construction
         private static readonly EntityValidateHandlers<IOptionTypesEntity> handlers = init();
 
         #region Constants

@@ -12,7 +12,7 @@ namespace Ox.CommonApplicationServices
     /// </summary>
     internal sealed class OptionValuesValidator : AbstractServiceValidatorBase<IOptionValuesEntity>
     {
-        // static const used to avoid unnecessary  reoccurring delegate construction row #1121609
+        // static const used to avoid unnecessary  reoccurring delegate construction
         private static readonly EntityValidateHandlers<IOptionValuesEntity> handlers = init();
 
         /// <summary>

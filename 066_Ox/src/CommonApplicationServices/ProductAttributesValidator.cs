@@ -13,7 +13,7 @@ namespace Ox.CommonApplicationServices
     /// </summary>
     internal sealed class ProductAttributesValidator : AbstractServiceValidatorBase<IProductAttributesEntity>
     {
-        // static const used to avoid unnecessary  reoccurring delegate construction row #1121609
+        // static const used to avoid unnecessary  reoccurring delegate construction
         private static readonly EntityValidateHandlers<IProductAttributesEntity> handlers = init();
 
         #region Constants

@@ -14,7 +14,7 @@ namespace Ox.CommonApplicationServices
 	/// </summary>
 	internal sealed class RelatedProductsEntityValidator : AbstractServiceValidatorBase<IRelatedProductEntity>
 	{
-		// static const used to avoid unnecessary  reoccurring delegate construction row #1121609
+		// static const used to avoid unnecessary  reoccurring delegate construction
 		private static readonly EntityValidateHandlers<IRelatedProductEntity> handlers = init();
 		/// <summary>
 		/// The handler set is built once in this static initializer and the same instance is

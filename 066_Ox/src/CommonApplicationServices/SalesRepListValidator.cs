@@ -9,7 +9,7 @@ namespace Ox.CommonApplicationServices
     /// </summary>
     internal sealed class SalesRepListValidator : AbstractServiceValidatorBase<ISalesRepListEntity>
     {
-        // static const used to avoid unnecessary  reoccurring delegate construction row #1121609
+        // static const used to avoid unnecessary  reoccurring delegate construction
         private static readonly EntityValidateHandlers<ISalesRepListEntity> handlers = init();
         private static EntityValidateHandlers<ISalesRepListEntity> init()
         {
