@@ -92,11 +92,11 @@ namespace Ox.ProxyApplicationServices.Configuration
         /// </summary>
         private static void InitDiscountRulePropertiesService(Hashtable methods)
         {
-            InnerURLServices._P_DiscountRuleProductPropertiesService = new WebPropertyInfos<DiscountRuleLinkToProductPriceEntity>((DiscountRuleLinkToProductPriceEntity)null, ServicePropertyOptions.None, ModeSendValue.Form);
-            InnerURLServices._P_DiscountRuleCustomPropertiesPriceService = new WebPropertyInfos<DiscountRuleCustomPriceEntity>((DiscountRuleCustomPriceEntity)null, ServicePropertyOptions.None, ModeSendValue.Form);
-            InnerURLServices._P_DiscountRuleProductFamilyCustomPricePropertiesService = new WebPropertyInfos<DiscountRuleProductFamilyCustomPriceEntity>((DiscountRuleProductFamilyCustomPriceEntity)null, ServicePropertyOptions.None, ModeSendValue.Form);
-            InnerURLServices._P_DiscountRuleIdPropertiesService = new WebPropertyInfos<DiscountRuleIdEntity>((DiscountRuleIdEntity)null, ServicePropertyOptions.None, ModeSendValue.Form);
-            InnerURLServices._P_DiscountRuleComputeModeEntity = new WebPropertyInfos<DiscountRuleComputeModeEntity>((DiscountRuleComputeModeEntity)null, ServicePropertyOptions.None, ModeSendValue.Form);
+            InnerURLServices._P_DiscountRuleProductPropertiesService = new WebPropertyInfos<DiscountRuleLinkToProductPriceEntity>(null, ServicePropertyOptions.None, ModeSendValue.Form);
+            InnerURLServices._P_DiscountRuleCustomPropertiesPriceService = new WebPropertyInfos<DiscountRuleCustomPriceEntity>(null, ServicePropertyOptions.None, ModeSendValue.Form);
+            InnerURLServices._P_DiscountRuleProductFamilyCustomPricePropertiesService = new WebPropertyInfos<DiscountRuleProductFamilyCustomPriceEntity>(null, ServicePropertyOptions.None, ModeSendValue.Form);
+            InnerURLServices._P_DiscountRuleIdPropertiesService = new WebPropertyInfos<DiscountRuleIdEntity>(null, ServicePropertyOptions.None, ModeSendValue.Form);
+            InnerURLServices._P_DiscountRuleComputeModeEntity = new WebPropertyInfos<DiscountRuleComputeModeEntity>(null, ServicePropertyOptions.None, ModeSendValue.Form);
             // The key in the table is NameMethod, so the string given here must match the name
             // callers pass to CallMethodService.
             WebMethodInfo webMethodInfo1 = new WebMethodInfo("DiscountRuleLinkToProductPriceUpdate", ContextUrl.Url("URL_DiscountRuleServices"), InnerURLServices._P_DiscountRuleProductPropertiesService, ModeSendValue.Form);
@@ -113,7 +113,7 @@ namespace Ox.ProxyApplicationServices.Configuration
 
         private static void InitProductBundlesPropertiesService(Hashtable methods)
         {
-            InnerURLServices._P_BundlesPropertiesService = new WebPropertyInfos<BundleEntity>((BundleEntity)null, ServicePropertyOptions.None, ModeSendValue.Form);
+            InnerURLServices._P_BundlesPropertiesService = new WebPropertyInfos<BundleEntity>(null, ServicePropertyOptions.None, ModeSendValue.Form);
             WebMethodInfo webMethodInfo = new WebMethodInfo("ProductUpdateBundledItems", ContextUrl.Url("URL_ProductBundleServices"), InnerURLServices._P_BundlesPropertiesService, ModeSendValue.Form);
             methods.Add(webMethodInfo.NameMethod, webMethodInfo);
         }
@@ -127,21 +127,21 @@ namespace Ox.ProxyApplicationServices.Configuration
 
         private static void InitProductCharacteristicsServices(Hashtable methods)
         {
-            InnerURLServices._P_CharacteristicsPropertiesService = new WebPropertyInfos<CharacteristicsEntity>((CharacteristicsEntity)null, ServicePropertyOptions.None, ModeSendValue.Form);
+            InnerURLServices._P_CharacteristicsPropertiesService = new WebPropertyInfos<CharacteristicsEntity>(null, ServicePropertyOptions.None, ModeSendValue.Form);
             WebMethodInfo webMethodInfo = new WebMethodInfo("ProductCharacteristicsUpdate", ContextUrl.Url("URL_ProductCharacteristicServices"), InnerURLServices._P_CharacteristicsPropertiesService, ModeSendValue.Form);
             methods.Add(webMethodInfo.NameMethod, webMethodInfo);
         }
 
         private static void InitModuleInfoPropertiesService(Hashtable methods)
         {
-            InnerURLServices._P_ModuleInfoPropertiesService = new WebPropertyInfos<OxAccountModules>((OxAccountModules)null, ServicePropertyOptions.None, ModeSendValue.Form);
+            InnerURLServices._P_ModuleInfoPropertiesService = new WebPropertyInfos<OxAccountModules>(null, ServicePropertyOptions.None, ModeSendValue.Form);
             WebMethodInfo webMethodInfo = new WebMethodInfo("ModulesGet", ContextUrl.Url("URL_ModuleInfoServices"), InnerURLServices._P_ModuleInfoPropertiesService, ModeSendValue.Form);
             methods.Add(webMethodInfo.NameMethod, webMethodInfo);
         }
 
         private static void InitAccountIdentityServices(Hashtable methods)
         {
-            InnerURLServices._P_AccountIdentityPropertiesService = new WebPropertyInfos<OxAccountIdentityProperties>((OxAccountIdentityProperties)null, ServicePropertyOptions.None, ModeSendValue.Form);
+            InnerURLServices._P_AccountIdentityPropertiesService = new WebPropertyInfos<OxAccountIdentityProperties>(null, ServicePropertyOptions.None, ModeSendValue.Form);
             WebMethodInfo webMethodInfo = new WebMethodInfo("AccountPropertiesGet", ContextUrl.Url("URL_AccountIdentityServices"), InnerURLServices._P_AccountIdentityPropertiesService, ModeSendValue.Form);
             methods.Add(webMethodInfo.NameMethod, webMethodInfo);
         }
@@ -162,7 +162,7 @@ namespace Ox.ProxyApplicationServices.Configuration
 
         private static void InitTaxeRateServices(Hashtable methods)
         {
-            InnerURLServices._P_TaxRateListEntityService = new WebPropertyInfos<TaxRateListEntity>((TaxRateListEntity)null, ServicePropertyOptions.None, ModeSendValue.Form);
+            InnerURLServices._P_TaxRateListEntityService = new WebPropertyInfos<TaxRateListEntity>(null, ServicePropertyOptions.None, ModeSendValue.Form);
             WebMethodInfo webMethodInfo = new WebMethodInfo("TaxRateGetList", ContextUrl.Url("URL_TaxRateSServices"), InnerURLServices._P_TaxRateListEntityService, ModeSendValue.Form);
             methods.Add(webMethodInfo.NameMethod, webMethodInfo);
         }
@@ -278,7 +278,7 @@ namespace Ox.ProxyApplicationServices.Configuration
             InnerURLServices.InitContractServices(methods);
             // The token method is registered without a property descriptor, so it has no entity
             // schema.
-            WebMethodInfo webMethodInfo = new WebMethodInfo("TokenServices", ContextUrl.Url("URL_TokenService"), (WebPropertyInfos)null, ModeSendValue.Form);
+            WebMethodInfo webMethodInfo = new WebMethodInfo("TokenServices", ContextUrl.Url("URL_TokenService"), null, ModeSendValue.Form);
             methods.Add(webMethodInfo.NameMethod, webMethodInfo);
             return methods;
         }
@@ -411,7 +411,7 @@ namespace Ox.ProxyApplicationServices.Configuration
         /// </summary>
         internal static T Deserialize<T>(string xml) where T : ResultService
         {
-            ResultService resultService = (ResultService)null;
+            ResultService resultService = null;
             try
             {
                 resultService = (ResultService)SerializationUtils.LoadStrObjectXML(xml, new Type[2]
