@@ -428,7 +428,7 @@ namespace Ox.CommonApplicationServices
                 // The nullable int comparison is false for 0, so a zero count skips the 1..9999
                 // range check. The only value that gets rejected is a non-zero one outside that
                 // range, for example 10000 or -5.
-                if ((UnitsForSale.HasValue ? (int?)UnitsForSale : null) != 0)
+                if ((UnitsForSale.HasValue ? UnitsForSale : null) != 0)
                     if (UnitsForSale.Value > 9999 || UnitsForSale.Value < 1)
                     {
                         result.AppendLine(STRUtils.Format(SR.UnitsForSaleInvalid, UnitsForSale, product.ItemSKU, 1, 9999));
@@ -440,7 +440,7 @@ namespace Ox.CommonApplicationServices
 
                 // UnitsForSale is a by-value parameter, so setting it to null here changes only
                 // the local copy. The product field keeps its 0.
-                if ((UnitsForSale.HasValue ? (int?)UnitsForSale : null) == 0)
+                if ((UnitsForSale.HasValue ? UnitsForSale : null) == 0)
                     UnitsForSale = null;                    
             }
         }
@@ -598,7 +598,7 @@ namespace Ox.CommonApplicationServices
         private static void ValidateImgHeight(IProductEntity product, ResultService result)
         {
             if (product.AdditionalImagesHeight != null)
-                if ((int?)product.AdditionalImagesHeight < 0 || (int?)product.AdditionalImagesHeight > cst_ImgHeight)
+                if (product.AdditionalImagesHeight < 0 || product.AdditionalImagesHeight > cst_ImgHeight)
                 {
                     result.AppendLine(STRUtils.Format(SR.InvalidImgHeight, product.AdditionalImagesHeight, cst_ImgHeight));
                     result.StatusCode = 500;
@@ -608,7 +608,7 @@ namespace Ox.CommonApplicationServices
         private static void ValidateImgWidth(IProductEntity product, ResultService result)
         {
             if (product.AdditionalImagesWidth != null)
-                if ((int?)product.AdditionalImagesWidth < 0 || (int?)product.AdditionalImagesWidth > cst_ImgWidth)
+                if (product.AdditionalImagesWidth < 0 || product.AdditionalImagesWidth > cst_ImgWidth)
                 {
                     result.AppendLine(STRUtils.Format(SR.InvalidImgWidth, product.AdditionalImagesWidth, cst_ImgWidth));
                     result.StatusCode = 500;
@@ -618,7 +618,7 @@ namespace Ox.CommonApplicationServices
         private static void ValidateThumbnailWidth(IProductEntity product, ResultService result)
         {
             if (product.AdditionalImagesThumbnailWidth != null)
-                if ((int?)product.AdditionalImagesThumbnailWidth < 0 || (int?)product.AdditionalImagesThumbnailWidth > cst_ThumbnailImgWidth)
+                if (product.AdditionalImagesThumbnailWidth < 0 || product.AdditionalImagesThumbnailWidth > cst_ThumbnailImgWidth)
                 {
                     result.AppendLine(STRUtils.Format(SR.InvalidThumbnailWidth, product.AdditionalImagesThumbnailWidth, cst_ThumbnailImgWidth));
                     result.StatusCode = 500;
@@ -628,7 +628,7 @@ namespace Ox.CommonApplicationServices
         private static void ValidateThumbnailChangeMode(IProductEntity product, ResultService result)
         {
             if (product.AdditionalImagesThumbnailChangeMode != null)
-                if ((int?)product.AdditionalImagesThumbnailChangeMode < 0 || (int?)product.AdditionalImagesThumbnailChangeMode > 1)
+                if (product.AdditionalImagesThumbnailChangeMode < 0 || product.AdditionalImagesThumbnailChangeMode > 1)
                 {
                     result.AppendLine(STRUtils.Format(SR.InvalidThumbChangeMode, product.AdditionalImagesThumbnailChangeMode, cst_ThumbChangeModeClick, cst_ThumbChangeModeMouseOver));
                     result.StatusCode = 500;
@@ -638,7 +638,7 @@ namespace Ox.CommonApplicationServices
         private static void ValidateZoomPos(IProductEntity product, ResultService result)
         {
             if (product.AdditionalImagesZoomPosition != null)
-                if ((int?)product.AdditionalImagesZoomPosition != cst_ZoomPosInner && (int?)product.AdditionalImagesZoomPosition != cst_ZoomPosLeft && (int?)product.AdditionalImagesZoomPosition != cst_ZoomPosRight)
+                if (product.AdditionalImagesZoomPosition != cst_ZoomPosInner && product.AdditionalImagesZoomPosition != cst_ZoomPosLeft && product.AdditionalImagesZoomPosition != cst_ZoomPosRight)
                 {
                     result.AppendLine(STRUtils.Format(SR.InvalidZoomPosition, product.AdditionalImagesZoomPosition, cst_ZoomPosLeft, cst_ZoomPosRight, cst_ZoomPosInner));
                     result.StatusCode = 500;
@@ -648,7 +648,7 @@ namespace Ox.CommonApplicationServices
         private static void ValidateZoomWidth(IProductEntity product, ResultService result)
         {
             if (product.AdditionalImagesZoomWidth != null)
-                if ((int?)product.AdditionalImagesZoomWidth < 0 || (int?)product.AdditionalImagesZoomWidth > cst_ZoomWidth)
+                if (product.AdditionalImagesZoomWidth < 0 || product.AdditionalImagesZoomWidth > cst_ZoomWidth)
                 {
                     result.AppendLine(STRUtils.Format(SR.InvalidZoomWidth, product.AdditionalImagesZoomWidth, 0, cst_ZoomWidth));
                     result.StatusCode = 500;
@@ -662,7 +662,7 @@ namespace Ox.CommonApplicationServices
         private static void ValidateZoomHeight(IProductEntity product, ResultService result)
         {
             if (product.AdditionalImagesZoomHeight != null)
-                if ((int?)product.AdditionalImagesZoomHeight < 0 || (int?)product.AdditionalImagesZoomHeight > cst_ZoomHeight)
+                if (product.AdditionalImagesZoomHeight < 0 || product.AdditionalImagesZoomHeight > cst_ZoomHeight)
                 {
                     result.AppendLine(STRUtils.Format(SR.InvalidZoomHeight, product.AdditionalImagesZoomHeight, 0, cst_ZoomHeight));
                     result.StatusCode = 500;
@@ -687,7 +687,7 @@ namespace Ox.CommonApplicationServices
         private static void ValidatePackagingStatus(IProductEntity product, ResultService result)
         {
             if(product.ItemCondition != null)
-                if((int?)product.ItemCondition < 0 || (int?)product.ItemCondition > 3)
+                if(product.ItemCondition < 0 || product.ItemCondition > 3)
                 {
                     result.AppendLine(STRUtils.Format(SR.IncorrectItemCondition, product.ItemCondition, 0, 3));
                     result.StatusCode = 500;

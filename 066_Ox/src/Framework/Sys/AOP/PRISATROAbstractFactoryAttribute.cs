@@ -38,7 +38,7 @@ namespace Ox.Framework.Sys.AOP
 			Type pType = TypeUtils.GetType(fullNameType, false, in_IgnoreCase);
 
 			if (pType == null)
-				throw new NullTypeOfManufacturedInstanceException(STRUtils.Format(SR.NullTypeOfManufacturedInstance_NotFound, (object)fullNameType));
+				throw new NullTypeOfManufacturedInstanceException(STRUtils.Format(SR.NullTypeOfManufacturedInstance_NotFound, fullNameType));
 
 			Initialization(pType);
 		}

@@ -63,7 +63,7 @@ namespace Ox.Sys.JalsaLio.Entity
         internal MelneLinDefinition(_IMelneLinDefintion header, IMelneLinMethodDefinition[] wsMethos)
             : base(header)
         {
-            this.wsMethos = new PRISATROInterfaceList<MelneLinMethodDefinition, IMelneLinMethodDefinition>((IEnumerable<IMelneLinMethodDefinition>) wsMethos);
+            this.wsMethos = new PRISATROInterfaceList<MelneLinMethodDefinition, IMelneLinMethodDefinition>(wsMethos);
         }
 
         [XmlArray("WMethods")]

@@ -273,7 +273,7 @@ namespace Ox.Sys.OxComponentModel.OxPlugIn
         /// </summary>
         void IOxManageSRTitle.AddSRTitle(string cultureName, string title)
         {
-            if (!((PRISATROList<OxSRTitlePlugIn>)_SRTitles).Contains(cultureName))
+            if (!_SRTitles.Contains(cultureName))
             {
                 _SRTitles.Add(new OxSRTitlePlugIn(cultureName) { Title = title });
             }
