@@ -96,7 +96,7 @@ namespace SolraDex.AlyCE.IoC.Utils
             { CodeBase = assemblyFile });
 
         // Only public types are seen, so an internal implementation is never found.
-        Type[] types = ((Assembly)assembly).GetExportedTypes();
+        Type[] types = assembly.GetExportedTypes();
         Type[] services = LocateServices<T>(types);
         // When nothing matches, this returns false without logging.
         if (services.Length == 0)
