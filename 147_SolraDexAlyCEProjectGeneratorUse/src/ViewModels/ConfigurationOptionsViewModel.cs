@@ -120,8 +120,7 @@ namespace SolraDex.AlyCE.ProjectGenerator.UserInterface.ViewModels
 				retVal.Add(item);
 			}
 
-			ReadOnlyCollection<ConfigurationElementViewModel> retVal1 = new ReadOnlyCollection<ConfigurationElementViewModel>(retVal);
-			return retVal1;
+			return new ReadOnlyCollection<ConfigurationElementViewModel>(retVal);
 		}
 
 		/// <summary>
