@@ -65,8 +65,7 @@ namespace SolraDex.AlyCE.Query
 
                 if (Values.Count == 1)
                 {
-                    object value = Values[0];
-                    return value;
+                    return Values[0];
                 }
                 return Values;
             }
