@@ -61,8 +61,7 @@ namespace SolraDex.AlyCE.Query
             QuerySqlParamsValues parametersList;
             // Built with empty parameter values only to show the SQL text; the parameter list
             // produced alongside it is discarded.
-            var res = this.BuildSql(query, new QueryDescriptorParams(), false, out parametersList);
-            return res;
+            return this.BuildSql(query, new QueryDescriptorParams(), false, out parametersList);
         }
         #endregion metodi pubblici
         #region Internal QueryParamGenerator
@@ -157,8 +156,7 @@ namespace SolraDex.AlyCE.Query
             {
                 throw new ArgumentNullException("node", string.Format("Parametro mancante per '{0}'", node));
             }
-            var paramValue = this.QueryParamGenerator.GetParameterValue(q, qDescParameter);
-            return paramValue;
+            return this.QueryParamGenerator.GetParameterValue(q, qDescParameter);
         }
 
 
