@@ -20,8 +20,7 @@ namespace SolraDex.AlyCE.ReverseEngineeringFromDB
                 var root = PathHelper.RootDir;
                 var scriptDirectry = Path.Combine(root, @"GeneratedScripts");
                 if (!Directory.Exists(scriptDirectry)) Directory.CreateDirectory(scriptDirectry);
-                var scriptPath = Path.Combine(scriptDirectry, @"GeneratedScripts.sql");
-                return scriptPath;
+                return Path.Combine(scriptDirectry, @"GeneratedScripts.sql");
             }
         }
     }

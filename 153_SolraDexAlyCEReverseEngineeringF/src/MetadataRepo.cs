@@ -90,8 +90,7 @@ namespace SolraDex.AlyCE.ReverseEngineeringFromDB
         public bool CheckTableEntityPair(TablesEntityPair tep) {
             // 1 - deve esistere una e una sola entityName mappata con il tableName
             var found = _eddm.FindMappedEntity(tep.TableName);
-            var ret = found == tep.EntityName || found == null;
-            return ret;
+            return found == tep.EntityName || found == null;
         }
 
         /// <summary>
