@@ -113,9 +113,7 @@ namespace SolraDex.AlyCE.ReverseEngineeringFromVB6
             var fakeFilesystem = new StringBuilder();
             fakeFilesystem.Append(CreateForm(entityDescriptor));
 
-            var xmlFake = fakeFilesystem.ToString();
-
-            return xmlFake;
+            return fakeFilesystem.ToString();
         }
         #endregion
 
