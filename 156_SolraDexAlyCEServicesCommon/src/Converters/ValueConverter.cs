@@ -28,9 +28,7 @@ namespace SolraDex.AlyCE.Services.Common.Converters
         {
             Type conversionType = _propertyInfo.PropertyType;
 
-            bool canConvert = ((conversionType.IsGenericType && conversionType.GetGenericTypeDefinition() == typeof(Nullable<>)) || typeof(IConvertible).IsAssignableFrom(conversionType));
-
-            return canConvert;
+            return ((conversionType.IsGenericType && conversionType.GetGenericTypeDefinition() == typeof(Nullable<>)) || typeof(IConvertible).IsAssignableFrom(conversionType));
         }
 
         public object Convert(object value)

@@ -254,8 +254,7 @@ namespace SolraDex.AlyCE.Services.Common.DTO
 
                     if (!string.Equals(destinationProperty.Name, dtoPropertyName, StringComparison.OrdinalIgnoreCase)) continue;
 
-                    var sourceProperty = propertyMap.SourceMember as PropertyInfo;
-                    return sourceProperty;
+                    return propertyMap.SourceMember as PropertyInfo;
                 }
             }
 
@@ -280,8 +279,7 @@ namespace SolraDex.AlyCE.Services.Common.DTO
 
                     if (!string.Equals(sourceProperty.Name, entityPropertyName, StringComparison.OrdinalIgnoreCase)) continue;
 
-                    var destinationProperty = propertyMap.DestinationMember as PropertyInfo;
-                    return destinationProperty;
+                    return propertyMap.DestinationMember as PropertyInfo;
                 }
             }
 

@@ -47,8 +47,7 @@ namespace SolraDex.AlyCE.Services.Common.DTO
                 validationResultDtoList.Add(validationResultItem);
             }
 
-            ValidateDTO outDTO = new ValidateDTO {Items = validationResultDtoList.ToArray()};
-            return outDTO;
+            return new ValidateDTO {Items = validationResultDtoList.ToArray()};
         }
 
         /// <summary>
