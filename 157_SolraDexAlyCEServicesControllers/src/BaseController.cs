@@ -398,9 +398,7 @@ namespace SolraDex.AlyCE.Services.Controllers
             var tokens = path.Split( new[] { '/' }, StringSplitOptions.RemoveEmptyEntries );
 
             // E.g.: {ambiente}/{verticale?}/login
-            var condition = tokens.Skip( 2 ).Any( s => String.Equals( s, ResourceName, StringComparison.OrdinalIgnoreCase ) );
-
-            return condition;
+            return tokens.Skip( 2 ).Any( s => String.Equals( s, ResourceName, StringComparison.OrdinalIgnoreCase ) );
         }
 
         #endregion
@@ -469,8 +467,7 @@ namespace SolraDex.AlyCE.Services.Controllers
                 var request = ctx.Request;
                 DynamicDictionary @params = request.Query;
                 var op = @params.TryGetDynamicValue<String>( "_op" );
-                var flag = String.Equals( "search", op, StringComparison.OrdinalIgnoreCase );
-                return flag;
+                return String.Equals( "search", op, StringComparison.OrdinalIgnoreCase );
             };
             Post[SearchOpId, pattern, condition] = _ => Handle( RequestContext.Search, Search );
         }
@@ -487,8 +484,7 @@ namespace SolraDex.AlyCE.Services.Controllers
                 var request = ctx.Request;
                 DynamicDictionary @params = request.Query;
                 var op = @params.TryGetDynamicValue<String>( "_op" );
-                var flag = String.Equals( "validate", op, StringComparison.OrdinalIgnoreCase );
-                return flag;
+                return String.Equals( "validate", op, StringComparison.OrdinalIgnoreCase );
             };
             Post[ValidateOpId, pattern, condition] = _ => Handle( RequestContext.Validate, Validate );
         }
@@ -505,8 +501,7 @@ namespace SolraDex.AlyCE.Services.Controllers
                 var request = ctx.Request;
                 DynamicDictionary @params = request.Query;
                 var op = @params.TryGetDynamicValue<String>( "_op" );
-                var flag = String.Equals( "validateproperties", op, StringComparison.OrdinalIgnoreCase );
-                return flag;
+                return String.Equals( "validateproperties", op, StringComparison.OrdinalIgnoreCase );
             };
             // ReSharper disable once PossibleNullReferenceException
             Post[ValidatePropertiesOpId, pattern, condition] = _ => Handle( RequestContext.ValidateProperties, ValidateProperties );
@@ -535,8 +530,7 @@ namespace SolraDex.AlyCE.Services.Controllers
             var pattern = String.Format( "{{ambiente}}/{{verticale?}}/{0}/{{id}}", ResourceName );
             Func<NancyContext, Boolean> condition = ctx =>
             {
-                var flag = IsValidResourceName( ctx );
-                return flag;
+                return IsValidResourceName( ctx );
             };
             // ReSharper disable once PossibleNullReferenceException
             Put[UpdateOpId, pattern, condition] = _ => Handle( RequestContext.Update, manager =>
@@ -585,8 +579,7 @@ namespace SolraDex.AlyCE.Services.Controllers
             var pattern = String.Format( "{{ambiente}}/{{verticale?}}/{0}/{{id}}", ResourceName );
             Func<NancyContext, Boolean> condition = ctx =>
             {
-                var flag = IsValidResourceName( ctx );
-                return flag;
+                return IsValidResourceName( ctx );
             };
             // ReSharper disable once PossibleNullReferenceException
             Delete[DeleteOpId, pattern, condition] = _ => Handle( RequestContext.Delete, manager =>
@@ -625,8 +618,7 @@ namespace SolraDex.AlyCE.Services.Controllers
             var child = ResourceName.Substring( pos );
 
             // E.g.: {ambiente}/{verticale?}/servizi/12345/security/4444
-            var pattern = String.Format( "{{ambiente}}/{{verticale?}}/{0}/{{id}}/{1}/{{internalid}}", parent, child );
-            return pattern;
+            return String.Format( "{{ambiente}}/{{verticale?}}/{0}/{{id}}/{1}/{{internalid}}", parent, child );
         }
 
         private void ConfigureInternalGetById()
@@ -674,8 +666,7 @@ namespace SolraDex.AlyCE.Services.Controllers
             Func<NancyContext, Boolean> condition = ctx =>
             {
                 String op = ctx.Request.Query._op;
-                var flag = String.Equals( "validate", op, StringComparison.OrdinalIgnoreCase );
-                return flag;
+                return String.Equals( "validate", op, StringComparison.OrdinalIgnoreCase );
             };
             Post[InternalValidateOpId, pattern, condition] = _ => Handle( RequestContext.Validate, manager =>
             {
@@ -717,8 +708,7 @@ namespace SolraDex.AlyCE.Services.Controllers
             Func<NancyContext, Boolean> condition = ctx =>
             {
                 String op = ctx.Request.Query._op;
-                var flag = String.Equals( "validateproperties", op, StringComparison.OrdinalIgnoreCase );
-                return flag;
+                return String.Equals( "validateproperties", op, StringComparison.OrdinalIgnoreCase );
             };
             Post[InternalValidatePropertiesOpId, pattern, condition] = _ => Handle( RequestContext.ValidateProperties, manager =>
             {
@@ -912,8 +902,7 @@ namespace SolraDex.AlyCE.Services.Controllers
                 throw new ForbiddenException( "Forbidden" );
             }
 
-            var connectionString = GetClaimValue( "webapi:connection_string" );
-            return connectionString;
+            return GetClaimValue( "webapi:connection_string" );
         }
 
         private String GetUtente()
@@ -1320,8 +1309,7 @@ namespace SolraDex.AlyCE.Services.Controllers
             try
             {
                 // NB: restituisce il manager associato alla risorsa
-                var manager = container.Resolve<IManager>( name );
-                return manager;
+                return container.Resolve<IManager>( name );
             }
             catch ( Exception ex )
             {

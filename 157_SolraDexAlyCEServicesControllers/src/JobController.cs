@@ -289,8 +289,7 @@ namespace SolraDex.AlyCE.Services.Controllers
                 {
                     case HttpStatusCode.OK:
                         var resourcePath = result.ResourcePath;
-                        var response = ResourceHelper.CreateFileResponse(resourcePath, Context);
-                        return response;
+                        return ResourceHelper.CreateFileResponse(resourcePath, Context);
                     case HttpStatusCode.NotFound:
                     default:
                         Nancy.Response res;

@@ -119,8 +119,7 @@ ORDER BY qdr.[Id] DESC
                 List<LookupItemDTO> result = dictionary.Select(pair => pair.Value).ToList();
 
                 // AUTO CONNECTION response (XML, JSON) OR HTML (client HTML, XML or JSON)
-                Response response = ResponseUtils.Serialize(this, result);
-                return response;
+                return ResponseUtils.Serialize(this, result);
             };
         }
 

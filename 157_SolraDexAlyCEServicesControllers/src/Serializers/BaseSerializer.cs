@@ -42,8 +42,7 @@ namespace SolraDex.AlyCE.Services.Controllers.Serializers
 
     public bool CanSerialize(string contentType)
     {
-      var can = DefaultSerializer.CanSerialize(contentType);
-      return can;
+      return DefaultSerializer.CanSerialize(contentType);
     }
 
     public void Serialize<TModel>(string contentType, TModel model, Stream outputStream)
@@ -81,8 +80,7 @@ namespace SolraDex.AlyCE.Services.Controllers.Serializers
       if (stream == null)
         throw new ArgumentNullException("stream");
 
-      var sw = new StreamWriter(stream, Encoding);
-      return sw;
+      return new StreamWriter(stream, Encoding);
     }
 
     protected abstract void InternalSerialize(object obj, StreamWriter writer);

@@ -12,8 +12,7 @@ namespace SolraDex.AlyCE.Services.Controllers.Serializers
   {
     protected override ISerializer CreateDefaultSerializer()
     {
-      var s = new Nancy.Responses.DefaultJsonSerializer();
-      return s;
+      return new Nancy.Responses.DefaultJsonSerializer();
     }
 
     public override string ContentType
@@ -35,8 +34,7 @@ namespace SolraDex.AlyCE.Services.Controllers.Serializers
       if (stream == null)
         throw new ArgumentNullException("stream");
 
-      var sw = new StreamWriter(stream);
-      return sw;
+      return new StreamWriter(stream);
     }
 
     protected override void InternalSerialize(object obj, StreamWriter writer)

@@ -23,8 +23,7 @@ namespace SolraDex.AlyCE.Services.Controllers.Serializers
 
     protected override ISerializer CreateDefaultSerializer()
     {
-      var s = new Nancy.Responses.DefaultXmlSerializer();
-      return s;
+      return new Nancy.Responses.DefaultXmlSerializer();
     }
 
     public override string ContentType

@@ -38,32 +38,28 @@ namespace SolraDex.AlyCE.Services.Controllers.Testing
     {
       var resp = _browser.Get(path, context);
 
-      IBrowserResponse x = new NancyBrowserResponse(resp);
-      return x;
+      return new NancyBrowserResponse(resp);
     }
 
     public IBrowserResponse Post(string path, Action<BrowserContext> context)
     {
       var resp = _browser.Post(path, context);
 
-      IBrowserResponse x = new NancyBrowserResponse(resp);
-      return x;
+      return new NancyBrowserResponse(resp);
     }
 
     public IBrowserResponse Put(string path, Action<BrowserContext> context)
     {
       var resp = _browser.Put(path, context);
 
-      IBrowserResponse x = new NancyBrowserResponse(resp);
-      return x;
+      return new NancyBrowserResponse(resp);
     }
 
     public IBrowserResponse Delete(string path, Action<BrowserContext> context)
     {
       var resp = _browser.Delete(path, context);
 
-      IBrowserResponse x = new NancyBrowserResponse(resp);
-      return x;
+      return new NancyBrowserResponse(resp);
     }
 
     /// <summary>
@@ -160,8 +156,7 @@ namespace SolraDex.AlyCE.Services.Controllers.Testing
         }
 
         IIdentity identity = new ClaimsIdentity(claims, "TestWebApi");
-        IPrincipal principal = new ClaimsPrincipal(identity);
-        return principal;
+        return new ClaimsPrincipal(identity);
       }
 
       /// <summary>
@@ -182,8 +177,7 @@ namespace SolraDex.AlyCE.Services.Controllers.Testing
         var encoding = Encoding.GetEncoding("iso-8859-1");
         var credentials = encoding.GetString(Convert.FromBase64String(token));
         var separator = credentials.IndexOf(':');
-        var user = credentials.Substring(0, separator);
-        return user;
+        return credentials.Substring(0, separator);
       }
 
       /// <summary>

@@ -43,8 +43,7 @@ namespace SolraDex.AlyCE.Services.Controllers.Testing
         // A new body wrapper is made on each read.
         var body = _response.Body;
 
-        IBodyWrapper x = new NancyBodyWrapper(body);
-        return x;
+        return new NancyBodyWrapper(body);
       }
     }
   }

@@ -23,15 +23,13 @@ namespace SolraDex.AlyCE.Services.Controllers.Testing
 
     public string AsString()
     {
-      var text = Encoding.UTF8.GetString(_bytes);
-      return text;
+      return Encoding.UTF8.GetString(_bytes);
     }
 
     public Stream AsStream()
     {
       // Each call returns a new stream over the same array.
-      var stream = new MemoryStream(_bytes);
-      return stream;
+      return new MemoryStream(_bytes);
     }
   }
 }

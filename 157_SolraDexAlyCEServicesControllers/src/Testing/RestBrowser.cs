@@ -30,26 +30,22 @@ namespace SolraDex.AlyCE.Services.Controllers.Testing
 
     public IBrowserResponse Get(string path, Action<BrowserContext> browserContext)
     {
-      var resp = Execute(Method.GET, path, browserContext);
-      return resp;
+      return Execute(Method.GET, path, browserContext);
     }
 
     public IBrowserResponse Post(string path, Action<BrowserContext> browserContext)
     {
-      var resp = Execute(Method.POST, path, browserContext);
-      return resp;
+      return Execute(Method.POST, path, browserContext);
     }
 
     public IBrowserResponse Put(string path, Action<BrowserContext> browserContext)
     {
-      var resp = Execute(Method.PUT, path, browserContext);
-      return resp;
+      return Execute(Method.PUT, path, browserContext);
     }
 
     public IBrowserResponse Delete(string path, Action<BrowserContext> browserContext)
     {
-      var resp = Execute(Method.DELETE, path, browserContext);
-      return resp;
+      return Execute(Method.DELETE, path, browserContext);
     }
 
     /// <summary>
@@ -68,8 +64,7 @@ namespace SolraDex.AlyCE.Services.Controllers.Testing
 
       var resp = client.Execute(request);
 
-      IBrowserResponse x = new RestBrowserResponse(resp);
-      return x;
+      return new RestBrowserResponse(resp);
     }
 
     /// <summary>
@@ -204,8 +199,7 @@ namespace SolraDex.AlyCE.Services.Controllers.Testing
       var user = keyValue.First();
       var pwd = keyValue.Last();
 
-      IAuthenticator a = new HttpBasicAuthenticator(user, pwd);
-      return a;
+      return new HttpBasicAuthenticator(user, pwd);
     }
 
     private const string AcceptHeaderKey = "Accept";

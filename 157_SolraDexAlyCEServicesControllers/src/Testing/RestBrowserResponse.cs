@@ -48,8 +48,7 @@ namespace SolraDex.AlyCE.Services.Controllers.Testing
         var headersFiltered = headers.Where(p => !String.IsNullOrEmpty(p.Value as string));
 
         // ToDictionary throws if the same header name appears twice.
-        var xheaders = headersFiltered.ToDictionary(p => p.Name, p => (string)p.Value);
-        return xheaders;
+        return headersFiltered.ToDictionary(p => p.Name, p => (string)p.Value);
       }
     }
 
@@ -60,8 +59,7 @@ namespace SolraDex.AlyCE.Services.Controllers.Testing
         // RawBytes can be null when nothing was received, and then the wrapper constructor throws.
         var bytes = _response.RawBytes;
 
-        IBodyWrapper x = new RestBodyWrapper(bytes);
-        return x;
+        return new RestBodyWrapper(bytes);
       }
     }
   }
