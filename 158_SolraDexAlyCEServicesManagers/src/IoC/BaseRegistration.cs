@@ -142,8 +142,7 @@ namespace SolraDex.AlyCE.Services.Managers.IoC
                 Logger.Trace($"{nameof(BaseProfile)} instance added to {nameof(AutoMapper)} config {{0}}",
                              profileInstance.GetType().Name);
 
-            var itemConfigurations = ((IProfileCollector)profileInstance).CollectConfigurations();
-            return itemConfigurations;
+            return ((IProfileCollector)profileInstance).CollectConfigurations();
         }
     }
 }

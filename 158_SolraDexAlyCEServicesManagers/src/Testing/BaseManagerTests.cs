@@ -48,9 +48,7 @@ namespace SolraDex.AlyCE.Services.Managers.Testing
             var options = global::SolraDex.AlyCE.Common.Authentication.AbstractConnectionProvider.GetTransactionOptions();
             // Required joins an ambient transaction if one exists, so work is rolled back when the
             // scope ends without Complete.
-            var result = new TransactionScope(TransactionScopeOption.Required, options);
-
-            return result;
+            return new TransactionScope(TransactionScopeOption.Required, options);
         }
 
     }
