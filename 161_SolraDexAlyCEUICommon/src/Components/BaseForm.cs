@@ -140,8 +140,7 @@ namespace SolraDex.AlyCE.UI.Common.Components {
 
         protected SolraDex.AlyCE.Protocol.FormLayout CreateLayout(){
             var biz = new SolraDex.AlyCE.LayoutManager.FormLayoutBiz();
-            var layout = biz.FindByComponentNameFormName(ComponentName, FormName, true);
-            return layout;
+            return biz.FindByComponentNameFormName(ComponentName, FormName, true);
         }
 
         protected internal override void Init(IComponentHost host){

@@ -37,9 +37,7 @@ namespace SolraDex.AlyCE.UI.Common.Serializers
             {
                 settings.ContractResolver = new DynamicContractResolver(partSerializer);
             }
-            ProteoMessage result = JsonConvert.DeserializeObject<ProteoMessage>(msg, settings);
-
-            return result;
+            return JsonConvert.DeserializeObject<ProteoMessage>(msg, settings);
         }
 
         /// <summary>

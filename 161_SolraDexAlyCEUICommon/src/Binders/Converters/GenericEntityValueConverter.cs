@@ -95,8 +95,7 @@ namespace SolraDex.AlyCE.UI.Common.Binders.Converters
                 }
             }
 
-            var key = (BaseKey)Activator.CreateInstance(iEntityDescriptor.TypeKeyInfoDescriptor.Activation.ResolveType());
-            return key;
+            return (BaseKey)Activator.CreateInstance(iEntityDescriptor.TypeKeyInfoDescriptor.Activation.ResolveType());
         }
 
         /// <summary>

@@ -17,9 +17,7 @@ namespace SolraDex.AlyCE.UI.Common.Binders.Converters
               return string.Empty;
 
             var rangeValue = (RangeValueItem)value;
-            var description = rangeValue.Description;
-
-            return description;
+            return rangeValue.Description;
         }
 
         public override object ConvertBack(object value, Type targetType, object parameter, CultureInfo culture)
@@ -31,8 +29,7 @@ namespace SolraDex.AlyCE.UI.Common.Binders.Converters
             else
                 strValue = (string)value;
 
-            var result = new RangeValueItem {Value = strValue};
-            return result;
+            return new RangeValueItem {Value = strValue};
         }
     }
 }

@@ -210,9 +210,7 @@ namespace SolraDex.AlyCE.UI.Common.Components.Controls.Grid
         /// <param name="func">Condizione che deve valutare la banda</param>
         public IEnumerable<BaseBand> Where(Func<BaseBand, bool> func)
         {
-            var result = BandeList.Where(func);
-
-            return result;
+            return BandeList.Where(func);
         }
 
         /// <summary>

@@ -24,8 +24,7 @@ namespace SolraDex.AlyCE.UI.Common.Components.Controls.Grid.Data {
                 if (this.CollectionInizialeEntity != null && this.CollectionInizialeEntity.Count > 0) {
                     var entity = this.CollectionInizialeEntity[0] as BaseEntity;
                     if (entity != null) {
-                        var entityDescriptor = entity.CurrentEntityDescriptor;
-                        return entityDescriptor;
+                        return entity.CurrentEntityDescriptor;
                     }
                 }
 
@@ -97,8 +96,7 @@ namespace SolraDex.AlyCE.UI.Common.Components.Controls.Grid.Data {
                 dati = dati.Skip(this.PageCountItem * (page - 1)).Take(this.PageCountItem);
             }
 
-            var entities = dati.ToList();
-            return entities;
+            return dati.ToList();
         }
         
         /// <summary>
