@@ -90,8 +90,7 @@ namespace SolraDex.AlyCE.UI.Components
 
             // Example: account "1100000000" with party 42 gives "11000000" + "42" = "1100000042".
             // A party code longer than the account throws.
-            var code = string.Format(conto.Conto.Substring(0, conto.Conto.Length - cliForCode.Length)) + cliForCode;
-            return code;
+            return string.Format(conto.Conto.Substring(0, conto.Conto.Length - cliForCode.Length)) + cliForCode;
         }
 
         public override BaseEntity Decode(BaseKey key)

@@ -18,8 +18,7 @@ namespace SolraDex.AlyCE.UI.Components
             }
 
             EnhQueryItem item = (EnhQueryItem)value;
-            var id = item.Description;
-            return id;
+            return item.Description;
         }
 
         public override object ConvertBack(object value, Type targetType, object parameter, CultureInfo culture)

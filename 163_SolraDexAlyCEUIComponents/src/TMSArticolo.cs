@@ -679,8 +679,7 @@ namespace SolraDex.AlyCE.UI.Components
             if (Parts == null || Parts.Count == 0 || _lastFocusedIndex < 0)
                 return false;
 
-            var r = (Parts[_lastFocusedIndex] as MultiTextArticolo).Trattamento == TrattamentoConfigurazione.Voce;
-            return r;
+            return (Parts[_lastFocusedIndex] as MultiTextArticolo).Trattamento == TrattamentoConfigurazione.Voce;
         }
 
         /// <summary>

@@ -94,8 +94,7 @@ namespace SolraDex.AlyCE.UI.Components
         {
             var val = value == null ? null : System.Convert.ToString(value, culture);
             var key = CreateKey(val, culture);
-            var returnedEntity = Decode(key);
-            return returnedEntity;
+            return Decode(key);
         }
     }
 }
