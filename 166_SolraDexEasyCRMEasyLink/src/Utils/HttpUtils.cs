@@ -225,8 +225,7 @@ namespace SolraDex.EasyCRM.EasyLink.Utils
                 }
 
                 // For other types an empty body deserializes to null or default.
-                var parsedResponse = JsonConvert.DeserializeObject<TResult>(responseContent);
-                return parsedResponse;
+                return JsonConvert.DeserializeObject<TResult>(responseContent);
             }
         }
 
