@@ -216,8 +216,7 @@ Partial Public Class InteropUserControl
     Private Shared Function GetViewInfo(ByVal pgcontrol As PivotGridControl) As PivotGridViewInfo
         ' ViewInfo is a non-public instance property read by reflection. If it cannot be found,
         ' GetProperty returns Nothing and this line throws.
-        Dim viewInfo As PivotGridViewInfo = DirectCast(pgcontrol.GetType.GetProperty("ViewInfo", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(pgcontrol, Nothing), PivotGridViewInfo)
-        Return viewInfo
+        Return DirectCast(pgcontrol.GetType.GetProperty("ViewInfo", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(pgcontrol, Nothing), PivotGridViewInfo)
     End Function
 
     Private Function widget_get_grid_schema() As String
