@@ -105,9 +105,7 @@ namespace WMSSynch.EntitySynchPlugs
 
             // Only MG84_FLGALTERDIBA is read here. The key values come from the code string, not
             // from the reader.
-            AlternativePartsCOImportDTO dto = new AlternativePartsCOImportDTO(ImportOperationType.Write, _companyCode, masterPartEffCode, partEffCode, masterPartAltCode, partAltCode, dataReader.NullableGetShortFromDecimal("MG84_FLGALTERDIBA"));
-
-            return dto;
+            return new AlternativePartsCOImportDTO(ImportOperationType.Write, _companyCode, masterPartEffCode, partEffCode, masterPartAltCode, partAltCode, dataReader.NullableGetShortFromDecimal("MG84_FLGALTERDIBA"));
         }
 
         public String GetMarkAsSentCommandText()

@@ -74,9 +74,7 @@ namespace WMSSynch.EntitySynchPlugs
         {
             // The remaining five fields are passed as null. Only the code and description are
             // sent.
-            TagDetailCOImportDTO dto = new TagDetailCOImportDTO(_companyCode, ("COMMESSA"), code, dataReader.NullableGetString("PD25_DESCR"), ImportOperationType.Write, null, null, null, null, null);
-
-            return dto;
+            return new TagDetailCOImportDTO(_companyCode, ("COMMESSA"), code, dataReader.NullableGetString("PD25_DESCR"), ImportOperationType.Write, null, null, null, null, null);
         }
 
         public String GetMarkAsSentCommandText()
