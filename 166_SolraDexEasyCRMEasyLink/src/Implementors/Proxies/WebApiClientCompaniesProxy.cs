@@ -19,7 +19,7 @@ namespace SolraDex.EasyCRM.EasyLink.Implementors.Proxies
         /// </summary>
         /// <param name="vat">Vat number</param>
         /// <returns>Ids of filtered business objects.</returns>
-        public async Task<Int64[]> FindIdsByVat(string vat, int skip = ((int)0), int top = ((int)100))
+        public async Task<Int64[]> FindIdsByVat(string vat, int skip = 0, int top = 100)
         {
             // Each single quote in the value is doubled before it goes inside the quoted filter
             // literal, so a VAT number such as O'1 becomes 'O''1' and cannot end the literal
@@ -33,7 +33,7 @@ namespace SolraDex.EasyCRM.EasyLink.Implementors.Proxies
         /// </summary>
         /// <param name="code">Code</param>
         /// <returns>Ids of filtered business objects.</returns>
-        public async Task<Int64[]> FindIdsByCode(string code, int skip = ((int)0), int top = ((int)100))
+        public async Task<Int64[]> FindIdsByCode(string code, int skip = 0, int top = 100)
         {
             // Quotes are doubled as in FindIdsByVat. The descending id order keeps paging with
             // skip stable: with top 100, skip 100 asks for the second hundred ids.
@@ -45,7 +45,7 @@ namespace SolraDex.EasyCRM.EasyLink.Implementors.Proxies
         /// </summary>
         /// <param name="email">Email</param>
         /// <returns>Ids of filtered business objects.</returns>
-        public async Task<Int64[]> FindIdsByEmail(string email, int skip = ((int)0), int top = ((int)100))
+        public async Task<Int64[]> FindIdsByEmail(string email, int skip = 0, int top = 100)
         {
             // The filter compares against the 'emails' property with eq. A null e-mail yields
             // emails eq '', not an omitted filter.
@@ -57,7 +57,7 @@ namespace SolraDex.EasyCRM.EasyLink.Implementors.Proxies
         /// </summary>
         /// <param name="phone">Phone</param>
         /// <returns>Ids of filtered business objects.</returns>
-        public async Task<Int64[]> FindIdsByPhone(string phone, int skip = ((int)0), int top = ((int)100))
+        public async Task<Int64[]> FindIdsByPhone(string phone, int skip = 0, int top = 100)
         {
             // Phone values have single quotes doubled and are then escaped for the query string.
             return await HttpUtils.ExecuteRequest<Int64[]>(GetServiceUri(Controller, null, "SearchIds", null, $"$filter=phones eq '{EscapeODataLiteral(phone)}'&$orderby=id desc&$top={top}&$skip={skip}"), HttpMethod.Get, ApplicationName, Options, GetAuthTokenContainer());

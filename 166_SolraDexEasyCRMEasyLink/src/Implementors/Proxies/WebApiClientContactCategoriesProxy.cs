@@ -19,7 +19,7 @@ namespace SolraDex.EasyCRM.EasyLink.Implementors.Proxies
         /// </summary>
         /// <param name="description">Description</param>
         /// <returns>Ids of filtered business objects.</returns>
-        public async Task<Int64[]> FindIdsByDescription(string description, int skip = ((int)0), int top = ((int)100))
+        public async Task<Int64[]> FindIdsByDescription(string description, int skip = 0, int top = 100)
         {
             // Doubling single quotes keeps a description like Buyer's list inside its literal:
             // 'Buyer''s list'. A null description filters on an empty string. Ids come newest

@@ -19,7 +19,7 @@ namespace SolraDex.EasyCRM.EasyLink.Implementors.Proxies
         /// </summary>
         /// <param name="email">Email</param>
         /// <returns>Ids of filtered business objects.</returns>
-        public async Task<Int64[]> FindIdsByEmail(string email, int skip = ((int)0), int top = ((int)100))
+        public async Task<Int64[]> FindIdsByEmail(string email, int skip = 0, int top = 100)
         {
             // Single quotes are doubled so the e-mail stays one filter literal. A null e-mail
             // filters on ''. Paging uses skip and top over ids in descending order.
@@ -31,7 +31,7 @@ namespace SolraDex.EasyCRM.EasyLink.Implementors.Proxies
         /// </summary>
         /// <param name="code">Code</param>
         /// <returns>Ids of filtered business objects.</returns>
-        public async Task<Int64[]> FindIdsByCode(string code, int skip = ((int)0), int top = ((int)100))
+        public async Task<Int64[]> FindIdsByCode(string code, int skip = 0, int top = 100)
         {
             // A null code filters on an empty string, not on no code at all.
             return await HttpUtils.ExecuteRequest<Int64[]>(GetServiceUri(Controller, null, "SearchIds", null, $"$filter=code eq '{EscapeODataLiteral(code)}'&$orderby=id desc&$top={top}&$skip={skip}"), HttpMethod.Get, ApplicationName, Options, GetAuthTokenContainer());
@@ -43,7 +43,7 @@ namespace SolraDex.EasyCRM.EasyLink.Implementors.Proxies
         /// <param name="name">Name</param>
         /// <param name="surname">Surname</param>
         /// <returns>Ids of filtered business objects.</returns>
-        public async Task<Int64[]> FindIdsByNameAndSurname(string name, string surname, int skip = ((int)0), int top = ((int)100))
+        public async Task<Int64[]> FindIdsByNameAndSurname(string name, string surname, int skip = 0, int top = 100)
         {
             // Both parts must match, joined by 'and'. Each value has its quotes doubled on its
             // own, so O'Neil becomes 'O''Neil'. A null name or surname makes that part compare

@@ -19,7 +19,7 @@ namespace SolraDex.EasyCRM.EasyLink.Implementors.Proxies
         /// </summary>
         /// <param name="email">Email</param>
         /// <returns>Ids of filtered business objects.</returns>
-        public async Task<Int64[]> FindIdsByEmail(string email, int skip = ((int)0), int top = ((int)100))
+        public async Task<Int64[]> FindIdsByEmail(string email, int skip = 0, int top = 100)
         {
             return await HttpUtils.ExecuteRequest<Int64[]>(GetServiceUri(Controller, null, "SearchIds", null, $"$filter=emails eq '{EscapeODataLiteral(email)}'&$orderby=id desc&$top={top}&$skip={skip}"), HttpMethod.Get, ApplicationName, Options, GetAuthTokenContainer());
         }
@@ -29,7 +29,7 @@ namespace SolraDex.EasyCRM.EasyLink.Implementors.Proxies
         /// </summary>
         /// <param name="code">Code</param>
         /// <returns>Ids of filtered business objects.</returns>
-        public async Task<Int64[]> FindIdsByCode(string code, int skip = ((int)0), int top = ((int)100))
+        public async Task<Int64[]> FindIdsByCode(string code, int skip = 0, int top = 100)
         {
             return await HttpUtils.ExecuteRequest<Int64[]>(GetServiceUri(Controller, null, "SearchIds", null, $"$filter=code eq '{EscapeODataLiteral(code)}'&$orderby=id desc&$top={top}&$skip={skip}"), HttpMethod.Get, ApplicationName, Options, GetAuthTokenContainer());
         }
@@ -40,7 +40,7 @@ namespace SolraDex.EasyCRM.EasyLink.Implementors.Proxies
         /// <param name="name">Name</param>
         /// <param name="surname">Surname</param>
         /// <returns>Ids of filtered business objects.</returns>
-        public async Task<Int64[]> FindIdsByNameAndSurname(string name, string surname, int skip = ((int)0), int top = ((int)100))
+        public async Task<Int64[]> FindIdsByNameAndSurname(string name, string surname, int skip = 0, int top = 100)
         {
             return await HttpUtils.ExecuteRequest<Int64[]>(GetServiceUri(Controller, null, "SearchIds", null, $"$filter=name eq '{EscapeODataLiteral(name)}' and surname eq '{EscapeODataLiteral(surname)}'&$orderby=id desc&$top={top}&$skip={skip}"), HttpMethod.Get, ApplicationName, Options, GetAuthTokenContainer());
         }

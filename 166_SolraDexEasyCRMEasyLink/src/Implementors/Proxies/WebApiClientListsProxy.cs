@@ -20,7 +20,7 @@ namespace SolraDex.EasyCRM.EasyLink.Implementors.Proxies
         /// </summary>
         /// <param name="title">Title</param>
         /// <returns>Ids of filtered business objects.</returns>
-        public async Task<Int64[]> FindIdsByTitle(string title, int skip = ((int)0), int top = ((int)100))
+        public async Task<Int64[]> FindIdsByTitle(string title, int skip = 0, int top = 100)
         {
             // Single quotes in the title are doubled, and a null title filters on ''. Ids come
             // newest first, 100 per page by default.

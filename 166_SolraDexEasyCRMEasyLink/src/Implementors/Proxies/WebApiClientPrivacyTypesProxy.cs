@@ -19,7 +19,7 @@ namespace SolraDex.EasyCRM.EasyLink.Implementors.Proxies
         /// </summary>
         /// <param name="code">Code</param>
         /// <returns>Ids of filtered business objects.</returns>
-        public async Task<Int64[]> FindIdsByCode(string code, int skip = ((int)0), int top = ((int)100))
+        public async Task<Int64[]> FindIdsByCode(string code, int skip = 0, int top = 100)
         {
             // Single quotes are doubled inside the literal, and a null code filters on ''. Ids
             // come newest first, 100 per page by default.
