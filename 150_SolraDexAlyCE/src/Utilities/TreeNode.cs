@@ -69,7 +69,7 @@ namespace SolraDex.AlyCE.Utilities
                 foreach (TNode node in this.Childs)
                     result.Childs.Add((TNode)node.Clone());
             }
-            return (TNode)result;
+            return result;
         }
         #endregion Cloneable implementazione
 
