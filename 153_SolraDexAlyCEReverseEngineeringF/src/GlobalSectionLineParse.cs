@@ -48,7 +48,7 @@ namespace SolraDex.AlyCE.ReverseEngineeringFromDB
                     // non blocco, perchè continuo a digerit le altre righe
                     ReverseEngineeringFromDBExecutor.Logger("Valore di CustomizationLevel non valido (0-255)");
                 } else {
-                    tr.CustomizationLevel = (byte)b;
+                    tr.CustomizationLevel = b;
                 }
             } else {
                 // non blocco, perchè continuo a digerit le altre righe
