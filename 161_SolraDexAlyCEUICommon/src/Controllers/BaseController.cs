@@ -574,7 +574,7 @@ namespace SolraDex.AlyCE.UI.Common.Controllers
 				throw new ArgumentNullException("msg");
 
 			// Parts must be a dictionary with a string under "data", or the cast or lookup throws.
-			var response = new ProgramInfoResponse((String)((IDictionary<String, Object>)msg.Parts)[DataKey]);
+			var response = new ProgramInfoResponse((String)msg.Parts[DataKey]);
 			if (this.Component.OnDataFromCalledProgramReceived(response))
 				return;
 

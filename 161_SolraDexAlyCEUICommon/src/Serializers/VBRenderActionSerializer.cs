@@ -89,7 +89,7 @@ namespace SolraDex.AlyCE.UI.Common.Serializers
                     }
                     else 
                     {
-                        JValue jv = ((JToken)prop.Value).Value<JValue>();
+                        JValue jv = prop.Value.Value<JValue>();
                         collector.Add(k, jv.Value);
                     }
                 }

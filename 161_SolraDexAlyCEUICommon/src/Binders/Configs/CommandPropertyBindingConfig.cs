@@ -31,7 +31,7 @@ namespace SolraDex.AlyCE.UI.Common.Binders.Configs
             base.BeforeApply(component);
             // A TMSGrid only accepts this binding without a CanExecute function; a null or empty
             // CanExecuteFunc, as set by the single-argument constructor, passes.
-            if (((Object) component is SolraDex.AlyCE.UI.Common.Components.Controls.BRIRENEXGrid) && !(String.IsNullOrEmpty(this.CanExecuteFunc)))
+            if ((component is SolraDex.AlyCE.UI.Common.Components.Controls.BRIRENEXGrid) && !(String.IsNullOrEmpty(this.CanExecuteFunc)))
             {
                 // Raised for any TMSGrid given a non-empty CanExecuteFunc.
                 throw new ArgumentException("CanExecute non abilitato");
