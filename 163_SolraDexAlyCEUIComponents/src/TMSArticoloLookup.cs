@@ -378,7 +378,7 @@ namespace SolraDex.AlyCE.UI.Components
                     CodiceVariante = response.CodiceVariante;
                     // The article, the variant and the control array are updated together, so the
                     // array stays in step with the code it was built for.
-                    ArrConfCommAttuale = (List<List<object>>)response.ArrayCtrl;
+                    ArrConfCommAttuale = response.ArrayCtrl;
                 });
 
                 return;
