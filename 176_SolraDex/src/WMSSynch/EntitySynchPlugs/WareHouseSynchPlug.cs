@@ -32,7 +32,7 @@ namespace WMSSynch.EntitySynchPlugs
             return new SqlCommand(
                 string.Format("SELECT WM99_ITEMCODE FROM WM99_DRIVERSYNC WHERE WM99_SYNCSESSIONID = '{0}' AND WM99_INDTIPO = {1} AND WM99_INDSTATO = 1 GROUP BY WM99_ITEMCODE ORDER BY WM99_ITEMCODE ASC",
                 _syncSessionID,
-                (int)_entityType),
+                _entityType),
             connection);
         }
 
@@ -103,7 +103,7 @@ namespace WMSSynch.EntitySynchPlugs
         {
             // Sets state 2 on all queue rows of type 6 for this session and company.
             return string.Format("UPDATE WM99_DRIVERSYNC SET WM99_INDSTATO = 2 WHERE WM99_SYNCSESSIONID = '{0}' AND ", _syncSessionID)
-                   + string.Format("WM99_DITTA_CG18 = {0} AND WM99_INDTIPO = {1}", _companyCode, (int)_entityType);
+                   + string.Format("WM99_DITTA_CG18 = {0} AND WM99_INDTIPO = {1}", _companyCode, _entityType);
         }
 
         public string GetSendQueryString(string wmsWebApiEnvironment, string wmsWebApiApplicationUser)
