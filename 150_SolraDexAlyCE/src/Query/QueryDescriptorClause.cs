@@ -289,27 +289,27 @@ namespace SolraDex.AlyCE.Query
             }
 
             xml = new XElement("ClauseElement");
-            var retVal1 = (QueryDescriptorClauseElement)value;
-            xml.SetAttribute("FilterType", retVal1.FilterType);
-            xml.SetAttribute("LeftNodeAlias", retVal1.LeftNode.Alias);
-            xml.SetAttribute("CompareOperator", retVal1.CompareOperator);
+            var clauseElement = (QueryDescriptorClauseElement)value;
+            xml.SetAttribute("FilterType", clauseElement.FilterType);
+            xml.SetAttribute("LeftNodeAlias", clauseElement.LeftNode.Alias);
+            xml.SetAttribute("CompareOperator", clauseElement.CompareOperator);
 
             var rigthElement = new XElement("RigthElement");
-            if (retVal1.ClauseType == QueryDescriptorElementTypes.CompareToField)
+            if (clauseElement.ClauseType == QueryDescriptorElementTypes.CompareToField)
             {
                 rigthElement.SetAttribute("ElementType", typeof(QueryDescriptorNode));
-                rigthElement.SetAttribute("Alias", ((QueryDescriptorNode)retVal1.RigthElement).Alias);
+                rigthElement.SetAttribute("Alias", ((QueryDescriptorNode)clauseElement.RigthElement).Alias);
                 xml.Add(rigthElement);
             }
-            else if (retVal1.ClauseType == QueryDescriptorElementTypes.CompareToValue || retVal1.ClauseType == QueryDescriptorElementTypes.CompareToParameter)
+            else if (clauseElement.ClauseType == QueryDescriptorElementTypes.CompareToValue || clauseElement.ClauseType == QueryDescriptorElementTypes.CompareToParameter)
             {
                 rigthElement.SetAttribute("ElementType", typeof(QueryDescriptorWhereElementValue));
-                rigthElement.SetAttribute("IsParameter", ((QueryDescriptorWhereElementValue)retVal1.RigthElement).IsParameter);
-                rigthElement.SetAttribute("Type", ((QueryDescriptorWhereElementValue)retVal1.RigthElement).Type);
+                rigthElement.SetAttribute("IsParameter", ((QueryDescriptorWhereElementValue)clauseElement.RigthElement).IsParameter);
+                rigthElement.SetAttribute("Type", ((QueryDescriptorWhereElementValue)clauseElement.RigthElement).Type);
 
 
                 var vals = new XElement("Values");
-                foreach (var val in ((QueryDescriptorWhereElementValue)retVal1.RigthElement).Values)
+                foreach (var val in ((QueryDescriptorWhereElementValue)clauseElement.RigthElement).Values)
                 {
                     var valSave = val as System.Xml.Linq.IXmlSerializable;
                     if (valSave != null)
@@ -321,7 +321,7 @@ namespace SolraDex.AlyCE.Query
 
                 xml.Add(rigthElement);
             }
-            else if (retVal1.ClauseType != QueryDescriptorElementTypes.None)
+            else if (clauseElement.ClauseType != QueryDescriptorElementTypes.None)
                 throw new NotImplementedException();
 
             return xml;
