@@ -106,10 +106,10 @@ Partial Public Class InteropUserControl
             'prendi parametri relativi
             Dim colId As Integer = CInt(parametri("c").Value)
 
-            Dim ccccTOPROW As Integer = CInt(parametri("t").Value)
-            Dim ccccLEFTCOL As Integer = CInt(parametri("l").Value)
+            Dim toprow As Integer = CInt(parametri("t").Value)
+            Dim leftcol As Integer = CInt(parametri("l").Value)
 
-            widget_log_debug(NameOf(widget_riceve_group_changeexpanded), $"colid: {colId}, toprow: {ccccTOPROW}, leftcol: {ccccLEFTCOL}, expand: {expand}")
+            widget_log_debug(NameOf(widget_riceve_group_changeexpanded), $"colid: {colId}, toprow: {toprow}, leftcol: {leftcol}, expand: {expand}")
 
             ' This works like the row case but on column header groups, and the reply covers the
             ' page at "t"/"l".
@@ -131,7 +131,7 @@ Partial Public Class InteropUserControl
                 widget_log_warn(NameOf(widget_riceve_group_changeexpanded), "expanded value not modified")
             End If
 
-            widget_send_group_changeexpanded(ccccTOPROW, ccccLEFTCOL)
+            widget_send_group_changeexpanded(toprow, leftcol)
         Catch ex As Exception
             widget_log_error(NameOf(widget_riceve_group_changeexpanded), ex)
         End Try
