@@ -83,9 +83,9 @@ namespace SolraDex.AlyCE.UI.Common.Components.Controls.Grid {
 					// Without original-value tracking, reloads the entity by key through its biz
 					// object; any failure is rethrown as ApplicationException.
 					try {
-						var n1 = new BizFactory().CreateBizFromEntityRoot(this.EntitySel.CurrentEntityDescriptor.EntityName);
+						var biz = new BizFactory().CreateBizFromEntityRoot(this.EntitySel.CurrentEntityDescriptor.EntityName);
 						var key = (BaseKey)((IEntityWithKey) this.EntitySel).CurrentKey;
-						this.EntitySel = n1.Read(key);
+						this.EntitySel = biz.Read(key);
 
 					} catch (Exception ex) {
 						throw new ApplicationException("Non è possibile eseguire l'undo per questa entità, in attesa del PBI ", ex);
@@ -137,8 +137,8 @@ namespace SolraDex.AlyCE.UI.Common.Components.Controls.Grid {
 				return;
 			}
 			using (MessageContext()) {
-				var n1 = EntityCollection.CreateNewEntity();
-				((IList)EntityCollection).Add(n1);
+				var newEntity = EntityCollection.CreateNewEntity();
+				((IList)EntityCollection).Add(newEntity);
 				NotifyPropertyChanged("GridData");
 				// Assumes the new entity is the last row and that row ids are 1-based, so with 5
 				// rows it fetches id 5.
@@ -176,19 +176,19 @@ namespace SolraDex.AlyCE.UI.Common.Components.Controls.Grid {
 						if (row == null) {
 							throw new ArgumentException("la griglia deve essere creata con un DataQuery");
 						}
-						var qrr = (QueryResultDataRow)row.GetContent();
-						if (qrr == null) {
+						var resultRow = (QueryResultDataRow)row.GetContent();
+						if (resultRow == null) {
 							throw new ArgumentException("il contenuto della riga deve essere valido");
 						}
-						var n1 = (BaseEntity)qrr.ExternalObject;
-						if (n1 == null) {
+						var entity = (BaseEntity)resultRow.ExternalObject;
+						if (entity == null) {
 							throw new ArgumentException("il contenuto della riga deve essere un'entità");
 						}
 						// Removing first keeps the handler from being attached twice when the same
 						// entity is selected again.
-						n1.PropertyChanged -= InternalPropertyChanged;
-						this.EntitySel = n1;
-						n1.PropertyChanged += InternalPropertyChanged;
+						entity.PropertyChanged -= InternalPropertyChanged;
+						this.EntitySel = entity;
+						entity.PropertyChanged += InternalPropertyChanged;
 					}
 					this._gridRowFocused = value;
 					this.NotifyPropertyChanged("GridRowFocused");

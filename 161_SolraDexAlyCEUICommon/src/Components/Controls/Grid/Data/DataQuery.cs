@@ -451,19 +451,19 @@ namespace SolraDex.AlyCE.UI.Common.Components.Controls.Grid.Data
         }
         private void AddEvent(QueryResultDataRow queryResultDataRow)
         {
-            var tmp = queryResultDataRow.ExternalObject as INotifyPropertyChanged;
-            if(tmp != null)
-                tmp.PropertyChanged +=OnPropertyChanged;
+            var notifier = queryResultDataRow.ExternalObject as INotifyPropertyChanged;
+            if(notifier != null)
+                notifier.PropertyChanged +=OnPropertyChanged;
         }
 
         private void RemoveEvent(IRow row)
         {
-            var tmp = row.GetContent() as QueryResultDataRow;
-            if (tmp != null)
+            var resultRow = row.GetContent() as QueryResultDataRow;
+            if (resultRow != null)
             {
-                var tmp2 = tmp.ExternalObject as INotifyPropertyChanged;
-                if (tmp2 != null)
-                    tmp2.PropertyChanged -= OnPropertyChanged;
+                var notifier = resultRow.ExternalObject as INotifyPropertyChanged;
+                if (notifier != null)
+                    notifier.PropertyChanged -= OnPropertyChanged;
             }
         }
         public QueryDescriptor QueryDesc
