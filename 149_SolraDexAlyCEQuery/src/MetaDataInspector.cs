@@ -185,14 +185,13 @@ namespace SolraDex.AlyCE.Query
         /// </summary>
         private static QueryDescriptorNode CreateQueryDescriptorNode(QueryDescriptorNodeType type, IRelationDescriptor relationDescriptor)
         {
-            QueryDescriptorNode child = new QueryDescriptorNode
+            return new QueryDescriptorNode
             {
                 Type = type,
                 EntityName = relationDescriptor.DependentEntityDescriptor.EntityName,
                 Description = relationDescriptor.Descriptions.Description ?? string.Empty,
                 PropertyName = relationDescriptor.PrincipalNavigationPropertyName
             };
-            return child;
         }
 
         /// <summary>

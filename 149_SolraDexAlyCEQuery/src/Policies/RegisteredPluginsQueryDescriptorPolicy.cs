@@ -34,12 +34,10 @@ namespace SolraDex.AlyCE.Query.Policies
 			// The query is deferred: extensions are looked up and filtered only when the caller
 			// enumerates, and only those whose target group code equals the requested group
 			// exactly are kept.
-			var pluginDescriptors =
+			return
 				from ed in pluginsProvider.FindRegisteredExtensionsById(guids)
 				where String.Equals(targetGroup, ed.ExtensibleKnownInterface.TargetGroupCode)
 				select ed;
-
-			return pluginDescriptors;
 			}
 
 		/// <summary>
