@@ -87,11 +87,9 @@ namespace SolraDex.AlyCE.Services.Common.DTO
 
             Type type = dto.GetType();
             PropertyInfo[] propInfos = type.GetProperties(BindingFlags.Public | BindingFlags.Instance);
-            var retval = propInfos
+            return propInfos
                 .Where(p => !string.Equals(p.Name, "ExtensionData"))
                 .ToList();
-
-            return retval;
         }
 
         /// <summary>

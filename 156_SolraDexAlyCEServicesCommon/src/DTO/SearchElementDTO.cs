@@ -16,14 +16,13 @@ namespace SolraDex.AlyCE.Services.Common.DTO
         {
 			if (dto != null)
 			{
-				SearchElement searchElemen = new SearchElement()
+				return new SearchElement()
 				{
 					Operator = dto.Operator,
 					PropertyName = dto.PropertyName,
 					Comparer = dto.Comparer,
 					Value = dto.Value
 				};
-				return searchElemen;
 			}
 			else
 				return null;
