@@ -225,12 +225,10 @@ namespace SolraDex.AlyCE.Services.Controllers
 
             // Matching ignores case for both names. SingleOrDefault throws if two managers share
             // the same AppName and NotifyName, so each pair must be registered only once.
-            var manager =
+            return
                 managers.SingleOrDefault(
                     x => string.Equals(x.AppName, appName, StringComparison.InvariantCultureIgnoreCase)
                          && string.Equals(x.NotifyName, notifyName, StringComparison.InvariantCultureIgnoreCase));
-
-            return manager;
         }
 
         #endregion
