@@ -41,13 +41,11 @@ namespace SolraDex.AlyCE.Services.Managers.IoC
 
             // GetType uses the runtime subclass, so each registration scans its own assembly.
             var assembly = GetType().Assembly;
-            var types = assembly.ExportedTypes
+            return assembly.ExportedTypes
                                 .Where(t => t.IsClass
                                             && !t.IsAbstract
                                             && matchType.IsAssignableFrom(t)
                                             && t.Name.EndsWith(matchName, StringComparison.Ordinal));
-
-            return types;
         }
 
         /// <summary>

@@ -35,13 +35,12 @@ namespace SolraDex.AlyCE.Services.Managers.Mappers {
             var result = @params.Result;
             var data = result.Data;
 
-            var asResult = new LookupDTO {
+            return new LookupDTO {
                 PageNumber = result.PageNumber,
                 PageSize = data.Count,
                 Data = data
                           .Select(row => new LookupDataDTO(row)).ToList()
             };
-            return asResult;
         }
         List<LookupMetaDTO> ILookupMapper.MapMeta(LookupMapperParams @params) {
             if(@params == null){
