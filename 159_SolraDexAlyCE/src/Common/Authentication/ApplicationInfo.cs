@@ -59,11 +59,10 @@ namespace SolraDex.AlyCE.Common.Authentication
 		/// </summary>
 		private static Boolean IsExtendibility(String entityName)
 		{
-			Boolean isExtendibility =
+			return
 				String.Equals(entityName, "AttributiEstesiValoriCO")
 				|| String.Equals(entityName, "StatoAttualeCO")
 				|| String.Equals(entityName, "PubblicazioneAttualeCO");
-			return isExtendibility;
 		}
 
 		#region IApplicationInfo Members
