@@ -18,13 +18,12 @@ namespace SolraDex.AlyCE.UI.Common.Controllers
         /// </summary>
         protected override VBRenderAction CreateComponentAddPart()
         {
-            var item = new VBRenderAction(Component.Id.ToString())
+            return new VBRenderAction(Component.Id.ToString())
             {
                 Action = "add",
                 Type = "combobox",
                 Parent = Component.ComplexId.ToString()
             };
-            return item;
         }
     }
 }
