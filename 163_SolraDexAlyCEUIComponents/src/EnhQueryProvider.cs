@@ -37,13 +37,12 @@ namespace SolraDex.AlyCE.UI.Components
                 }
             }
 
-            var provider = new EnhQueryProvider(identifier)
+            return new EnhQueryProvider(identifier)
             {
                 Name = StandardName,
                 DataContext = descriptor,
                 QueryNodes = nodeList
             };
-            return provider;
         }
 
         private EnhQueryProvider(string identifier) : this()

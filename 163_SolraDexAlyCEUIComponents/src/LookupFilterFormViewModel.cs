@@ -272,12 +272,10 @@ namespace SolraDex.AlyCE.UI.Components
 			// descriptor.
 			IList<ITreeViewContent> listaElementi = LoadOnlySelectedNodesFromGridLayout();
 
-			DataTreeView treeData = new DataTreeView(listaElementi)
+			return new DataTreeView(listaElementi)
 			{
 				GridDataLoad = TMSGrid.DataLoad.Full
 			};
-
-			return treeData;
 		}
 
 		private IList<ITreeViewContent> LoadOnlySelectedNodesFromGridLayout()
