@@ -80,14 +80,12 @@ namespace WMSSynch.EntitySynchPlugs
 
         public BaseImportDTO GetDTO(String code, SqlDataReader dataReader)
         {
-            BarcodeCOImportDTO dto = new BarcodeCOImportDTO(ImportOperationType.Write, _companyCode, code.Trim(), dataReader.NullableGetString("MG65_CODART_MG66"), dataReader.NullableGetString("MG65_OPZIONE_MG5E"), dataReader.NullableGetShortFromDecimal("MG65_FLGSTAMPA"),
+            return new BarcodeCOImportDTO(ImportOperationType.Write, _companyCode, code.Trim(), dataReader.NullableGetString("MG65_CODART_MG66"), dataReader.NullableGetString("MG65_OPZIONE_MG5E"), dataReader.NullableGetShortFromDecimal("MG65_FLGSTAMPA"),
                     dataReader.NullableGetShortFromDecimal("MG65_TIPOBARCODE_MG4B"),
                     dataReader.NullableGetShortFromDecimal("MG65_INDPROVEN"),
                     dataReader.GetDecimal(dataReader.GetOrdinal("MG65_NUMPZCONF")),
                     dataReader.NullableGetShortFromDecimal("MG65_FLGCHECKDIG")
                     );
-
-            return dto;
         }
 
         public String GetMarkAsSentCommandText()

@@ -108,11 +108,9 @@ namespace WMSSynch.EntitySynchPlugs
             var custSuppCode = int.Parse(codes[1]);
             var destCode = codes[2];
 
-            var dto = new CustSuppDestCHImportDTO(ImportOperationType.Write, _companyCode,
+            return new CustSuppDestCHImportDTO(ImportOperationType.Write, _companyCode,
                 indType, custSuppCode, destCode, dataReader.NullableGetString("MG22_DESTRAGSOC"), dataReader.NullableGetString("MG22_DESTIND"), dataReader.NullableGetString("MG22_DESTCAP"), dataReader.NullableGetString("MG22_DESTCITTA"),
                 dataReader.NullableGetString("MG22_DESTPROV"), dataReader.NullableGetString("MG22_DESTTEL"), dataReader.NullableGetString("MG22_DESTCELL"), dataReader.NullableGetString("MG22_DESTEMAIL"), dataReader.NullableGetString("MG22_DESTNOTE"));
-
-            return dto;
         }
 
         public String GetMarkAsSentCommandText()

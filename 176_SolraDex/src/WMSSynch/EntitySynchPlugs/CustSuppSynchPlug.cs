@@ -100,11 +100,9 @@ namespace WMSSynch.EntitySynchPlugs
             var indType = short.Parse(codes[0]);
             var custSuppCode = int.Parse(codes[1]);
 
-            var dto = new CustSuppCHImportDTO(ImportOperationType.Write, _companyCode,
+            return new CustSuppCHImportDTO(ImportOperationType.Write, _companyCode,
                 indType, custSuppCode,
                 dataReader.NullableGetString("CG16_RAGSOANAG"), dataReader.NullableGetShortFromDecimal("CG44_FLGATTIVO"));
-
-            return dto;
         }
 
         public String GetMarkAsSentCommandText()

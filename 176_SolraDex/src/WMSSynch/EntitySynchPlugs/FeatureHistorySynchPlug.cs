@@ -109,7 +109,7 @@ namespace WMSSynch.EntitySynchPlugs
 
         public SolraDex.LogisticaNext.Services.LO_CommonData.DTO.Import.BaseImportDTO GetDTO(string code, System.Data.SqlClient.SqlDataReader dataReader)
         {
-            var dto = new SolraDex.LogisticaNext.Services.LO_CommonData.DTO.Import.FeatureHistoryCOImportDTO(
+            return new SolraDex.LogisticaNext.Services.LO_CommonData.DTO.Import.FeatureHistoryCOImportDTO(
                 operationType: SolraDex.LogisticaNext.Services.LO_CommonData.DTO.Import.ImportOperationType.Write,
                 companyCg18: _companyCode,
                 feature: dataReader.NullableGetString("MG4I_DESCR"),
@@ -119,8 +119,6 @@ namespace WMSSynch.EntitySynchPlugs
                 value: dataReader.NullableGetString("VALORE"),
                 indEntity: (short)1
                 );
-
-            return dto;
         }
 
         public string GetMarkAsSentCommandText()

@@ -94,7 +94,7 @@ namespace WMSSynch.EntitySynchPlugs
             // A code containing a comma would be split into two options.
             var options = dataReader.NullableGetString("options")?.Split(',').ToList();
 
-            var dto = new SolraDex.LogisticaNext.Services.LO_CommonData.DTO.Import.FeatureCOImportDTO(
+            return new SolraDex.LogisticaNext.Services.LO_CommonData.DTO.Import.FeatureCOImportDTO(
                 operationType: (SolraDex.LogisticaNext.Services.LO_CommonData.DTO.Import.ImportOperationType)operationType,
                 companyCg18: company,
                 description: description,
@@ -102,8 +102,6 @@ namespace WMSSynch.EntitySynchPlugs
                 indType: dataReader.NullableGetShortFromDecimal("MG4I_INDMODACC"),
                 indEntity: (short)1
                 );
-
-            return dto;
         }
 
         public string GetMarkAsSentCommandText()

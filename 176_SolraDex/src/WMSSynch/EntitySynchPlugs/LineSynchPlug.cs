@@ -43,15 +43,13 @@ namespace WMSSynch.EntitySynchPlugs
 
         public SolraDex.LogisticaNext.Services.LO_CommonData.DTO.Import.BaseImportDTO GetDTO(string code, System.Data.SqlClient.SqlDataReader dataReader)
         {
-            var dto = new SolraDex.LogisticaNext.Services.LO_CommonData.DTO.Import.TagDetailCOImportDTO(
+            return new SolraDex.LogisticaNext.Services.LO_CommonData.DTO.Import.TagDetailCOImportDTO(
                 companyCg18: _companyCode,
                 typeCode: "LINEA",
                 code: code,
                 description: dataReader.NullableGetString("FA05_DESCRIZIONE"),
                 operationType: SolraDex.LogisticaNext.Services.LO_CommonData.DTO.Import.ImportOperationType.Write
                 );
-
-            return dto;
         }
 
         public string GetMarkAsSentCommandText()

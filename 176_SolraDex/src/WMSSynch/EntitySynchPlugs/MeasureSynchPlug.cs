@@ -56,11 +56,10 @@ namespace WMSSynch.EntitySynchPlugs
         /// </summary>
         public BaseImportDTO GetDTO(string code, SqlDataReader dataReader)
         {
-            var dto = new MeasureWHImportDTO(ImportOperationType.Write
+            return new MeasureWHImportDTO(ImportOperationType.Write
                                         , 0
                                         , dataReader.GetString(0).TrimEnd()
                                         , dataReader.GetString(1).TrimEnd(), null, null);
-            return dto;
         }
 
         /// <summary>

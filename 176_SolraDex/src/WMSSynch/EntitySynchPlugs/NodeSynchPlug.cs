@@ -83,7 +83,7 @@ namespace WMSSynch.EntitySynchPlugs
             var project = primaryKeyParts[0];
             var node = primaryKeyParts[1];
 
-            var dto = new SolraDex.LogisticaNext.Services.LO_CommonData.DTO.Import.TagDetailCOImportDTO(
+            return new SolraDex.LogisticaNext.Services.LO_CommonData.DTO.Import.TagDetailCOImportDTO(
                 companyCg18: _companyCode,
                 typeCode: "NODO",
                 code: node,
@@ -91,8 +91,6 @@ namespace WMSSynch.EntitySynchPlugs
                 operationType: SolraDex.LogisticaNext.Services.LO_CommonData.DTO.Import.ImportOperationType.Write,
                 refCode: project
                 );
-
-            return dto;
         }
 
         public string GetMarkAsSentCommandText()

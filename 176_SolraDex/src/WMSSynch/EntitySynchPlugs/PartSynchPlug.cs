@@ -104,7 +104,7 @@ namespace WMSSynch.EntitySynchPlugs
             // componente chiave porta anche il codice part (opzione) come codmascherato + | + part
             string[] codKeys = code.Split('|');
 
-            var dto =
+            return
                 new PartCOImportDTO(ImportOperationType.Write
                     , _companyCode
                     , codKeys[0]    // masterpart
@@ -113,7 +113,6 @@ namespace WMSSynch.EntitySynchPlugs
                     , dataReader.NullableGetString("MG87_DESCARTEST")
                     , dataReader.NullableGetString("MG87_NOTEART")
                     , dataReader.NullableGetGuid("MG87_GUID"));
-            return dto;
         }
 
         public string GetMarkAsSentCommandText()

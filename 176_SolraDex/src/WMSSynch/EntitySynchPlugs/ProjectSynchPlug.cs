@@ -69,15 +69,13 @@ namespace WMSSynch.EntitySynchPlugs
 
         public SolraDex.LogisticaNext.Services.LO_CommonData.DTO.Import.BaseImportDTO GetDTO(string code, System.Data.SqlClient.SqlDataReader dataReader)
         {
-            var dto = new SolraDex.LogisticaNext.Services.LO_CommonData.DTO.Import.TagDetailCOImportDTO(
+            return new SolraDex.LogisticaNext.Services.LO_CommonData.DTO.Import.TagDetailCOImportDTO(
                 companyCg18: _companyCode,
                 typeCode: "PROGETTO",
                 code: code,
                 description: dataReader.NullableGetString("PD68_DESCRPROG"),
                 operationType: SolraDex.LogisticaNext.Services.LO_CommonData.DTO.Import.ImportOperationType.Write
                 );
-
-            return dto;
         }
 
         public string GetMarkAsSentCommandText()

@@ -111,7 +111,7 @@ namespace WMSSynch.EntitySynchPlugs
             var masterpartSub = codes[2];
             var partSub = codes[3];
 
-            var dto = new ReplacementPartsCOImportDTO(
+            return new ReplacementPartsCOImportDTO(
                 ImportOperationType.Write,
                 _companyCode,
                 masterpartEffect,
@@ -120,8 +120,6 @@ namespace WMSSynch.EntitySynchPlugs
                 partSub,
                 dataReader.NullableGetDateTime("MG85_DATASOST")
             );
-
-            return dto;
         }
 
         public string GetMarkAsSentCommandText()

@@ -84,7 +84,7 @@ namespace WMSSynch.EntitySynchPlugs
         {
             // The WMS code is the season code read from the row, not the id used for lookup. A
             // null code reaches the DTO as null.
-            var dto = new TagDetailCOImportDTO(
+            return new TagDetailCOImportDTO(
                 _companyCode,
                 "STAGIONE",
                 dataReader.NullableGetString("MG5T_CODICE"),
@@ -96,8 +96,6 @@ namespace WMSSynch.EntitySynchPlugs
                 null,
                 null
             );
-
-            return dto;
         }
 
         public string GetMarkAsSentCommandText()

@@ -97,7 +97,7 @@ namespace WMSSynch.EntitySynchPlugs
 
             // The sub-order number is the tag code and the parent order goes in the ninth
             // argument. The only data read is the description.
-            var dto = new TagDetailCOImportDTO(
+            return new TagDetailCOImportDTO(
                 _companyCode,
                 "SOTTOCOMMESSA",
                 subCustomerOrderCode,
@@ -109,8 +109,6 @@ namespace WMSSynch.EntitySynchPlugs
                 custOrderCode,
                 null
             );
-
-            return dto;
         }
 
         public string GetMarkAsSentCommandText()

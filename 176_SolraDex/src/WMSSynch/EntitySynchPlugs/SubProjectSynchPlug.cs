@@ -96,7 +96,7 @@ namespace WMSSynch.EntitySynchPlugs
 
             // The sub-project is the tag code and the parent project goes in the ninth argument,
             // just as the parent order does for sub-orders.
-            var dto = new TagDetailCOImportDTO(
+            return new TagDetailCOImportDTO(
                 _companyCode,
                 "SOTTOPROGETTO",
                 subProjectCode,
@@ -108,8 +108,6 @@ namespace WMSSynch.EntitySynchPlugs
                 projectCode,
                 null
             );
-
-            return dto;
         }
 
         public string GetMarkAsSentCommandText()

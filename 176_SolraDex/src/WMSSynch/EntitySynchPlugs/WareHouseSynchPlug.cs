@@ -88,15 +88,13 @@ namespace WMSSynch.EntitySynchPlugs
         {
             // The code is passed through unchanged as the warehouse code. The fiscal flag is read
             // as a nullable decimal.
-            var dto = new WareHouseCOImportDTO(
+            return new WareHouseCOImportDTO(
                 _companyCode,
                 code,
                 dataReader.NullableGetString("MG58_DESCRDEP"),
                 dataReader.NullableGetDecimal("MG58_FLGFISC"),
                 ImportOperationType.Write
             );
-
-            return dto;
         }
 
         public string GetMarkAsSentCommandText()
