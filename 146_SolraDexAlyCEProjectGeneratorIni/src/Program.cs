@@ -31,11 +31,11 @@ namespace SolraDex.AlyCE.ProjectGenerator.IniFileGen
             }
 
             Console.WriteLine("Salvataggio criptato(y per abilitare):\n");
-            var l_saveDecryptedAnswer = Console.ReadLine();
+            var l_saveEncryptedAnswer = Console.ReadLine();
             var l_json = l_toolConfiguration.ToJson();
             // Unlike the first prompt, this answer is compared ignoring case, so "Y" also selects
             // encrypted saving.
-            DeveloperSettings.DeveloperUtility.SaveToolConfiguration(l_toolConfiguration, String.Equals("y",l_saveDecryptedAnswer,StringComparison.InvariantCultureIgnoreCase));
+            DeveloperSettings.DeveloperUtility.SaveToolConfiguration(l_toolConfiguration, String.Equals("y",l_saveEncryptedAnswer,StringComparison.InvariantCultureIgnoreCase));
             Console.WriteLine("File ProgectGenerator.ini generato...\nPremi un taasto per terminare...");
             Console.ReadKey();
         }
