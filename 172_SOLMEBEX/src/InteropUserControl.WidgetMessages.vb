@@ -214,7 +214,7 @@ Partial Public Class InteropUserControl
             If cellArgs.Value Is Nothing Then
                 Me.widget_log_debug("widget_riceve_edit", "valore aggiornato: null")
             Else
-                valore = CType(cellArgs.Value, Object)
+                valore = cellArgs.Value
                 Me.widget_log_debug("widget_riceve_edit", $"valore aggiornato: {valore}")
             End If
 
