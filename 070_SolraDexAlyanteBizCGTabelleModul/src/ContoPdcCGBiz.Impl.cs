@@ -89,9 +89,7 @@ namespace SolraDex.Alyante.Biz.CG_TabelleModulo
                 return null;
             }
 
-            ContoPdcCG contoPDC = this.Read(key, defaultConto, gestisciCliFor, codiceMastroCliente, codiceMastroFornitore, cliFor);
-
-            return contoPDC;
+            return this.Read(key, defaultConto, gestisciCliFor, codiceMastroCliente, codiceMastroFornitore, cliFor);
         }
 
         private ContoPdcCG Read(ContoPdcCG.ContoPdcCGKey key, string conto, bool gestisciCliFor, string codiceMastroCliente, string codiceMastroFornitore, IClienteFornitoreContract cliFor)

@@ -98,8 +98,7 @@ WHERE [CG25_ANADITTAGEST].[CG25_DITTA_CG18] = @idAzienda;
                                 Logger.Warn("GruppoPianoDeiConti NON TROVATO per l'azienda '{0}': assegnato il valore NON VALIDO '{1}'", azienda, precToTumIva);
                         }
 
-                        int gruppoPianoDeiConti = Convert.ToInt32(precToTumIva);
-                        return gruppoPianoDeiConti;
+                        return Convert.ToInt32(precToTumIva);
                     }
                 }
             }
