@@ -36,8 +36,7 @@ namespace SolraDex.Alyante.Biz.CI_TabelleModulo
 
 			// SingleOrDefault returns null when no check has this sign and throws when more than
 			// one does, so at most one check per sign is assumed.
-			ControlloContoCI result = entity.ControlloContiCollegati.Where(c => c.Segno == segno).SingleOrDefault();
-			return result;
+			return entity.ControlloContiCollegati.Where(c => c.Segno == segno).SingleOrDefault();
 		}
 
 		#region Ctor

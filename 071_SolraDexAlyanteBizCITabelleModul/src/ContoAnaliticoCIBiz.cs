@@ -48,8 +48,7 @@ namespace SolraDex.Alyante.Biz.CI_TabelleModulo
 
 			// When several accounts match, only the first one returned by the search is used and
 			// the rest are ignored.
-			IContoAnaliticoContract item = (IContoAnaliticoContract)collection.First();
-			return item;
+			return (IContoAnaliticoContract)collection.First();
 		}
 
 		#region Ctor
