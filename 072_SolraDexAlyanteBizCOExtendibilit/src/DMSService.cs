@@ -552,8 +552,7 @@ namespace SolraDex.Alyante.Biz.CO_Extendibility
                         {
                             // The first matching row decides. GetByte requires the column to be a
                             // non-null tinyint, otherwise it throws.
-                            var result = reader.GetByte(0);
-                            return result;
+                            return reader.GetByte(0);
                         }
 
                         return 0;
@@ -768,8 +767,7 @@ namespace SolraDex.Alyante.Biz.CO_Extendibility
                 throw new InvalidOperationException(msg);
             }
 
-            var propertyName = relationOfInterest.PrincipalNavigationPropertyName;
-            return propertyName;
+            return relationOfInterest.PrincipalNavigationPropertyName;
         }
 
         private CLSHM_ARCHELESOS CreateBoArchelesos(string boKey)
@@ -805,8 +803,7 @@ namespace SolraDex.Alyante.Biz.CO_Extendibility
         private IComWrapper GetCOMWrapper()
         {
             ISession session = ServerSession.Current;
-            var wrapper = ComUtility.TakeComWrapper(session);
-            return wrapper;
+            return ComUtility.TakeComWrapper(session);
         }
 
         /// <summary>
