@@ -205,8 +205,7 @@ namespace SolraDex.Alyante.Biz.CO_TabelleModulo
               return null;
           // The historical view row is turned into a regular entity, so callers get the same type
           // as a live read. A null result means no version exists for that code.
-          AnagraficaGeneraleCO ana = new AnagraficaGeneraleCO(vana);
-          return ana;
+          return new AnagraficaGeneraleCO(vana);
       }
 
       /// <summary>
@@ -219,8 +218,7 @@ namespace SolraDex.Alyante.Biz.CO_TabelleModulo
           if (vana == null)
               return null;
 
-          AnagraficaGeneraleCO ana = new AnagraficaGeneraleCO(vana);
-          return ana;
+          return new AnagraficaGeneraleCO(vana);
       }
 
       private static IAnagGenStoReadOnlyCOBiz CreateAnagGenStoReadOnlyBiz()

@@ -34,8 +34,7 @@ namespace SolraDex.Alyante.Biz.CO_TabelleModulo
            var ret = dal.Search(searchinfo);
            // Cast is lazy, so a row of the wrong type only throws once the caller enumerates the
            // result.
-           var configs = ret.Cast<ConfigStoricoCO>();
-           return configs;
+           return ret.Cast<ConfigStoricoCO>();
        }
 
        [Obsolete("Per creare una nuova istanza di biz, utilizza la factory BizFactory.", true)]

@@ -156,9 +156,7 @@ namespace SolraDex.Alyante.Biz.CO_TabelleModulo.Configurations
                 if (aziendaCO == null)
                     return null;
 
-                IAziendaContract aziendaCorrenteContract = AziendaContractDTO.Create(aziendaCO);
-
-                return aziendaCorrenteContract;
+                return AziendaContractDTO.Create(aziendaCO);
             }
 
             static IAziendaContract ReadWithSql(int aziendaCorrente)
@@ -208,9 +206,7 @@ WHERE [CG18_DITTA] = @pAziendaCorrente";
                             if (!reader.Read())
                                 return null;
 
-                            IAziendaContract aziendaCorrenteContract = AziendaContractDTO.Create(reader);
-
-                            return aziendaCorrenteContract;
+                            return AziendaContractDTO.Create(reader);
                         }
                     }
                 }
