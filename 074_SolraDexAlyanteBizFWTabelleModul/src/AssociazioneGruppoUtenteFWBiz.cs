@@ -264,9 +264,7 @@ namespace SolraDex.Alyante.Biz.FW_TabelleModulo
             searchInfo.AddSearch("Username", SearchComparer.Equal, username);
             // SingleOrDefault returns null when nothing matches and throws when more than one user
             // has the same username.
-            UtenteFW utenteSearch = this.Search(searchInfo).Cast<UtenteFW>().SingleOrDefault();
-
-            return utenteSearch;
+            return this.Search(searchInfo).Cast<UtenteFW>().SingleOrDefault();
         }
 
         public UtenteFW ReadByUserCodeAndGroupCode(string userCode, string groupCode)
@@ -286,9 +284,7 @@ namespace SolraDex.Alyante.Biz.FW_TabelleModulo
             // Both conditions must match, so the same user code under a different group gives no
             // result; more than one match throws.
             searchInfo.AddSearch("CodiceFw06", SearchComparer.Equal, groupCode);
-            UtenteFW utenteSearch = this.Search(searchInfo).Cast<UtenteFW>().SingleOrDefault();
-
-            return utenteSearch;
+            return this.Search(searchInfo).Cast<UtenteFW>().SingleOrDefault();
         }
         
         [Obsolete("Per creare una nuova istanza di biz, utilizza la factory BizFactory.", true)]

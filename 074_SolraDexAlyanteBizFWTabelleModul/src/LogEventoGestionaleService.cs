@@ -1347,8 +1347,7 @@ namespace SolraDex.Alyante.Biz.FW_TabelleModulo
 
             additionalData.SetExternal_EventoGestionale_FromKey(eventKey);
 
-            var result = this.MessaggioEventoGestionaleFWBiz.Publish(additionalData);
-            return result;
+            return this.MessaggioEventoGestionaleFWBiz.Publish(additionalData);
         }
 
         private bool TryRetrieveRowNumbers(out int rowNumbers, out int highestId)
@@ -2111,9 +2110,7 @@ WHERE MG87_DITTA_CG18 = @CodDitta AND
                         return null;
                     }
 
-                    string descrizione = reader.GetString(reader.GetOrdinal("Descrizione"));
-
-                    return descrizione;
+                    return reader.GetString(reader.GetOrdinal("Descrizione"));
                 }
             }
         }
@@ -2162,9 +2159,7 @@ WHERE CG44_DITTA_CG18 = @CodDitta AND CG44_TIPOCF = @TipoCf AND CG44_CLIFOR = @C
                         return null;
                     }
 
-                    string descrizione = reader.GetString(reader.GetOrdinal("Descrizione"));
-
-                    return descrizione;
+                    return reader.GetString(reader.GetOrdinal("Descrizione"));
                 }
             }
         }
@@ -2194,8 +2189,7 @@ WHERE CG44_DITTA_CG18 = @CodDitta AND CG44_TIPOCF = @TipoCf AND CG44_CLIFOR = @C
             index += tag.Length;
 
             // Throws when no "/>" follows the tag, because the length becomes negative.
-            string value = @params.Substring(index, @params.IndexOf("/>", index) - index);
-            return value;
+            return @params.Substring(index, @params.IndexOf("/>", index) - index);
         }
 
         private string GetDescrizioneAzienda(decimal dittaCg18)
@@ -2228,9 +2222,7 @@ WHERE CG18_DITTA = @CodDitta";
                         return null;
                     }
 
-                    string descrizione = reader.GetString(reader.GetOrdinal("Descrizione"));
-
-                    return descrizione;
+                    return reader.GetString(reader.GetOrdinal("Descrizione"));
                 }
             }
         }
@@ -2252,9 +2244,7 @@ WHERE CG18_DITTA = @CodDitta";
                     dbCommand.Parameters.Add(paramEventId);
 
                     // A null scalar converts to 0.
-                    int result = Convert.ToInt32(dbCommand.ExecuteScalar());
-
-                    return result;
+                    return Convert.ToInt32(dbCommand.ExecuteScalar());
                 }
             }
         }
@@ -2274,9 +2264,7 @@ WHERE CG18_DITTA = @CodDitta";
                     if (!reader.Read())
                         return null;
 
-                    string serverName = reader.GetString(reader.GetOrdinal("NomeServer"));
-
-                    return serverName;
+                    return reader.GetString(reader.GetOrdinal("NomeServer"));
                 }
             }
         }

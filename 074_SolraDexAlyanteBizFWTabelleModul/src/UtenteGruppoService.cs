@@ -36,8 +36,7 @@ namespace SolraDex.Alyante.Biz.FW_TabelleModulo
 
         public SolraDex.Alyante.FW_TabelleModulo.UtenteFW CreateEntityUser()
         {
-            var entity = this._userBiz.CreateEntity();
-            return entity;
+            return this._userBiz.CreateEntity();
         }
 
         public bool InsertUserWithGroups(SolraDex.Alyante.FW_TabelleModulo.UtenteFW user, IList<SolraDex.Alyante.FW_TabelleModulo.GruppoFW> groups, string groupPrefCode)
@@ -361,8 +360,7 @@ namespace SolraDex.Alyante.Biz.FW_TabelleModulo
 
         public SolraDex.Alyante.FW_TabelleModulo.GruppoFW CreateEntityGroup()
         {
-            var entity = this._groupBiz.CreateEntity();
-            return entity;
+            return this._groupBiz.CreateEntity();
         }
 
         public bool InsertGroup(SolraDex.Alyante.FW_TabelleModulo.GruppoFW group, IList<SolraDex.Alyante.FW_TabelleModulo.UtenteFW> usersToAdd = null, IList<string> preferredUserNameUser = null)
@@ -650,18 +648,15 @@ namespace SolraDex.Alyante.Biz.FW_TabelleModulo
         {
             if (key is SolraDex.Alyante.FW_TabelleModulo.UtenteFW.UtenteFWKey)
             {
-                SolraDex.Alyante.FW_TabelleModulo.UtenteFW ret = this._userBiz.Read((SolraDex.Alyante.FW_TabelleModulo.UtenteFW.UtenteFWKey)key);
-                return ret;
+                return this._userBiz.Read((SolraDex.Alyante.FW_TabelleModulo.UtenteFW.UtenteFWKey)key);
             }
             else if (key is SolraDex.Alyante.FW_TabelleModulo.GruppoFW.GruppoFWKey)
             {
-                SolraDex.Alyante.FW_TabelleModulo.GruppoFW ret = this._groupBiz.Read((SolraDex.Alyante.FW_TabelleModulo.GruppoFW.GruppoFWKey)key);
-                return ret;
+                return this._groupBiz.Read((SolraDex.Alyante.FW_TabelleModulo.GruppoFW.GruppoFWKey)key);
             }
             else if (key is SolraDex.Alyante.FW_TabelleModulo.AssociazioneGruppoUtenteFW.AssociazioneGruppoUtenteFWKey)
             {
-                SolraDex.Alyante.FW_TabelleModulo.AssociazioneGruppoUtenteFW ret = this._associationBiz.Read((SolraDex.Alyante.FW_TabelleModulo.AssociazioneGruppoUtenteFW.AssociazioneGruppoUtenteFWKey)key);
-                return ret;
+                return this._associationBiz.Read((SolraDex.Alyante.FW_TabelleModulo.AssociazioneGruppoUtenteFW.AssociazioneGruppoUtenteFWKey)key);
             }
 
             return null;
