@@ -110,9 +110,7 @@ namespace SolraDex.Alyante.Biz.MG_Elaborazioni
             // Must run first: it sets TableTestate, which the SELECT below reads.
             ExecuteStored(conn, parametersIn);
 
-            var reslst = Query.ExecuteResult(conn, "SELECT * FROM " + TableTestate);
-
-            return reslst;
+            return Query.ExecuteResult(conn, "SELECT * FROM " + TableTestate);
         }
 
         public FlussoGraficoTestateMGSet GetTestateEntityPrimaDbPoiAssegno(IDictionary<string, object> parametersIn)
@@ -228,8 +226,7 @@ namespace SolraDex.Alyante.Biz.MG_Elaborazioni
                 {
                     var conn = conProvider.Connection;
                     // idDocumento is an int, so formatting it into the SQL adds only digits.
-                    var reslst = Query.ExecuteResult(conn, string.Format("SELECT * FROM {0} WHERE ID = {1} ", tableName, idDocumento));
-                    return reslst;
+                    return Query.ExecuteResult(conn, string.Format("SELECT * FROM {0} WHERE ID = {1} ", tableName, idDocumento));
                 }
             }
             catch (Exception ex)
@@ -241,8 +238,7 @@ namespace SolraDex.Alyante.Biz.MG_Elaborazioni
 
         private List<string> GetTestataColonne(DbConnection conn)
         {
-            var result = Query.GetColumnsByTableName(conn, TableTestate);
-            return result;
+            return Query.GetColumnsByTableName(conn, TableTestate);
         }
 
         /// <summary>

@@ -24,8 +24,7 @@ namespace SolraDex.Alyante.Biz.MG_Elaborazioni
             DbCommand cmd = Conn.CreateCommand();
             cmd.CommandType = CommandType.Text;
             cmd.CommandText = querySql;
-            DbDataReader reader = cmd.ExecuteReader();
-            return reader;
+            return cmd.ExecuteReader();
         }
 
         private int ExecuteNonQuery(string querySql)
@@ -36,9 +35,7 @@ namespace SolraDex.Alyante.Biz.MG_Elaborazioni
                 DbCommand cmd = Connection.CreateCommand();
                 cmd.CommandType = CommandType.Text;
                 cmd.CommandText = querySql;
-                int qry = cmd.ExecuteNonQuery();
-
-                return qry;
+                return cmd.ExecuteNonQuery();
             }
         }
 
@@ -46,8 +43,7 @@ namespace SolraDex.Alyante.Biz.MG_Elaborazioni
         {
             DbDataReader reader = ExecuteReader(conn, sqlQuery);
             var result = Columns(reader);
-            var lista = GetDatiByColumnName(reader, result);
-            return lista;
+            return GetDatiByColumnName(reader, result);
         }
 
         /// <summary>
