@@ -212,8 +212,7 @@ namespace SolraDex.Alyante.Biz.MG_TabelleModulo
 
                         // Only the first row of the internal-code search is used, even if several
                         // items share the code.
-                        var articolo = (ArticoloMG)results[0];
-                        return articolo;
+                        return (ArticoloMG)results[0];
                     }
 
                 case RicercheAlternativeEnum.BarCode:
@@ -230,8 +229,7 @@ namespace SolraDex.Alyante.Biz.MG_TabelleModulo
                         // A barcode can point to one option of an item, so the key includes
                         // OpzioneMg5e from the barcode row.
                         var key = new ArticoloMG.ArticoloMGKey { Ditta = _codiceDitta, CodiceArticoloMG = barCodeArticolo.CodArtMg66, OpzioneMg5e = barCodeArticolo.OpzioneMg5e };
-                        var prod = this.ArticoloBiz.Read(key, true);
-                        return prod;
+                        return this.ArticoloBiz.Read(key, true);
                     }
 
                 case RicercheAlternativeEnum.ArticoloCliente:
@@ -287,8 +285,7 @@ namespace SolraDex.Alyante.Biz.MG_TabelleModulo
                             var item = (ClienteFornitoreArticoloMG)results[0];
 
                             var key = new ArticoloMG.ArticoloMGKey { Ditta = _codiceDitta, CodiceArticoloMG = item.CodArtMg66, OpzioneMg5e = item.OpzioneMg5e };
-                            var prod = this.ArticoloBiz.Read(key, true);
-                            return prod;
+                            return this.ArticoloBiz.Read(key, true);
                         }
                         else
                         {
@@ -434,8 +431,7 @@ namespace SolraDex.Alyante.Biz.MG_TabelleModulo
                             return null;
                         }
 
-                        var counter = this.EvaluateCounter(config);
-                        return counter;
+                        return this.EvaluateCounter(config);
                     }
 
                 case TrattamentoConfigurazione.LibraryAuto:
@@ -445,8 +441,7 @@ namespace SolraDex.Alyante.Biz.MG_TabelleModulo
                             return null;
                         }
 
-                        var codArtIndex = this.GetCodArtIndex(configs, config);
-                        return codArtIndex;
+                        return this.GetCodArtIndex(configs, config);
                     }
 
                 default:
@@ -676,8 +671,7 @@ namespace SolraDex.Alyante.Biz.MG_TabelleModulo
                 this.ArticoloBiz.CheckExternalTransaction = externalTransaction.CheckExternalTransaction;
             }
 
-            var articolo = this.ArticoloBiz.ReadAndPublish(key);
-            return articolo;
+            return this.ArticoloBiz.ReadAndPublish(key);
         }
 
         /// <summary>
@@ -1292,8 +1286,7 @@ namespace SolraDex.Alyante.Biz.MG_TabelleModulo
                 this.ConfigVarianteBiz.CheckExternalTransaction = externalTransaction.CheckExternalTransaction;
             }
 
-            var result = this.ConfigVarianteBiz.Publish(variante);
-            return result;
+            return this.ConfigVarianteBiz.Publish(variante);
         }
 
         public void CalcolaDescrizioneOpzione(DesArtParams @params)

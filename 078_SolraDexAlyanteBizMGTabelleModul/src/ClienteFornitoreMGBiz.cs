@@ -112,8 +112,7 @@ namespace SolraDex.Alyante.Biz.MG_TabelleModulo
             }
 
             // The cast throws if the first result does not implement IClienteFornitoreContract.
-            var clienteFornitore = (IClienteFornitoreContract)results.FirstOrDefault();
-            return clienteFornitore;
+            return (IClienteFornitoreContract)results.FirstOrDefault();
         }
 
         public BancaPreferenzialeInfo GetBancaPreferenzialePagamentiInfo(ClienteFornitoreMG entity)

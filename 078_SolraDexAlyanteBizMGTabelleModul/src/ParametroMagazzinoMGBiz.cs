@@ -52,8 +52,7 @@ namespace SolraDex.Alyante.Biz.MG_TabelleModulo
             // 12m. A code that is not numeric makes Convert throw a FormatException.
             var dittaCg18 = Convert.ToDecimal(session.UserConfiguration.CompanyCode);
             var key = new ParametroMagazzinoMG.ParametroMagazzinoMGKey { DittaCg18 = dittaCg18 };
-            var parametroMagazzino = Read(key);
-            return parametroMagazzino;
+            return Read(key);
         }
 
         public static class Informations
