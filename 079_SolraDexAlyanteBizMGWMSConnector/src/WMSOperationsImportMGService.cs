@@ -97,9 +97,7 @@ namespace SolraDex.Alyante.Biz.MG_WMSConnector
 		private List<string> GetCompanyCodesList(WMSOperationsImportOpList param)
 		{
 			// Codes are sorted as strings, so "10" comes before "9".
-			var ret = param.WhMovMasterList.Select(s => ((int)s.Company).ToString()).Distinct().OrderBy(s => s).ToList();
-
-			return ret;
+			return param.WhMovMasterList.Select(s => ((int)s.Company).ToString()).Distinct().OrderBy(s => s).ToList();
 		}
 
 		public void SetSession(ISession session)
