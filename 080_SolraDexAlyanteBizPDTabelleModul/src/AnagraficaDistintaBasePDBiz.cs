@@ -38,9 +38,7 @@ namespace SolraDex.Alyante.Biz.PD_TabelleModulo
 		public List<Dictionary<string, object>> CaricaDistintaBase(int ditta, string codiceArticolo, string varianteArticolo, long tipoDB, string codiceDB)
 		{
 			// An empty result set gives an empty list, not null.
-			List<Dictionary<string, object>> result = CurrentTypedDal.LoadDisbaByStoredProcedure(ditta, codiceArticolo, varianteArticolo, tipoDB, codiceDB);
-
-			return result;
+			return CurrentTypedDal.LoadDisbaByStoredProcedure(ditta, codiceArticolo, varianteArticolo, tipoDB, codiceDB);
 		}
 
 		/// <summary>
