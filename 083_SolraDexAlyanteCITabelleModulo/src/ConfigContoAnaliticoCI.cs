@@ -111,8 +111,7 @@ namespace SolraDex.Alyante.CI_TabelleModulo {
 				if (Parent == null)
 					return _codicePc01;
 				else {
-					decimal headerValue = (decimal)Parent.GetPropertyValue("Codice");
-					return headerValue;
+					return (decimal)Parent.GetPropertyValue("Codice");
 				}
 			}
 			// The change check compares against the local field, not the getter. With a Parent,
