@@ -135,8 +135,7 @@ namespace SolraDex.Alyante.CO_Extendibility
             if (propertyDescriptor == null)
                 return null;
 
-            PropertyInfo p = this.GetType().GetProperty(propertyDescriptor.PropertyName, BindingFlags.Public | BindingFlags.Instance | BindingFlags.NonPublic);
-            return p;
+            return this.GetType().GetProperty(propertyDescriptor.PropertyName, BindingFlags.Public | BindingFlags.Instance | BindingFlags.NonPublic);
         }
 
         /// <summary>
@@ -216,8 +215,7 @@ namespace SolraDex.Alyante.CO_Extendibility
 
         object IExtensibleEntity.GetExtensionPropertyValue(string propertyName)
         {
-            var result = this[propertyName];
-            return result;
+            return this[propertyName];
         }
 
         /// <summary>
@@ -237,8 +235,7 @@ namespace SolraDex.Alyante.CO_Extendibility
             var propertyFree = GetFreeProperty(propName);
             if (propertyFree != null)
             {
-                var result = ValidatePropertyCustomWithDescriptor(propName, propertyFree, validationResults);
-                return result;
+                return ValidatePropertyCustomWithDescriptor(propName, propertyFree, validationResults);
             }
 
             return true;
@@ -289,8 +286,7 @@ namespace SolraDex.Alyante.CO_Extendibility
 
             string propNameDb = PropNameDb(this.CurrentEntityDescriptor, propertyName);
 
-            var freePropertyDescr = firstFreeDescriptor.Properties.FindByCol(propNameDb);
-            return freePropertyDescr;
+            return firstFreeDescriptor.Properties.FindByCol(propNameDb);
         }
 
         /// <summary>
