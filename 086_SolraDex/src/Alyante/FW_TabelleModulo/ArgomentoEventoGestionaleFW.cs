@@ -457,8 +457,7 @@ namespace SolraDex.Alyante.FW_TabelleModulo {
 					using (var command = connection.CreateCommand())
 					{
 						command.CommandText = sqlCommandParsed;
-						var result = command.ExecuteScalar();
-						return result;
+						return command.ExecuteScalar();
 					}
 				}
 			}

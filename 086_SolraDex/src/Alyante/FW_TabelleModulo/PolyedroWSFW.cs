@@ -122,8 +122,7 @@ namespace SolraDex.Alyante.FW_TabelleModulo {
 
             try {
                 var store = new PasswordStorage();
-                var enc = store.XOREncrypt(pwd);
-                return enc;
+                return store.XOREncrypt(pwd);
             }
             catch (Exception ex) {
                 if (Logger.IsErrorEnabled()) Logger.Error("Cannot encrypt password. Error: '{0}'", ex);
