@@ -3805,8 +3805,7 @@ namespace SolraDex.Alyante.MG_Documenti {
 				return false;
 			}
 			StatoManager manager = new StatoManager();
-			var result = manager.InitializeStatoAttuale(this, item);
-			return result;
+			return manager.InitializeStatoAttuale(this, item);
 		}
 
         /// <summary>
