@@ -468,8 +468,7 @@ namespace SolraDex.Alyante.MG_TabelleModulo
             get
             {
                 // Callers receive null, not an empty array.
-                object[] parameters = null;
-                return parameters;
+                return null;
             }
         }
         #endregion //IWithPubblicazioneAttuale

@@ -1376,8 +1376,7 @@ namespace SolraDex.Alyante.MG_TabelleModulo {
         /// </summary>
         object[] SolraDex.AlyCE.Shared.Contracts.DomainModel.IWithPubblicazioneAttuale.AdditionalParams {
             get {
-                object[] additionalParams = null;
-                return additionalParams;
+                return null;
             }
         }
         

@@ -1098,8 +1098,7 @@ namespace SolraDex.Alyante.MG_TabelleModulo {
         /// </summary>
         object[] IWithPubblicazioneAttuale.AdditionalParams {
             get {
-                object[] result = null;
-                return result;
+                return null;
             }
         }
         

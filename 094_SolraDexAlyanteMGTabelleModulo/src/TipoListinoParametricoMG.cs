@@ -79,8 +79,7 @@ namespace SolraDex.Alyante.MG_TabelleModulo
 		/// </summary>
 		public override bool PossoSalvare()
 		{
-			bool result = true;
-			return result;
+			return true;
 		}
 
 		/// <summary>
@@ -88,8 +87,7 @@ namespace SolraDex.Alyante.MG_TabelleModulo
 		/// </summary>
 		public override bool PossoCancellare()
 		{
-			bool result = true;
-			return result;
+			return true;
 		}
 
 		#endregion

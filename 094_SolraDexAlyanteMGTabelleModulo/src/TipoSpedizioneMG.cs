@@ -77,8 +77,7 @@ namespace SolraDex.Alyante.MG_TabelleModulo
 		/// </summary>
 		public override bool PossoSalvare()
 		{
-			bool result = true;
-			return result;
+			return true;
 		}
 
 		/// <summary>
@@ -86,8 +85,7 @@ namespace SolraDex.Alyante.MG_TabelleModulo
 		/// </summary>
 		public override bool PossoCancellare()
 		{
-			bool result = true;
-			return result;
+			return true;
 		}
 
 		#endregion
