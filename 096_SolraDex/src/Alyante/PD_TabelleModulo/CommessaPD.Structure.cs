@@ -362,8 +362,7 @@ private void PreGet_EntityCode(ref int entityCode)
 		    get 
 		    {
 		        // Always null, so this entity publishes no additional parameters.
-		        object[] additionalParams = null;
-		        return additionalParams; 
+		        return null;
 		    }
 		}
 

@@ -1478,8 +1478,7 @@ SolraDex.AlyCE.Shared.Contracts.DomainModel.IWithPubblicazioneAttuale
 			{ 
 			    // No additional parameters are supplied for this entity. Callers always get null,
 			    // not an empty array.
-			    object[] returnValue = null;
-				return returnValue;
+			    return null;
 			}
 		}
         /// <summary>

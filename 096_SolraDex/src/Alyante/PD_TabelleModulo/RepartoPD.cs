@@ -517,8 +517,7 @@ namespace SolraDex.Alyante.PD_TabelleModulo
 			 get
 			 {
 				 // This returns null, not an empty array, and callers must handle that.
-				 object[] additionalParams = null;
-				return additionalParams;
+				 return null;
 			 }
 		}
 		#region Methods
