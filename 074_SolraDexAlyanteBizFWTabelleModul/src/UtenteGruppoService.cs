@@ -320,7 +320,7 @@ namespace SolraDex.Alyante.Biz.FW_TabelleModulo
         public bool ValidateUser(SolraDex.Alyante.FW_TabelleModulo.UtenteFW user)
         {
             if (user == null)
-                throw new ArgumentNullException(string.Format("{0}", (object)"user"));
+                throw new ArgumentNullException(string.Format("{0}", "user"));
             // A user is valid only if the entity passes business validation and already has at
             // least one membership stored. Because of the second condition, a user that has not
             // been saved yet, or has no groups, always fails.
@@ -338,7 +338,7 @@ namespace SolraDex.Alyante.Biz.FW_TabelleModulo
         public SolraDex.Alyante.FW_TabelleModulo.GruppoFW GetPreferentialGroup(SolraDex.Alyante.FW_TabelleModulo.UtenteFW user)
         {
             if (user == null)
-                throw new ArgumentNullException(string.Format("{0}", (object)"user"));
+                throw new ArgumentNullException(string.Format("{0}", "user"));
             SimpleSearchRequestInfo expression = new SimpleSearchRequestInfo("AssociazioneGruppoUtenteFWSet", "Id");
             expression.AddSearch("IdFw07", SearchComparer.EqualsComparer, (object)user.Id);
             expression.AddSearch("FlgPref", SearchComparer.EqualsComparer, (object)1);
@@ -366,7 +366,7 @@ namespace SolraDex.Alyante.Biz.FW_TabelleModulo
         public bool InsertGroup(SolraDex.Alyante.FW_TabelleModulo.GruppoFW group, IList<SolraDex.Alyante.FW_TabelleModulo.UtenteFW> usersToAdd = null, IList<string> preferredUserNameUser = null)
         {
             if (group == null)
-                throw new ArgumentNullException(string.Format("{0}", (object)"group"));
+                throw new ArgumentNullException(string.Format("{0}", "group"));
             bool flag = false;
             using (TransactionScope transactionScope = new TransactionScope(TransactionScopeOption.Required, AbstractConnectionProvider.GetTransactionOptions()))
             {
@@ -420,9 +420,9 @@ namespace SolraDex.Alyante.Biz.FW_TabelleModulo
         public bool RemoveUsersFromGroups(SolraDex.Alyante.FW_TabelleModulo.GruppoFW group, IList<SolraDex.Alyante.FW_TabelleModulo.UtenteFW> users)
         {
             if (group == null)
-                throw new ArgumentNullException(string.Format("{0}", (object)"group"));
+                throw new ArgumentNullException(string.Format("{0}", "group"));
             if (users == null)
-                throw new ArgumentNullException(string.Format("{0}", (object)"users"));
+                throw new ArgumentNullException(string.Format("{0}", "users"));
             using (TransactionScope transactionScope = new TransactionScope(TransactionScopeOption.Required, AbstractConnectionProvider.GetTransactionOptions()))
             {
                 foreach (SolraDex.Alyante.FW_TabelleModulo.UtenteFW user in (IEnumerable<SolraDex.Alyante.FW_TabelleModulo.UtenteFW>)users)
@@ -444,7 +444,7 @@ namespace SolraDex.Alyante.Biz.FW_TabelleModulo
         public bool UpdateGroup(SolraDex.Alyante.FW_TabelleModulo.GruppoFW group, IList<SolraDex.Alyante.FW_TabelleModulo.UtenteFW> usersToAdd = null, IList<SolraDex.Alyante.FW_TabelleModulo.UtenteFW> usersToRemove = null, IList<string> preferredUserNameUserToAdd = null, IList<string> preferredUserNameUserToRemove = null)
         {
             if (group == null)
-                throw new ArgumentNullException(string.Format("{0}", (object)"group"));
+                throw new ArgumentNullException(string.Format("{0}", "group"));
             bool flag = false;
             using (TransactionScope transactionScope = new TransactionScope(TransactionScopeOption.Required, AbstractConnectionProvider.GetTransactionOptions()))
             {
@@ -528,7 +528,7 @@ namespace SolraDex.Alyante.Biz.FW_TabelleModulo
         public bool DeleteGroup(SolraDex.Alyante.FW_TabelleModulo.GruppoFW group)
         {
             if (group == null)
-                throw new ArgumentNullException(string.Format("{0}", (object)"group"));
+                throw new ArgumentNullException(string.Format("{0}", "group"));
             // A group that still has members is never deleted; the call returns false. The check
             // and the delete do not run in a shared scope of their own.
             if (this.GetUsersByGroup(group.Id).Any<SolraDex.Alyante.FW_TabelleModulo.UtenteFW>())
@@ -560,7 +560,7 @@ namespace SolraDex.Alyante.Biz.FW_TabelleModulo
         public EntityCollection<BaseEntity> SearchGroups(SimpleSearchRequestInfo expression)
         {
             if (expression == null)
-                throw new ArgumentNullException(string.Format("{0}", (object)"expression"));
+                throw new ArgumentNullException(string.Format("{0}", "expression"));
             return this._groupBiz.Search(expression);
         }
 
@@ -593,28 +593,28 @@ namespace SolraDex.Alyante.Biz.FW_TabelleModulo
         public bool PublishAssociation(SolraDex.Alyante.FW_TabelleModulo.AssociazioneGruppoUtenteFW association)
         {
             if (association == null)
-                throw new ArgumentNullException(string.Format("{0}", (object)"association"));
+                throw new ArgumentNullException(string.Format("{0}", "association"));
             return this._associationBiz.Publish(association);
         }
 
         public bool PublishAndReloadAssociazione(ref SolraDex.Alyante.FW_TabelleModulo.AssociazioneGruppoUtenteFW association)
         {
             if (association == null)
-                throw new ArgumentNullException(string.Format("{0}", (object)"association"));
+                throw new ArgumentNullException(string.Format("{0}", "association"));
             return this._associationBiz.PublishAndReload(ref association);
         }
 
         public bool DeleteAssociation(SolraDex.Alyante.FW_TabelleModulo.AssociazioneGruppoUtenteFW association)
         {
             if (association == null)
-                throw new ArgumentNullException(string.Format("{0}", (object)"association"));
+                throw new ArgumentNullException(string.Format("{0}", "association"));
             return this._associationBiz.Delete((BaseEntity)association);
         }
 
         public EntityCollection<BaseEntity> SearchAssociation(SimpleSearchRequestInfo expression)
         {
             if (expression == null)
-                throw new ArgumentNullException(string.Format("{0}", (object)"expression"));
+                throw new ArgumentNullException(string.Format("{0}", "expression"));
             return this._associationBiz.Search(expression);
         }
 
@@ -636,7 +636,7 @@ namespace SolraDex.Alyante.Biz.FW_TabelleModulo
         public bool ValidateAssociation(SolraDex.Alyante.FW_TabelleModulo.AssociazioneGruppoUtenteFW association)
         {
             if (association == null)
-                throw new ArgumentNullException(string.Format("{0}", (object)"association"));
+                throw new ArgumentNullException(string.Format("{0}", "association"));
             return this._associationBiz.Validate((BaseEntity)association);
         }
 
