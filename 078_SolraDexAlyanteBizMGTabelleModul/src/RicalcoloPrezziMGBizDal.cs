@@ -298,8 +298,8 @@ namespace SolraDex.Alyante.Biz.MG_TabelleModulo
                 p_TIPO_LISTINO_ELABORATO.Direction = ParameterDirection.Output;
                 p_TIPO_LISTINO_ELABORATO.DbType = DbType.Decimal;
                 // Precision 2 and scale 0 hold whole codes from -99 to 99.
-                p_TIPO_LISTINO_ELABORATO.Precision = (byte)2;
-                p_TIPO_LISTINO_ELABORATO.Scale = (byte)0;
+                p_TIPO_LISTINO_ELABORATO.Precision = 2;
+                p_TIPO_LISTINO_ELABORATO.Scale = 0;
                 cmd.Parameters.Add(p_TIPO_LISTINO_ELABORATO);
                 //Parametro: NUMERO_LISTINO_UTILIZZATO
                 IDbDataParameter p_NUMERO_LISTINO_UTILIZZATO = cmd.CreateParameter();
@@ -307,16 +307,16 @@ namespace SolraDex.Alyante.Biz.MG_TabelleModulo
                 p_NUMERO_LISTINO_UTILIZZATO.Direction = ParameterDirection.Output;
                 p_NUMERO_LISTINO_UTILIZZATO.DbType = DbType.Decimal;
                 // Precision 3 and scale 0 hold a list number up to 999.
-                p_NUMERO_LISTINO_UTILIZZATO.Precision = (byte)3;
-                p_NUMERO_LISTINO_UTILIZZATO.Scale = (byte)0;
+                p_NUMERO_LISTINO_UTILIZZATO.Precision = 3;
+                p_NUMERO_LISTINO_UTILIZZATO.Scale = 0;
                 cmd.Parameters.Add(p_NUMERO_LISTINO_UTILIZZATO);
                 //Parametro: UNITA_MISURA
                 IDbDataParameter p_UNITA_MISURA = cmd.CreateParameter();
                 p_UNITA_MISURA.ParameterName = "@UNITA_MISURA";
                 p_UNITA_MISURA.Direction = ParameterDirection.Output;
                 p_UNITA_MISURA.DbType = DbType.Decimal;
-                p_UNITA_MISURA.Precision = (byte)2;
-                p_UNITA_MISURA.Scale = (byte)0;
+                p_UNITA_MISURA.Precision = 2;
+                p_UNITA_MISURA.Scale = 0;
                 cmd.Parameters.Add(p_UNITA_MISURA);
                 //Parametro: PREZZO_IVA_COMPRESA
                 IDbDataParameter p_PREZZO_IVA_COMPRESA = cmd.CreateParameter();
@@ -325,32 +325,32 @@ namespace SolraDex.Alyante.Biz.MG_TabelleModulo
                 p_PREZZO_IVA_COMPRESA.DbType = DbType.Decimal;
                 // Precision 17 and scale 6 allow 11 integer digits and 6 decimals, for example
                 // 12345678901.123456. All amount outputs use this shape.
-                p_PREZZO_IVA_COMPRESA.Precision = (byte)17;
-                p_PREZZO_IVA_COMPRESA.Scale = (byte)6;
+                p_PREZZO_IVA_COMPRESA.Precision = 17;
+                p_PREZZO_IVA_COMPRESA.Scale = 6;
                 cmd.Parameters.Add(p_PREZZO_IVA_COMPRESA);
                 //Parametro: PREZZO_LORDO
                 IDbDataParameter p_PREZZO_LORDO = cmd.CreateParameter();
                 p_PREZZO_LORDO.ParameterName = "@PREZZO_LORDO";
                 p_PREZZO_LORDO.Direction = ParameterDirection.Output;
                 p_PREZZO_LORDO.DbType = DbType.Decimal;
-                p_PREZZO_LORDO.Precision = (byte)17;
-                p_PREZZO_LORDO.Scale = (byte)6;
+                p_PREZZO_LORDO.Precision = 17;
+                p_PREZZO_LORDO.Scale = 6;
                 cmd.Parameters.Add(p_PREZZO_LORDO);
                 //Parametro: PREZZO_LORDO2
                 IDbDataParameter p_PREZZO_LORDO2 = cmd.CreateParameter();
                 p_PREZZO_LORDO2.ParameterName = "@PREZZO_LORDO2";
                 p_PREZZO_LORDO2.Direction = ParameterDirection.Output;
                 p_PREZZO_LORDO2.DbType = DbType.Decimal;
-                p_PREZZO_LORDO2.Precision = (byte)17;
-                p_PREZZO_LORDO2.Scale = (byte)6;
+                p_PREZZO_LORDO2.Precision = 17;
+                p_PREZZO_LORDO2.Scale = 6;
                 cmd.Parameters.Add(p_PREZZO_LORDO2);
                 //Parametro: PREZZO_LORDOCF
                 IDbDataParameter p_PREZZO_LORDOCF = cmd.CreateParameter();
                 p_PREZZO_LORDOCF.ParameterName = "@PREZZO_LORDOCF";
                 p_PREZZO_LORDOCF.Direction = ParameterDirection.Output;
                 p_PREZZO_LORDOCF.DbType = DbType.Decimal;
-                p_PREZZO_LORDOCF.Precision = (byte)17;
-                p_PREZZO_LORDOCF.Scale = (byte)6;
+                p_PREZZO_LORDOCF.Precision = 17;
+                p_PREZZO_LORDOCF.Scale = 6;
                 cmd.Parameters.Add(p_PREZZO_LORDOCF);
                 //Parametro: SCONTO1
                 IDbDataParameter p_SCONTO1 = cmd.CreateParameter();
@@ -359,112 +359,112 @@ namespace SolraDex.Alyante.Biz.MG_TabelleModulo
                 p_SCONTO1.DbType = DbType.Decimal;
                 // Precision 6 and scale 3 allow percentages up to 999.999, for example 12.500 for
                 // a 12.5% discount.
-                p_SCONTO1.Precision = (byte)6;
-                p_SCONTO1.Scale = (byte)3;
+                p_SCONTO1.Precision = 6;
+                p_SCONTO1.Scale = 3;
                 cmd.Parameters.Add(p_SCONTO1);
                 //Parametro: SCONTO2
                 IDbDataParameter p_SCONTO2 = cmd.CreateParameter();
                 p_SCONTO2.ParameterName = "@SCONTO2";
                 p_SCONTO2.Direction = ParameterDirection.Output;
                 p_SCONTO2.DbType = DbType.Decimal;
-                p_SCONTO2.Precision = (byte)6;
-                p_SCONTO2.Scale = (byte)3;
+                p_SCONTO2.Precision = 6;
+                p_SCONTO2.Scale = 3;
                 cmd.Parameters.Add(p_SCONTO2);
                 //Parametro: SCONTO3
                 IDbDataParameter p_SCONTO3 = cmd.CreateParameter();
                 p_SCONTO3.ParameterName = "@SCONTO3";
                 p_SCONTO3.Direction = ParameterDirection.Output;
                 p_SCONTO3.DbType = DbType.Decimal;
-                p_SCONTO3.Precision = (byte)6;
-                p_SCONTO3.Scale = (byte)3;
+                p_SCONTO3.Precision = 6;
+                p_SCONTO3.Scale = 3;
                 cmd.Parameters.Add(p_SCONTO3);
                 //Parametro: SCONTO4
                 IDbDataParameter p_SCONTO4 = cmd.CreateParameter();
                 p_SCONTO4.ParameterName = "@SCONTO4";
                 p_SCONTO4.Direction = ParameterDirection.Output;
                 p_SCONTO4.DbType = DbType.Decimal;
-                p_SCONTO4.Precision = (byte)6;
-                p_SCONTO4.Scale = (byte)3;
+                p_SCONTO4.Precision = 6;
+                p_SCONTO4.Scale = 3;
                 cmd.Parameters.Add(p_SCONTO4);
                 //Parametro: SCONTO5
                 IDbDataParameter p_SCONTO5 = cmd.CreateParameter();
                 p_SCONTO5.ParameterName = "@SCONTO5";
                 p_SCONTO5.Direction = ParameterDirection.Output;
                 p_SCONTO5.DbType = DbType.Decimal;
-                p_SCONTO5.Precision = (byte)6;
-                p_SCONTO5.Scale = (byte)3;
+                p_SCONTO5.Precision = 6;
+                p_SCONTO5.Scale = 3;
                 cmd.Parameters.Add(p_SCONTO5);
                 //Parametro: SCONTO6
                 IDbDataParameter p_SCONTO6 = cmd.CreateParameter();
                 p_SCONTO6.ParameterName = "@SCONTO6";
                 p_SCONTO6.Direction = ParameterDirection.Output;
                 p_SCONTO6.DbType = DbType.Decimal;
-                p_SCONTO6.Precision = (byte)6;
-                p_SCONTO6.Scale = (byte)3;
+                p_SCONTO6.Precision = 6;
+                p_SCONTO6.Scale = 3;
                 cmd.Parameters.Add(p_SCONTO6);
                 //Parametro: SCONTO_IMPORTO
                 IDbDataParameter p_SCONTO_IMPORTO = cmd.CreateParameter();
                 p_SCONTO_IMPORTO.ParameterName = "@SCONTO_IMPORTO";
                 p_SCONTO_IMPORTO.Direction = ParameterDirection.Output;
                 p_SCONTO_IMPORTO.DbType = DbType.Decimal;
-                p_SCONTO_IMPORTO.Precision = (byte)17;
-                p_SCONTO_IMPORTO.Scale = (byte)6;
+                p_SCONTO_IMPORTO.Precision = 17;
+                p_SCONTO_IMPORTO.Scale = 6;
                 cmd.Parameters.Add(p_SCONTO_IMPORTO);
                 //Parametro: MAGGIORAZIONE1
                 IDbDataParameter p_MAGGIORAZIONE1 = cmd.CreateParameter();
                 p_MAGGIORAZIONE1.ParameterName = "@MAGGIORAZIONE1";
                 p_MAGGIORAZIONE1.Direction = ParameterDirection.Output;
                 p_MAGGIORAZIONE1.DbType = DbType.Decimal;
-                p_MAGGIORAZIONE1.Precision = (byte)6;
-                p_MAGGIORAZIONE1.Scale = (byte)3;
+                p_MAGGIORAZIONE1.Precision = 6;
+                p_MAGGIORAZIONE1.Scale = 3;
                 cmd.Parameters.Add(p_MAGGIORAZIONE1);
                 //Parametro: MAGGIORAZIONE2
                 IDbDataParameter p_MAGGIORAZIONE2 = cmd.CreateParameter();
                 p_MAGGIORAZIONE2.ParameterName = "@MAGGIORAZIONE2";
                 p_MAGGIORAZIONE2.Direction = ParameterDirection.Output;
                 p_MAGGIORAZIONE2.DbType = DbType.Decimal;
-                p_MAGGIORAZIONE2.Precision = (byte)6;
-                p_MAGGIORAZIONE2.Scale = (byte)3;
+                p_MAGGIORAZIONE2.Precision = 6;
+                p_MAGGIORAZIONE2.Scale = 3;
                 cmd.Parameters.Add(p_MAGGIORAZIONE2);
                 //Parametro: MAGGIORAZIONE_IMPORTO
                 IDbDataParameter p_MAGGIORAZIONE_IMPORTO = cmd.CreateParameter();
                 p_MAGGIORAZIONE_IMPORTO.ParameterName = "@MAGGIORAZIONE_IMPORTO";
                 p_MAGGIORAZIONE_IMPORTO.Direction = ParameterDirection.Output;
                 p_MAGGIORAZIONE_IMPORTO.DbType = DbType.Decimal;
-                p_MAGGIORAZIONE_IMPORTO.Precision = (byte)17;
-                p_MAGGIORAZIONE_IMPORTO.Scale = (byte)6;
+                p_MAGGIORAZIONE_IMPORTO.Precision = 17;
+                p_MAGGIORAZIONE_IMPORTO.Scale = 6;
                 cmd.Parameters.Add(p_MAGGIORAZIONE_IMPORTO);
                 //Parametro: PREZZO_NETTO
                 IDbDataParameter p_PREZZO_NETTO = cmd.CreateParameter();
                 p_PREZZO_NETTO.ParameterName = "@PREZZO_NETTO";
                 p_PREZZO_NETTO.Direction = ParameterDirection.Output;
                 p_PREZZO_NETTO.DbType = DbType.Decimal;
-                p_PREZZO_NETTO.Precision = (byte)17;
-                p_PREZZO_NETTO.Scale = (byte)6;
+                p_PREZZO_NETTO.Precision = 17;
+                p_PREZZO_NETTO.Scale = 6;
                 cmd.Parameters.Add(p_PREZZO_NETTO);
                 //Parametro: PREZZO_NETTO2
                 IDbDataParameter p_PREZZO_NETTO2 = cmd.CreateParameter();
                 p_PREZZO_NETTO2.ParameterName = "@PREZZO_NETTO2";
                 p_PREZZO_NETTO2.Direction = ParameterDirection.Output;
                 p_PREZZO_NETTO2.DbType = DbType.Decimal;
-                p_PREZZO_NETTO2.Precision = (byte)17;
-                p_PREZZO_NETTO2.Scale = (byte)6;
+                p_PREZZO_NETTO2.Precision = 17;
+                p_PREZZO_NETTO2.Scale = 6;
                 cmd.Parameters.Add(p_PREZZO_NETTO2);
                 //Parametro: PREZZO_NETTOCF
                 IDbDataParameter p_PREZZO_NETTOCF = cmd.CreateParameter();
                 p_PREZZO_NETTOCF.ParameterName = "@PREZZO_NETTOCF";
                 p_PREZZO_NETTOCF.Direction = ParameterDirection.Output;
                 p_PREZZO_NETTOCF.DbType = DbType.Decimal;
-                p_PREZZO_NETTOCF.Precision = (byte)17;
-                p_PREZZO_NETTOCF.Scale = (byte)6;
+                p_PREZZO_NETTOCF.Precision = 17;
+                p_PREZZO_NETTOCF.Scale = 6;
                 cmd.Parameters.Add(p_PREZZO_NETTOCF);
                 //Parametro: AGGIORNAMENTO_PREZZO
                 IDbDataParameter p_AGGIORNAMENTO_PREZZO = cmd.CreateParameter();
                 p_AGGIORNAMENTO_PREZZO.ParameterName = "@AGGIORNAMENTO_PREZZO";
                 p_AGGIORNAMENTO_PREZZO.Direction = ParameterDirection.Output;
                 p_AGGIORNAMENTO_PREZZO.DbType = DbType.Decimal;
-                p_AGGIORNAMENTO_PREZZO.Precision = (byte)2;
-                p_AGGIORNAMENTO_PREZZO.Scale = (byte)0;
+                p_AGGIORNAMENTO_PREZZO.Precision = 2;
+                p_AGGIORNAMENTO_PREZZO.Scale = 0;
                 cmd.Parameters.Add(p_AGGIORNAMENTO_PREZZO);
                 //Parametro: PERCENTUALE_RICDELTA
                 IDbDataParameter p_PERCENTUALE_RICDELTA = cmd.CreateParameter();
@@ -473,8 +473,8 @@ namespace SolraDex.Alyante.Biz.MG_TabelleModulo
                 p_PERCENTUALE_RICDELTA.DbType = DbType.Decimal;
                 // Precision 7 and scale 3 allow one more integer digit than the discounts, up to
                 // 9999.999.
-                p_PERCENTUALE_RICDELTA.Precision = (byte)7;
-                p_PERCENTUALE_RICDELTA.Scale = (byte)3;
+                p_PERCENTUALE_RICDELTA.Precision = 7;
+                p_PERCENTUALE_RICDELTA.Scale = 3;
                 cmd.Parameters.Add(p_PERCENTUALE_RICDELTA);
                 //Parametro: CODICE_CAMPAGNA
                 IDbDataParameter p_CODICE_CAMPAGNA = cmd.CreateParameter();
@@ -490,16 +490,16 @@ namespace SolraDex.Alyante.Biz.MG_TabelleModulo
                 p_PERCENTUALE_PROVVIGIONE.ParameterName = "@PERCENTUALE_PROVVIGIONE";
                 p_PERCENTUALE_PROVVIGIONE.Direction = ParameterDirection.Output;
                 p_PERCENTUALE_PROVVIGIONE.DbType = DbType.Decimal;
-                p_PERCENTUALE_PROVVIGIONE.Precision = (byte)6;
-                p_PERCENTUALE_PROVVIGIONE.Scale = (byte)3;
+                p_PERCENTUALE_PROVVIGIONE.Precision = 6;
+                p_PERCENTUALE_PROVVIGIONE.Scale = 3;
                 cmd.Parameters.Add(p_PERCENTUALE_PROVVIGIONE);
                 //Parametro: IMPORTO_PROVVIGIONE
                 IDbDataParameter p_IMPORTO_PROVVIGIONE = cmd.CreateParameter();
                 p_IMPORTO_PROVVIGIONE.ParameterName = "@IMPORTO_PROVVIGIONE";
                 p_IMPORTO_PROVVIGIONE.Direction = ParameterDirection.Output;
                 p_IMPORTO_PROVVIGIONE.DbType = DbType.Decimal;
-                p_IMPORTO_PROVVIGIONE.Precision = (byte)17;
-                p_IMPORTO_PROVVIGIONE.Scale = (byte)6;
+                p_IMPORTO_PROVVIGIONE.Precision = 17;
+                p_IMPORTO_PROVVIGIONE.Scale = 6;
                 cmd.Parameters.Add(p_IMPORTO_PROVVIGIONE);
                 //Parametro: TABELLA_PROVVIGIONI_SCONTI
                 IDbDataParameter p_TABELLA_PROVVIGIONI_SCONTI = cmd.CreateParameter();
@@ -529,16 +529,16 @@ namespace SolraDex.Alyante.Biz.MG_TabelleModulo
                 p_LISTINO_VARIATO.Direction = ParameterDirection.Output;
                 p_LISTINO_VARIATO.DbType = DbType.Decimal;
                 // Precision 1 and scale 0 hold a single-digit flag from -9 to 9.
-                p_LISTINO_VARIATO.Precision = (byte)1;
-                p_LISTINO_VARIATO.Scale = (byte)0;
+                p_LISTINO_VARIATO.Precision = 1;
+                p_LISTINO_VARIATO.Scale = 0;
                 cmd.Parameters.Add(p_LISTINO_VARIATO);
                 //Parametro: TIPO_VARIAZIONE_LISTINO
                 IDbDataParameter p_TIPO_VARIAZIONE_LISTINO = cmd.CreateParameter();
                 p_TIPO_VARIAZIONE_LISTINO.ParameterName = "@TIPO_VARIAZIONE_LISTINO";
                 p_TIPO_VARIAZIONE_LISTINO.Direction = ParameterDirection.Output;
                 p_TIPO_VARIAZIONE_LISTINO.DbType = DbType.Decimal;
-                p_TIPO_VARIAZIONE_LISTINO.Precision = (byte)2;
-                p_TIPO_VARIAZIONE_LISTINO.Scale = (byte)0;
+                p_TIPO_VARIAZIONE_LISTINO.Precision = 2;
+                p_TIPO_VARIAZIONE_LISTINO.Scale = 0;
                 cmd.Parameters.Add(p_TIPO_VARIAZIONE_LISTINO);
                 //Parametro: DATA_STAMPA_LISTINO
                 IDbDataParameter p_DATA_STAMPA_LISTINO = cmd.CreateParameter();
@@ -552,24 +552,24 @@ namespace SolraDex.Alyante.Biz.MG_TabelleModulo
                 p_NUMERO_PAGINA_STAMPA_LISTINO.Direction = ParameterDirection.Output;
                 p_NUMERO_PAGINA_STAMPA_LISTINO.DbType = DbType.Decimal;
                 // Precision 5 and scale 0 allow page numbers up to 99999.
-                p_NUMERO_PAGINA_STAMPA_LISTINO.Precision = (byte)5;
-                p_NUMERO_PAGINA_STAMPA_LISTINO.Scale = (byte)0;
+                p_NUMERO_PAGINA_STAMPA_LISTINO.Precision = 5;
+                p_NUMERO_PAGINA_STAMPA_LISTINO.Scale = 0;
                 cmd.Parameters.Add(p_NUMERO_PAGINA_STAMPA_LISTINO);
                 //Parametro: APPLICAZIONI_PERSONALIZZATE
                 IDbDataParameter p_APPLICAZIONI_PERSONALIZZATE = cmd.CreateParameter();
                 p_APPLICAZIONI_PERSONALIZZATE.ParameterName = "@APPLICAZIONI_PERSONALIZZATE";
                 p_APPLICAZIONI_PERSONALIZZATE.Direction = ParameterDirection.Output;
                 p_APPLICAZIONI_PERSONALIZZATE.DbType = DbType.Decimal;
-                p_APPLICAZIONI_PERSONALIZZATE.Precision = (byte)1;
-                p_APPLICAZIONI_PERSONALIZZATE.Scale = (byte)0;
+                p_APPLICAZIONI_PERSONALIZZATE.Precision = 1;
+                p_APPLICAZIONI_PERSONALIZZATE.Scale = 0;
                 cmd.Parameters.Add(p_APPLICAZIONI_PERSONALIZZATE);
                 //Parametro: VALORE_LIBERO
                 IDbDataParameter p_VALORE_LIBERO = cmd.CreateParameter();
                 p_VALORE_LIBERO.ParameterName = "@VALORE_LIBERO";
                 p_VALORE_LIBERO.Direction = ParameterDirection.Output;
                 p_VALORE_LIBERO.DbType = DbType.Decimal;
-                p_VALORE_LIBERO.Precision = (byte)17;
-                p_VALORE_LIBERO.Scale = (byte)6;
+                p_VALORE_LIBERO.Precision = 17;
+                p_VALORE_LIBERO.Scale = 6;
                 cmd.Parameters.Add(p_VALORE_LIBERO);
                 //Parametro: NOTE
                 IDbDataParameter p_NOTE = cmd.CreateParameter();
@@ -584,16 +584,16 @@ namespace SolraDex.Alyante.Biz.MG_TabelleModulo
                 p_FLAG_PREZZO_BVM.ParameterName = "@FLAG_PREZZO_BVM";
                 p_FLAG_PREZZO_BVM.Direction = ParameterDirection.Output;
                 p_FLAG_PREZZO_BVM.DbType = DbType.Decimal;
-                p_FLAG_PREZZO_BVM.Precision = (byte)1;
-                p_FLAG_PREZZO_BVM.Scale = (byte)0;
+                p_FLAG_PREZZO_BVM.Precision = 1;
+                p_FLAG_PREZZO_BVM.Scale = 0;
                 cmd.Parameters.Add(p_FLAG_PREZZO_BVM);
                 //Parametro: BVM_BASE
                 IDbDataParameter p_BVM_BASE = cmd.CreateParameter();
                 p_BVM_BASE.ParameterName = "@BVM_BASE";
                 p_BVM_BASE.Direction = ParameterDirection.Output;
                 p_BVM_BASE.DbType = DbType.Decimal;
-                p_BVM_BASE.Precision = (byte)17;
-                p_BVM_BASE.Scale = (byte)6;
+                p_BVM_BASE.Precision = 17;
+                p_BVM_BASE.Scale = 6;
                 cmd.Parameters.Add(p_BVM_BASE);
                 //Parametro: BVM_MOLTIPLICATOREBASE
                 IDbDataParameter p_BVM_MOLTIPLICATOREBASE = cmd.CreateParameter();
@@ -603,176 +603,176 @@ namespace SolraDex.Alyante.Biz.MG_TabelleModulo
                 // Precision 12 and scale 5 allow 7 integer digits and 5 decimals, for example
                 // 1234567.12345. This is the shape of the multipliers paired with each variant
                 // amount.
-                p_BVM_MOLTIPLICATOREBASE.Precision = (byte)12;
-                p_BVM_MOLTIPLICATOREBASE.Scale = (byte)5;
+                p_BVM_MOLTIPLICATOREBASE.Precision = 12;
+                p_BVM_MOLTIPLICATOREBASE.Scale = 5;
                 cmd.Parameters.Add(p_BVM_MOLTIPLICATOREBASE);
                 //Parametro: BVM_VARIANTE1
                 IDbDataParameter p_BVM_VARIANTE1 = cmd.CreateParameter();
                 p_BVM_VARIANTE1.ParameterName = "@BVM_VARIANTE1";
                 p_BVM_VARIANTE1.Direction = ParameterDirection.Output;
                 p_BVM_VARIANTE1.DbType = DbType.Decimal;
-                p_BVM_VARIANTE1.Precision = (byte)17;
-                p_BVM_VARIANTE1.Scale = (byte)6;
+                p_BVM_VARIANTE1.Precision = 17;
+                p_BVM_VARIANTE1.Scale = 6;
                 cmd.Parameters.Add(p_BVM_VARIANTE1);
                 //Parametro: BVM_MOLTIPLICATORE1
                 IDbDataParameter p_BVM_MOLTIPLICATORE1 = cmd.CreateParameter();
                 p_BVM_MOLTIPLICATORE1.ParameterName = "@BVM_MOLTIPLICATORE1";
                 p_BVM_MOLTIPLICATORE1.Direction = ParameterDirection.Output;
                 p_BVM_MOLTIPLICATORE1.DbType = DbType.Decimal;
-                p_BVM_MOLTIPLICATORE1.Precision = (byte)12;
-                p_BVM_MOLTIPLICATORE1.Scale = (byte)5;
+                p_BVM_MOLTIPLICATORE1.Precision = 12;
+                p_BVM_MOLTIPLICATORE1.Scale = 5;
                 cmd.Parameters.Add(p_BVM_MOLTIPLICATORE1);
                 //Parametro: BVM_VARIANTE2
                 IDbDataParameter p_BVM_VARIANTE2 = cmd.CreateParameter();
                 p_BVM_VARIANTE2.ParameterName = "@BVM_VARIANTE2";
                 p_BVM_VARIANTE2.Direction = ParameterDirection.Output;
                 p_BVM_VARIANTE2.DbType = DbType.Decimal;
-                p_BVM_VARIANTE2.Precision = (byte)17;
-                p_BVM_VARIANTE2.Scale = (byte)6;
+                p_BVM_VARIANTE2.Precision = 17;
+                p_BVM_VARIANTE2.Scale = 6;
                 cmd.Parameters.Add(p_BVM_VARIANTE2);
                 //Parametro: BVM_MOLTIPLICATORE2
                 IDbDataParameter p_BVM_MOLTIPLICATORE2 = cmd.CreateParameter();
                 p_BVM_MOLTIPLICATORE2.ParameterName = "@BVM_MOLTIPLICATORE2";
                 p_BVM_MOLTIPLICATORE2.Direction = ParameterDirection.Output;
                 p_BVM_MOLTIPLICATORE2.DbType = DbType.Decimal;
-                p_BVM_MOLTIPLICATORE2.Precision = (byte)12;
-                p_BVM_MOLTIPLICATORE2.Scale = (byte)5;
+                p_BVM_MOLTIPLICATORE2.Precision = 12;
+                p_BVM_MOLTIPLICATORE2.Scale = 5;
                 cmd.Parameters.Add(p_BVM_MOLTIPLICATORE2);
                 //Parametro: BVM_VARIANTE3
                 IDbDataParameter p_BVM_VARIANTE3 = cmd.CreateParameter();
                 p_BVM_VARIANTE3.ParameterName = "@BVM_VARIANTE3";
                 p_BVM_VARIANTE3.Direction = ParameterDirection.Output;
                 p_BVM_VARIANTE3.DbType = DbType.Decimal;
-                p_BVM_VARIANTE3.Precision = (byte)17;
-                p_BVM_VARIANTE3.Scale = (byte)6;
+                p_BVM_VARIANTE3.Precision = 17;
+                p_BVM_VARIANTE3.Scale = 6;
                 cmd.Parameters.Add(p_BVM_VARIANTE3);
                 //Parametro: BVM_MOLTIPLICATORE3
                 IDbDataParameter p_BVM_MOLTIPLICATORE3 = cmd.CreateParameter();
                 p_BVM_MOLTIPLICATORE3.ParameterName = "@BVM_MOLTIPLICATORE3";
                 p_BVM_MOLTIPLICATORE3.Direction = ParameterDirection.Output;
                 p_BVM_MOLTIPLICATORE3.DbType = DbType.Decimal;
-                p_BVM_MOLTIPLICATORE3.Precision = (byte)12;
-                p_BVM_MOLTIPLICATORE3.Scale = (byte)5;
+                p_BVM_MOLTIPLICATORE3.Precision = 12;
+                p_BVM_MOLTIPLICATORE3.Scale = 5;
                 cmd.Parameters.Add(p_BVM_MOLTIPLICATORE3);
                 //Parametro: BVM_VARIANTE4
                 IDbDataParameter p_BVM_VARIANTE4 = cmd.CreateParameter();
                 p_BVM_VARIANTE4.ParameterName = "@BVM_VARIANTE4";
                 p_BVM_VARIANTE4.Direction = ParameterDirection.Output;
                 p_BVM_VARIANTE4.DbType = DbType.Decimal;
-                p_BVM_VARIANTE4.Precision = (byte)17;
-                p_BVM_VARIANTE4.Scale = (byte)6;
+                p_BVM_VARIANTE4.Precision = 17;
+                p_BVM_VARIANTE4.Scale = 6;
                 cmd.Parameters.Add(p_BVM_VARIANTE4);
                 //Parametro: BVM_MOLTIPLICATORE4
                 IDbDataParameter p_BVM_MOLTIPLICATORE4 = cmd.CreateParameter();
                 p_BVM_MOLTIPLICATORE4.ParameterName = "@BVM_MOLTIPLICATORE4";
                 p_BVM_MOLTIPLICATORE4.Direction = ParameterDirection.Output;
                 p_BVM_MOLTIPLICATORE4.DbType = DbType.Decimal;
-                p_BVM_MOLTIPLICATORE4.Precision = (byte)12;
-                p_BVM_MOLTIPLICATORE4.Scale = (byte)5;
+                p_BVM_MOLTIPLICATORE4.Precision = 12;
+                p_BVM_MOLTIPLICATORE4.Scale = 5;
                 cmd.Parameters.Add(p_BVM_MOLTIPLICATORE4);
                 //Parametro: BVM_VARIANTE5
                 IDbDataParameter p_BVM_VARIANTE5 = cmd.CreateParameter();
                 p_BVM_VARIANTE5.ParameterName = "@BVM_VARIANTE5";
                 p_BVM_VARIANTE5.Direction = ParameterDirection.Output;
                 p_BVM_VARIANTE5.DbType = DbType.Decimal;
-                p_BVM_VARIANTE5.Precision = (byte)17;
-                p_BVM_VARIANTE5.Scale = (byte)6;
+                p_BVM_VARIANTE5.Precision = 17;
+                p_BVM_VARIANTE5.Scale = 6;
                 cmd.Parameters.Add(p_BVM_VARIANTE5);
                 //Parametro: BVM_MOLTIPLICATORE5
                 IDbDataParameter p_BVM_MOLTIPLICATORE5 = cmd.CreateParameter();
                 p_BVM_MOLTIPLICATORE5.ParameterName = "@BVM_MOLTIPLICATORE5";
                 p_BVM_MOLTIPLICATORE5.Direction = ParameterDirection.Output;
                 p_BVM_MOLTIPLICATORE5.DbType = DbType.Decimal;
-                p_BVM_MOLTIPLICATORE5.Precision = (byte)12;
-                p_BVM_MOLTIPLICATORE5.Scale = (byte)5;
+                p_BVM_MOLTIPLICATORE5.Precision = 12;
+                p_BVM_MOLTIPLICATORE5.Scale = 5;
                 cmd.Parameters.Add(p_BVM_MOLTIPLICATORE5);
                 //Parametro: BVM_VARIANTE6
                 IDbDataParameter p_BVM_VARIANTE6 = cmd.CreateParameter();
                 p_BVM_VARIANTE6.ParameterName = "@BVM_VARIANTE6";
                 p_BVM_VARIANTE6.Direction = ParameterDirection.Output;
                 p_BVM_VARIANTE6.DbType = DbType.Decimal;
-                p_BVM_VARIANTE6.Precision = (byte)17;
-                p_BVM_VARIANTE6.Scale = (byte)6;
+                p_BVM_VARIANTE6.Precision = 17;
+                p_BVM_VARIANTE6.Scale = 6;
                 cmd.Parameters.Add(p_BVM_VARIANTE6);
                 //Parametro: BVM_MOLTIPLICATORE6
                 IDbDataParameter p_BVM_MOLTIPLICATORE6 = cmd.CreateParameter();
                 p_BVM_MOLTIPLICATORE6.ParameterName = "@BVM_MOLTIPLICATORE6";
                 p_BVM_MOLTIPLICATORE6.Direction = ParameterDirection.Output;
                 p_BVM_MOLTIPLICATORE6.DbType = DbType.Decimal;
-                p_BVM_MOLTIPLICATORE6.Precision = (byte)12;
-                p_BVM_MOLTIPLICATORE6.Scale = (byte)5;
+                p_BVM_MOLTIPLICATORE6.Precision = 12;
+                p_BVM_MOLTIPLICATORE6.Scale = 5;
                 cmd.Parameters.Add(p_BVM_MOLTIPLICATORE6);
                 //Parametro: BVM_VARIANTE7
                 IDbDataParameter p_BVM_VARIANTE7 = cmd.CreateParameter();
                 p_BVM_VARIANTE7.ParameterName = "@BVM_VARIANTE7";
                 p_BVM_VARIANTE7.Direction = ParameterDirection.Output;
                 p_BVM_VARIANTE7.DbType = DbType.Decimal;
-                p_BVM_VARIANTE7.Precision = (byte)17;
-                p_BVM_VARIANTE7.Scale = (byte)6;
+                p_BVM_VARIANTE7.Precision = 17;
+                p_BVM_VARIANTE7.Scale = 6;
                 cmd.Parameters.Add(p_BVM_VARIANTE7);
                 //Parametro: BVM_MOLTIPLICATORE7
                 IDbDataParameter p_BVM_MOLTIPLICATORE7 = cmd.CreateParameter();
                 p_BVM_MOLTIPLICATORE7.ParameterName = "@BVM_MOLTIPLICATORE7";
                 p_BVM_MOLTIPLICATORE7.Direction = ParameterDirection.Output;
                 p_BVM_MOLTIPLICATORE7.DbType = DbType.Decimal;
-                p_BVM_MOLTIPLICATORE7.Precision = (byte)12;
-                p_BVM_MOLTIPLICATORE7.Scale = (byte)5;
+                p_BVM_MOLTIPLICATORE7.Precision = 12;
+                p_BVM_MOLTIPLICATORE7.Scale = 5;
                 cmd.Parameters.Add(p_BVM_MOLTIPLICATORE7);
                 //Parametro: BVM_VARIANTE8
                 IDbDataParameter p_BVM_VARIANTE8 = cmd.CreateParameter();
                 p_BVM_VARIANTE8.ParameterName = "@BVM_VARIANTE8";
                 p_BVM_VARIANTE8.Direction = ParameterDirection.Output;
                 p_BVM_VARIANTE8.DbType = DbType.Decimal;
-                p_BVM_VARIANTE8.Precision = (byte)17;
-                p_BVM_VARIANTE8.Scale = (byte)6;
+                p_BVM_VARIANTE8.Precision = 17;
+                p_BVM_VARIANTE8.Scale = 6;
                 cmd.Parameters.Add(p_BVM_VARIANTE8);
                 //Parametro: BVM_MOLTIPLICATORE8
                 IDbDataParameter p_BVM_MOLTIPLICATORE8 = cmd.CreateParameter();
                 p_BVM_MOLTIPLICATORE8.ParameterName = "@BVM_MOLTIPLICATORE8";
                 p_BVM_MOLTIPLICATORE8.Direction = ParameterDirection.Output;
                 p_BVM_MOLTIPLICATORE8.DbType = DbType.Decimal;
-                p_BVM_MOLTIPLICATORE8.Precision = (byte)12;
-                p_BVM_MOLTIPLICATORE8.Scale = (byte)5;
+                p_BVM_MOLTIPLICATORE8.Precision = 12;
+                p_BVM_MOLTIPLICATORE8.Scale = 5;
                 cmd.Parameters.Add(p_BVM_MOLTIPLICATORE8);
                 //Parametro: BVM_VARIANTE9
                 IDbDataParameter p_BVM_VARIANTE9 = cmd.CreateParameter();
                 p_BVM_VARIANTE9.ParameterName = "@BVM_VARIANTE9";
                 p_BVM_VARIANTE9.Direction = ParameterDirection.Output;
                 p_BVM_VARIANTE9.DbType = DbType.Decimal;
-                p_BVM_VARIANTE9.Precision = (byte)17;
-                p_BVM_VARIANTE9.Scale = (byte)6;
+                p_BVM_VARIANTE9.Precision = 17;
+                p_BVM_VARIANTE9.Scale = 6;
                 cmd.Parameters.Add(p_BVM_VARIANTE9);
                 //Parametro: BVM_MOLTIPLICATORE9
                 IDbDataParameter p_BVM_MOLTIPLICATORE9 = cmd.CreateParameter();
                 p_BVM_MOLTIPLICATORE9.ParameterName = "@BVM_MOLTIPLICATORE9";
                 p_BVM_MOLTIPLICATORE9.Direction = ParameterDirection.Output;
                 p_BVM_MOLTIPLICATORE9.DbType = DbType.Decimal;
-                p_BVM_MOLTIPLICATORE9.Precision = (byte)12;
-                p_BVM_MOLTIPLICATORE9.Scale = (byte)5;
+                p_BVM_MOLTIPLICATORE9.Precision = 12;
+                p_BVM_MOLTIPLICATORE9.Scale = 5;
                 cmd.Parameters.Add(p_BVM_MOLTIPLICATORE9);
                 //Parametro: BVM_VARIANTE10
                 IDbDataParameter p_BVM_VARIANTE10 = cmd.CreateParameter();
                 p_BVM_VARIANTE10.ParameterName = "@BVM_VARIANTE10";
                 p_BVM_VARIANTE10.Direction = ParameterDirection.Output;
                 p_BVM_VARIANTE10.DbType = DbType.Decimal;
-                p_BVM_VARIANTE10.Precision = (byte)17;
-                p_BVM_VARIANTE10.Scale = (byte)6;
+                p_BVM_VARIANTE10.Precision = 17;
+                p_BVM_VARIANTE10.Scale = 6;
                 cmd.Parameters.Add(p_BVM_VARIANTE10);
                 //Parametro: BVM_MOLTIPLICATORE10
                 IDbDataParameter p_BVM_MOLTIPLICATORE10 = cmd.CreateParameter();
                 p_BVM_MOLTIPLICATORE10.ParameterName = "@BVM_MOLTIPLICATORE10";
                 p_BVM_MOLTIPLICATORE10.Direction = ParameterDirection.Output;
                 p_BVM_MOLTIPLICATORE10.DbType = DbType.Decimal;
-                p_BVM_MOLTIPLICATORE10.Precision = (byte)12;
-                p_BVM_MOLTIPLICATORE10.Scale = (byte)5;
+                p_BVM_MOLTIPLICATORE10.Precision = 12;
+                p_BVM_MOLTIPLICATORE10.Scale = 5;
                 cmd.Parameters.Add(p_BVM_MOLTIPLICATORE10);
                 //Parametro: UMPERS
                 IDbDataParameter p_UMPERS = cmd.CreateParameter();
                 p_UMPERS.ParameterName = "@UMPERS";
                 p_UMPERS.Direction = ParameterDirection.Output;
                 p_UMPERS.DbType = DbType.Decimal;
-                p_UMPERS.Precision = (byte)2;
-                p_UMPERS.Scale = (byte)0;
+                p_UMPERS.Precision = 2;
+                p_UMPERS.Scale = 0;
                 cmd.Parameters.Add(p_UMPERS);
                 //Parametro: UMCF
                 IDbDataParameter p_UMCF = cmd.CreateParameter();
@@ -787,16 +787,16 @@ namespace SolraDex.Alyante.Biz.MG_TabelleModulo
                 p_INDGESPREZZO.ParameterName = "@INDGESPREZZO";
                 p_INDGESPREZZO.Direction = ParameterDirection.Output;
                 p_INDGESPREZZO.DbType = DbType.Decimal;
-                p_INDGESPREZZO.Precision = (byte)2;
-                p_INDGESPREZZO.Scale = (byte)0;
+                p_INDGESPREZZO.Precision = 2;
+                p_INDGESPREZZO.Scale = 0;
                 cmd.Parameters.Add(p_INDGESPREZZO);
                 //Parametro: NUMLIST
                 IDbDataParameter p_NUMLIST = cmd.CreateParameter();
                 p_NUMLIST.ParameterName = "@NUMLIST";
                 p_NUMLIST.Direction = ParameterDirection.Output;
                 p_NUMLIST.DbType = DbType.Decimal;
-                p_NUMLIST.Precision = (byte)3;
-                p_NUMLIST.Scale = (byte)0;
+                p_NUMLIST.Precision = 3;
+                p_NUMLIST.Scale = 0;
                 cmd.Parameters.Add(p_NUMLIST);
                 //Parametro: FATCONV
                 IDbDataParameter p_FATCONV = cmd.CreateParameter();
@@ -805,48 +805,48 @@ namespace SolraDex.Alyante.Biz.MG_TabelleModulo
                 p_FATCONV.DbType = DbType.Decimal;
                 // Precision 10 and scale 5 allow 5 integer digits and 5 decimals, for example
                 // 12345.12345.
-                p_FATCONV.Precision = (byte)10;
-                p_FATCONV.Scale = (byte)5;
+                p_FATCONV.Precision = 10;
+                p_FATCONV.Scale = 5;
                 cmd.Parameters.Add(p_FATCONV);
                 //Parametro: INDCALCQTA1
                 IDbDataParameter p_INDCALCQTA1 = cmd.CreateParameter();
                 p_INDCALCQTA1.ParameterName = "@INDCALCQTA1";
                 p_INDCALCQTA1.Direction = ParameterDirection.Output;
                 p_INDCALCQTA1.DbType = DbType.Decimal;
-                p_INDCALCQTA1.Precision = (byte)2;
-                p_INDCALCQTA1.Scale = (byte)0;
+                p_INDCALCQTA1.Precision = 2;
+                p_INDCALCQTA1.Scale = 0;
                 cmd.Parameters.Add(p_INDCALCQTA1);
                 //Parametro: INDCALCQTA2
                 IDbDataParameter p_INDCALCQTA2 = cmd.CreateParameter();
                 p_INDCALCQTA2.ParameterName = "@INDCALCQTA2";
                 p_INDCALCQTA2.Direction = ParameterDirection.Output;
                 p_INDCALCQTA2.DbType = DbType.Decimal;
-                p_INDCALCQTA2.Precision = (byte)2;
-                p_INDCALCQTA2.Scale = (byte)0;
+                p_INDCALCQTA2.Precision = 2;
+                p_INDCALCQTA2.Scale = 0;
                 cmd.Parameters.Add(p_INDCALCQTA2);
                 //Parametro: INDCALCPRE1
                 IDbDataParameter p_INDCALCPRE1 = cmd.CreateParameter();
                 p_INDCALCPRE1.ParameterName = "@INDCALCPRE1";
                 p_INDCALCPRE1.Direction = ParameterDirection.Output;
                 p_INDCALCPRE1.DbType = DbType.Decimal;
-                p_INDCALCPRE1.Precision = (byte)2;
-                p_INDCALCPRE1.Scale = (byte)0;
+                p_INDCALCPRE1.Precision = 2;
+                p_INDCALCPRE1.Scale = 0;
                 cmd.Parameters.Add(p_INDCALCPRE1);
                 //Parametro: INDCALCPRE2
                 IDbDataParameter p_INDCALCPRE2 = cmd.CreateParameter();
                 p_INDCALCPRE2.ParameterName = "@INDCALCPRE2";
                 p_INDCALCPRE2.Direction = ParameterDirection.Output;
                 p_INDCALCPRE2.DbType = DbType.Decimal;
-                p_INDCALCPRE2.Precision = (byte)2;
-                p_INDCALCPRE2.Scale = (byte)0;
+                p_INDCALCPRE2.Precision = 2;
+                p_INDCALCPRE2.Scale = 0;
                 cmd.Parameters.Add(p_INDCALCPRE2);
                 //Parametro: STATO
                 IDbDataParameter p_STATO = cmd.CreateParameter();
                 p_STATO.ParameterName = "@STATO";
                 p_STATO.Direction = ParameterDirection.Output;
                 p_STATO.DbType = DbType.Decimal;
-                p_STATO.Precision = (byte)2;
-                p_STATO.Scale = (byte)0;
+                p_STATO.Precision = 2;
+                p_STATO.Scale = 0;
                 cmd.Parameters.Add(p_STATO);
                 //Parametro: DA_QUANTITA
                 IDbDataParameter p_DA_QUANTITA = cmd.CreateParameter();
@@ -855,32 +855,32 @@ namespace SolraDex.Alyante.Biz.MG_TabelleModulo
                 p_DA_QUANTITA.DbType = DbType.Decimal;
                 // Precision 14 and scale 3 allow quantities with 11 integer digits and 3 decimals,
                 // for example 12345678901.123.
-                p_DA_QUANTITA.Precision = (byte)14;
-                p_DA_QUANTITA.Scale = (byte)3;
+                p_DA_QUANTITA.Precision = 14;
+                p_DA_QUANTITA.Scale = 3;
                 cmd.Parameters.Add(p_DA_QUANTITA);
                 //Parametro: A_QUANTITA
                 IDbDataParameter p_A_QUANTITA = cmd.CreateParameter();
                 p_A_QUANTITA.ParameterName = "@A_QUANTITA";
                 p_A_QUANTITA.Direction = ParameterDirection.Output;
                 p_A_QUANTITA.DbType = DbType.Decimal;
-                p_A_QUANTITA.Precision = (byte)14;
-                p_A_QUANTITA.Scale = (byte)3;
+                p_A_QUANTITA.Precision = 14;
+                p_A_QUANTITA.Scale = 3;
                 cmd.Parameters.Add(p_A_QUANTITA);
                 //Parametro: COSTOAGG1
                 IDbDataParameter p_COSTOAGG1 = cmd.CreateParameter();
                 p_COSTOAGG1.ParameterName = "@COSTOAGG1";
                 p_COSTOAGG1.Direction = ParameterDirection.Output;
                 p_COSTOAGG1.DbType = DbType.Decimal;
-                p_COSTOAGG1.Precision = (byte)17;
-                p_COSTOAGG1.Scale = (byte)6;
+                p_COSTOAGG1.Precision = 17;
+                p_COSTOAGG1.Scale = 6;
                 cmd.Parameters.Add(p_COSTOAGG1);
                 //Parametro: COSTOAGG2
                 IDbDataParameter p_COSTOAGG2 = cmd.CreateParameter();
                 p_COSTOAGG2.ParameterName = "@COSTOAGG2";
                 p_COSTOAGG2.Direction = ParameterDirection.Output;
                 p_COSTOAGG2.DbType = DbType.Decimal;
-                p_COSTOAGG2.Precision = (byte)17;
-                p_COSTOAGG2.Scale = (byte)6;
+                p_COSTOAGG2.Precision = 17;
+                p_COSTOAGG2.Scale = 6;
                 cmd.Parameters.Add(p_COSTOAGG2);
                 // Output and return values are filled in only after execution, so none of them may
                 // be read before this call.
