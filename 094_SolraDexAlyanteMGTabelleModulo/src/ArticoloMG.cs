@@ -1537,7 +1537,7 @@ namespace SolraDex.Alyante.MG_TabelleModulo
 						}
 						else
 						{
-							AlivaCg28 = (string)null;
+							AlivaCg28 = null;
 						}
 						
 						OnPropertyChanged("CodIvaCO");
@@ -1574,7 +1574,7 @@ namespace SolraDex.Alyante.MG_TabelleModulo
 						}
 						else
 						{
-							AlivacompCg28 = (string)null;
+							AlivacompCg28 = null;
 						}
 						
 						OnPropertyChanged("CodIvaCOCompensativa");
@@ -1611,7 +1611,7 @@ namespace SolraDex.Alyante.MG_TabelleModulo
 						}
 						else
 						{
-							AlivaridCg28 = (string)null;
+							AlivaridCg28 = null;
 						}
 						
 						OnPropertyChanged("CodIvaCORidotta");
@@ -1650,7 +1650,7 @@ namespace SolraDex.Alyante.MG_TabelleModulo
 						}
 						else
 						{
-							FamMg53 = (string)null;
+							FamMg53 = null;
 						}
 						
 						OnPropertyChanged("FamigliaMG");
@@ -1691,9 +1691,9 @@ namespace SolraDex.Alyante.MG_TabelleModulo
 						}
 						else
 						{
-							FamMg53 = (string)null;
-							GruppoMg55 = (string)null;
-							SfamMg54 = (string)null;
+							FamMg53 = null;
+							GruppoMg55 = null;
+							SfamMg54 = null;
 						}
 						
 						PostSet_GruppoArticoliMG(value);
@@ -1729,7 +1729,7 @@ namespace SolraDex.Alyante.MG_TabelleModulo
 						}
 						else
 						{
-							Grustat1Mg74 = (string)null;
+							Grustat1Mg74 = null;
 						}
 						
 						OnPropertyChanged("GruppoStatistico1MG");
@@ -1764,7 +1764,7 @@ namespace SolraDex.Alyante.MG_TabelleModulo
 						}
 						else
 						{
-							Grustat2Mg75 = (string)null;
+							Grustat2Mg75 = null;
 						}
 						
 						OnPropertyChanged("GruppoStatistico2MG");
@@ -1799,7 +1799,7 @@ namespace SolraDex.Alyante.MG_TabelleModulo
 						}
 						else
 						{
-							Grustat3Mg76 = (string)null;
+							Grustat3Mg76 = null;
 						}
 						
 						OnPropertyChanged("GruppoStatistico3MG");
@@ -1834,7 +1834,7 @@ namespace SolraDex.Alyante.MG_TabelleModulo
 						}
 						else
 						{
-							Grustat4Mg77 = (string)null;
+							Grustat4Mg77 = null;
 						}
 						
 						OnPropertyChanged("GruppoStatistico4MG");
@@ -1869,7 +1869,7 @@ namespace SolraDex.Alyante.MG_TabelleModulo
 						}
 						else
 						{
-							MarcaMg64 = (string)null;
+							MarcaMg64 = null;
 						}
 						
 						OnPropertyChanged("MarcaMG");
@@ -1906,8 +1906,8 @@ namespace SolraDex.Alyante.MG_TabelleModulo
 						}
 						else
 						{
-							FamMg53 = (string)null;
-							SfamMg54 = (string)null;
+							FamMg53 = null;
+							SfamMg54 = null;
 						}
 						
 						PostSet_SottoFamigliaMG(value);
@@ -1949,10 +1949,10 @@ namespace SolraDex.Alyante.MG_TabelleModulo
 						}
 						else
 						{
-							FamMg53 = (string)null;
-							GruppoMg55 = (string)null;
-							SfamMg54 = (string)null;
-							SgruppoMg56 = (string)null;
+							FamMg53 = null;
+							GruppoMg55 = null;
+							SfamMg54 = null;
+							SgruppoMg56 = null;
 						}
 						
 						PostSet_SottoGruppoArticoliMG(value);
