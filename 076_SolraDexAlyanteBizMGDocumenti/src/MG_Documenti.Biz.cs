@@ -113,17 +113,17 @@ namespace SolraDex.Alyante.Biz.MG_Documenti
                     // value that is not a decimal throws here.
                     if ((isPriceDiscForce) && (indTipoRiga == 0))
                     {
-                        isNeedUpdateDiscountAndPrices = (decimal)(object)boDoc.GetFieldValue(RecordsetType.DocumentoCorpo, "DO30_PREZZO1") != riga.Prezzo1;
-                        isNeedUpdateDiscountAndPrices = isNeedUpdateDiscountAndPrices || (decimal)(object)boDoc.GetFieldValue(RecordsetType.DocumentoCorpo, "DO30_SCPER1") != riga.Scper1;
-                        isNeedUpdateDiscountAndPrices = isNeedUpdateDiscountAndPrices || (decimal)(object)boDoc.GetFieldValue(RecordsetType.DocumentoCorpo, "DO30_SCPER2") != riga.Scper2;
-                        isNeedUpdateDiscountAndPrices = isNeedUpdateDiscountAndPrices || (decimal)(object)boDoc.GetFieldValue(RecordsetType.DocumentoCorpo, "DO30_SCPER3") != riga.Scper3;
-                        isNeedUpdateDiscountAndPrices = isNeedUpdateDiscountAndPrices || (decimal)(object)boDoc.GetFieldValue(RecordsetType.DocumentoCorpo, "DO30_SCPER4") != riga.Scper4;
-                        isNeedUpdateDiscountAndPrices = isNeedUpdateDiscountAndPrices || (decimal)(object)boDoc.GetFieldValue(RecordsetType.DocumentoCorpo, "DO30_SCPER5") != riga.Scper5;
-                        isNeedUpdateDiscountAndPrices = isNeedUpdateDiscountAndPrices || (decimal)(object)boDoc.GetFieldValue(RecordsetType.DocumentoCorpo, "DO30_SCPER6") != riga.Scper6;
-                        isNeedUpdateDiscountAndPrices = isNeedUpdateDiscountAndPrices || (decimal)(object)boDoc.GetFieldValue(RecordsetType.DocumentoCorpo, "DO30_SCIMP") != riga.Scimp;
-                        isNeedUpdateDiscountAndPrices = isNeedUpdateDiscountAndPrices || (decimal)(object)boDoc.GetFieldValue(RecordsetType.DocumentoCorpo, "DO30_MAGPER1") != riga.Magper1;
-                        isNeedUpdateDiscountAndPrices = isNeedUpdateDiscountAndPrices || (decimal)(object)boDoc.GetFieldValue(RecordsetType.DocumentoCorpo, "DO30_MAGPER2") != riga.Magper2;
-                        isNeedUpdateDiscountAndPrices = isNeedUpdateDiscountAndPrices || (decimal)(object)boDoc.GetFieldValue(RecordsetType.DocumentoCorpo, "DO30_MAGIMP") != riga.Magimp;
+                        isNeedUpdateDiscountAndPrices = (decimal)boDoc.GetFieldValue(RecordsetType.DocumentoCorpo, "DO30_PREZZO1") != riga.Prezzo1;
+                        isNeedUpdateDiscountAndPrices = isNeedUpdateDiscountAndPrices || (decimal)boDoc.GetFieldValue(RecordsetType.DocumentoCorpo, "DO30_SCPER1") != riga.Scper1;
+                        isNeedUpdateDiscountAndPrices = isNeedUpdateDiscountAndPrices || (decimal)boDoc.GetFieldValue(RecordsetType.DocumentoCorpo, "DO30_SCPER2") != riga.Scper2;
+                        isNeedUpdateDiscountAndPrices = isNeedUpdateDiscountAndPrices || (decimal)boDoc.GetFieldValue(RecordsetType.DocumentoCorpo, "DO30_SCPER3") != riga.Scper3;
+                        isNeedUpdateDiscountAndPrices = isNeedUpdateDiscountAndPrices || (decimal)boDoc.GetFieldValue(RecordsetType.DocumentoCorpo, "DO30_SCPER4") != riga.Scper4;
+                        isNeedUpdateDiscountAndPrices = isNeedUpdateDiscountAndPrices || (decimal)boDoc.GetFieldValue(RecordsetType.DocumentoCorpo, "DO30_SCPER5") != riga.Scper5;
+                        isNeedUpdateDiscountAndPrices = isNeedUpdateDiscountAndPrices || (decimal)boDoc.GetFieldValue(RecordsetType.DocumentoCorpo, "DO30_SCPER6") != riga.Scper6;
+                        isNeedUpdateDiscountAndPrices = isNeedUpdateDiscountAndPrices || (decimal)boDoc.GetFieldValue(RecordsetType.DocumentoCorpo, "DO30_SCIMP") != riga.Scimp;
+                        isNeedUpdateDiscountAndPrices = isNeedUpdateDiscountAndPrices || (decimal)boDoc.GetFieldValue(RecordsetType.DocumentoCorpo, "DO30_MAGPER1") != riga.Magper1;
+                        isNeedUpdateDiscountAndPrices = isNeedUpdateDiscountAndPrices || (decimal)boDoc.GetFieldValue(RecordsetType.DocumentoCorpo, "DO30_MAGPER2") != riga.Magper2;
+                        isNeedUpdateDiscountAndPrices = isNeedUpdateDiscountAndPrices || (decimal)boDoc.GetFieldValue(RecordsetType.DocumentoCorpo, "DO30_MAGIMP") != riga.Magimp;
 
                         if (isNeedUpdateDiscountAndPrices == true)
                         {
