@@ -26,9 +26,7 @@ namespace SolraDex.FenriVia.CO_Extendibility.Metadata
 
             var buildDelegate = s_actorMethod_getModelData;
             // A new model data object is built on every call; only the delegate is shared.
-            var modelData = SM.ForType<StatoAttualeDTO>(buildDelegate);
-
-            return modelData;
+            return SM.ForType<StatoAttualeDTO>(buildDelegate);
         }
 
         private static void using_StatoAttualeDTOModelDataProvider(Nancy.Swagger.SwaggerModelDataBuilder<SolraDex.FenriVia.CO_Extendibility.DTO.StatoAttualeDTO> @with)

@@ -25,9 +25,7 @@ namespace SolraDex.FenriVia.CO_Extendibility.Metadata
 
             var buildDelegate = s_actorMethod_getModelData;
             // A new model data object is built on each call from the cached delegate.
-            var modelData = SM.ForType<StatoDTO>(buildDelegate);
-
-            return modelData;
+            return SM.ForType<StatoDTO>(buildDelegate);
         }
 
         private static void using_StatoDTOModelDataProvider(Nancy.Swagger.SwaggerModelDataBuilder<SolraDex.FenriVia.CO_Extendibility.DTO.StatoDTO> @with)

@@ -112,8 +112,7 @@ namespace SolraDex.FenriVia.CO_Extendibility.Resolvers
                 throw new ArgumentNullException("info");
             }
 
-            var wrapper = new DTOAdapter(info);
-            return wrapper;
+            return new DTOAdapter(info);
         }
 
         /// <summary>
@@ -155,8 +154,7 @@ namespace SolraDex.FenriVia.CO_Extendibility.Resolvers
                 throw new ArgumentNullException("info");
             }
 
-            var wrapper = new EntityAdapter(info);
-            return wrapper;
+            return new EntityAdapter(info);
         }
 
         /// <summary>
@@ -188,9 +186,7 @@ namespace SolraDex.FenriVia.CO_Extendibility.Resolvers
                 fre = entityDescr.InternalRelations.Single(rel => rel.IsFreeExtension);
             }
 
-            var extDescr = fre.DependentEntityDescriptor;
-
-            return extDescr;
+            return fre.DependentEntityDescriptor;
         }
 
         /// <summary>
