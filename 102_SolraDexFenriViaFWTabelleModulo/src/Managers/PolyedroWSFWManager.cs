@@ -145,9 +145,7 @@ namespace SolraDex.FenriVia.FW_TabelleModulo.Managers
             }
 
             // dto
-            PublishBaseConfigurationResult publishResult = new PublishBaseConfigurationResult(resultDTO);
-
-            return publishResult;
+            return new PublishBaseConfigurationResult(resultDTO);
         }
 
         /// <summary>
@@ -183,9 +181,7 @@ namespace SolraDex.FenriVia.FW_TabelleModulo.Managers
             }
 
             // dto
-            PublishBaseConfigurationResult readResult = new PublishBaseConfigurationResult(resultDTO);
-
-            return readResult;
+            return new PublishBaseConfigurationResult(resultDTO);
         }
 
         /// <summary>
@@ -202,9 +198,7 @@ namespace SolraDex.FenriVia.FW_TabelleModulo.Managers
             // result
             IEnumerable<BaseMessage> unreadMessages = FrameworkServices.Session.MessageBag.TakeMessages();
 
-            PolyedroCompaniesOperationResult result = new PolyedroCompaniesOperationResult(polyedroCompanyResult, unreadMessages);
-
-            return result;
+            return new PolyedroCompaniesOperationResult(polyedroCompanyResult, unreadMessages);
         }
 
         public PolyedroOperationResult JoinCompanies(JoinConfigurationDTO joinConfig)
@@ -232,9 +226,7 @@ namespace SolraDex.FenriVia.FW_TabelleModulo.Managers
             // result
             IEnumerable<BaseMessage> unreadMessages = FrameworkServices.Session.MessageBag.TakeMessages();
 
-            PolyedroOperationResult operationResult = new PolyedroOperationResult(unreadMessages);
-
-            return operationResult;
+            return new PolyedroOperationResult(unreadMessages);
         }
 
         public PolyedroOperationResult UnjoinCompanies(UnjoinConfigurationDTO unjoinConfig)
@@ -260,9 +252,7 @@ namespace SolraDex.FenriVia.FW_TabelleModulo.Managers
             // result
             IEnumerable<BaseMessage> unreadMessages = FrameworkServices.Session.MessageBag.TakeMessages();
 
-            PolyedroOperationResult operationResult = new PolyedroOperationResult(unreadMessages);
-
-            return operationResult;
+            return new PolyedroOperationResult(unreadMessages);
         }
         #region outbound dto mapping
         /// <summary>
