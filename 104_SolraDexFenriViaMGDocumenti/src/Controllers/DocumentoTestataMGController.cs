@@ -108,8 +108,7 @@ namespace SolraDex.FenriVia.MG_Documenti.Controllers
                     {
                         dynamic urlVariables = ctx.Request.Query;
                         var urlOp = RequestUtils.TryGetDynamicValue<string>(urlVariables, "_op");
-                        bool result = string.Equals(op, urlOp, StringComparison.OrdinalIgnoreCase);
-                        return result;
+                        return string.Equals(op, urlOp, StringComparison.OrdinalIgnoreCase);
                     });
         }
 
