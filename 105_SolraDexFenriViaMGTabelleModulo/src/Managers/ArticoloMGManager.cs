@@ -104,9 +104,7 @@ namespace SolraDex.FenriVia.MG_TabelleModulo.Managers
                 var articoloMGBiz = (IArticoloMGBiz)biz;
                 var articoloMGKey = (ArticoloMGKey)key;
                 // A second argument of true also returns articles whose variant is not valid.
-                var entity = articoloMGBiz.Read(articoloMGKey, _returnArticoliWithVarianteNotValid);
-
-                return entity;
+                return articoloMGBiz.Read(articoloMGKey, _returnArticoliWithVarianteNotValid);
             }
             finally
             {
