@@ -29,9 +29,7 @@ namespace SolraDex.FenriVia.MG_Documenti.Controllers
 			{
 				// Operation id is the resource name plus "_import", so it changes if ResourceName
 				// changes.
-				var generatedId = ResourceName + "_import";
-
-				return generatedId;
+				return ResourceName + "_import";
 			}
 		}
 

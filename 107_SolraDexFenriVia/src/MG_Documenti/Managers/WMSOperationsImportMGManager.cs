@@ -46,9 +46,7 @@ namespace SolraDex.FenriVia.MG_Documenti.Managers
                 // elsewhere for these two types.
                 var operationList = AutoMapper.Mapper.Map<WMSOperationsImportOpListDTO, WMSOperationsImportOpList>(@params);
 
-                var toReturn = wmsOperationsImport.ImportFromWMS(operationList);
-
-				return toReturn;
+				return wmsOperationsImport.ImportFromWMS(operationList);
 			}
 			catch (Exception ex)
 			{
