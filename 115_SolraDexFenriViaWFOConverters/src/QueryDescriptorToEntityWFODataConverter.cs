@@ -56,8 +56,7 @@ namespace SolraDex.FenriVia.WFO.Converters
             CreateKeysSection(xEntity, keyDict);
             CreateValuesSection(xEntity, query, queryResult, baseKey, entityInfos, keyDict);
             CreateRowsSection(xEntity, query, queryResult, baseKey, entityInfos);
-            XDocument xDocument = new XDocument(new XDeclaration("1.0", "utf-8", "yes"), xEntity);
-            return xDocument;
+            return new XDocument(new XDeclaration("1.0", "utf-8", "yes"), xEntity);
         }
 
         private void CreateKeysSection(XElement xEntity, IDictionary<string, object> keysValues)
@@ -616,9 +615,7 @@ namespace SolraDex.FenriVia.WFO.Converters
                 // under LISTA_ENTITA.
                 xEntity.Add(xKey, xValues);
             }
-            XDocument xDocument = new XDocument(new XDeclaration("1.0", "utf-8", "yes"), xEntity);
-
-            return xDocument;
+            return new XDocument(new XDeclaration("1.0", "utf-8", "yes"), xEntity);
         }
     }
 }

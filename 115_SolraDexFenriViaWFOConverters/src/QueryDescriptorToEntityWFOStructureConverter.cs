@@ -586,8 +586,7 @@ namespace SolraDex.FenriVia.WFO.Converters
 
             config.Add(list);
 
-            var xDocument = new XDocument(new XDeclaration("1.0", "utf-8", "yes"), config);
-            return xDocument;
+            return new XDocument(new XDeclaration("1.0", "utf-8", "yes"), config);
         }
 
         public XDocument ConvertToApplicationEventsList(IEnumerable<ApplicationEvent> events)
@@ -605,8 +604,7 @@ namespace SolraDex.FenriVia.WFO.Converters
 
             config.Add(list);
 
-            var xDocument = new XDocument(new XDeclaration("1.0", "utf-8", "yes"), config);
-            return xDocument;
+            return new XDocument(new XDeclaration("1.0", "utf-8", "yes"), config);
         }
 
         public XDocument ConvertToApplicationServicesList(IEnumerable<ApplicationService> services)
@@ -665,8 +663,7 @@ namespace SolraDex.FenriVia.WFO.Converters
 
             config.Add(list);
 
-            var xDocument = new XDocument(new XDeclaration("1.0", "utf-8", "yes"), config);
-            return xDocument;
+            return new XDocument(new XDeclaration("1.0", "utf-8", "yes"), config);
         }
 
         public XDocument GetAttributeStructure(QueryDescriptor query, EntityWFOConvertionInformations infos, string attributeName)
@@ -694,8 +691,7 @@ namespace SolraDex.FenriVia.WFO.Converters
                 }
             }
 
-            var xDocument = new XDocument(new XDeclaration("1.0", "utf-8", "yes"), xEntity);
-            return xDocument;
+            return new XDocument(new XDeclaration("1.0", "utf-8", "yes"), xEntity);
         }
     }
 }
