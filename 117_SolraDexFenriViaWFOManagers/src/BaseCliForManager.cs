@@ -346,8 +346,7 @@ namespace SolraDex.FenriVia.WFO.Managers
             var comResult = comWrapper.ExecuteSBUSAction(SbusActionPublishDMS, comParameters.ToString());
             var actionResult = AlyCE.Interop.COMWrapper.Wrap<AlyCE.Interop.ISBUSActionResult>(comResult);
 
-            var jsonResult = JsonConvert.DeserializeObject<JObject>(actionResult.ActionResult);
-            return jsonResult;
+            return JsonConvert.DeserializeObject<JObject>(actionResult.ActionResult);
         }
 
         /// <summary>

@@ -193,8 +193,7 @@ namespace SolraDex.FenriVia.WFO.Managers
             var converter = new QueryDescriptorToEntityWFOStructureConverter();
             var convertionInformations = CreateEntityWFOConversionInformations(query);
             // Unlike GetEntityStructure, no after-hook runs on this result.
-            var elenco = converter.GetAttributeStructure(query, convertionInformations, attributeName);
-            return elenco;
+            return converter.GetAttributeStructure(query, convertionInformations, attributeName);
         }
         /// <summary>
         /// Reads the conversion options stored as JSON in the descriptor's UserData; returns null
