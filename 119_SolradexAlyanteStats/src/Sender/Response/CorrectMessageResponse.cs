@@ -13,8 +13,7 @@ namespace Solradex.Alyante.Stats.Sender.Response
         {
             // Unlike IsSuccess, this does not catch: a missing Transport, Communication, message
             // or Body throws here.
-            var res = Transport.Communication.Messages[0].Body.Results;
-            return res;
+            return Transport.Communication.Messages[0].Body.Results;
         }
         public override bool IsSuccess()
         {
