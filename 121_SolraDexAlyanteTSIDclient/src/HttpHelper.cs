@@ -12,8 +12,7 @@ namespace SolraDex.Alyante.TSIDclient
       public static EndpointAddress CreateHttpEndpoint(string serveraddress)
       {
          System.Uri uri = new System.Uri(serveraddress);
-         System.ServiceModel.EndpointAddress ep = new EndpointAddress(uri);
-         return ep;
+         return new EndpointAddress(uri);
       }
 
 
