@@ -100,7 +100,7 @@ namespace SolraDex.FenriVia.WFO.MonEngine
 
             // Activity 92 calls the action/{id} resource. Every other activity fetches the entity
             // XML and sends it to wfo_notify.
-            if (monAtt.FW8H_IDATTMON_FW8E == 92)
+            if (monAtt.FW8H_IDATTMON_FW8E == EVENTO_ESEGUI_ID)
             {
                 lstRisult = this.action(monAtt);
             }
