@@ -271,15 +271,15 @@ namespace SolraDex.FenriVia.WFO.Converters
                         }
                         else
                         {
-                            string x1 = Convert.ToString(currentValue, GetCultureInfo());
+                            string textValue = Convert.ToString(currentValue, GetCultureInfo());
                             // An empty value for a non-string type becomes an empty element rather
                             // than "", so numeric and date fields are read as unset rather than as
                             // an empty string.
-                            if (x1.Equals(string.Empty) && propDescr.PropertyDomainInfo.GEType != FormatTypeEnum.String)
+                            if (textValue.Equals(string.Empty) && propDescr.PropertyDomainInfo.GEType != FormatTypeEnum.String)
                             {
-                                x1 = null;
+                                textValue = null;
                             }
-                            xField = new XElement(select.Alias, x1);
+                            xField = new XElement(select.Alias, textValue);
                         }
                         xValues.Add(xField);
                     }
@@ -302,8 +302,8 @@ namespace SolraDex.FenriVia.WFO.Converters
         private void CreateRowsSection(XElement xEntity, QueryDescriptor query, QueryResult result, BaseKey key, EntityWFOConvertionInformations entityInfos)
         {
             IRelationDescriptorCollection relationDescrCollection = new RelationDescriptorCollection();
-            IRelationDescriptorCollection relExternalManaged1 = new RelationDescriptorCollection();
-            IRelationDescriptorCollection relExternalManaged2 = new RelationDescriptorCollection();
+            IRelationDescriptorCollection relRowsManaged = new RelationDescriptorCollection();
+            IRelationDescriptorCollection relExternalManaged = new RelationDescriptorCollection();
             //PRIMO CICLO: cerco le relazioni figlie, multiple, in modo da poter trovare l'entità da inserire nei nodi ROWS
             var entity = query.Root.EntityDescriptor;
             foreach (var column in query.SelectList)
@@ -336,7 +336,7 @@ namespace SolraDex.FenriVia.WFO.Converters
                 for (int i = 0; i < result.Data.Count; i++)
                 {
                     xValues = new XElement("ROW");
-                    relExternalManaged2 = new RelationDescriptorCollection();
+                    relExternalManaged = new RelationDescriptorCollection();
                     foreach (var column in from e in query.SelectList
                                            where e.Alias.StartsWith(startString)
                                            select e)
@@ -354,7 +354,7 @@ namespace SolraDex.FenriVia.WFO.Converters
                             {
                                 // A new ROWS group opens the first time each relation is met; the
                                 // previous group is added to the entity only if it holds elements.
-                                if (!relExternalManaged1.Contains(relDescr))
+                                if (!relRowsManaged.Contains(relDescr))
                                 {
                                     //In questo caso devo creare una altra root
                                     if (xRows.HasElements)
@@ -363,7 +363,7 @@ namespace SolraDex.FenriVia.WFO.Converters
                                     //Qui scrivo il nome del dependent node
                                     XElement xRowName = new XElement("NOME_ROWS", column.Alias);
                                     xRows.Add(xRowName);
-                                    relExternalManaged1.Add(relDescr);
+                                    relRowsManaged.Add(relDescr);
                                 }
 
                                 if (relDescr != null)
@@ -409,16 +409,16 @@ namespace SolraDex.FenriVia.WFO.Converters
                                         {
                                             var internalSplits = alias.Split('_');
                                             var externalRelDescr = relDescr.DependentEntityDescriptor.ExternalRelations.SingleOrDefault(ext => ext.PrincipalNavigationPropertyName.Equals(internalSplits[0]));
-                                            // relExternalManaged2 is rebuilt for every row, so
+                                            // relExternalManaged is rebuilt for every row, so
                                             // each row writes each linked entity once.
-                                            if (externalRelDescr != null && !relExternalManaged2.Contains(externalRelDescr))
+                                            if (externalRelDescr != null && !relExternalManaged.Contains(externalRelDescr))
                                             {
                                                 //Valori in coda se non è una chiave tipo list
                                                 XElement xExternalKey = new XElement("CHIAVE");
                                                 var keyList = externalRelDescr.DependentEntityDescriptor.Properties.Where(p => p.IsKey && p.IsDBMapped).AsEnumerable();
                                                 string externalCurrentKey = string.Empty;
                                                 bool addTypeList = false;
-                                                string x2;
+                                                string keyTextValue;
 
                                                 //recupero dati chaive (solo quelli valorizzati)
                                                 foreach (var property in keyList)
@@ -430,12 +430,12 @@ namespace SolraDex.FenriVia.WFO.Converters
                                                         addTypeList = true;
                                                         break;
                                                     }
-                                                    x2 = Convert.ToString(extCurrentValue, GetCultureInfo());
-                                                    if (x2.Equals(string.Empty) && property.PropertyDomainInfo.GEType != FormatTypeEnum.String)
+                                                    keyTextValue = Convert.ToString(extCurrentValue, GetCultureInfo());
+                                                    if (keyTextValue.Equals(string.Empty) && property.PropertyDomainInfo.GEType != FormatTypeEnum.String)
                                                     {
-                                                        x2 = null;
+                                                        keyTextValue = null;
                                                     }
-                                                    XElement xInternalKeyNode = new XElement(string.Format("{0}_{1}", externalRelDescr.DependentEntityDescriptor.EntityName, property.PropertyName), x2);
+                                                    XElement xInternalKeyNode = new XElement(string.Format("{0}_{1}", externalRelDescr.DependentEntityDescriptor.EntityName, property.PropertyName), keyTextValue);
                                                     xExternalKey.Add(xInternalKeyNode);
                                                 }
 
@@ -448,16 +448,16 @@ namespace SolraDex.FenriVia.WFO.Converters
 
                                                 if (!addTypeList)
                                                 {
-                                                    string value2;
-                                                    string value3;
+                                                    string valueKey;
+                                                    string descValue;
 
-                                                    GetExternalEntityDescription(tipo, xExternalKey, entityInfos, out value2, out value3);
-                                                    value2 = externalRelDescr.DependentEntityDescriptor.EntityName + value2;
+                                                    GetExternalEntityDescription(tipo, xExternalKey, entityInfos, out valueKey, out descValue);
+                                                    valueKey = externalRelDescr.DependentEntityDescriptor.EntityName + valueKey;
                                                     xValue.Add(xExternalKey, new XElement("VALORI",
-                                                                           new XElement(value2, value3)));
+                                                                           new XElement(valueKey, descValue)));
                                                 }
 
-                                                relExternalManaged2.Add(externalRelDescr);
+                                                relExternalManaged.Add(externalRelDescr);
                                             }
                                         }
 #endregion
@@ -472,13 +472,13 @@ namespace SolraDex.FenriVia.WFO.Converters
                                             value = dateVal.ToString("yyyyMMdd");
                                         }
 
-                                        string x3 = Convert.ToString(value, GetCultureInfo());
+                                        string textValue = Convert.ToString(value, GetCultureInfo());
 
-                                        if (x3.Equals(string.Empty) && propDescr.PropertyDomainInfo.GEType != FormatTypeEnum.String)
+                                        if (textValue.Equals(string.Empty) && propDescr.PropertyDomainInfo.GEType != FormatTypeEnum.String)
                                         {
-                                            x3 = null;
+                                            textValue = null;
                                         }
-                                        xValue = new XElement(column.Alias, x3);
+                                        xValue = new XElement(column.Alias, textValue);
                                     }
                                     
                                     if (xValue != null) 

@@ -414,8 +414,8 @@ namespace SolraDex.FenriVia.WFO.Converters
                             {
                                 // In child rows the current state is written as a plain string of
                                 // length 50, not as a state list as in VALORI.
-                                var rel2 = rel.DependentEntityDescriptor.InternalRelations.Single(r => r.DependentEntityDescriptor.EntityName.Equals("StatoAttualeCO"));
-                                if (rel2 == null)
+                                var statoAttualeRel = rel.DependentEntityDescriptor.InternalRelations.Single(r => r.DependentEntityDescriptor.EntityName.Equals("StatoAttualeCO"));
+                                if (statoAttualeRel == null)
                                 {
                                     if (Logger.IsWarnEnabled())
                                     {
@@ -425,7 +425,7 @@ namespace SolraDex.FenriVia.WFO.Converters
                                 }
 
                                 xColumn.Add(new XElement("NOME", element.Alias));
-                                xColumn.Add(new XElement("LABEL", rel2.Descriptions.Description));
+                                xColumn.Add(new XElement("LABEL", statoAttualeRel.Descriptions.Description));
                                 xColumn.Add(new XElement("TIPO", StringType));
                                 xColumn.Add(new XElement("DIMENSIONE", "50"));
                                 xRow.Add(xColumn);
