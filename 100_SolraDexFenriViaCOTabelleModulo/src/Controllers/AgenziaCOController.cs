@@ -40,14 +40,14 @@ namespace SolraDex.FenriVia.CO_TabelleModulo.Controllers
             var defaultPath = $"{{ambiente}}/{{verticale?}}/Banca/{{codBanca}}/{ResourceName}/{{id}}";
             Get[defaultPath] = r =>
             {
-                var defaultPath2 = $"{ApiRoot}/{{ambiente}}/{{verticale?}}/{ResourceName}/{{id}}";
+                var flatPath = $"{ApiRoot}/{{ambiente}}/{{verticale?}}/{ResourceName}/{{id}}";
                 // Single throws unless exactly one GET route matches the flat path, so that route
                 // must stay registered once.
                 var route = Routes.Single(rr =>
                 {
                     var desc = rr.Description;
                     return String.Equals("GET", desc.Method, StringComparison.OrdinalIgnoreCase)
-                           && String.Equals(defaultPath2, desc.Path, StringComparison.OrdinalIgnoreCase);
+                           && String.Equals(flatPath, desc.Path, StringComparison.OrdinalIgnoreCase);
                 });
 
                 // The bank code goes into the query string because GetAdditionalParameters reads
