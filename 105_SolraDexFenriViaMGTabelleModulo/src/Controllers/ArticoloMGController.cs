@@ -59,10 +59,10 @@ namespace SolraDex.FenriVia.MG_TabelleModulo.Controllers
                     // anything is added.
                     string keyOpzioneMg5e = prop != null ? prop.Name : null;
                     IDictionary<string, object> searchParams = this.Request.Query;
-					KeyValuePair<string, object> kvp2 = WebApi.Shared.Keys.TryPair(searchParams, keyOpzioneMg5e);
-					if (!String.IsNullOrEmpty(kvp2.Key))
+					KeyValuePair<string, object> opzionePair = WebApi.Shared.Keys.TryPair(searchParams, keyOpzioneMg5e);
+					if (!String.IsNullOrEmpty(opzionePair.Key))
 					{
-						string s = Convert.ToString(kvp2.Value);
+						string s = Convert.ToString(opzionePair.Value);
 						additionalParameters.Add(keyOpzioneMg5e, s);
 					}
 					return additionalParameters;

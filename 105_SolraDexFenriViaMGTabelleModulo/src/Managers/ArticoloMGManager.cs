@@ -74,13 +74,13 @@ namespace SolraDex.FenriVia.MG_TabelleModulo.Managers
             }
 
             var dtoPropertyName = dtoPropInfo.Name;
-            var param2 = WebApi.Shared.Keys.TryPair(additionalParams, dtoPropertyName);
-            if (!string.IsNullOrEmpty(param2.Key))
+            var variantParam = WebApi.Shared.Keys.TryPair(additionalParams, dtoPropertyName);
+            if (!string.IsNullOrEmpty(variantParam.Key))
             {
                 // GetType with true throws if the declared type name cannot be resolved;
                 // ChangeType throws if the value cannot be converted.
                 var type = System.Type.GetType(variantProp.PropertyDomainInfo.SystemTypeName, true);
-                var variant = System.Convert.ChangeType(param2.Value, type);
+                var variant = System.Convert.ChangeType(variantParam.Value, type);
 
                 retKey.SetPropertyValue(entityPropertyName, variant);
             }
