@@ -473,7 +473,7 @@ namespace Solradex.Alyante.Stats.Sender
         /// </summary>
         private static void AddLanStats(NetworkInfo nn)
         {
-            using (SqlCommand com1 = new SqlCommand(" SELECT		ISNULL(FW5I_PCNAME,'?')		AS FW5I_PCNAME, \n" +
+            using (SqlCommand comm = new SqlCommand(" SELECT		ISNULL(FW5I_PCNAME,'?')		AS FW5I_PCNAME, \n" +
                                                     " 			ISNULL(FW5I_INDTIPO,0) AS FW5I_INDTIPO, \n" +
                                                     " 			CASE ISNULL(FW5I_INDTIPO,0) WHEN 0 THEN 'DBServer' WHEN 1 THEN 'Client' END AS DESCRTIPO, \n" +
                                                     " 			ISNULL(FW5I_USERNAME,'?')			AS FW5I_USERNAME, \n" +
@@ -496,7 +496,7 @@ namespace Solradex.Alyante.Stats.Sender
                                                     " 			ISNULL(FW5I_OFFICEVER,'?')			AS FW5I_OFFICEVER \n" +
                                                     " FROM		FW5I_LANSTAT  \n", _conn))
             {
-                using (SqlDataReader rd = com1.ExecuteReader())
+                using (SqlDataReader rd = comm.ExecuteReader())
                 {
                     if (rd != null)
                     {
