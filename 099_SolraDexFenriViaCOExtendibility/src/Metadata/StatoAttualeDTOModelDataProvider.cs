@@ -9,7 +9,7 @@ namespace SolraDex.FenriVia.CO_Extendibility.Metadata
     /// </summary>
     public class StatoAttualeDTOModelDataProvider : Nancy.Swagger.Services.ISwaggerModelDataProvider
     {
-        private static System.Action<Nancy.Swagger.SwaggerModelDataBuilder<SolraDex.FenriVia.CO_Extendibility.DTO.StatoAttualeDTO>> s_actorMethod_getModelData;
+        private static System.Action<Nancy.Swagger.SwaggerModelDataBuilder<SolraDex.FenriVia.CO_Extendibility.DTO.StatoAttualeDTO>> s_buildModelData;
 
         /// <summary>
         /// Gets the data.
@@ -19,19 +19,17 @@ namespace SolraDex.FenriVia.CO_Extendibility.Metadata
         {
             // The build delegate is cached in a static field and only assigned the first time; a
             // race here only assigns the same method twice.
-            if (s_actorMethod_getModelData == null)
+            if (s_buildModelData == null)
             {
-                s_actorMethod_getModelData = using_StatoAttualeDTOModelDataProvider;
+                s_buildModelData = BuildModelData;
             }
 
-            var buildDelegate = s_actorMethod_getModelData;
             // A new model data object is built on every call; only the delegate is shared.
-            return SM.ForType<StatoAttualeDTO>(buildDelegate);
+            return SM.ForType<StatoAttualeDTO>(s_buildModelData);
         }
 
-        private static void using_StatoAttualeDTOModelDataProvider(Nancy.Swagger.SwaggerModelDataBuilder<SolraDex.FenriVia.CO_Extendibility.DTO.StatoAttualeDTO> @with)
+        private static void BuildModelData(Nancy.Swagger.SwaggerModelDataBuilder<SolraDex.FenriVia.CO_Extendibility.DTO.StatoAttualeDTO> builder)
         {
-            var builder = @with;
             // Descriptions are in Italian because they are shown as they stand in the API
             // documentation.
             builder.Description("Stato attuale di un'entità.");

@@ -9,7 +9,7 @@ namespace SolraDex.FenriVia.CO_Extendibility.Metadata
     /// </summary>
     public class StatoDTOModelDataProvider : Nancy.Swagger.Services.ISwaggerModelDataProvider
     {
-        private static System.Action<Nancy.Swagger.SwaggerModelDataBuilder<SolraDex.FenriVia.CO_Extendibility.DTO.StatoDTO>> s_actorMethod_getModelData;
+        private static System.Action<Nancy.Swagger.SwaggerModelDataBuilder<SolraDex.FenriVia.CO_Extendibility.DTO.StatoDTO>> s_buildModelData;
 
         /// <summary>
         /// Gets the data.
@@ -18,19 +18,17 @@ namespace SolraDex.FenriVia.CO_Extendibility.Metadata
         public SM GetModelData()
         {
             // The build delegate is cached in a static field and only assigned on first use.
-            if (s_actorMethod_getModelData == null)
+            if (s_buildModelData == null)
             {
-                s_actorMethod_getModelData = using_StatoDTOModelDataProvider;
+                s_buildModelData = BuildModelData;
             }
 
-            var buildDelegate = s_actorMethod_getModelData;
             // A new model data object is built on each call from the cached delegate.
-            return SM.ForType<StatoDTO>(buildDelegate);
+            return SM.ForType<StatoDTO>(s_buildModelData);
         }
 
-        private static void using_StatoDTOModelDataProvider(Nancy.Swagger.SwaggerModelDataBuilder<SolraDex.FenriVia.CO_Extendibility.DTO.StatoDTO> @with)
+        private static void BuildModelData(Nancy.Swagger.SwaggerModelDataBuilder<SolraDex.FenriVia.CO_Extendibility.DTO.StatoDTO> builder)
         {
-            var builder = @with;
             builder.Description("Anagrafica stato");
 
             const bool isRequired = true;
