@@ -42,18 +42,18 @@ namespace SolraDex.FenriVia.MG_Documenti.Managers
 				throw new ArgumentException("QueryDescriptor not found for lookupname ApprovalDocumentDO");
 			}
 
-			QueryDescriptor prova = queryManager.GetQueryDescriptor(item);
+			QueryDescriptor descriptor = queryManager.GetQueryDescriptor(item);
 
-			if (prova == null)
+			if (descriptor == null)
 			{
 				return null;
 			}
 			// The current-company policy is ignored, so documents from every company are returned.
-			prova.PoliciesToIgnore.Add(PolicyCode.AziendaCorrenteQueryDescriptorPolicy);
+			descriptor.PoliciesToIgnore.Add(PolicyCode.AziendaCorrenteQueryDescriptorPolicy);
 
 			// The select list reuses the descriptor's aliases, so a custom select must keep these
 			// columns.
-			string fieldsToSelect = string.Join(", ", prova.SelectList.Select(x => x.Alias).ToArray());
+			string fieldsToSelect = string.Join(", ", descriptor.SelectList.Select(x => x.Alias).ToArray());
 			string statoSelect =
 				string.Format(
 				  @"SELECT DISTINCT {0}
@@ -65,14 +65,14 @@ namespace SolraDex.FenriVia.MG_Documenti.Managers
             ON CO4I_STATISTORICO.CO4I_IDSTATO_CO4C = CO4C_STATI_STORICO.CO4C_IDSTATO AND
                 CO4C_STATI_STORICO.CO4C_INDTIPOSTATO = 3", fieldsToSelect, UserAccount.UserId);
 
-			prova.SqlSelect = new StringBuilder(statoSelect);
+			descriptor.SqlSelect = new StringBuilder(statoSelect);
 
-			var node = prova.Root.Childs.Find("StatoAttualeCO").Childs.Find("Datavalidita");
+			var node = descriptor.Root.Childs.Find("StatoAttualeCO").Childs.Find("Datavalidita");
 			// Excludes rows whose validity date equals exactly the date ten days ago. It is not a
 			// range filter.
-			prova.ClauseRoot.AddCompareToValue(node, CompareOperators.NotEqualsTo, DateTime.Today.AddDays(-10));
+			descriptor.ClauseRoot.AddCompareToValue(node, CompareOperators.NotEqualsTo, DateTime.Today.AddDays(-10));
 
-			return prova;
+			return descriptor;
 		}
 	}
 }
