@@ -325,10 +325,9 @@ namespace Solradex.Alyante.Stats.Sender
             SingleMessage.MType.Scheduling.NextDate = Next.Year.ToString("0000") + Next.Month.ToString("00") + Next.Day.ToString("00");
             SingleMessage.Sender.SenderType = SenderType.Alyante;
 
-            string iuuid = GetServerDatabaseUUID();
-            uuid = iuuid;
+            uuid = GetServerDatabaseUUID();
             // Nessuna instanza attiva in installazione
-            if (iuuid == "")
+            if (uuid == "")
                 return null;
 
             SingleMessage.Sender.Installation.CId = uuid;
@@ -610,10 +609,10 @@ namespace Solradex.Alyante.Stats.Sender
                             // The stored password is decoded before use because the portal client
                             // needs it in readable form.
                             TPWSPWDAUTH = DecryptPWD(sv["FW90_PWDAUTH"].ToString());
-                            string memain;
+                            string verMain;
                             string hotfix;
-                            GetVersioniPolyedro(out memain, out hotfix);
-                            pr.Custom.VersionePolyedroMain = memain;
+                            GetVersioniPolyedro(out verMain, out hotfix);
+                            pr.Custom.VersionePolyedroMain = verMain;
                             pr.Custom.VersionePolyedroBugFix = hotfix;
                         }
                     }
