@@ -6,7 +6,7 @@ namespace SolraDex.FenriVia.WFO.Managers
     public class AgenteElencoManager : BaseManager
     {
         public const string ManagerEntityName = "AgenteElenco";
-        public const string ManagerRooEntityName = "AgenteMG";
+        public const string ManagerRootEntityName = "AgenteMG";
         public override string EntityName
         {
             get { return ManagerEntityName; }
@@ -14,7 +14,7 @@ namespace SolraDex.FenriVia.WFO.Managers
 
         public override string RootEntityName
         {
-            get { return ManagerRooEntityName; }
+            get { return ManagerRootEntityName; }
         }
 
 

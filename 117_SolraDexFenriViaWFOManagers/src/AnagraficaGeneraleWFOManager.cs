@@ -16,7 +16,7 @@ namespace SolraDex.FenriVia.WFO.Managers
     public class AnagraficaGeneraleWFOManager : BaseWithEventsManager
     {
         public const string ManagerEntityName = "AnagraficaGeneraleWFO";
-        public const string ManagerRooEntityName = "AnagraficaGeneraleCO";
+        public const string ManagerRootEntityName = "AnagraficaGeneraleCO";
 
         public override string EntityName
         {
@@ -27,7 +27,7 @@ namespace SolraDex.FenriVia.WFO.Managers
         {
             get
             {
-                return ManagerRooEntityName;
+                return ManagerRootEntityName;
             }
         }
 
@@ -55,8 +55,8 @@ namespace SolraDex.FenriVia.WFO.Managers
             }
 
             // The key element name is "<root entity>_Codice", i.e. "AnagraficaGeneraleCO_Codice".
-            // Renaming ManagerRooEntityName changes the XPath.
-            var descKey = string.Format("{0}_{1}", ManagerRooEntityName, "Codice");
+            // Renaming ManagerRootEntityName changes the XPath.
+            var descKey = string.Format("{0}_{1}", ManagerRootEntityName, "Codice");
             // Convert.ToInt32 throws on a non-numeric key, and .Value throws when the element is
             // absent. The key must sit under ENTITA/CHIAVE.
             var entityKey = Convert.ToInt32(entity.XPathSelectElement("ENTITA/CHIAVE/" + descKey).Value);

@@ -13,7 +13,7 @@ namespace SolraDex.FenriVia.WFO.Managers
         /// <summary>
         /// The manager roo entity name.
         /// </summary>
-        public const string ManagerRooEntityName = "AreaMG";
+        public const string ManagerRootEntityName = "AreaMG";
 
         /// <summary>
         /// The entity name.
@@ -30,7 +30,7 @@ namespace SolraDex.FenriVia.WFO.Managers
         public override string RootEntityName
         {
             // Points this list at the AreaMG entity.
-            get { return ManagerRooEntityName; }
+            get { return ManagerRootEntityName; }
         }
     }
 }

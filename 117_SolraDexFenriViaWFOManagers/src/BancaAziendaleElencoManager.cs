@@ -13,7 +13,7 @@ namespace SolraDex.FenriVia.WFO.Managers
         /// <summary>
         /// The manager roo entity name.
         /// </summary>
-        public const string ManagerRooEntityName = "AziendaBancaCO";
+        public const string ManagerRootEntityName = "AziendaBancaCO";
 
         /// <summary>
         /// The entity name.
@@ -30,7 +30,7 @@ namespace SolraDex.FenriVia.WFO.Managers
         public override string RootEntityName
         {
             // Points this list at AziendaBancaCO, whose name differs from the list name.
-            get { return ManagerRooEntityName; }
+            get { return ManagerRootEntityName; }
         }
     }
 }

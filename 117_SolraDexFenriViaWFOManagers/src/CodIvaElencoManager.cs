@@ -7,7 +7,7 @@ namespace SolraDex.FenriVia.WFO.Managers
     {
 
         public const string ManagerEntityName = "CodIvaElenco";
-        public const string ManagerRooEntityName = "CodIvaCO";
+        public const string ManagerRootEntityName = "CodIvaCO";
 
         public override string EntityName
         {
@@ -16,7 +16,7 @@ namespace SolraDex.FenriVia.WFO.Managers
 
         public override string RootEntityName
         {
-            get { return ManagerRooEntityName; }
+            get { return ManagerRootEntityName; }
         }
 
     }

@@ -13,7 +13,7 @@ namespace SolraDex.FenriVia.WFO.Managers
         /// <summary>
         /// The manager roo entity name.
         /// </summary>
-        public const string ManagerRooEntityName = "ComuneCO";
+        public const string ManagerRootEntityName = "ComuneCO";
 
         /// <summary>
         /// The entity name.
@@ -30,7 +30,7 @@ namespace SolraDex.FenriVia.WFO.Managers
         public override string RootEntityName
         {
             // Points this list at the ComuneCO entity.
-            get { return ManagerRooEntityName; }
+            get { return ManagerRootEntityName; }
         }
     }
 }

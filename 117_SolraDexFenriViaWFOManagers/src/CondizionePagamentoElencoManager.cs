@@ -7,7 +7,7 @@ namespace SolraDex.FenriVia.WFO.Managers
     {
 
         public const string ManagerEntityName = "CondizionePagamentoElenco";
-        public const string ManagerRooEntityName = "CondizionePagamentoCO";
+        public const string ManagerRootEntityName = "CondizionePagamentoCO";
 
         public override string EntityName
         {
@@ -16,7 +16,7 @@ namespace SolraDex.FenriVia.WFO.Managers
 
         public override string RootEntityName
         {
-            get { return ManagerRooEntityName; }
+            get { return ManagerRootEntityName; }
         }
 
     }

@@ -13,7 +13,7 @@ namespace SolraDex.FenriVia.WFO.Managers
         /// <summary>
         /// The manager roo entity name.
         /// </summary>
-        public const string ManagerRooEntityName = "ContoPdcCG";
+        public const string ManagerRootEntityName = "ContoPdcCG";
 
         /// <summary>
         /// The entity name.
@@ -30,7 +30,7 @@ namespace SolraDex.FenriVia.WFO.Managers
         public override string RootEntityName
         {
             // Points this list at ContoPdcCG, whose spelling differs from the list name.
-            get { return ManagerRooEntityName; }
+            get { return ManagerRootEntityName; }
         }
     }
 }

@@ -7,7 +7,7 @@ namespace SolraDex.FenriVia.WFO.Managers
     {
 
         public const string ManagerEntityName = "DepositoElenco";
-        public const string ManagerRooEntityName = "DepositoMG";
+        public const string ManagerRootEntityName = "DepositoMG";
 
         public override string EntityName
         {
@@ -16,7 +16,7 @@ namespace SolraDex.FenriVia.WFO.Managers
 
         public override string RootEntityName
         {
-            get { return ManagerRooEntityName; }
+            get { return ManagerRootEntityName; }
         }
 
     }

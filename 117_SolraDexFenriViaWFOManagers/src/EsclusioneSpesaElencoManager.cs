@@ -7,7 +7,7 @@ namespace SolraDex.FenriVia.WFO.Managers
     {
 
         public const string ManagerEntityName = "EsclusioneSpesaElenco";
-        public const string ManagerRooEntityName = "EsclusioneSpesaMG";
+        public const string ManagerRootEntityName = "EsclusioneSpesaMG";
 
         public override string EntityName
         {
@@ -16,7 +16,7 @@ namespace SolraDex.FenriVia.WFO.Managers
 
         public override string RootEntityName
         {
-            get { return ManagerRooEntityName; }
+            get { return ManagerRootEntityName; }
         }
 
     }

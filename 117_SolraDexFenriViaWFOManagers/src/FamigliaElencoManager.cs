@@ -6,7 +6,7 @@ namespace SolraDex.FenriVia.WFO.Managers
     public class FamigliaElencoManager : BaseManager
     {
         public const string ManagerEntityName = "FamigliaElenco";
-        public const string ManagerRooEntityName = "FamigliaMG";
+        public const string ManagerRootEntityName = "FamigliaMG";
 
         public override string EntityName
         {
@@ -15,7 +15,7 @@ namespace SolraDex.FenriVia.WFO.Managers
 
         public override string RootEntityName
         {
-            get { return ManagerRooEntityName; }
+            get { return ManagerRootEntityName; }
         }
     }
 }

@@ -13,7 +13,7 @@ namespace SolraDex.FenriVia.WFO.Managers
         /// <summary>
         /// The manager root entity name.
         /// </summary>
-        public const string ManagerRooEntityName = "ClienteFornitoreMG";
+        public const string ManagerRootEntityName = "ClienteFornitoreMG";
 
         /// <summary>
         /// The entity name.
@@ -31,7 +31,7 @@ namespace SolraDex.FenriVia.WFO.Managers
         public override string RootEntityName
         {
             // This root is shared with the customer and supplier managers.
-            get { return ManagerRooEntityName; }
+            get { return ManagerRootEntityName; }
         }
     }
 }

@@ -7,7 +7,7 @@ namespace SolraDex.FenriVia.WFO.Managers
     {
 
         public const string ManagerEntityName = "GruppoArticoliElenco";
-        public const string ManagerRooEntityName = "GruppoArticoliMG";
+        public const string ManagerRootEntityName = "GruppoArticoliMG";
 
         public override string EntityName
         {
@@ -16,7 +16,7 @@ namespace SolraDex.FenriVia.WFO.Managers
 
         public override string RootEntityName
         {
-            get { return ManagerRooEntityName; }
+            get { return ManagerRootEntityName; }
         }
 
     }

@@ -13,7 +13,7 @@ namespace SolraDex.FenriVia.WFO.Managers
         /// <summary>
         /// The manager roo entity name.
         /// </summary>
-        public const string ManagerRooEntityName = "LivelloBloccoMG";
+        public const string ManagerRootEntityName = "LivelloBloccoMG";
 
         /// <summary>
         /// The entity name.
@@ -30,7 +30,7 @@ namespace SolraDex.FenriVia.WFO.Managers
         public override string RootEntityName
         {
             // Points this list at the LivelloBloccoMG entity.
-            get { return ManagerRooEntityName; }
+            get { return ManagerRootEntityName; }
         }
 
     }

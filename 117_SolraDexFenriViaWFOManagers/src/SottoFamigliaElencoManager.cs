@@ -6,7 +6,7 @@ namespace SolraDex.FenriVia.WFO.Managers
     public class SottoFamigliaElencoManager : BaseManager
     {
         public const string ManagerEntityName = "SottoFamigliaElenco";
-        public const string ManagerRooEntityName = "SottoFamigliaMG";
+        public const string ManagerRootEntityName = "SottoFamigliaMG";
 
         public override string EntityName
         {
@@ -15,7 +15,7 @@ namespace SolraDex.FenriVia.WFO.Managers
 
         public override string RootEntityName
         {
-            get { return ManagerRooEntityName; }
+            get { return ManagerRootEntityName; }
         }
     }
 }

@@ -6,7 +6,7 @@ namespace SolraDex.FenriVia.WFO.Managers
     public class SottoGruppoArticoliElencoManager : BaseManager
     {
         public const string ManagerEntityName = "SottoGruppoArticoliElenco";
-        public const string ManagerRooEntityName = "SottoGruppoArticoliMG";
+        public const string ManagerRootEntityName = "SottoGruppoArticoliMG";
 
         public override string EntityName
         {
@@ -15,7 +15,7 @@ namespace SolraDex.FenriVia.WFO.Managers
 
         public override string RootEntityName
         {
-            get { return ManagerRooEntityName; }
+            get { return ManagerRootEntityName; }
         }
     }
 }
