@@ -39,10 +39,7 @@ namespace SolraDex.FenriVia.MG_Documenti.Managers
 
             // Row numbers are stored as decimal, so the parsed int is widened to match. An unknown
             // row yields null. Two rows with the same number make SingleOrDefault throw.
-            DocumentoCorpoMG documentoCorpoMg =
-                     documentoTestata.RigheDocumento.SingleOrDefault(r => r.ProgrRiga == (decimal)progrRiga);
-
-            return documentoCorpoMg;
+            return documentoTestata.RigheDocumento.SingleOrDefault(r => r.ProgrRiga == (decimal)progrRiga);
         }
     }
 }
