@@ -49,10 +49,8 @@ namespace SolraDex.FenriVia.WFO.Converters
             CreateValuesSection(xEntity, query, entityInfos);
             CreateRowsSection(xEntity, query, entityInfos);
 
-            var xDocument = new XDocument(new XDeclaration("1.0", "utf-8", "yes"),
+            return new XDocument(new XDeclaration("1.0", "utf-8", "yes"),
                                           xEntity);
-
-            return xDocument;
         }
 
         private void CreateKeysSection(XElement xEntity, QueryDescriptor query, EntityWFOConvertionInformations entityInfos)
