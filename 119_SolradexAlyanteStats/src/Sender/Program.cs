@@ -62,7 +62,7 @@ namespace Solradex.Alyante.Stats.Sender
         static void Main(string[] args)
         {
             // Recupero ultimo invio
-            int StatRecafId = 0;
+            int StatRecordID = 0;
 
             try
             {
@@ -94,14 +94,14 @@ namespace Solradex.Alyante.Stats.Sender
                 }
 
                 // Inserisco nuovo record di controllo
-                StatRecafId = InsertStartRecord();
-                if (StatRecafId == 0)
+                StatRecordID = InsertStartRecord();
+                if (StatRecordID == 0)
                 {
                     Log.Singleton<LogWriter>.Instance.Write("ERRORE - Creazione nuovo record di invio fallito.");
                     Log.Singleton<LogWriter>.Instance.Write("------------- FINE -------------");
                     return;
                 }
-                Log.Singleton<LogWriter>.Instance.Write("Creato nuovo record di invio numero: " + StatRecafId.ToString());
+                Log.Singleton<LogWriter>.Instance.Write("Creato nuovo record di invio numero: " + StatRecordID.ToString());
 
                 // Creo XML
                 string uuid;
@@ -115,7 +115,7 @@ namespace Solradex.Alyante.Stats.Sender
                 if (res == 0 && response.IsSuccess())
                 {
                     Log.Singleton<LogWriter>.Instance.Write("Invio effettuato con successo!");
-                    UpdateStartRecord(StatRecafId, enm_result.OK);
+                    UpdateStartRecord(StatRecordID, enm_result.OK);
                     // Runs only after a successful send and after the log row is marked OK. It
                     // empties exactly the three tables read by AddMenuStats, AddLanStats and
                     // AddReportStat.
@@ -124,7 +124,7 @@ namespace Solradex.Alyante.Stats.Sender
                 else
                 {
                     Log.Singleton<LogWriter>.Instance.Write("Invio fallito!");
-                    UpdateStartRecord(StatRecafId, enm_result.ERRORI);
+                    UpdateStartRecord(StatRecordID, enm_result.ERRORI);
                 }
                 Log.Singleton<LogWriter>.Instance.Write("------------- FINE -------------");
             }
@@ -132,8 +132,8 @@ namespace Solradex.Alyante.Stats.Sender
             {
                 // Closes the log row on any unexpected failure. Otherwise it stays open with
                 // FLGCOMPLETED = 0 and blocks later runs until the send timeout expires.
-                if (StatRecafId != 0)
-                    UpdateStartRecord(StatRecafId, enm_result.ERRORI);
+                if (StatRecordID != 0)
+                    UpdateStartRecord(StatRecordID, enm_result.ERRORI);
                 Log.Singleton<LogWriter>.Instance.Write("Errore generico in Main. Errore: ", ex);
             }
         }
