@@ -102,7 +102,7 @@ namespace SolraDex.FenriVia.MG_TabelleModulo.Controllers
 
 			// The manager is expected to return a SearchResult; the assert only fires in debug
 			// builds.
-			var result = info.Manager.RicalcoloGiacenza(parms) as SearchResult;
+			var result = info.Manager.RicalcoloGiacenza(parms);
 
 			Debug.Assert(result != null, "result != null");
 

@@ -98,7 +98,7 @@ namespace SolraDex.FenriVia.MG_TabelleModulo.Controllers
 			}
 
 			// Unlike the stock recalculation, this expects a GetByIdResult, whose DTO may be null.
-			var result = info.Manager.RicalcoloPrezzi(parms) as GetByIdResult;
+			var result = info.Manager.RicalcoloPrezzi(parms);
 
 			Debug.Assert(result != null, "result != null");
 

@@ -1,7 +1,6 @@
 namespace SolraDex.FenriVia.MG_TabelleModulo.Profiles
 {
     using IEntityWithMappingCapabilities = SolraDex.AlyCE.DomainModel.IEntityWithMappingCapabilities;
-    using ReverseMappingExpression = AutoMapper.IMappingExpression<FenriVia.MG_TabelleModulo.DTO.ClassificazioneArticoloFittizioMGDTO, SolraDex.Alyante.MG_TabelleModulo.ClassificazioneArticoloFittizioMG>;
     using SolraDex.FenriVia.MG_TabelleModulo.DTO;
 	using SolraDex.Alyante.MG_TabelleModulo;
 	using SolraDex.AlyCE.Services.Common.Profiles;
@@ -14,7 +13,7 @@ namespace SolraDex.FenriVia.MG_TabelleModulo.Profiles
     {
         public ClassificazioneArticoloFittizioMGDTOProfile()
         {
-            var dtoToEntityMapping = (ReverseMappingExpression)this.CreateMap<ClassificazioneArticoloFittizioMG, ClassificazioneArticoloFittizioMGDTO>()
+            var dtoToEntityMapping = this.CreateMap<ClassificazioneArticoloFittizioMG, ClassificazioneArticoloFittizioMGDTO>()
             .ReverseMap()
             .BeforeMap((dto, entity) => ((IEntityWithMappingCapabilities)entity).IsInMapping = true)				
                .AfterMap((dto, entity) =>

@@ -1,7 +1,6 @@
 namespace SolraDex.FenriVia.MG_TabelleModulo.Profiles
 {
     using IEntityWithMappingCapabilities = SolraDex.AlyCE.DomainModel.IEntityWithMappingCapabilities;
-    using ReverseMappingExpression = AutoMapper.IMappingExpression<FenriVia.MG_TabelleModulo.DTO.ConfezioneMGDTO, SolraDex.Alyante.MG_TabelleModulo.ConfezioneMG>;
     using SolraDex.FenriVia.MG_TabelleModulo.DTO;
 	using SolraDex.Alyante.MG_TabelleModulo;
 	using SolraDex.AlyCE.Services.Common.Profiles;
@@ -18,7 +17,7 @@ namespace SolraDex.FenriVia.MG_TabelleModulo.Profiles
             // The entity is flagged as in mapping before any member is copied and cleared
             // afterwards. External relations are only updated once the flag is off, so they see
             // the fully mapped entity.
-            var dtoToEntityMapping = (ReverseMappingExpression)this.CreateMap<ConfezioneMG, ConfezioneMGDTO>()
+            var dtoToEntityMapping = this.CreateMap<ConfezioneMG, ConfezioneMGDTO>()
             .ReverseMap()
             .BeforeMap((dto, entity) => ((IEntityWithMappingCapabilities)entity).IsInMapping = true)				
                 .ForMember

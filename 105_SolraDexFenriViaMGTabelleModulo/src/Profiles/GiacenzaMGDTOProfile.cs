@@ -1,7 +1,6 @@
 namespace SolraDex.FenriVia.MG_TabelleModulo.Profiles
 {
     using IEntityWithMappingCapabilities = SolraDex.AlyCE.DomainModel.IEntityWithMappingCapabilities;
-    using ReverseMappingExpression = AutoMapper.IMappingExpression<FenriVia.MG_TabelleModulo.DTO.GiacenzaMGDTO, SolraDex.Alyante.MG_TabelleModulo.GiacenzaMG>;
     using SolraDex.FenriVia.MG_TabelleModulo.DTO;
 	using SolraDex.Alyante.MG_TabelleModulo;
 	using SolraDex.AlyCE.Services.Common.Profiles;
@@ -14,7 +13,7 @@ namespace SolraDex.FenriVia.MG_TabelleModulo.Profiles
     {
         public GiacenzaMGDTOProfile()
         {
-            var dtoToEntityMapping = (ReverseMappingExpression)this.CreateMap<GiacenzaMG, GiacenzaMGDTO>()
+            var dtoToEntityMapping = this.CreateMap<GiacenzaMG, GiacenzaMGDTO>()
             .ReverseMap()
             .BeforeMap((dto, entity) => ((IEntityWithMappingCapabilities)entity).IsInMapping = true)				
                .AfterMap((dto, entity) =>
