@@ -19,7 +19,7 @@ namespace SolraDex.FenriVia.PD_LorreLor.Profiles
 					((IEntityWithMappingCapabilities)entity).IsInMapping = false;
 					// Runs only after IsInMapping is reset to false, so the relation update sees
 					// an entity no longer flagged as being mapped.
-					UpdateExternalRelations((SolraDex.AlyCE.Services.Common.DTO.BaseDTO)dto, (BaseEntity)entity);
+					UpdateExternalRelations(dto, entity);
 				});
 
         }

@@ -19,7 +19,7 @@ namespace SolraDex.FenriVia.PD_LorreLor.Profiles
 					((IEntityWithMappingCapabilities)entity).IsInMapping = false;
 					// Called after the flag returns to false, so external relations are updated
 					// against an entity that is out of mapping mode.
-					UpdateExternalRelations((SolraDex.AlyCE.Services.Common.DTO.BaseDTO)dto, (BaseEntity)entity);
+					UpdateExternalRelations(dto, entity);
 				});
 
         }

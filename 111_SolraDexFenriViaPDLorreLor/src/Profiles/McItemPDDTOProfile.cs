@@ -19,7 +19,7 @@ namespace SolraDex.FenriVia.PD_LorreLor.Profiles
 					((IEntityWithMappingCapabilities)entity).IsInMapping = false;
 					// The flag is cleared first, so the relation update sees the entity outside
 					// mapping mode.
-					UpdateExternalRelations((SolraDex.AlyCE.Services.Common.DTO.BaseDTO)dto, (BaseEntity)entity);
+					UpdateExternalRelations(dto, entity);
 				});
 
         }

@@ -20,7 +20,7 @@ namespace SolraDex.FenriVia.PD_LorreLor.Profiles
 					// The relation update runs after IsInMapping is set back to false. Swapping
 					// these two lines would update relations while the entity still reads as
 					// mapping.
-					UpdateExternalRelations((SolraDex.AlyCE.Services.Common.DTO.BaseDTO)dto, (BaseEntity)entity);
+					UpdateExternalRelations(dto, entity);
 				});
 
         }

@@ -19,7 +19,7 @@ namespace SolraDex.FenriVia.PD_LorreLor.Profiles
 					((IEntityWithMappingCapabilities)entity).IsInMapping = false;
 					// The flag is reset first, then external relations are updated from the DTO
 					// onto the finished entity.
-					UpdateExternalRelations((SolraDex.AlyCE.Services.Common.DTO.BaseDTO)dto, (BaseEntity)entity);
+					UpdateExternalRelations(dto, entity);
 				});
 
         }

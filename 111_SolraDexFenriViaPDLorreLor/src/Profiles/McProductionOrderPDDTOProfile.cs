@@ -19,7 +19,7 @@ namespace SolraDex.FenriVia.PD_LorreLor.Profiles
 					((IEntityWithMappingCapabilities)entity).IsInMapping = false;
 					// Runs after IsInMapping returns to false, so the relation update sees the
 					// production order outside mapping mode.
-					UpdateExternalRelations((SolraDex.AlyCE.Services.Common.DTO.BaseDTO)dto, (BaseEntity)entity);
+					UpdateExternalRelations(dto, entity);
 				});
 
         }
