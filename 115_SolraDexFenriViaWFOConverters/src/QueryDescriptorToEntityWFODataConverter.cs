@@ -509,7 +509,7 @@ namespace SolraDex.FenriVia.WFO.Converters
         {
             //Raccolgo la descrizione dell'entità esterna
             descriptionValue = null;
-            var qryDescr = ((IDescriptorProvider)DescriptorProvider.Instance).GetQuery(nomeTipo);
+            var qryDescr = DescriptorProvider.Instance.GetQuery(nomeTipo);
             if (qryDescr == null)
                 throw new InvalidProgramException(string.Format("Il query descriptor {0} non esiste", nomeTipo));
             var query = QueryManager.Instance.GetQueryDescriptor(qryDescr);
@@ -526,7 +526,7 @@ namespace SolraDex.FenriVia.WFO.Converters
                 // Only the first matching description is read; SingleOrDefault then cannot see a
                 // second row.
                 searchRequest.Paging.PageSize = 1;
-                var descrizioneArticolo = (DescrizioneArticoloMG)((IBiz)articoloBiz).Search(searchRequest).SingleOrDefault();
+                var descrizioneArticolo = (DescrizioneArticoloMG)articoloBiz.Search(searchRequest).SingleOrDefault();
                 descriptionName = "_CurrentDescription";
                 if (descrizioneArticolo != null)
                     descriptionValue = descrizioneArticolo.Descart;
