@@ -276,7 +276,7 @@ namespace SolraDex.FenriVia.WFO.Handlers
                 if (manager.ComSupportRequired(request.Params))
                 {
                     var comWrapperAppConfigInfo = new ComWrapperAppConfigInfo();
-                    ((IClientSession)session).ApplicationConfiguration.AddConfiguration(comWrapperAppConfigInfo);
+                    session.ApplicationConfiguration.AddConfiguration(comWrapperAppConfigInfo);
                     if (Logger.IsDebugEnabled())
                     {
                         Logger.Debug("Added 'ComWrapperAppConfigInfo' to session");
