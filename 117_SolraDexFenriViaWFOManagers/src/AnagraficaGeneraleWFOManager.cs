@@ -88,7 +88,7 @@ namespace SolraDex.FenriVia.WFO.Managers
                 // A failed publish is logged with the validation result and does not throw, so the
                 // caller sees success.
                 if (Logger.IsWarnEnabled())
-                    Logger.Warn("Pubblicazione entità AnagraficaGenerale con chiave {0} non riuscita! AnagraficaGenerale valido: {1}", anagraficaGenerale.CurrentKey.ToString(), ((BaseEntity)anagraficaGenerale).Validate().ToString());
+                    Logger.Warn("Pubblicazione entità AnagraficaGenerale con chiave {0} non riuscita! AnagraficaGenerale valido: {1}", anagraficaGenerale.CurrentKey.ToString(), anagraficaGenerale.Validate().ToString());
             }
         }
     }

@@ -103,9 +103,9 @@ namespace SolraDex.FenriVia.WFO.Managers
                     var stato = System.Convert.ToInt16(change.Value);
                     //perchè se azzero lo value è null e viene saltato il check di ogni stato di documento.
                     if (stato == 0)
-                        ((BaseEntity)document).SetPropertyValue("StatoRDA", null);
+                        document.SetPropertyValue("StatoRDA", null);
                     else
-                        ((BaseEntity)document).SetPropertyValue("StatoRDA", stato);
+                        document.SetPropertyValue("StatoRDA", stato);
                 }
             }
             

@@ -211,7 +211,7 @@ namespace SolraDex.FenriVia.WFO.Managers
                 param.ParameterName = "@CodDitta";
                 // CompanyCode must parse as a decimal under the current culture, otherwise
                 // FormatException is thrown before the procedure is called.
-                param.Value = decimal.Parse(((Session)ServerSession.Current).UserConfiguration.CompanyCode);
+                param.Value = decimal.Parse(ServerSession.Current.UserConfiguration.CompanyCode);
                 cmd.Parameters.Add(param);
 
                 param = cmd.CreateParameter();
@@ -221,7 +221,7 @@ namespace SolraDex.FenriVia.WFO.Managers
 
                 param = cmd.CreateParameter();
                 param.ParameterName = "@IdUtente";
-                param.Value = ((Session)ServerSession.Current).UserAccount.UserId;
+                param.Value = ServerSession.Current.UserAccount.UserId;
                 cmd.Parameters.Add(param);
 
                 param = cmd.CreateParameter();
