@@ -582,8 +582,7 @@ namespace SolraDex.AlyCE.COMWrapperGenerator
             // Only visible entries that belong to no other type are returned. BuildModel and
             // GenerateCode both call this, so the model and the written files come from the same
             // list.
-            var filteredCOMObjecList = comObjectList.Where(l => !l.IsHidden && l.BelongToInterface == 0).ToList();
-            return filteredCOMObjecList;
+            return comObjectList.Where(l => !l.IsHidden && l.BelongToInterface == 0).ToList();
         }
 
         /// <summary>
@@ -1173,8 +1172,7 @@ namespace SolraDex.AlyCE.COMWrapperGenerator
                 }
             }
 
-            COMMemberInfoParameter comMemberInfoParameter = new COMMemberInfoParameter(index, name, type, isRef, defaultValue);
-            return comMemberInfoParameter;
+            return new COMMemberInfoParameter(index, name, type, isRef, defaultValue);
         }
 
         private COMMemberInfoParameter GetMemberReturningValue(TLI.MemberInfo memberInfo)
@@ -1202,8 +1200,7 @@ namespace SolraDex.AlyCE.COMWrapperGenerator
                     type = GetTranslatedType(memberInfo.ReturnType.VarType);
             }
 
-            COMMemberInfoParameter comMemberInfoParameter = new COMMemberInfoParameter(0, "", type, false, "");
-            return comMemberInfoParameter;
+            return new COMMemberInfoParameter(0, "", type, false, "");
         }
 
         private bool IsNetInterface(string type)
