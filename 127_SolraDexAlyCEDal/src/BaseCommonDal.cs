@@ -199,8 +199,7 @@ namespace SolraDex.AlyCE.Dal
 
         protected virtual TEntity ReadImplementation(TKey key, IDeserializationLevel dlevel)
         {
-            TEntity retVal = Get(key, dlevel);
-            return retVal;
+            return Get(key, dlevel);
         }
 
         /// <summary>

@@ -186,8 +186,7 @@ namespace SolraDex.AlyCE.Dal
 			var sq = DalHelper.CreateSqlStatement(queryInfo, true);
 			var paramList = DalHelper.CreateQueryParams(queryInfo.Wheres);
 			// QuerySingle throws unless the count statement returns exactly one row.
-			int result = conn.QuerySingle<int>(sq, paramList);
-			return result;
+			return conn.QuerySingle<int>(sq, paramList);
 		}
 
 		protected override TEntity Get(TKey key, IDeserializationLevel dlevel)
@@ -256,8 +255,7 @@ namespace SolraDex.AlyCE.Dal
 
 					}
 					DeserializationChain chain = GetDeserializationChain(dlevel);
-					TEntity entityRoot = GetEntityRoot(descriptor, baseEntity, chain, conn);
-					return entityRoot;
+					return GetEntityRoot(descriptor, baseEntity, chain, conn);
 				}
 			}
 			finally
@@ -536,8 +534,7 @@ namespace SolraDex.AlyCE.Dal
 				IEntityDescriptor descriptor = DalHelper.GetDescriptor(info);
 				QueryInfo queryInfo = DalHelper.CreateQueryCount(info, descriptor);
 				var conn = connWrap.Connection;
-				var result = InternalCount(queryInfo, conn);
-				return result;
+				return InternalCount(queryInfo, conn);
 			}
 		}
 		#endregion

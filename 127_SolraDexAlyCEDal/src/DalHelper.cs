@@ -308,8 +308,7 @@ namespace SolraDex.AlyCE.Dal
                                };
                 wheres.AddSearch(elem);
             }
-            var info = new QueryInfo(descriptor, wheres);
-            return info;
+            return new QueryInfo(descriptor, wheres);
         }
         internal static QueryInfo CreateQueryInfo(BaseEntity parent, IRelationDescriptor relation)
         {
@@ -428,8 +427,7 @@ namespace SolraDex.AlyCE.Dal
             int countIndex = 0;
             AddFieldNameForSearches(info.Expression, ref countIndex, descriptor.Properties.ToList());
             // A count query carries no ordering or paging.
-            var queryInfo = new QueryInfo(descriptor, info.Expression);
-            return queryInfo;
+            return new QueryInfo(descriptor, info.Expression);
         }
         private static void AddFieldNameForSearches(SearchGroup group, ref int index, IList<IPropertyDescriptor> properties)
         {

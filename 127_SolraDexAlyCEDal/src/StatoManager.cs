@@ -400,9 +400,7 @@ namespace SolraDex.AlyCE.Dal
             // state always carries a date.
             DateTime? dataVal = tmpDataVal != null ? Convert.ToDateTime(tmpDataVal) : DateTime.Today;
 
-            var actualState = GetActualState(idFlusso, codeStato, dataVal);
-
-            return actualState;
+            return GetActualState(idFlusso, codeStato, dataVal);
         }
 
         public RangeValueState GetActualState(short idFlusso, short idStato, DateTime? dataValidita = null)
