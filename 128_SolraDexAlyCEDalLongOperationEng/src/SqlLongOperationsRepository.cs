@@ -733,9 +733,7 @@ WHERE
     [BizName] = @BizName
 ;", data, buffered: true);
 
-                    IList<LongOperationInfo> val = operations.ToList();
-
-                    return val;
+                    return operations.ToList();
                 }
             }
             catch (Exception ex)
@@ -843,9 +841,7 @@ WHERE
 
                     // The mapper always receives a non-null Parameters object, an Outputs array
                     // and an empty Childs array.
-                    LongOperation op = Mapper.EntityToDTO(fw_operation);
-
-                    return op;
+                    return Mapper.EntityToDTO(fw_operation);
                 }
             }
             catch (Exception ex)
@@ -1204,9 +1200,7 @@ WHERE
     [LongOperationId] = @Id
 ;", data, buffered: true);
 
-                    IList<LongOperationTraceData> val = traces.ToList();
-
-                    return val;
+                    return traces.ToList();
                 }
             }
             catch (Exception ex)
