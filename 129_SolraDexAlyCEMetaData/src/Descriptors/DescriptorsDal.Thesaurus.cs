@@ -269,8 +269,7 @@ ORDER BY [FW1D_IDTESTO_FW1A] DESC;";
             {
                 // With several texts sharing the same wording, the highest id wins because of the
                 // descending order; 0 means no match.
-                long key = cp.Connection.Query<long>(sql, new { description, languageId }).FirstOrDefault();
-                return key;
+                return cp.Connection.Query<long>(sql, new { description, languageId }).FirstOrDefault();
             }
         }
 

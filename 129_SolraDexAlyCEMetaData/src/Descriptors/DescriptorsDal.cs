@@ -134,8 +134,7 @@ WHERE [IsRemoved] = 0 AND [ComponentName] = @componentName;";
             // A new mapper is built on each call, so nothing is cached between calls at this
             // level.
             var mapper = new MetadataDescriptorMapper(this, this._appInfo);
-            var allEntities = mapper.GetAllEntities(fillEntities);
-            return allEntities;
+            return mapper.GetAllEntities(fillEntities);
         }
 
         /// <summary>
@@ -442,8 +441,7 @@ WHERE [DeserializationName] = @deserializationName AND [IsRemoved] = 0;";
             // A new mapper is built on each call, so nothing is cached between calls at this
             // level.
             var mapper = new MetadataDescriptorMapper(this, this._appInfo);
-            var bizDescriptor = mapper.FindBizFromName(bizName);
-            return bizDescriptor;       
+            return mapper.FindBizFromName(bizName);
         }
 
         /// <summary>
