@@ -74,8 +74,7 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.ViewModels
             }
             if (img != null)
             {
-                BitmapImage icon = new BitmapImage(img);
-                return icon;
+                return new BitmapImage(img);
             }
             
             return null;

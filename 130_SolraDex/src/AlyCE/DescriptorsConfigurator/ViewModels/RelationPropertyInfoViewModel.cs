@@ -88,8 +88,7 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.ViewModels
     {
         get
         {
-            ObservableCollection<string> sourceBinding = this._principalMultiplicitySource;
-            return sourceBinding;
+            return this._principalMultiplicitySource;
         }
     }
     #endregion 
