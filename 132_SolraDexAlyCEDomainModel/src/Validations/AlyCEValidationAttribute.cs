@@ -97,9 +97,7 @@ namespace SolraDex.AlyCE.DomainModel.Validations
 
             // The text comes from the current session's composer, so messages follow the session
             // language.
-            var msg = SessionMessageComposer.Current.GetDescriptionFromCode((long)ValidationCode, args);
-
-            return msg;
+            return SessionMessageComposer.Current.GetDescriptionFromCode((long)ValidationCode, args);
 
         }
 

@@ -324,8 +324,7 @@ namespace SolraDex.AlyCE.DomainModel.Validations
 
         protected override System.IComparable Convert(string invariantValue)
         {
-            int convertedValue = System.Convert.ToInt32(invariantValue);
-            return convertedValue;
+            return System.Convert.ToInt32(invariantValue);
         }
 
         protected override System.IComparable AcceptedValue
@@ -358,8 +357,7 @@ namespace SolraDex.AlyCE.DomainModel.Validations
 
         protected override System.IComparable Convert(string invariantValue)
         {
-            int convertedValue = System.Convert.ToInt32(invariantValue);
-            return convertedValue;
+            return System.Convert.ToInt32(invariantValue);
         }
 
         protected override System.IComparable AcceptedValue
