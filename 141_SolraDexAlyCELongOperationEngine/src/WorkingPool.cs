@@ -53,9 +53,7 @@ namespace SolraDex.AlyCE.LongOperationEngine
             lock (_lockObject)
             {
                 Worker worker = _currentPool.FirstOrDefault(t => t.IsAvailable);
-                bool result = worker != null;
-
-                return result;
+                return worker != null;
             }
         }
 
