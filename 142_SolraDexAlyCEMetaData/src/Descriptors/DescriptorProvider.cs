@@ -1055,9 +1055,7 @@ namespace SolraDex.AlyCE.MetaData.Descriptors
 			if (Logger.IsTraceEnabled())
 				Logger.Trace("DescriptorProvider - ReadControllerDescriptorNamesByComponent componentName {0}", componentName);
 
-			IList<string> names = GetDalInstance().ReadControllerDescriptorNamesByComponent(componentName);
-
-			return names;
+			return GetDalInstance().ReadControllerDescriptorNamesByComponent(componentName);
 		}
 
 		public IDTODescriptor ReadDTODescriptor(string dtoName)
