@@ -78,8 +78,7 @@ namespace SolraDex.AlyCE.ProjectGenerator.Edmx
                  param = null;
 
             // concat all validation result
-             var ret = new ViewGenerationResult(warningErrors.Concat((ValueOrEmptyEnumerable(errors))));
-             return ret;
+             return new ViewGenerationResult(warningErrors.Concat((ValueOrEmptyEnumerable(errors))));
         }
 
         /// <summary>

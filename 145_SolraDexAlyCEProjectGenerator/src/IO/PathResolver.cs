@@ -96,8 +96,7 @@ namespace SolraDex.AlyCE.ProjectGenerator.IO
 
             // The fragment holds a path relative to sourceLocation, not an absolute one, so the
             // link survives moving the whole output tree.
-            var mappingFragment = new SourceMappingFragment(serverSourceType, FileUtils.GetRelativePath(sourceLocation, sourceHandlersLocation));
-            return mappingFragment;
+            return new SourceMappingFragment(serverSourceType, FileUtils.GetRelativePath(sourceLocation, sourceHandlersLocation));
         }
 
         public static IFileSystemStructure GetAppDirectoryStructureForContext()

@@ -278,9 +278,7 @@ namespace SolraDex.AlyCE.ProjectGenerator.Messaging
 
 
             transformer.Transform(testresult.CreateNavigator(), argumentList, writer);
-            string output = writer.ToString();
-
-            return output;
+            return writer.ToString();
         }
 
         private static string GetCss()

@@ -348,8 +348,7 @@ namespace SolraDex.AlyCE.ProjectGenerator.Services
 
         internal static MultiplicityTypeEnum GetDependentMultiplicityForInternal(IRelationDescriptor relation)
         {
-            var multiplicity = relation.GetDependantMultiplicity();
-            return multiplicity;
+            return relation.GetDependantMultiplicity();
             
         }
 

@@ -105,8 +105,7 @@ namespace SolraDex.AlyCE.ProjectGenerator.Utils
                 Expression.Lambda(typeof (ObjectActivator<T>), newExp, paramExpr);
 
             //compile it
-            var compiled = (ObjectActivator<T>) lambda.Compile();
-            return compiled;
+            return (ObjectActivator<T>) lambda.Compile();
         }
 
         /// <summary>

@@ -63,8 +63,7 @@ namespace SolraDex.AlyCE.ProjectGenerator.Utils
 
             // The result keeps a trailing space after the last formatted value, or is empty when
             // nothing matched.
-            string s = format.ToString();
-            return s;
+            return format.ToString();
         }
     }
 }

@@ -45,8 +45,7 @@ namespace SolraDex.AlyCE.ProjectGenerator.Utils
         private static string AsciiByteArrayToString(byte[] characters)
         {
             var encoding = new ASCIIEncoding();
-            string s = encoding.GetString(characters);
-            return s;
+            return encoding.GetString(characters);
         }
     }
 }

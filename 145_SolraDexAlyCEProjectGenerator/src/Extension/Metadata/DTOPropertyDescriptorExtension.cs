@@ -38,8 +38,7 @@ namespace SolraDex.AlyCE.ProjectGenerator.Extension.Metadata
             Debug.Assert(descriptor != null);
             IPropertyDescriptor entityPropertyDescriptor = descriptor.EntityPropertyDescriptor;
             Debug.Assert(entityPropertyDescriptor != null);
-            string docs = string.Format("Mapped from property {0} of type {1}",entityPropertyDescriptor.PropertyName,entityPropertyDescriptor.GetSystemPropertyType());
-            return docs;
+            return string.Format("Mapped from property {0} of type {1}",entityPropertyDescriptor.PropertyName,entityPropertyDescriptor.GetSystemPropertyType());
         }
 
         /// <summary>

@@ -85,8 +85,7 @@ namespace SolraDex.AlyCE.ProjectGenerator.Extension.Metadata
                 if (baseClassName.Contains("`"))
                     baseClassName = baseClassName.Substring(0, baseClassName.IndexOf('`'));
 
-                var result = string.Format("{0}<{1}>", baseClassName, className);
-                return result;
+                return string.Format("{0}<{1}>", baseClassName, className);
             }
 
             // Any embedded DAL type not handled above is rejected.

@@ -57,9 +57,7 @@ namespace SolraDex.AlyCE.ProjectGenerator.Statistics.Rules
                 x++;
             }
 
-            var series = graphData.Select(kvp => kvp.Value);
-
-            return series;
+            return graphData.Select(kvp => kvp.Value);
         }
 
         private string CreateTestKey(TestCase testCase)

@@ -47,8 +47,7 @@ namespace SolraDex.AlyCE.ProjectGenerator.Statistics.StatisticsRules
 
         public Series<DateTime, double> CreateSerie()
         {
-            var serie = new Series<DateTime, double> { Description = "Passed Test", Color = Color.Green };
-            return serie;
+            return new Series<DateTime, double> { Description = "Passed Test", Color = Color.Green };
         }
         #endregion
     }
