@@ -120,7 +120,7 @@ namespace SolraDex.AlyCE.BuiltinStartUp
                 // TakeErrors removes the errors from the bag, so a later check of the same bag
                 // sees none of them. The descriptions are joined one per line into the exception
                 // message.
-                MessageList listErrors = ((IMessageHost)session).MessageBag.TakeErrors();
+                MessageList listErrors = session.MessageBag.TakeErrors();
                 var sbErrors = new StringBuilder();
 
                 foreach (BaseMessage msg in listErrors)
@@ -161,7 +161,7 @@ namespace SolraDex.AlyCE.BuiltinStartUp
             Thread.CurrentThread.CurrentUICulture = newCultureInfo;
 
             var session = FrameworkServices.Session;
-            var sessionCulture = ((IClientSession)session).UserConfiguration.Culture;
+            var sessionCulture = session.UserConfiguration.Culture;
             // With no session culture there is nothing to compare, so the thread culture is still
             // set.
             if (sessionCulture == null)
@@ -184,8 +184,8 @@ namespace SolraDex.AlyCE.BuiltinStartUp
 
             var wrapperConfig = new ComWrapperAppConfigInfo();
 
-            var appConfig = ((Session)serverSession).ApplicationConfiguration;
-            appConfig.AddConfiguration((IAppConfigInfo)wrapperConfig);
+            var appConfig = serverSession.ApplicationConfiguration;
+            appConfig.AddConfiguration(wrapperConfig);
         }
 
         /// <summary>
