@@ -136,14 +136,14 @@ namespace SolraDex.AlyCE.Dal
                 {
                     // The item must implement IGetPropertyValue, or this cast throws
                     // InvalidCastException.
-                    IEntity singleRelation = (IEntity)((IGetPropertyValue)item).GetPropertyValue(relation.PrincipalNavigationPropertyName);
+                    IEntity singleRelation = (IEntity)item.GetPropertyValue(relation.PrincipalNavigationPropertyName);
 
                     if (singleRelation != null)
                         SetAllEntitiesState(newState, singleRelation, dependentEntityDesc);
                 }
                 else
                 {
-                    IEntityCollection collRelation = (IEntityCollection)((IGetPropertyValue)item).GetPropertyValue(relation.PrincipalNavigationPropertyName);
+                    IEntityCollection collRelation = (IEntityCollection)item.GetPropertyValue(relation.PrincipalNavigationPropertyName);
 
                     if (collRelation != null)
                     {

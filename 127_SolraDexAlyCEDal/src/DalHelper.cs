@@ -481,7 +481,7 @@ namespace SolraDex.AlyCE.Dal
             // The parent is set before the items are added.
             entityCollection.ParentEntity = parentEntity;
             foreach (var entity in list)
-                ((IList)entityCollection).Add(entity);
+                entityCollection.Add(entity);
             return entityCollection;
         }
         #endregion

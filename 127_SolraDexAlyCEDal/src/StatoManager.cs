@@ -133,7 +133,7 @@ namespace SolraDex.AlyCE.Dal
 
                 var paramIdUtente = cmd.CreateParameter();
                 paramIdUtente.ParameterName = "@IDUTENTE";
-                paramIdUtente.Value = ((Session)ServerSession.Current).UserAccount.UserId;
+                paramIdUtente.Value = ServerSession.Current.UserAccount.UserId;
                 cmd.Parameters.Add(paramIdUtente);
 
                 var paramTipoSet = cmd.CreateParameter();
@@ -258,7 +258,7 @@ namespace SolraDex.AlyCE.Dal
                     // The company code is kept as a string in the user configuration and parsed as
                     // decimal here, so a non-numeric company code throws FormatException before
                     // the procedure runs.
-                    paramDitta.Value = decimal.Parse(((Session)ServerSession.Current).UserConfiguration.CompanyCode);
+                    paramDitta.Value = decimal.Parse(ServerSession.Current.UserConfiguration.CompanyCode);
                     cmd.Parameters.Add(paramDitta);
 
                     var paramFlusso = cmd.CreateParameter();
@@ -309,7 +309,7 @@ namespace SolraDex.AlyCE.Dal
 
                     var paramDitta = cmd.CreateParameter();
                     paramDitta.ParameterName = "@DITTA";
-                    paramDitta.Value = decimal.Parse(((Session)ServerSession.Current).UserConfiguration.CompanyCode);
+                    paramDitta.Value = decimal.Parse(ServerSession.Current.UserConfiguration.CompanyCode);
                     cmd.Parameters.Add(paramDitta);
 
                     var paramCodice = cmd.CreateParameter();
@@ -391,7 +391,7 @@ namespace SolraDex.AlyCE.Dal
 
         internal RangeValueState GetActualState(BaseEntity statoAttuale, short codeStato)
         {
-            if (codeStato == 0 || statoAttuale == (BaseEntity)null)
+            if (codeStato == 0 || statoAttuale == null)
                 return null;
 
             var idFlusso = Convert.ToInt16(statoAttuale.GetPropertyValue(IdflussoCo4b));
@@ -481,7 +481,7 @@ namespace SolraDex.AlyCE.Dal
 
                 var paramDitta = cmd.CreateParameter();
                 paramDitta.ParameterName = "@DITTA";
-                paramDitta.Value = decimal.Parse(((Session)ServerSession.Current).UserConfiguration.CompanyCode);
+                paramDitta.Value = decimal.Parse(ServerSession.Current.UserConfiguration.CompanyCode);
                 cmd.Parameters.Add(paramDitta);
 
                 var paramFlusso = cmd.CreateParameter();
@@ -579,7 +579,7 @@ namespace SolraDex.AlyCE.Dal
 
                 var paramDitta = cmd.CreateParameter();
                 paramDitta.ParameterName = "@DITTA";
-                paramDitta.Value = decimal.Parse(((Session)ServerSession.Current).UserConfiguration.CompanyCode);
+                paramDitta.Value = decimal.Parse(ServerSession.Current.UserConfiguration.CompanyCode);
                 cmd.Parameters.Add(paramDitta);
 
                 var paramCodice = cmd.CreateParameter();
@@ -594,7 +594,7 @@ namespace SolraDex.AlyCE.Dal
 
                 var paramIdUtC = cmd.CreateParameter();
                 paramIdUtC.ParameterName = "@IDUTENTECORRENTE";
-                paramIdUtC.Value = ((Session)ServerSession.Current).UserAccount.UserId;
+                paramIdUtC.Value = ServerSession.Current.UserAccount.UserId;
                 cmd.Parameters.Add(paramIdUtC);
 
                 var sr = cmd.ExecuteReader();
@@ -677,7 +677,7 @@ namespace SolraDex.AlyCE.Dal
 
                 var paramDitta = cmd.CreateParameter();
                 paramDitta.ParameterName = "@DITTA";
-                paramDitta.Value = decimal.Parse(((Session)ServerSession.Current).UserConfiguration.CompanyCode);
+                paramDitta.Value = decimal.Parse(ServerSession.Current.UserConfiguration.CompanyCode);
                 cmd.Parameters.Add(paramDitta);
 
                 var paramGuid = cmd.CreateParameter();
@@ -687,7 +687,7 @@ namespace SolraDex.AlyCE.Dal
 
                 var paramIdUtC = cmd.CreateParameter();
                 paramIdUtC.ParameterName = "@IDUTENTECORRENTE";
-                paramIdUtC.Value = ((Session)ServerSession.Current).UserAccount.UserId;
+                paramIdUtC.Value = ServerSession.Current.UserAccount.UserId;
                 cmd.Parameters.Add(paramIdUtC);
 
                 var sr = cmd.ExecuteReader();
@@ -921,7 +921,7 @@ namespace SolraDex.AlyCE.Dal
 
                 var paramDitta = cmd.CreateParameter();
                 paramDitta.ParameterName = "@DITTA";
-                paramDitta.Value = decimal.Parse(((Session)ServerSession.Current).UserConfiguration.CompanyCode);
+                paramDitta.Value = decimal.Parse(ServerSession.Current.UserConfiguration.CompanyCode);
                 cmd.Parameters.Add(paramDitta);
 
                 var paramCodice = cmd.CreateParameter();
@@ -942,7 +942,7 @@ namespace SolraDex.AlyCE.Dal
 
                 var paramIdUtC = cmd.CreateParameter();
                 paramIdUtC.ParameterName = "@IDUTENTECORRENTE";
-                paramIdUtC.Value = ((Session)ServerSession.Current).UserAccount.UserId;
+                paramIdUtC.Value = ServerSession.Current.UserAccount.UserId;
                 cmd.Parameters.Add(paramIdUtC);
 
                 var sr = cmd.ExecuteReader();
@@ -1097,7 +1097,7 @@ namespace SolraDex.AlyCE.Dal
 
                     var param = dbCommand.CreateParameter();
                     param.ParameterName = "@IdUtente";
-                    param.Value = ((Session)ServerSession.Current).UserAccount.UserId;
+                    param.Value = ServerSession.Current.UserAccount.UserId;
                     dbCommand.Parameters.Add(param);
 
                     param = dbCommand.CreateParameter();
