@@ -200,7 +200,7 @@ ELSE
 
                 var pIdH = cmd.CreateParameter();
                 pIdH.ParameterName = "id";
-                pIdH.Value = (object)item.Id;
+                pIdH.Value = item.Id;
                 cmd.Parameters.Add(pIdH);
 
                 var pXml = cmd.CreateParameter();
@@ -267,17 +267,17 @@ VALUES
 
                     var pQueryNameH = cmd.CreateParameter();
                     pQueryNameH.ParameterName = "pQueryName";
-                    pQueryNameH.Value = (object)item.QueryName;
+                    pQueryNameH.Value = item.QueryName;
                     cmd.Parameters.Add(pQueryNameH);
 
                     var pQueryIdH = cmd.CreateParameter();
                     pQueryIdH.ParameterName = "pQueryId";
-                    pQueryIdH.Value = (object)item.Id;
+                    pQueryIdH.Value = item.Id;
                     cmd.Parameters.Add(pQueryIdH);
 
                     var pTypeQuery = cmd.CreateParameter();
                     pTypeQuery.ParameterName = "pLevel";
-                    pTypeQuery.Value = (object)item.CustomizationLevel;
+                    pTypeQuery.Value = item.CustomizationLevel;
                     cmd.Parameters.Add(pTypeQuery);
 
                     cmd.ExecuteNonQuery();
@@ -321,17 +321,17 @@ AND [CustomizationLevel] = @pLevel";
 
                     var pQueryNameH = cmd.CreateParameter();
                     pQueryNameH.ParameterName = "pQueryName";
-                    pQueryNameH.Value = (object)item.QueryName;
+                    pQueryNameH.Value = item.QueryName;
                     cmd.Parameters.Add(pQueryNameH);
 
                     var pQueryIdH = cmd.CreateParameter();
                     pQueryIdH.ParameterName = "pQueryId";
-                    pQueryIdH.Value = (object)item.Id;
+                    pQueryIdH.Value = item.Id;
                     cmd.Parameters.Add(pQueryIdH);
 
                     var pTypeQuery = cmd.CreateParameter();
                     pTypeQuery.ParameterName = "pLevel";
-                    pTypeQuery.Value = (object)item.CustomizationLevel;
+                    pTypeQuery.Value = item.CustomizationLevel;
                     cmd.Parameters.Add(pTypeQuery);
 
                     cmd.ExecuteNonQuery();

@@ -56,7 +56,7 @@ WHERE FW06_CODICE <> 'TEAMSA'";
         {
             var session = ServerSession.Current;
 
-            return (session.UserAccount != null) && ((IPrincipal)session.UserAccount).Identity.IsAuthenticated && (session.UserAccount.IsAdmin);
+            return (session.UserAccount != null) && session.UserAccount.Identity.IsAuthenticated && (session.UserAccount.IsAdmin);
         }
         #region Methods
 

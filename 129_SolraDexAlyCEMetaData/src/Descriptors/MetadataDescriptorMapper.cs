@@ -417,7 +417,7 @@ namespace SolraDex.AlyCE.MetaData.Descriptors
                     DependentMultiplicity = "1",
                     IsTyped = externalRelation.IsTyped,
                     TypeName = externalRelation.TypeName,
-                    ExternalNotDBMapped = (bool)(externalRelation.ExternalNotDBMapped ?? false),
+                    ExternalNotDBMapped = externalRelation.ExternalNotDBMapped ?? false,
                     PrincipalNavigationPropertyName = externalRelation.PrincipalNavigationPropertyName,
                     RelatedDLevel = relatedDLevel,
                     IsFreeExtension = externalRelation.IsFreeExtension,
@@ -743,7 +743,7 @@ namespace SolraDex.AlyCE.MetaData.Descriptors
                         AutoTrimMode = (DomainModel.TrimTypes?)item.AutoTrimMode,
                         CompareToZero = (CompareToZeroEnum?)item.ComparableToZero,
                         CurrencyLink = (CurrencyTypeEnum?)item.CurrencyLink,
-                        Scale = (int?)item.Scale,
+                        Scale = item.Scale,
                         GEType = (FormatTypeEnum)item.GEType,
                         MaxLength = item.MaxLength ?? 0,
                         StringCaseType = (StringCaseTypeEnum?)item.StringCaseType,
@@ -931,7 +931,7 @@ namespace SolraDex.AlyCE.MetaData.Descriptors
             }
 
             IDescriptorProvider descriptorProvider = DescriptorProvider.Instance;
-            entityDescriptor.Properties = (IPropertyDescriptorCollection)descriptorProvider.GetPropertiesAttributiEstesi(
+            entityDescriptor.Properties = descriptorProvider.GetPropertiesAttributiEstesi(
                      entityDescriptor,
                      metaEntity.ExtendedAttributesType);
         }
