@@ -29,7 +29,7 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.ViewModels
             {
                 Columns = new ObservableCollection<GridColumnSV>();
                 Columns.Add(new GridColumnSV("", Strings.MnVW_CompGroupName_Header));
-                LoadedList = ((IDescriptorProvider)DescriptorProvider.Instance).GetComponentList().ToList();
+                LoadedList = DescriptorProvider.Instance.GetComponentList().ToList();
             }
             catch (Exception ex)
             {

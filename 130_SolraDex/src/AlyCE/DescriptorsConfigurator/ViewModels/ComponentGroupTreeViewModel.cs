@@ -47,7 +47,7 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.ViewModels
         private DelegateCommand _dialogCancelCommand;
 
         public ComponentGroupTreeViewModel()
-            : this((IDescriptorProvider)DescriptorProvider.Instance)
+            : this(DescriptorProvider.Instance)
         {
         }
 

@@ -34,7 +34,7 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.ViewModels
                 Columns.Add(new GridColumnSV("DeserializationName", Strings.ResourceManager.GetString("DLSelectorVW_DeserializationHeader", CultureInfo.CurrentCulture)));
                 // The provider result is cast element by element, so an item of another type
                 // throws and ends in SetError.
-                LoadedList = ((IDescriptorProvider)DescriptorProvider.Instance).GetAllDeserializationLevels().Cast<DeserializationLevelDescriptor>().ToList();
+                LoadedList = DescriptorProvider.Instance.GetAllDeserializationLevels().Cast<DeserializationLevelDescriptor>().ToList();
             }
             catch (Exception ex)
             {

@@ -613,7 +613,7 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.ViewModels
                 // lookup of " order " give relCount 2.
                 if (!string.IsNullOrEmpty(rel.DependentEntityDescriptor.EntityName) && rel.DependentEntityDescriptor.EntityName.ToLower().Trim().Equals(entityName.ToLower().Trim()))
                 {
-                    selectedEntity = rel.DependentEntityDescriptor as EntityDescriptor;
+                    selectedEntity = rel.DependentEntityDescriptor;
                     relCount++;
                 }
             }

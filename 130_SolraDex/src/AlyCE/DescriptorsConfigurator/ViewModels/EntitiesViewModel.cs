@@ -322,9 +322,9 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.ViewModels
         {
             if (e.PropertyName == "PropertyDetailsViewModel")
             {
-                if (TreeSelectedItem != null && (string)((GeneralPropertyInfoViewModel)sender).PropertyNameVal != null)
+                if (TreeSelectedItem != null && ((GeneralPropertyInfoViewModel)sender).PropertyNameVal != null)
                 {
-                    TreeSelectedItem.Name = (string)((GeneralPropertyInfoViewModel)sender).PropertyNameVal;
+                    TreeSelectedItem.Name = ((GeneralPropertyInfoViewModel)sender).PropertyNameVal;
                     OnPropertyChanged("BizPropertiesTree");
                     OnPropertyChanged("SelectedItem");
                     OnPropertyChanged("TreeSelectedItem");
@@ -353,7 +353,7 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.ViewModels
             try
             {
                 //Ottengo il descrittore del biz
-                this.BizDescriptor = ((IDescriptorProvider)DescriptorProvider.Instance).FindDescriptorsFromBizName(bizName);
+                this.BizDescriptor = DescriptorProvider.Instance.FindDescriptorsFromBizName(bizName);
             }
             catch (Exception ex)
             {
@@ -372,7 +372,7 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.ViewModels
                 if (this.ComponentsList == null)
                 {
                     SetLoading(Strings.BizDescVM_SetLoad_Comps);
-                    this.ComponentsList = ((IDescriptorProvider)DescriptorProvider.Instance).GetComponentList().ToList();
+                    this.ComponentsList = DescriptorProvider.Instance.GetComponentList().ToList();
                     OnPropertyChanged("ComponentsList");
                     ResetLoading();
                 }
@@ -395,31 +395,31 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.ViewModels
             switch (TreeSelectedItem.NodeType)
             {
                 case EntityTreeNodeType.BizDescriptor:
-                    TreeNodeContentViewModel = _bizViewModel as BizDescriptorViewModel;
+                    TreeNodeContentViewModel = _bizViewModel;
                     break;
                 case EntityTreeNodeType.EntityRoot:
                     LoadEntityDetails(TreeSelectedItem.Entity as IEntityDescriptor);
-                    TreeNodeContentViewModel = this._entityViewModel as EntityRootViewModel;
+                    TreeNodeContentViewModel = this._entityViewModel;
                     break;
                 case EntityTreeNodeType.EntityProperty:
                     LoadPropertyDetails(TreeSelectedItem.Entity as PropertyDescriptor);
-                    TreeNodeContentViewModel = _propertyDetailsViewModel as GeneralPropertyInfoViewModel;
+                    TreeNodeContentViewModel = _propertyDetailsViewModel;
                     break;
                 case EntityTreeNodeType.EntityInternalRelationRoot:
                 case EntityTreeNodeType.EntityPropertyRoot:
                 case EntityTreeNodeType.EntityExternalRelationRoot:
                 case EntityTreeNodeType.EmptyNode:
                     LoadEmptyPanel();
-                    TreeNodeContentViewModel = this._emptyPropertyInfoViewModel as EmptyPropertyInfoViewModel;
+                    TreeNodeContentViewModel = this._emptyPropertyInfoViewModel;
                     break;
                 case EntityTreeNodeType.EntityInternalRelation:
                 case EntityTreeNodeType.EntityExternalRelation:
                     LoadRelationDetails(TreeSelectedItem.Entity as RelationDescriptor, TreeSelectedItem.NodeType);
-                    TreeNodeContentViewModel = this._relationPropertyInfoViewModel as RelationPropertyInfoViewModel;
+                    TreeNodeContentViewModel = this._relationPropertyInfoViewModel;
                     break;
                 case EntityTreeNodeType.Entity:
                     LoadEntityDetails(TreeSelectedItem.Entity as IEntityDescriptor);
-                    TreeNodeContentViewModel = this._entityViewModel as EntityRootViewModel;
+                    TreeNodeContentViewModel = this._entityViewModel;
                     break;
                 default:
                     break;

@@ -31,7 +31,7 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.ViewModels
                 Columns = new ObservableCollection<GridColumnSV>();
                 Columns.Add(new GridColumnSV("EntityName", Strings.ResourceManager.GetString("EntitySelectorVW_Header", CultureInfo.CurrentCulture)));
                 // Cast fails on the first element that is not an EntityDescriptor.
-                LoadedList = ((IDescriptorProvider)DescriptorProvider.Instance).RetrieveEntityNames().Cast<EntityDescriptor>().ToList();
+                LoadedList = DescriptorProvider.Instance.RetrieveEntityNames().Cast<EntityDescriptor>().ToList();
                 ResetLoading();
             }
             catch (Exception ex)

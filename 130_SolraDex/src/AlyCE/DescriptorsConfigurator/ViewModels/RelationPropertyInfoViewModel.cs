@@ -834,9 +834,9 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.ViewModels
       // Both entity descriptors must be set and of the concrete types cast here. The same handler
       // serves both OK and selection-done.
       DialogContentViewModel = new RelationPropertiesSelectorViewModel(((EntityDescriptor)_relationDescriptor.PrincipalEntityDescriptor).Properties, (PropertyDescriptorCollection)_relationDescriptor.PrincipalAssociationProperties, ((EntityDescriptor)_relationDescriptor.DependentEntityDescriptor).Properties, (PropertyDescriptorCollection)_relationDescriptor.DependentAssociationProperties);
-      ((DialogContentViewModel as RelationPropertiesSelectorViewModel) as SelectorEventsViewModel).OnCommandCancelEvent += RelationPropertyInfoViewModel_OnCommandCancelEvent;
-      ((DialogContentViewModel as RelationPropertiesSelectorViewModel) as SelectorEventsViewModel).OnCommandOkEvent += RelationPropertyInfoViewModel_OnCommandOkEvent;
-      ((DialogContentViewModel as RelationPropertiesSelectorViewModel) as SelectorEventsViewModel).OnSelectionDoneEvent += RelationPropertyInfoViewModel_OnCommandOkEvent;
+      (DialogContentViewModel as RelationPropertiesSelectorViewModel).OnCommandCancelEvent += RelationPropertyInfoViewModel_OnCommandCancelEvent;
+      (DialogContentViewModel as RelationPropertiesSelectorViewModel).OnCommandOkEvent += RelationPropertyInfoViewModel_OnCommandOkEvent;
+      (DialogContentViewModel as RelationPropertiesSelectorViewModel).OnSelectionDoneEvent += RelationPropertyInfoViewModel_OnCommandOkEvent;
     }
     #endregion
 
@@ -970,9 +970,9 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.ViewModels
     {
         this.MinHeight = 800d;
         this.MinWidth = 800d;
-        (DialogContentViewModel as DeserializationLevelSelectorViewModel as SelectorEventsViewModel).OnSelectionDoneEvent += RelationPropertyInfoViewModel_OnCommandOkEvent;
-        (DialogContentViewModel as DeserializationLevelSelectorViewModel as SelectorEventsViewModel).OnCommandOkEvent += RelationPropertyInfoViewModel_OnCommandOkEvent;
-        (DialogContentViewModel as DeserializationLevelSelectorViewModel as SelectorEventsViewModel).OnCommandCancelEvent += RelationPropertyInfoViewModel_OnCommandCancelEvent;
+        (DialogContentViewModel as DeserializationLevelSelectorViewModel).OnSelectionDoneEvent += RelationPropertyInfoViewModel_OnCommandOkEvent;
+        (DialogContentViewModel as DeserializationLevelSelectorViewModel).OnCommandOkEvent += RelationPropertyInfoViewModel_OnCommandOkEvent;
+        (DialogContentViewModel as DeserializationLevelSelectorViewModel).OnCommandCancelEvent += RelationPropertyInfoViewModel_OnCommandCancelEvent;
     }
     #endregion
     #endregion
@@ -1012,7 +1012,7 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.ViewModels
     {
       if (_relationDescriptor != null)
       {
-          var dLevels = ((IDescriptorProvider)DescriptorProvider.Instance).GetRelatedDeserializationLevels(_relationDescriptor.DependentEntityDescriptor.EntityName);
+          var dLevels = DescriptorProvider.Instance.GetRelatedDeserializationLevels(_relationDescriptor.DependentEntityDescriptor.EntityName);
           if (dLevels != null && dLevels.Count > 0)
         AvailableDLevels = new ObservableCollection<IAvailableDeserializationLevel>(dLevels.Select(dLevel => new AvailableDeserializationLevel() { DeserializationLevel = dLevel.DeserializationLevel, DeserializationName = dLevel.DeserializationName }));
       }
@@ -1038,7 +1038,7 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.ViewModels
         {
             SetLoading(Localizations.Strings.ResourceManager.GetString("RelPropInfoVM_SetLoad_LoadEnts_Msg", System.Globalization.CultureInfo.CurrentCulture));
           var entityList =
-            ((IDescriptorProvider)DescriptorProvider.Instance).RetrieveEntityNames()
+            DescriptorProvider.Instance.RetrieveEntityNames()
               .Cast<EntityDescriptor>();
           ResetLoading();
           foreach (var ent in entityList)

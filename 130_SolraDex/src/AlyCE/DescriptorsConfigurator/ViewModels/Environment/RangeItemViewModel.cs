@@ -249,7 +249,7 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.ViewModels.Environment
             try
             {
                 SetLoading(string.Format(Strings.ViewModel_Loading_Msg, rangeName));
-                var collection = ((IDescriptorProvider)DescriptorProvider.Instance).GetRangeValueCollection(rangeName);
+                var collection = DescriptorProvider.Instance.GetRangeValueCollection(rangeName);
                 ResetLoading();
                 if (collection != null) Load(ToDescriptor(collection), false);
             }
