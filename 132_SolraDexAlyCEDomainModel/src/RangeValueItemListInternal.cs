@@ -28,7 +28,7 @@ namespace SolraDex.AlyCE.DomainModel
     {
       // Empties the list before reloading, so entries are not repeated.
       Clear();
-      foreach (var rangeValueItem in ((IDescriptorProvider)DescriptorProvider.Instance).GetRangeValueCollection(RangeName))
+      foreach (var rangeValueItem in DescriptorProvider.Instance.GetRangeValueCollection(RangeName))
         Add(rangeValueItem);
     }
 

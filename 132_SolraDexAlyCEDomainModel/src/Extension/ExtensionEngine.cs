@@ -34,7 +34,7 @@ namespace SolraDex.AlyCE.DomainModel.Extension
                 // If an activated instance is not an IPluginExtension, the "as" gives null and Add
                 // throws ArgumentNullException.
                 var extender = FactoryBase.CreateInstance(registeredExtension.ActivationInfo) as IPluginExtension;
-                ((IExtenderExecutor)plugins).Add(extender);
+                plugins.Add(extender);
             }
 
             return plugins;
