@@ -224,7 +224,7 @@ namespace SolraDex.AlyCE.Export
                 // gives an empty string.
                 modulo = (dividend - 1) % 26;
                 columnName = Convert.ToChar(65 + modulo).ToString() + columnName;
-                dividend = (int)((dividend - modulo) / 26);
+                dividend = (dividend - modulo) / 26;
             }
 
             return columnName;
@@ -302,8 +302,8 @@ namespace SolraDex.AlyCE.Export
                 Column col = new Column
                 {
                     Width = (((field.Width > 255) ? 255 : field.Width)),
-                    Min = (uint)index,
-                    Max = (uint)index,
+                    Min = index,
+                    Max = index,
                     Style = StyleIndexDefault
 
                 };
@@ -322,8 +322,8 @@ namespace SolraDex.AlyCE.Export
                 Column col = new Column
                                  {
                                     Width = (((field.Width > 255) ? 255 : field.Width)),
-                                     Min = (uint)index,
-                                     Max = (uint)index,
+                                     Min = index,
+                                     Max = index,
                                  };
                 index ++;
                 columns.AppendChild(col);

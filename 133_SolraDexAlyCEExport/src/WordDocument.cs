@@ -118,7 +118,7 @@ namespace SolraDex.AlyCE.Export
                 {
                     // Cells are written in the same Fields order as the grid columns and header
                     // titles, so each value lines up under its title.
-                    string valore = campo.GetValueString(rigaDati as IGetPropertyValue);
+                    string valore = campo.GetValueString(rigaDati);
 
                     TableCell cell = new TableCell();
                     cell.AppendChild<Paragraph>(new Paragraph(new Run(new Text(valore))));

@@ -139,7 +139,7 @@ namespace SolraDex.AlyCE.Export.Fields
             {
                 // The raw value is matched by its string form against the range values; if none
                 // matches, the raw string is returned.
-                var rangeItem = ((IDescriptorProvider) DescriptorProvider.Instance)
+                var rangeItem = DescriptorProvider.Instance
                     .GetRangeValueCollection(Property.PropertyDomainInfo.RangeName)
                     .FirstOrDefault(r => r.Value == valoreString);
 
