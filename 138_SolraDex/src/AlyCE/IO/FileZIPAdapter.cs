@@ -109,7 +109,7 @@ namespace SolraDex.AlyCE.IO
             }
 
             // The result is wrapped as a plain FileAdapter, whatever kind of file was extracted.
-            return (IFile)new FileAdapter(clsFile);
+            return new FileAdapter(clsFile);
         }
 
         public bool IsValid()
