@@ -40,8 +40,8 @@ namespace SolraDex.AlyCE.LongOperationEngine
             var config = session.UserConfiguration;
             // Copies are taken so later changes or disposal of the caller's session do not affect
             // timer runs.
-            _account = (IUserAccount)((ICloneable)account).Clone();
-            _config = (IUserConfiguration)((ICloneable)config).Clone();
+            _account = (IUserAccount)account.Clone();
+            _config = (IUserConfiguration)config.Clone();
             _action = action;
         }
 
