@@ -351,7 +351,7 @@ namespace SolraDex.AlyCE.Presentation.WPF.Controls
             TableColumnDefiner control = o as TableColumnDefiner;
             if (control.DataGridColumn != null)
             {
-                if (!((GridControl)(Table)control.DataGridColumn.Parent).View.AllowEditing)
+                if (!((Table)control.DataGridColumn.Parent).View.AllowEditing)
                 {
                     control.DataGridColumn.AllowEditing = DefaultBoolean.False;
                 }
