@@ -44,10 +44,10 @@ namespace SolraDex.AlyCE.ProjectGenerator.Edmx
            
             // Error 3033 about "DescrizioneLingua" is downgraded: logged as a warning and removed,
             // so it alone does not block the view file.
-            var r = errors.Where(e => e.ErrorCode == 3033 && ((EdmError)e).Message.Contains("DescrizioneLingua")).ToList();
+            var r = errors.Where(e => e.ErrorCode == 3033 && e.Message.Contains("DescrizioneLingua")).ToList();
             foreach (var item in r)
             {
-                outputManager.Inform(((EdmError)item).Message, PriorityLevel.Warning);
+                outputManager.Inform(item.Message, PriorityLevel.Warning);
                 // Safe to remove from errors because r is a separate list built by ToList.
                 errors.Remove(item);
             }

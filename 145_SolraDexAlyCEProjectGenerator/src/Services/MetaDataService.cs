@@ -770,7 +770,7 @@ namespace SolraDex.AlyCE.ProjectGenerator.Services
         /// </summary>
         internal static bool CanGenerateComponent(string componentName, byte customizationLevel)
         {
-            var componentDescriptor = ((IDescriptorProvider) SolraDex.AlyCE.MetaData.Descriptors.DescriptorProvider.Instance).ReadComponentDescriptor(componentName);
+            var componentDescriptor = SolraDex.AlyCE.MetaData.Descriptors.DescriptorProvider.Instance.ReadComponentDescriptor(componentName);
             return componentDescriptor.CustomizationLevel == customizationLevel;
         }
     }

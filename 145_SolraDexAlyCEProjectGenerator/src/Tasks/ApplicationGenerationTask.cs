@@ -93,7 +93,7 @@ namespace SolraDex.AlyCE.ProjectGenerator.Tasks
                 {
                     foreach (var componentNode in graph.Vertices)
                     {
-                        var comp = ((IDescriptorProvider)DescriptorProvider.Instance).ReadComponentDescriptor(componentNode.ComponentName);
+                        var comp = DescriptorProvider.Instance.ReadComponentDescriptor(componentNode.ComponentName);
 
                         // When customization filtering is enabled, components at any other level
                         // are skipped. Their dependencies are still processed as separate
@@ -143,7 +143,7 @@ namespace SolraDex.AlyCE.ProjectGenerator.Tasks
             // "Sales". A reference with no dot is used whole, because LastIndexOf returns -1 and
             // Substring then starts at 0.
             string componetName = dtoReference.Substring(dtoReference.LastIndexOf(".") + 1);
-            var listController = ((IServiceDescriptorProvider)DescriptorProvider.Instance).ReadControllerDescriptorNamesByComponent(componetName);
+            var listController = DescriptorProvider.Instance.ReadControllerDescriptorNamesByComponent(componetName);
             return listController != null && listController.Any();
         }
 
@@ -308,7 +308,7 @@ namespace SolraDex.AlyCE.ProjectGenerator.Tasks
         {
             // This method handles only WebApi projects.
             Check.ThrowIf<ArgumentOutOfRangeException>(projectType != ProjectType.WebApi, "Specify WebApi Type");
-            var controllerNames = ((IServiceDescriptorProvider)DescriptorProvider.Instance).ReadControllerDescriptorNamesByComponent(component.ComponentName);
+            var controllerNames = DescriptorProvider.Instance.ReadControllerDescriptorNamesByComponent(component.ComponentName);
             // Components without controllers get no WebApi project at all, not even folders or
             // assembly info.
             if (controllerNames == null || !controllerNames.Any()) return;
@@ -323,7 +323,7 @@ namespace SolraDex.AlyCE.ProjectGenerator.Tasks
 
             foreach (string name in controllerNames)
             {
-                var controllerDescriptor = ((IServiceDescriptorProvider)DescriptorProvider.Instance).ReadControllerDescriptor(name);
+                var controllerDescriptor = DescriptorProvider.Instance.ReadControllerDescriptor(name);
                 if (controllerDescriptor.ControllerType == EmbeddedControllerTypeEnum.NotAdjunct)
                 {
                     Context.OutputManager.Inform(string.Format("Skipped generation for controller {0} type {1}", name, projectType), PriorityLevel.Debug);
