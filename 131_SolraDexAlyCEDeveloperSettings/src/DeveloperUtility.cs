@@ -14,7 +14,7 @@ namespace SolraDex.AlyCE.DeveloperSettings
 
         // xml nodes path in config files
         private const string ConnectionNodeXmlPath = "/configuration/ConnectionInfoCollection/Connections/add[@connectionType='AlyCE']";
-        private const string GitRootNodeXmlPath1 = "/configuration/{0}:teamFoundationSection/{0}:applicationSettings/{0}:applications/{0}:application/ns:teamProjectSetting";
+        private const string GitRootNodeXmlPath = "/configuration/{0}:teamFoundationSection/{0}:applicationSettings/{0}:applications/{0}:application/ns:teamProjectSetting";
 
         /// <summary>
         /// The relative path is resolved against the process current directory, not the application
@@ -141,7 +141,7 @@ namespace SolraDex.AlyCE.DeveloperSettings
                     XmlNamespaceManager nsmgr = new XmlNamespaceManager(document.NameTable);
                     string nsPrefix = "ns";
                     nsmgr.AddNamespace(nsPrefix, @"urn:SolraDex.AlyCE.ProjectGenerator.ApplicationConfig");
-                    string path = string.Format(GitRootNodeXmlPath1, nsPrefix);
+                    string path = string.Format(GitRootNodeXmlPath, nsPrefix);
                     XmlNode node = document.SelectSingleNode(path, nsmgr);
                     if (node == null)
                     {
@@ -274,7 +274,7 @@ namespace SolraDex.AlyCE.DeveloperSettings
                     XmlNamespaceManager nsmgr = new XmlNamespaceManager(document.NameTable);
                     string nsPrefix = "ns";
                     nsmgr.AddNamespace(nsPrefix, @"urn:SolraDex.AlyCE.ProjectGenerator.ApplicationConfig");
-                    string path = string.Format(GitRootNodeXmlPath1, nsPrefix);
+                    string path = string.Format(GitRootNodeXmlPath, nsPrefix);
                     XmlNode node = document.SelectSingleNode(path, nsmgr);
                     if (node == null)
                     {
