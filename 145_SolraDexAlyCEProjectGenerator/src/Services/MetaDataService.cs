@@ -546,7 +546,7 @@ namespace SolraDex.AlyCE.ProjectGenerator.Services
         /// Same order as above, but without the entity itself. An entity with no base class yields
         /// nothing.
         /// </summary>
-        internal static IEnumerable<IEntityDescriptor> GetBaseEntityDescriptors2(IEntityDescriptor entityDescriptor)
+        internal static IEnumerable<IEntityDescriptor> GetBaseEntityDescriptors(IEntityDescriptor entityDescriptor)
         {
             if (!entityDescriptor.HasBaseClass())
             {
