@@ -87,7 +87,7 @@ namespace SolraDex.AlyCE.LongOperationEngine
 					return;
 				}
 
-				#region DoWork_04b
+				#region DoWork stages
 
 				// Taken after session creation so every stage checks the same session for errors.
 				var importSession = ServerSession.Current;
