@@ -341,14 +341,14 @@ namespace SolraDex.AlyCE.Presentation.WPF.Controls.LayoutControls
                 // An empty string compares as '\0' and so sorts before non-empty text.
                 if (t1.Length > 0)
                 {
-                    num1 = Convert.ToChar(t1[0]);
+                    num1 = t1[0];
                 }
                 else
                     num1 = '\0';
 
                 if (t2.Length > 0)
                 {
-                    num2 = Convert.ToChar(t2[0]);
+                    num2 = t2[0];
                 }
                 else
                     num2 = '\0';
@@ -361,8 +361,8 @@ namespace SolraDex.AlyCE.Presentation.WPF.Controls.LayoutControls
 
                 while (e.Result == 0 && i < t1.Length && i < t2.Length)
                 {
-                    num1 = Convert.ToChar(t1[i]);
-                    num2 = Convert.ToChar(t2[i]);
+                    num1 = t1[i];
+                    num2 = t2[i];
 
                     e.Result = num1.CompareTo(num2);
 
