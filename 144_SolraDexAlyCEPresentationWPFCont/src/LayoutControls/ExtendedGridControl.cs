@@ -336,35 +336,35 @@ namespace SolraDex.AlyCE.Presentation.WPF.Controls.LayoutControls
                 t1 = Convert.ToString(e.Value1);
                 t2 = Convert.ToString(e.Value2);
 
-                char num1, num2;
+                char char1, char2;
 
                 // An empty string compares as '\0' and so sorts before non-empty text.
                 if (t1.Length > 0)
                 {
-                    num1 = t1[0];
+                    char1 = t1[0];
                 }
                 else
-                    num1 = '\0';
+                    char1 = '\0';
 
                 if (t2.Length > 0)
                 {
-                    num2 = t2[0];
+                    char2 = t2[0];
                 }
                 else
-                    num2 = '\0';
+                    char2 = '\0';
 
                 // char.CompareTo returns the code difference, not just -1/0/1; only the sign
                 // matters to the grid.
-                e.Result = num1.CompareTo(num2);
+                e.Result = char1.CompareTo(char2);
 
                 int i = 1;
 
                 while (e.Result == 0 && i < t1.Length && i < t2.Length)
                 {
-                    num1 = t1[i];
-                    num2 = t2[i];
+                    char1 = t1[i];
+                    char2 = t2[i];
 
-                    e.Result = num1.CompareTo(num2);
+                    e.Result = char1.CompareTo(char2);
 
                     i++;
                 }
