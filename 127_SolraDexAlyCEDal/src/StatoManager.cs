@@ -532,11 +532,11 @@ namespace SolraDex.AlyCE.Dal
 
                 // An empty validity date from the procedure leaves dataValidita at today, set at
                 // the start of the method.
-                var tmp = paramDataIniz.Value.ToString();
-                if (string.IsNullOrEmpty(tmp))
+                var dataIniz = paramDataIniz.Value.ToString();
+                if (string.IsNullOrEmpty(dataIniz))
                     return;
 
-                dataValidita = DateTime.Parse(tmp);
+                dataValidita = DateTime.Parse(dataIniz);
             }
         }
 
@@ -792,8 +792,8 @@ namespace SolraDex.AlyCE.Dal
 
         public bool InitializeStatoAttuale(BaseEntity entity, RangeValueItem item)
         {
-            RangeValueState tmp = item as RangeValueState;
-            if (tmp == null)
+            RangeValueState state = item as RangeValueState;
+            if (state == null)
             {
                 if (Logger.IsWarnEnabled())
                     Logger.Warn("InitializeStatoAttuale non sarà eseguito perchè il RangeValueItem passato non è un RangeValueState.");
@@ -801,7 +801,7 @@ namespace SolraDex.AlyCE.Dal
             }
 
             // The item's Code holds the state id as text, so it must parse to a short.
-            return InitializeStatoAttuale(entity, Convert.ToInt16(tmp.Code), tmp.IdFlusso, tmp.DataValidita);
+            return InitializeStatoAttuale(entity, Convert.ToInt16(state.Code), state.IdFlusso, state.DataValidita);
         }
 
         public bool InitializeStatoAttuale(BaseEntity entity, short idStato = 0, short idFlusso = 0, DateTime? dataValidita = null)
