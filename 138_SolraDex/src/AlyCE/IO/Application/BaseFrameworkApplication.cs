@@ -106,8 +106,8 @@ namespace SolraDex.AlyCE.IO.Application
             {
                 throw new ArgumentNullException("file");
             }
-            FileAdapter temp = (FileAdapter)file;
-            this._application.OpenWithFile(temp.AdaptedFile, synchronous);
+            FileAdapter fileAdapter = (FileAdapter)file;
+            this._application.OpenWithFile(fileAdapter.AdaptedFile, synchronous);
         }
 
 

@@ -70,8 +70,8 @@ namespace SolraDex.AlyCE.IO.Application
             {
                 throw new ArgumentNullException("file");
             }
-            FileAdapter temp = (FileAdapter)file;
-            this._application.OpenWithFile(applicationPath, temp.AdaptedFile, synchronous);
+            FileAdapter fileAdapter = (FileAdapter)file;
+            this._application.OpenWithFile(applicationPath, fileAdapter.AdaptedFile, synchronous);
         }
 
         public string AdditionalParameters

@@ -22,9 +22,9 @@ namespace SolraDex.AlyCE.IO.Application
             {
                 throw new ArgumentNullException("file");
             }
-            FileAdapter temp = (FileAdapter)file;
+            FileAdapter fileAdapter = (FileAdapter)file;
            
-            base.AdaptedApplication.OpenWithFile(temp.AdaptedFile, synchronous);
+            base.AdaptedApplication.OpenWithFile(fileAdapter.AdaptedFile, synchronous);
         
         }
 

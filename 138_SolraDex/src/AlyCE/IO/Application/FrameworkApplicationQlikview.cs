@@ -48,9 +48,9 @@ namespace SolraDex.AlyCE.IO.Application
             {
                 throw new ArgumentNullException("file");
             }
-            FileAdapter temp = (FileAdapter)file;
+            FileAdapter fileAdapter = (FileAdapter)file;
 
-            AdaptedApplication.AddBIFile(temp.AdaptedFile);
+            AdaptedApplication.AddBIFile(fileAdapter.AdaptedFile);
         }
 
         public void AddServerAbsoluteBIFile(string fileName)
@@ -89,9 +89,9 @@ namespace SolraDex.AlyCE.IO.Application
             {
                 throw new ArgumentNullException("file");
             }
-            FileAdapter temp = (FileAdapter)file;
+            FileAdapter fileAdapter = (FileAdapter)file;
 
-            return AdaptedApplication.QlikViewOpen(temp.AdaptedFile, user, password, serial);
+            return AdaptedApplication.QlikViewOpen(fileAdapter.AdaptedFile, user, password, serial);
         }
 
         #endregion
