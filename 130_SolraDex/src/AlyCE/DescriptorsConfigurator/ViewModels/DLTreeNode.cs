@@ -306,20 +306,20 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.ViewModels
             // its last piece.
             if (String.IsNullOrEmpty(dl) || dl.IndexOf(",") == -1)
                 return dl;
-            int counter = 0;
-            int counter2 = 0;
+            int depth = 0;
+            int length = 0;
 
             foreach (var curCar in dl)
             {
-                if (curCar.Equals(',') && counter == 0)
+                if (curCar.Equals(',') && depth == 0)
                     break;
                 if (curCar.Equals('[') || curCar.Equals('{'))
-                    counter++;
+                    depth++;
                 else if (curCar.Equals(']') || curCar.Equals('}'))
-                    counter--;
-                counter2++;
+                    depth--;
+                length++;
             }
-            return dl.Substring(0, counter2);
+            return dl.Substring(0, length);
         }
         #endregion
 
