@@ -423,19 +423,19 @@ namespace VALLARIX
                     // tra i figli cerco il tag "RiferimentoNormativo"
                     if (listFigli.Item(j).Name.Equals("RiferimentoNormativo", StringComparison.OrdinalIgnoreCase))
                     {
-                        // e il suo obbera deve contenere "#" se ho l'etichetta di mappatura "SEMPRE"
+                        // e il suo testo deve contenere "#" se ho l'etichetta di mappatura "SEMPRE"
                         string valoreNatura = EstraiTagDaSharp(GetTextContent(listFigli.Item(j)));
-                        // When RiferimentoNormativo is "Obbera #AB#", the Natura of the same
-                        // DatiRiepilogo becomes "AB" and RiferimentoNormativo is cut to "Obbera".
+                        // When RiferimentoNormativo is "Testo #AB#", the Natura of the same
+                        // DatiRiepilogo becomes "AB" and RiferimentoNormativo is cut to "Testo".
                         // Text without a tag leaves both unchanged.
                         if (!string.IsNullOrEmpty(valoreNatura))
                         {
                             //lo imposto come nuova natura
                             tagNatura.SetNuovoTag(valoreNatura);
-                            //salvo il obbera
-                            tagNatura.SetObberaRiferimento(EstraiObberaSharp(GetTextContent(listFigli.Item(j))));
+                            //salvo il testo
+                            tagNatura.SetTestoRiferimento(EstraiTestoSharp(GetTextContent(listFigli.Item(j))));
                             //lo stronco
-                            this.SetTextContent(listFigli.Item(j), EstraiObberaSharp(GetTextContent(listFigli.Item(j))));
+                            this.SetTextContent(listFigli.Item(j), EstraiTestoSharp(GetTextContent(listFigli.Item(j))));
                         }
                     }
                 }
@@ -462,7 +462,7 @@ namespace VALLARIX
             for (int i = 0; i < listMappature.Count; i++)
             {
                 //prendo il tag ASWTRIGA (Tipo Dato)
-                string etichettaMappatura = GetRiferimentoObberaDaTipoDato((XmlElement)listMappature.Item(i), "ASWTRIGA");
+                string etichettaMappatura = GetRiferimentoTestoDaTipoDato((XmlElement)listMappature.Item(i), "ASWTRIGA");
                 if (!string.IsNullOrEmpty(etichettaMappatura))
                 {
                     // Only ASWTRIGA text with one of these markers produces an OpzPrezzoTotale.
@@ -471,7 +471,7 @@ namespace VALLARIX
                     if (etichettaMappatura.Contains("#OS") || etichettaMappatura.Contains("#OC") || etichettaMappatura.Contains("#SO") || etichettaMappatura.Contains("#SM"))
                     {
                         //ottengo la stringa prima di #...#
-                        string strOpzPrezzoTotale = EstraiObberaSharp(etichettaMappatura);
+                        string strOpzPrezzoTotale = EstraiTestoSharp(etichettaMappatura);
 
                         XmlElement newElement = documento.CreateElement("OpzPrezzoTotale");
                         this.SetTextContent(newElement, strOpzPrezzoTotale);
@@ -521,7 +521,7 @@ namespace VALLARIX
 
         /// <summary>
         /// A line gets one OpzPostLinea for each AltriDatiGestionali of type AswDichInt with a
-        /// non-empty RiferimentoObbera. The search covers all its descendants.
+        /// non-empty RiferimentoTesto. The search covers all its descendants.
         /// </summary>
         private void ElaboraTagOpzPostLineaAswDichInt()
         {
@@ -534,7 +534,7 @@ namespace VALLARIX
                 XmlNodeList listAltriDatiGestionali = dettaglioLinea.GetElementsByTagName("AltriDatiGestionali");
                 for (int j = 0; j < listAltriDatiGestionali.Count; j++)
                 {
-                    string protocollo = GetRiferimentoObberaDaTipoDato((XmlElement)listAltriDatiGestionali.Item(j), "AswDichInt");
+                    string protocollo = GetRiferimentoTestoDaTipoDato((XmlElement)listAltriDatiGestionali.Item(j), "AswDichInt");
                     if (!string.IsNullOrEmpty(protocollo))
                     {
                         // Prendo Riferimento Data
@@ -671,7 +671,7 @@ namespace VALLARIX
                             numeroLinea.ParentNode.AppendChild(element);
                         }
 
-                        // RiferimentoNumeroLinea vuoto, obbera valido per ogni linea
+                        // RiferimentoNumeroLinea vuoto, testo valido per ogni linea
                         if (tod.getRiferimentoNumeroLinea().Count == 0)
                             break;
                     }
@@ -738,7 +738,7 @@ namespace VALLARIX
                             numeroLinea.ParentNode.AppendChild(element);
                         }
 
-                        // RiferimentoNumeroLinea vuoto, obbera valido per ogni linea
+                        // RiferimentoNumeroLinea vuoto, testo valido per ogni linea
                         if (tdDDT.getRiferimentoNumeroLinea().Count == 0)
                             break;
                     }
@@ -751,7 +751,7 @@ namespace VALLARIX
             XmlNodeList listAltriDatiGestionali = documento.GetElementsByTagName("AltriDatiGestionali");
             for (int i = 0; i < listAltriDatiGestionali.Count; i++)
             {
-                string strAswTipoPag = GetRiferimentoObberaDaTipoDato((XmlElement)listAltriDatiGestionali.Item(i), "AswTipoPag");
+                string strAswTipoPag = GetRiferimentoTestoDaTipoDato((XmlElement)listAltriDatiGestionali.Item(i), "AswTipoPag");
                 // The same AltriDatiGestionali entry must carry both the text and the number under
                 // TipoDato AswTipoPag.
                 int numRateizzazione = GetRiferimentoNumeroDaTipoDato((XmlElement)listAltriDatiGestionali.Item(i), "AswTipoPag");
@@ -763,7 +763,7 @@ namespace VALLARIX
                     if (numRateizzazione <= listDettaglioPagamento.Count)
                     {
                         XmlElement element = documento.CreateElement("OpzDescrizionePagamento");
-                        this.SetTextContent(element, EstraiObberaSharp(strAswTipoPag));
+                        this.SetTextContent(element, EstraiTestoSharp(strAswTipoPag));
                         // RiferimentoNumero is a 1-based index into all DettaglioPagamento of the
                         // document, in document order. A value of 2 attaches the text to the
                         // second one. Zero, or a value above the count, adds nothing.
@@ -773,14 +773,14 @@ namespace VALLARIX
             }
         }
 
-        private string EstraiObberaSharp(string obbera)
+        private string EstraiTestoSharp(string testo)
         {
             string result = "";
-            // This returns the trimmed text before the first '#': "Obbera #AB#" gives "Obbera". A
+            // This returns the trimmed text before the first '#': "Testo #AB#" gives "Testo". A
             // '#' at position 0, or no '#' at all, gives "".
-            if (obbera.IndexOf("#") > 0)
+            if (testo.IndexOf("#") > 0)
             {
-                result = obbera.Substring(0, obbera.IndexOf("#"));
+                result = testo.Substring(0, testo.IndexOf("#"));
                 result = result.Trim();
             }
             return result;
@@ -833,7 +833,7 @@ namespace VALLARIX
             XmlNodeList listAltriDatiGestionali = documento.GetElementsByTagName("AltriDatiGestionali");
             for (int i = 0; i < listAltriDatiGestionali.Count; i++)
             {
-                string strAswCodiva = GetRiferimentoObberaDaTipoDato((XmlElement)listAltriDatiGestionali.Item(i), "ASWCODIVA");
+                string strAswCodiva = GetRiferimentoTestoDaTipoDato((XmlElement)listAltriDatiGestionali.Item(i), "ASWCODIVA");
                 if (!string.IsNullOrEmpty(strAswCodiva))
                 {
                     string strNatura = EstraiTagDaSharp(strAswCodiva);
@@ -883,14 +883,14 @@ namespace VALLARIX
             for (int i = 0; i < listMappature.Count; i++)
             {
                 //prendo il tag che mi indica il riferimento della riga (Tipo Dato)
-                string riferimentoRiga = GetRiferimentoObberaDaTipoDato((XmlElement)listMappature.Item(i), "AswRifRiga");
+                string riferimentoRiga = GetRiferimentoTestoDaTipoDato((XmlElement)listMappature.Item(i), "AswRifRiga");
                 if (!string.IsNullOrEmpty(riferimentoRiga))
                 {
                     // A "KitPadre #L#" entry yields label L. A child line is recognised by a
-                    // RiferimentoObbera equal to "KitFiglio #L#".
+                    // RiferimentoTesto equal to "KitFiglio #L#".
                     if (riferimentoRiga.Contains("KitPadre"))
                     {
-                        //ottengo il obbera etichetta di riferimento
+                        //ottengo il testo etichetta di riferimento
                         string etichettaMappatura = EstraiTagDaSharp(riferimentoRiga);
                         // aggiungo alla lista dei Kit
                         listKit.Add(etichettaMappatura);
@@ -914,7 +914,7 @@ namespace VALLARIX
                     for (int j = 0; j < listMappature.Count; j++)
                     {
                         //prendo il tag che mi indica il riferimento della riga (Tipo Dato)
-                        string riferimentoRiga = GetRiferimentoObberaDaTipoDato((XmlElement)listMappature.Item(j), "AswRifRiga");
+                        string riferimentoRiga = GetRiferimentoTestoDaTipoDato((XmlElement)listMappature.Item(j), "AswRifRiga");
                         if (riferimentoRiga.Equals("KitFiglio #" + etichettaKit + "#"))
                         {
                             listElementKitFiglio.Add((XmlElement)listDettaglioLinee.Item(i));
@@ -935,7 +935,7 @@ namespace VALLARIX
                     for (int j = 0; j < listMappature.Count; j++)
                     {
                         //prendo il tag che mi indica il riferimento della riga (Tipo Dato)
-                        string riferimentoRiga = GetRiferimentoObberaDaTipoDato((XmlElement)listMappature.Item(j), "AswRifRiga");
+                        string riferimentoRiga = GetRiferimentoTestoDaTipoDato((XmlElement)listMappature.Item(j), "AswRifRiga");
                         if (riferimentoRiga.Equals("KitPadre #" + etichettaKit + "#", StringComparison.OrdinalIgnoreCase))
                         {
                             for (int k = listElementKitFiglio.Count - 1; k >= 0; k--)
@@ -954,28 +954,28 @@ namespace VALLARIX
             }
         }
 
-        private string EstraiTagDaSharp(string obbera)
+        private string EstraiTagDaSharp(string testo)
         {
             string result = "";
-            // This takes the trimmed text between the first two '#': "Obbera #AB#" gives "AB". A
+            // This takes the trimmed text between the first two '#': "Testo #AB#" gives "AB". A
             // '#' at position 0, no '#' at all, or no second '#' after the first, gives "".
-            if (obbera.IndexOf("#") > 0 && obbera.IndexOf("#", obbera.IndexOf("#") + 1) > 0)
+            if (testo.IndexOf("#") > 0 && testo.IndexOf("#", testo.IndexOf("#") + 1) > 0)
             {
-                result = obbera.Substring(obbera.IndexOf("#") + 1);
+                result = testo.Substring(testo.IndexOf("#") + 1);
                 result = result.Substring(0, result.IndexOf("#"));
                 result = result.Trim();
             }
             return result;
         }
 
-        private string GetRiferimentoObberaDaTipoDato(XmlElement element, string tipoDato)
+        private string GetRiferimentoTestoDaTipoDato(XmlElement element, string tipoDato)
         {
             string result = "";
             bool fSearch = false;
             XmlNodeList listFigli = element.ChildNodes;
             for (int i = 0; i < listFigli.Count; i++)
             {
-                // A RiferimentoObbera counts only after a matching TipoDato, and the first one
+                // A RiferimentoTesto counts only after a matching TipoDato, and the first one
                 // found wins. The result is "" when there is none, so callers can test with
                 // IsNullOrEmpty.
                 if (listFigli.Item(i).Name.Equals("TipoDato", StringComparison.OrdinalIgnoreCase))
@@ -983,8 +983,8 @@ namespace VALLARIX
                     if (this.GetTextContent(listFigli.Item(i)).Equals(tipoDato, StringComparison.OrdinalIgnoreCase))
                         fSearch = true;
                 }
-                // il nodo che cercavo è "AltriDatiGestionali/RiferimentoObbera"
-                else if (fSearch == true && (listFigli.Item(i).Name.Equals("RiferimentoObbera", StringComparison.OrdinalIgnoreCase)))
+                // il nodo che cercavo è "AltriDatiGestionali/RiferimentoTesto"
+                else if (fSearch == true && (listFigli.Item(i).Name.Equals("RiferimentoTesto", StringComparison.OrdinalIgnoreCase)))
                 {
                     result = this.GetTextContent(listFigli.Item(i));
                     break;

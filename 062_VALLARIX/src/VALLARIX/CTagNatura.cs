@@ -10,7 +10,7 @@ namespace VALLARIX
 
         private string nuovoTag = "";
 
-        private string obberaRiferimento = "";
+        private string testoRiferimento = "";
 
         public string GetVecchioTag()
         {
@@ -32,14 +32,14 @@ namespace VALLARIX
             this.nuovoTag = nuovoTag;
         }
 
-        public string GetObberaRiferimento()
+        public string GetTestoRiferimento()
         {
-            return obberaRiferimento;
+            return testoRiferimento;
         }
 
-        public void SetObberaRiferimento(string obberaRiferimento)
+        public void SetTestoRiferimento(string testoRiferimento)
         {
-            this.obberaRiferimento = obberaRiferimento;
+            this.testoRiferimento = testoRiferimento;
         }
     }
 }
