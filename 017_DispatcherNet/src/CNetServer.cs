@@ -16,7 +16,7 @@ namespace Dispatcher.Net
     /// </summary>
     /// <example>
     /// Il seguente esempio modella il comportamento di un Server che riceve richieste dalla porta locale 19080
-    /// E' previsto che il client spedisca SEMPRE obbera di tipo CSTRING
+    /// E' previsto che il client spedisca SEMPRE testo di tipo CSTRING
     /// <code lang="CS">
     /// [Test]
     /// [Category("CSERVER")]
@@ -204,7 +204,7 @@ namespace Dispatcher.Net
         public List<SKEndPoint> Clients;
 
         /// <summary>
-        /// Invia il obbera dato a tutti i clients connessi
+        /// Invia il testo dato a tutti i clients connessi
         /// </summary>
         /// <param name="messaggio"></param>
         /// <returns></returns>

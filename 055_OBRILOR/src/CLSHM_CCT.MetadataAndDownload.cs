@@ -82,9 +82,9 @@ namespace OBRILOR
                     case "Intero3":
                         value = new OBRILOR.FileTransfer.IntegerNameValueDC { Name = propertyName.ToLower(), Value = (Int32)value };
                         break;
-                    case "Obbera1":
-                    case "Obbera2":
-                    case "Obbera3":
+                    case "Testo1":
+                    case "Testo2":
+                    case "Testo3":
                         value = new OBRILOR.FileTransfer.NameValueDC { Name = propertyName.ToLower(), Value = (string)value };
                         break;
                     default:

@@ -192,7 +192,7 @@ namespace SolraDex.Alyante.Biz.MG_Documenti
             Set(RecordsetType.RstDocCorpo, "CODSPESA_MG04", codiceSpesa);
         }
 
-        public void CambiaDocCorpoObberaFix(object codice)
+        public void CambiaDocCorpoTestoFix(object codice)
         {
             Set(RecordsetType.RstDocCorpo, "CODTESTOFIX_MG62", codice);
         }

@@ -383,7 +383,7 @@ namespace SolraDex.Alyante.Biz.MG_Documenti
                                     boDoc.CambiaDocCorpoCodSpesa(riga.GetPropertyValue("CodspesaMg04"), true);
                                     break;
                                 case "CodtestofixMg62":
-                                    boDoc.CambiaDocCorpoObberaFix(riga.GetPropertyValue("CodtestofixMg62"));
+                                    boDoc.CambiaDocCorpoTestoFix(riga.GetPropertyValue("CodtestofixMg62"));
                                     break;
                                 case "Costotot":
                                     boDoc.CambiaDocCorpoCostoTot(riga.Costotot);
@@ -787,7 +787,7 @@ namespace SolraDex.Alyante.Biz.MG_Documenti
                                 case "EsclusioneSpesaMG3":
                                 case "EsclusioneSpesaMG4":
                                 case "SpesaVariaMG":
-                                case "ObberaFissoMG":
+                                case "TestoFissoMG":
                                 case "StatoAttualeCO":
                                 case "RigaRiferimenti":
                                 case "RigaLotti":
@@ -883,7 +883,7 @@ namespace SolraDex.Alyante.Biz.MG_Documenti
                             if (!string.IsNullOrEmpty(fixText))
                             {
                                 boDoc.AddNewDocCorpo(false, 0, 0, true);
-                                boDoc.CambiaDocCorpoObberaFix(codeFixText);
+                                boDoc.CambiaDocCorpoTestoFix(codeFixText);
                                 boDoc.UpdateDocCorpo(false, true, false, false, false, false, false);
                             }
                         }

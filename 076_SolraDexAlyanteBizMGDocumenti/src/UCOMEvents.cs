@@ -46,7 +46,7 @@ namespace SolraDex.Alyante.Biz.MG_Documenti
     internal enum tsTipoEsportazione
     {
 
-        tsFileObbera = 0,
+        tsFileTesto = 0,
 
         tsFileCrystalReport = 1,
 

@@ -109,12 +109,12 @@ namespace SolraDex.Alyante.Biz.MG_TabelleModulo
 namespace SolraDex.Alyante.Biz.MG_TabelleModulo
 {
 	/// <summary>
-	/// Classe di accesso ai dati della colonna ObberaFissoMG.
+	/// Classe di accesso ai dati della colonna TestoFissoMG.
 	/// </summary>
-	public class ObberaFissoMGBizDal : BaseDal<ObberaFissoMG, ObberaFissoMG.ObberaFissoMGKey, ObberaFissoMGSet>
+	public class TestoFissoMGBizDal : BaseDal<TestoFissoMG, TestoFissoMG.TestoFissoMGKey, TestoFissoMGSet>
 	{
 		/// <inheritdoc />
-		protected override string MetaDataBizName { get {return "ObberaFissoMGBiz";} }
+		protected override string MetaDataBizName { get {return "TestoFissoMGBiz";} }
 	}
 }
 namespace SolraDex.Alyante.Biz.MG_TabelleModulo

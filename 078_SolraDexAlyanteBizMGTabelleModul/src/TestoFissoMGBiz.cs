@@ -11,31 +11,31 @@ using SolraDex.Alyante.MG_TabelleModulo.Contracts;
 namespace SolraDex.Alyante.Biz.MG_TabelleModulo
 {
 	/// <summary>
-	/// Classe di accesso ai dati della colonna ObberaFissoMG.
+	/// Classe di accesso ai dati della colonna TestoFissoMG.
 	/// </summary>
-	public class ObberaFissoMGBiz 
-		: BaseBiz<ObberaFissoMG, ObberaFissoMG.ObberaFissoMGKey, ObberaFissoMGSet>
-		, IObberaFissoMGBiz
+	public class TestoFissoMGBiz 
+		: BaseBiz<TestoFissoMG, TestoFissoMG.TestoFissoMGKey, TestoFissoMGSet>
+		, ITestoFissoMGBiz
 	{
 		/// <summary>
 		/// Per creare una nuova istanza di biz, utilizza la factory BizFactory.
 		/// </summary>
 		[Obsolete("Per creare una nuova istanza di biz, utilizza la factory BizFactory.", true)]
-		public ObberaFissoMGBiz() : base() {}
+		public TestoFissoMGBiz() : base() {}
 		
 		/// <summary>
-		/// Informations sul ObberaFissoMGBiz
+		/// Informations sul TestoFissoMGBiz
 		/// </summary>
 		public static class Informations
 		{
 			/// <summary>
 			/// Nome del Biz.
 			/// </summary>
-			public const string BizName = "ObberaFissoMGBiz";
+			public const string BizName = "TestoFissoMGBiz";
 		}
 		
 		/// <inheritdoc />
-		protected override string MetaDataBizName { get {return "ObberaFissoMGBiz";} }
+		protected override string MetaDataBizName { get {return "TestoFissoMGBiz";} }
 
 	}
 }

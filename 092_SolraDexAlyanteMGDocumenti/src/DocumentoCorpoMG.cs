@@ -957,27 +957,27 @@ namespace SolraDex.Alyante.MG_Documenti {
 
 		#region External entities Properties and Fields
 
-		private ObberaFissoMG _obberaFissoMG;
+		private TestoFissoMG _testoFissoMG;
 
 		[DataMember]
 		[ExternalRelation]
-		public ObberaFissoMG ObberaFissoMG {
+		public TestoFissoMG TestoFissoMG {
 			get  {
-				return _obberaFissoMG;
+				return _testoFissoMG;
 			}
 			set  {
 				// Writes CodtestofixMg62 from the linked fixed text's Codice. Null clears it.
-				if (!Object.Equals(value, _obberaFissoMG)) {
-					OnPropertyChanging("ObberaFissoMG");
-					_obberaFissoMG = value;
+				if (!Object.Equals(value, _testoFissoMG)) {
+					OnPropertyChanging("TestoFissoMG");
+					_testoFissoMG = value;
 
 					if (value != null) {
-						CodtestofixMg62 = (string) ((BaseEntity) ObberaFissoMG).GetPropertyValue("Codice");
+						CodtestofixMg62 = (string) ((BaseEntity) TestoFissoMG).GetPropertyValue("Codice");
 					}
 					else {
 						CodtestofixMg62 = null;
 					}
-					OnPropertyChanged("ObberaFissoMG");
+					OnPropertyChanged("TestoFissoMG");
 				}
 			}
 		}
@@ -3721,8 +3721,8 @@ namespace SolraDex.Alyante.MG_Documenti {
 		/// corrente
 		/// </summary>
 		/// <param name="externalKey">Externa Key</param>
-		public void SetExternal_ObberaFissoMG_FromKey(ObberaFissoMG.ObberaFissoMGKey externalKey) {
-			this.LoadExternal("ObberaFissoMG", externalKey);
+		public void SetExternal_TestoFissoMG_FromKey(TestoFissoMG.TestoFissoMGKey externalKey) {
+			this.LoadExternal("TestoFissoMG", externalKey);
 		}
         #endregion
 
@@ -4258,7 +4258,7 @@ namespace SolraDex.Alyante.MG_Documenti {
 
 			public const string SpesaVariaMG = "SpesaVariaMG";
 
-			public const string ObberaFissoMG = "ObberaFissoMG";
+			public const string TestoFissoMG = "TestoFissoMG";
 
 		}
 		#endregion

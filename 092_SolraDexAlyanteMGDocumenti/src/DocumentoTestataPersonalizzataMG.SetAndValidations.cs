@@ -9,7 +9,7 @@ namespace SolraDex.Alyante.MG_Documenti {
 	
 	
 	/// <summary>
-	/// In questa classe vengono definiti tutti i valori che compongono il obbera che deve comparire sotto a
+	/// In questa classe vengono definiti tutti i valori che compongono il testo che deve comparire sotto a
 	/// ciascun modello, anche se non previsti in base ai propri modelli<br/>
 	/// </summary>
 	[DataContract]

@@ -79,7 +79,7 @@ namespace SolraDex.Alyante.MG_Documenti
         /// is set again after the change.
         /// </summary>
         void CambiaDocCorpoCodSpesa(object codiceSpesa, bool impostaDatiContabilitaIndustriale = true);
-        void CambiaDocCorpoObberaFix(object codice);
+        void CambiaDocCorpoTestoFix(object codice);
         /// <summary>
         /// Each flagRicalcola argument chooses which quantity is derived again from the new number
         /// of packages; all default to false, so by default only the packages change.

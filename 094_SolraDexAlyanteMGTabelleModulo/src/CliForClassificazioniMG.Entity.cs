@@ -1329,37 +1329,37 @@ namespace SolraDex.Alyante.MG_TabelleModulo
 
 		[DataMember]
 		[ExternalRelation()]
-		public ObberaFissoMG ObberaFisso1
+		public TestoFissoMG TestoFisso1
 		{
-			get { return _obberaFisso1; }
+			get { return _testoFisso1; }
 			set
 			{
-				if (!object.Equals(value, _obberaFisso1))
+				if (!object.Equals(value, _testoFisso1))
 				{
-					OnPropertyChanging("ObberaFisso1");
-					_obberaFisso1 = value;
-					OnPropertyChanged("ObberaFisso1");
+					OnPropertyChanging("TestoFisso1");
+					_testoFisso1 = value;
+					OnPropertyChanged("TestoFisso1");
 				}
 			}
 		}
-		private ObberaFissoMG _obberaFisso1;
+		private TestoFissoMG _testoFisso1;
 
 		[DataMember]
 		[ExternalRelation()]
-		public ObberaFissoMG ObberaFisso2
+		public TestoFissoMG TestoFisso2
 		{
-			get { return _obberaFisso2; }
+			get { return _testoFisso2; }
 			set
 			{
-				if (!object.Equals(value, _obberaFisso2))
+				if (!object.Equals(value, _testoFisso2))
 				{
-					OnPropertyChanging("ObberaFisso2");
-					_obberaFisso2 = value;
-					OnPropertyChanged("ObberaFisso2");
+					OnPropertyChanging("TestoFisso2");
+					_testoFisso2 = value;
+					OnPropertyChanged("TestoFisso2");
 				}
 			}
 		}
-		private ObberaFissoMG _obberaFisso2;
+		private TestoFissoMG _testoFisso2;
 
 		[DataMember]
 		[ExternalRelation()]
@@ -1523,8 +1523,8 @@ namespace SolraDex.Alyante.MG_TabelleModulo
 			public const string SottoCategoriaMG = "SottoCategoriaMG";
 			public const string SpesaFissa1 = "SpesaFissa1";
 			public const string SpesaFissa2 = "SpesaFissa2";
-			public const string ObberaFisso1 = "ObberaFisso1";
-			public const string ObberaFisso2 = "ObberaFisso2";
+			public const string TestoFisso1 = "TestoFisso1";
+			public const string TestoFisso2 = "TestoFisso2";
 			public const string ZonaMG = "ZonaMG";
 			public const string Parent = "Parent";
 		}

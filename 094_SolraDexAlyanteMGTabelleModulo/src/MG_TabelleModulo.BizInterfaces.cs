@@ -99,7 +99,7 @@ namespace SolraDex.Alyante.MG_TabelleModulo
 	/// <summary>
 	/// The biz of the fixed texts.
 	/// </summary>
-	public interface IObberaFissoMGBiz : ITypedBiz<ObberaFissoMG, ObberaFissoMG.ObberaFissoMGKey, ObberaFissoMGSet>
+	public interface ITestoFissoMGBiz : ITypedBiz<TestoFissoMG, TestoFissoMG.TestoFissoMGKey, TestoFissoMGSet>
 	{
 	}
 

@@ -11,9 +11,9 @@ using SolraDex.Alyante.MG_TabelleModulo.Contracts;
 
 namespace SolraDex.Alyante.MG_TabelleModulo
 {
-	#region ObberaFissoMG
+	#region TestoFissoMG
 
-	public partial class ObberaFissoMG : ObberaFissoMGContract
+	public partial class TestoFissoMG : TestoFissoMGContract
 	{
 		#region Constructors
 
@@ -21,7 +21,7 @@ namespace SolraDex.Alyante.MG_TabelleModulo
 		/// Defaults are applied after the base constructor, so they take precedence over base
 		/// values.
 		/// </summary>
-		public ObberaFissoMG() 
+		public TestoFissoMG() 
 		: base()
 		{
 			SetDefaultValue();
@@ -54,7 +54,7 @@ namespace SolraDex.Alyante.MG_TabelleModulo
 			#endregion
 			#region Editor143
 			// Only destinations of this same type are considered; others are ignored.
-			if (destination is ObberaFissoMG)
+			if (destination is TestoFissoMG)
 			{
 				#region Nullable
 

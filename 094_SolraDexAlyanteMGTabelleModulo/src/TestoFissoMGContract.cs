@@ -8,12 +8,12 @@ namespace SolraDex.Alyante.MG_TabelleModulo.Contracts
 	using SolraDex.AlyCE.DomainModel.Validations;
 
 	/// <summary>
-	/// The stored half of a fixed text (ObberaFissoMG): code, validity, text.
+	/// The stored half of a fixed text (TestoFissoMG): code, validity, text.
 	/// </summary>
 	[DataContract(IsReference=true)]
-	public abstract class ObberaFissoMGContract : BaseEntity, IEntityWithTypedKey<ObberaFissoMGContract.ObberaFissoMGKey>
+	public abstract class TestoFissoMGContract : BaseEntity, IEntityWithTypedKey<TestoFissoMGContract.TestoFissoMGKey>
 	{
-		protected ObberaFissoMGContract()
+		protected TestoFissoMGContract()
 		{
 		}
 
@@ -50,16 +50,16 @@ namespace SolraDex.Alyante.MG_TabelleModulo.Contracts
 		}
 
 		[DataMember]
-		public System.String Obbera
+		public System.String Testo
 		{
-			get { return _obbera; }
+			get { return _testo; }
 			set
 			{
-				if(!object.Equals(value, _obbera))
+				if(!object.Equals(value, _testo))
 				{
-					OnPropertyChanging("Obbera");
-					_obbera = value;
-					OnPropertyChanged("Obbera");
+					OnPropertyChanging("Testo");
+					_testo = value;
+					OnPropertyChanged("Testo");
 				}
 			}
 		}
@@ -141,16 +141,16 @@ namespace SolraDex.Alyante.MG_TabelleModulo.Contracts
 
 		private System.String _codice;
 		private System.String _descr;
-		private System.String _obbera;
+		private System.String _testo;
 		private System.Nullable<System.DateTime> _datainizioval;
 		private System.Nullable<System.DateTime> _datafineval;
 		private System.Nullable<System.Decimal> _idmediaCg99;
 		private System.Int32 _idprov;
 		private System.Decimal _indTipoevas;
 
-		public new ObberaFissoMGContract.ObberaFissoMGKey CurrentKey
+		public new TestoFissoMGContract.TestoFissoMGKey CurrentKey
 		{
-			get { return (ObberaFissoMGContract.ObberaFissoMGKey)((IEntityWithKey)this).CurrentKey; }
+			get { return (TestoFissoMGContract.TestoFissoMGKey)((IEntityWithKey)this).CurrentKey; }
 		}
 		#endregion
 
@@ -194,10 +194,10 @@ namespace SolraDex.Alyante.MG_TabelleModulo.Contracts
 		public override bool Equals(object obj)
 		{
 			if(!base.Equals(obj)) return false;
-			var other = (ObberaFissoMGContract)obj;
+			var other = (TestoFissoMGContract)obj;
 			if (!object.Equals(this.Codice, other.Codice)) return false;
 			if(!this.CustomEqualityEvaluationForAddedItems(other)) return false;
-			var comparable = this as ICanExtendEntityEquals<ObberaFissoMGContract>;
+			var comparable = this as ICanExtendEntityEquals<TestoFissoMGContract>;
 			if (comparable == null) return true;
 			return comparable.ExtendEquals(other);
 		}
@@ -205,17 +205,17 @@ namespace SolraDex.Alyante.MG_TabelleModulo.Contracts
 		public override int GetHashCode()
 		{
 			int partial = (this.Codice == null ? 0 : this.Codice.GetHashCode());
-			var comparable = this as ICanExtendEntityEquals<ObberaFissoMGContract>;
+			var comparable = this as ICanExtendEntityEquals<TestoFissoMGContract>;
 			if (comparable == null) return partial;
 			return partial ^ comparable.ExtendGetHashCode();
 		}
 
-		public static bool operator ==(ObberaFissoMGContract obj, ObberaFissoMGContract other)
+		public static bool operator ==(TestoFissoMGContract obj, TestoFissoMGContract other)
 		{
 			return (object)obj == null ? (object)other == null : obj.Equals(other);
 		}
 
-		public static bool operator !=(ObberaFissoMGContract obj, ObberaFissoMGContract other)
+		public static bool operator !=(TestoFissoMGContract obj, TestoFissoMGContract other)
 		{
 			return !(obj == other);
 		}
@@ -224,24 +224,24 @@ namespace SolraDex.Alyante.MG_TabelleModulo.Contracts
 		#region IEntityWithKey Interface
 		public override IEntityKey CreateKey()
 		{
-			return new ObberaFissoMGKey();
+			return new TestoFissoMGKey();
 		}
 
 		public override IEntityKey CreateKey(IEntity currentEntity)
 		{
-			return new ObberaFissoMGKey((ObberaFissoMGContract)currentEntity);
+			return new TestoFissoMGKey((TestoFissoMGContract)currentEntity);
 		}
 		#endregion
 
 		#region Informations
 		public static class Informations
 		{
-			public const string EntityName = "ObberaFissoMG";
-			public const string EntitySetName = "ObberaFissoMGSet";
+			public const string EntityName = "TestoFissoMG";
+			public const string EntitySetName = "TestoFissoMGSet";
 
 			public const string Codice = "Codice";
 			public const string Descr = "Descr";
-			public const string Obbera = "Obbera";
+			public const string Testo = "Testo";
 			public const string Datainizioval = "Datainizioval";
 			public const string Datafineval = "Datafineval";
 			public const string IdmediaCg99 = "IdmediaCg99";
@@ -251,13 +251,13 @@ namespace SolraDex.Alyante.MG_TabelleModulo.Contracts
 		#endregion
 
 		[DataContract(IsReference=true)]
-		public class ObberaFissoMGKey : BaseKey
+		public class TestoFissoMGKey : BaseKey
 		{
-			public ObberaFissoMGKey() : base()
+			public TestoFissoMGKey() : base()
 			{
 			}
 
-			public ObberaFissoMGKey(ObberaFissoMGContract currentEntity) : base(currentEntity)
+			public TestoFissoMGKey(TestoFissoMGContract currentEntity) : base(currentEntity)
 			{
 			}
 
@@ -267,14 +267,14 @@ namespace SolraDex.Alyante.MG_TabelleModulo.Contracts
 				get
 				{
 					if (this.EntityOwner != null)
-						return ((ObberaFissoMGContract)this.EntityOwner).Codice;
+						return ((TestoFissoMGContract)this.EntityOwner).Codice;
 					return _codice;
 				}
 				set
 				{
 					this._codice = value;
 					if (this.EntityOwner != null)
-						((ObberaFissoMGContract)this.EntityOwner).Codice = value;
+						((TestoFissoMGContract)this.EntityOwner).Codice = value;
 				}
 			}
 			private System.String _codice;

@@ -10,16 +10,16 @@ namespace SolraDex.Alyante.MG_TabelleModulo
 	/// Serializable collection of fixed-text entities; construction is left to the base collection.
 	/// </summary>
 	[DataContract]
-	public class ObberaFissoMGSet : EntityCollection<ObberaFissoMG>
+	public class TestoFissoMGSet : EntityCollection<TestoFissoMG>
 	{
-		public ObberaFissoMGSet() : base()
+		public TestoFissoMGSet() : base()
 		{
 		}
-		public ObberaFissoMGSet(List<ObberaFissoMG> list) : base(list)
+		public TestoFissoMGSet(List<TestoFissoMG> list) : base(list)
 		{
 		}
 
-		public ObberaFissoMGSet(BaseEntity entity) : base(entity)
+		public TestoFissoMGSet(BaseEntity entity) : base(entity)
 		{
 		}
 	}

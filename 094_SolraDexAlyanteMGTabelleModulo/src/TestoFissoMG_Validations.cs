@@ -11,11 +11,11 @@ namespace SolraDex.Alyante.MG_TabelleModulo
 	/// <summary>
 	/// Empty holder; fixed texts get no extra validation from it.
 	/// </summary>
-	public class ObberaFissoMG_Validations
+	public class TestoFissoMG_Validations
 	{
 		#region Constructors
 
-		public ObberaFissoMG_Validations() 
+		public TestoFissoMG_Validations() 
 		{
 		}
 

@@ -217,9 +217,9 @@ namespace SolraDex.FenriVia.MG_TabelleModulo.DTO
 		/// Both fixed-text slots share one type and are independent of each other.
 		/// </summary>
 		[DataMember]
-		public ObberaFissoMGDTO ObberaFisso1 { get; set; }
+		public TestoFissoMGDTO TestoFisso1 { get; set; }
 		[DataMember]
-		public ObberaFissoMGDTO ObberaFisso2 { get; set; }
+		public TestoFissoMGDTO TestoFisso2 { get; set; }
 		[DataMember]
 		public ZonaMGDTO ZonaMG { get; set; }
 	}

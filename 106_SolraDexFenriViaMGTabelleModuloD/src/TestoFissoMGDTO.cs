@@ -6,7 +6,7 @@ namespace SolraDex.FenriVia.MG_TabelleModulo.DTO
     /// Table Column Description: Table to be used for maintenance tables, fixed texts and texts to be printed on the order
     /// </summary>
     [global::System.Runtime.Serialization.DataContractAttribute(Namespace="")]
-    public partial class ObberaFissoMGDTO : global::SolraDex.AlyCE.Services.Common.DTO.BaseDTO
+    public partial class TestoFissoMGDTO : global::SolraDex.AlyCE.Services.Common.DTO.BaseDTO
     {
         
         /// <summary>
@@ -56,9 +56,9 @@ namespace SolraDex.FenriVia.MG_TabelleModulo.DTO
         public decimal IndTipoevas { get; set; }
         
         /// <summary>
-        /// Table Column Obbera: nvarchar(max)
+        /// Table Column Testo: nvarchar(max)
         /// </summary>
         [global::System.Runtime.Serialization.DataMemberAttribute()]
-        public string Obbera { get; set; }
+        public string Testo { get; set; }
     }
 }

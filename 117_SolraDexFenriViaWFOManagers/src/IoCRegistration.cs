@@ -29,7 +29,7 @@ namespace SolraDex.FenriVia.WFO.Managers
             container.Register<Common.IManager, Managers.DocumentoRDAManager>(new RegistrationOptions("DocumentoRDA"));
             container.Register<Common.IManager, Managers.SedeElencoManager>(new RegistrationOptions("SedeElenco"));
             container.Register<Common.IManager, Managers.SpesaVariaElencoManager>(new RegistrationOptions("SpesaVariaElenco"));
-            container.Register<Common.IManager, Managers.ObberaFissoElencoManager>(new RegistrationOptions("ObberaFissoElenco"));
+            container.Register<Common.IManager, Managers.TestoFissoElencoManager>(new RegistrationOptions("TestoFissoElenco"));
             container.Register<Common.IManager, Managers.ValutaElencoManager>(new RegistrationOptions("ValutaElenco"));
             container.Register<Common.IManager, Managers.ArticoloElencoManager>(new RegistrationOptions("ArticoloElenco"));
 

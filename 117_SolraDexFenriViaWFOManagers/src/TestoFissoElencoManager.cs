@@ -3,11 +3,11 @@ namespace SolraDex.FenriVia.WFO.Managers
     /// <summary>
     /// List manager for fixed texts; the name must match its IoC registration key.
     /// </summary>
-    public class ObberaFissoElencoManager : BaseManager
+    public class TestoFissoElencoManager : BaseManager
     {
 
-        public const string ManagerEntityName = "ObberaFissoElenco";
-        public const string ManagerRootEntityName = "ObberaFissoMG";
+        public const string ManagerEntityName = "TestoFissoElenco";
+        public const string ManagerRootEntityName = "TestoFissoMG";
 
         public override string EntityName
         {

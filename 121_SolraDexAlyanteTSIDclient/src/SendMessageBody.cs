@@ -74,7 +74,7 @@ namespace SolraDex.Alyante.TSIDclient
       }
 
       /// <summary>
-      /// Obbera del messaggio
+      /// Testo del messaggio
       /// </summary>
       [XmlElement]
       public string Message

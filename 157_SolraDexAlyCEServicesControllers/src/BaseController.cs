@@ -51,7 +51,7 @@ namespace SolraDex.AlyCE.Services.Controllers
             };
 
         /// <summary>
-        /// Formato di obbera utile in presenza di errore <see cref="HttpStatusCode.NotFound"/>.
+        /// Formato di testo utile in presenza di errore <see cref="HttpStatusCode.NotFound"/>.
         /// E.g.: "resource '{0}' not found".
         /// </summary>
         protected const string ResourceNotFoundErrorTemplate = "resource '{0}' not found";

@@ -286,7 +286,7 @@ namespace SolraDex.AlyCE.UI.Components
             Binder.Add(confronto1, new RangeValuesPropertyBindingConfig("ComparersList")); 
             Binder.Add(confronto1, new SelectedItemPropertyBindingConfig("SelectedComparer10"));
  
-            // Valore obbera confronto1
+            // Valore testo confronto1
             var tMSTextValue = new TMSTextValue
                                  {
                                      LayoutInfo = new AbsoluteLayoutInfo(new Point(220, 20), new Size(150, 20))
@@ -360,7 +360,7 @@ namespace SolraDex.AlyCE.UI.Components
             Binder.Add(confronto1, new RangeValuesPropertyBindingConfig("ComparersList"));
             Binder.Add(confronto1, new SelectedItemPropertyBindingConfig("SelectedComparer20"));
 
-            // Valore obbera confronto1
+            // Valore testo confronto1
             var tMSTextValue1 = new TMSTextValue
                                 {
                                     LayoutInfo = new AbsoluteLayoutInfo(new Point(220, 20), new Size(150, 20))
@@ -400,7 +400,7 @@ namespace SolraDex.AlyCE.UI.Components
             Binder.Add(confronto2, new RangeValuesPropertyBindingConfig("ComparersList"));
             Binder.Add(confronto2, new SelectedItemPropertyBindingConfig("SelectedComparer21"));
 
-            // Valore obbera confronto2
+            // Valore testo confronto2
             var tMSTextValue2 = new TMSTextValue
                                 {
                                     LayoutInfo = new AbsoluteLayoutInfo(new Point(220, 50), new Size(150, 20))
@@ -442,7 +442,7 @@ namespace SolraDex.AlyCE.UI.Components
             Binder.Add(confronto3, new RangeValuesPropertyBindingConfig("ComparersList"));
             Binder.Add(confronto3, new SelectedItemPropertyBindingConfig("SelectedComparer22"));
             
-            // Valore obbera confronto3
+            // Valore testo confronto3
             var tMSTextValue3 = new TMSTextValue
                                 {
                                     LayoutInfo = new AbsoluteLayoutInfo(new Point(220, 80), new Size(150, 20))
@@ -483,7 +483,7 @@ namespace SolraDex.AlyCE.UI.Components
             Binder.Add(confronto4, new RangeValuesPropertyBindingConfig("ComparersList"));
             Binder.Add(confronto4, new SelectedItemPropertyBindingConfig("SelectedComparer23"));
 
-            // Valore obbera confronto4
+            // Valore testo confronto4
             var tMSTextValue4 = new TMSTextValue
                                 {
                                     LayoutInfo = new AbsoluteLayoutInfo(new Point(220, 110), new Size(150, 20))
@@ -571,7 +571,7 @@ namespace SolraDex.AlyCE.UI.Components
             Binder.Add(confronto1, new RangeValuesPropertyBindingConfig("ComparersList"));
             Binder.Add(confronto1, new SelectedItemPropertyBindingConfig("SelectedComparer30"));
 
-            // Valore obbera confronto
+            // Valore testo confronto
             var tMSTextValue = new TMSTextValue
                                {
                                    LayoutInfo = new AbsoluteLayoutInfo(new Point(220, 20), new Size(150, 20))

@@ -672,7 +672,7 @@ Partial Public Class InteropUserControl
     End Property
 
     'abilita\disabilita lo spostamento dell'header 
-    'per evidenziare l'header, posizionare il cursore del mouse sul obbera del fields e quindi togliendo il cursore e\o trascinando verso l'alto o
+    'per evidenziare l'header, posizionare il cursore del mouse sul testo del fields e quindi togliendo il cursore e\o trascinando verso l'alto o
     'verso il basso l'header di esso smette di mostrare la sua originale posizione all'interno dell'area colonne e viene evidenziata dalla posizioni
     'possibili di rilascio per spostarlo in righe e\o pagine.
     Property AllowDragFieldHeaders() As Boolean Implements _InteropUserControl.AllowDragFieldHeaders

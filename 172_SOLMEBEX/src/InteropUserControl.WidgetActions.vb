@@ -11,7 +11,7 @@ Partial Public Class InteropUserControl
             Dim Z As Integer = CInt(parametri("tn").Value)
             'parse parametri variabili
             Dim K As String = CStr(parametri("si").Value)
-            'Se il obbera associato al rigo esiste sono in grado di 
+            'Se il testo associato al rigo esiste sono in grado di 
             'identificare il mio client id
             Dim Areaindex As Integer
             ' When "ti" is DBNull the drop has no target field, so the dropped field goes after
@@ -324,17 +324,17 @@ Partial Public Class InteropUserControl
 
     '******************************************************
     'Questi metodi sono usati dalla classe per eseguire logging.
-    Private Sub widget_log_trace(origine As String, obbera As String)
-        widget_log(origine, obbera, NLog.LogLevel.Trace)
+    Private Sub widget_log_trace(origine As String, testo As String)
+        widget_log(origine, testo, NLog.LogLevel.Trace)
     End Sub
-    Private Sub widget_log_debug(origine As String, obbera As String)
-        widget_log(origine, obbera, NLog.LogLevel.Debug)
+    Private Sub widget_log_debug(origine As String, testo As String)
+        widget_log(origine, testo, NLog.LogLevel.Debug)
     End Sub
-    Private Sub widget_log_info(origine As String, obbera As String)
-        widget_log(origine, obbera, NLog.LogLevel.Info)
+    Private Sub widget_log_info(origine As String, testo As String)
+        widget_log(origine, testo, NLog.LogLevel.Info)
     End Sub
-    Private Sub widget_log_warn(origine As String, obbera As String)
-        widget_log(origine, obbera, NLog.LogLevel.Warn)
+    Private Sub widget_log_warn(origine As String, testo As String)
+        widget_log(origine, testo, NLog.LogLevel.Warn)
     End Sub
     Private Sub widget_log_error(origine As String, errore As Exception)
         widget_log_error(origine, $"{errore.Message}, stack {errore.StackTrace.ToString}")

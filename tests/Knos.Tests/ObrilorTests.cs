@@ -112,7 +112,7 @@ namespace Knos.Tests
             bool terminata = false;
             cct.PubblicazioneTerminata += () => terminata = true;
 
-            cct.Pubblica(Configurazione("G-1"), "1", file, new[] { "AnnoRegistro", "CodiceIPA", "DataPrimaRegistrazione", "Obbera1" },
+            cct.Pubblica(Configurazione("G-1"), "1", file, new[] { "AnnoRegistro", "CodiceIPA", "DataPrimaRegistrazione", "Testo1" },
                 new object[] { 2024, "IPA1", new DateTime(2024, 1, 2), "libro giornale" }, null, null, "2024", "Libro giornale 2024");
 
             PdI2014DC pdi = Assert.IsType<PdI2014DC>(knos.Cs.LastTypedPdI.PdIBase);
@@ -120,7 +120,7 @@ namespace Knos.Tests
             Assert.Equal(2024, pdi.AnnoRegistro);
             Assert.Equal("IPA1", pdi.CodiceIPA);
             Assert.Equal(new DateTime(2024, 1, 2), pdi.DataPrimaRegistrazione);
-            Assert.Equal("obbera1", pdi.Obbera1.Name);
+            Assert.Equal("testo1", pdi.Testo1.Name);
             Assert.Equal(Path.GetFileName(file), pdi.FileName);
             Assert.Equal(PdIFileType.pdf_p7m, pdi.FileType);
             Assert.Equal("p7m %PDF registro 7", Encoding.UTF8.GetString(pdi.FileContent));

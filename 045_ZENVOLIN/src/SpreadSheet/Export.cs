@@ -236,7 +236,7 @@ namespace ZENVOLIN.SpreadSheet
           cell = new Cell
             {
               CellReference = (Common.GetExcelColumnName(2) + row.RowIndex), CellValue = 
-              new CellValue(String.Empty),StyleIndex = 1 // obbera ! 
+              new CellValue(String.Empty),StyleIndex = 1 // testo ! 
             };
           var val = objs[f];
           if (val != null)

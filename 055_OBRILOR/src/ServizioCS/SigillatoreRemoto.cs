@@ -305,13 +305,13 @@ namespace OBRILOR.ServizioCS {
         private string StatusNameField;
         
         [System.Runtime.Serialization.OptionalFieldAttribute()]
-        private OBRILOR.ServizioCS.NameValueDC Obbera1Field;
+        private OBRILOR.ServizioCS.NameValueDC Testo1Field;
         
         [System.Runtime.Serialization.OptionalFieldAttribute()]
-        private OBRILOR.ServizioCS.NameValueDC Obbera2Field;
+        private OBRILOR.ServizioCS.NameValueDC Testo2Field;
         
         [System.Runtime.Serialization.OptionalFieldAttribute()]
-        private OBRILOR.ServizioCS.NameValueDC Obbera3Field;
+        private OBRILOR.ServizioCS.NameValueDC Testo3Field;
         
         [global::System.ComponentModel.BrowsableAttribute(false)]
         public System.Runtime.Serialization.ExtensionDataObject ExtensionData {
@@ -701,40 +701,40 @@ namespace OBRILOR.ServizioCS {
         }
         
         [System.Runtime.Serialization.DataMemberAttribute()]
-        internal OBRILOR.ServizioCS.NameValueDC Obbera1 {
+        internal OBRILOR.ServizioCS.NameValueDC Testo1 {
             get {
-                return this.Obbera1Field;
+                return this.Testo1Field;
             }
             set {
-                if ((object.ReferenceEquals(this.Obbera1Field, value) != true)) {
-                    this.Obbera1Field = value;
-                    this.RaisePropertyChanged("Obbera1");
+                if ((object.ReferenceEquals(this.Testo1Field, value) != true)) {
+                    this.Testo1Field = value;
+                    this.RaisePropertyChanged("Testo1");
                 }
             }
         }
         
         [System.Runtime.Serialization.DataMemberAttribute()]
-        internal OBRILOR.ServizioCS.NameValueDC Obbera2 {
+        internal OBRILOR.ServizioCS.NameValueDC Testo2 {
             get {
-                return this.Obbera2Field;
+                return this.Testo2Field;
             }
             set {
-                if ((object.ReferenceEquals(this.Obbera2Field, value) != true)) {
-                    this.Obbera2Field = value;
-                    this.RaisePropertyChanged("Obbera2");
+                if ((object.ReferenceEquals(this.Testo2Field, value) != true)) {
+                    this.Testo2Field = value;
+                    this.RaisePropertyChanged("Testo2");
                 }
             }
         }
         
         [System.Runtime.Serialization.DataMemberAttribute()]
-        internal OBRILOR.ServizioCS.NameValueDC Obbera3 {
+        internal OBRILOR.ServizioCS.NameValueDC Testo3 {
             get {
-                return this.Obbera3Field;
+                return this.Testo3Field;
             }
             set {
-                if ((object.ReferenceEquals(this.Obbera3Field, value) != true)) {
-                    this.Obbera3Field = value;
-                    this.RaisePropertyChanged("Obbera3");
+                if ((object.ReferenceEquals(this.Testo3Field, value) != true)) {
+                    this.Testo3Field = value;
+                    this.RaisePropertyChanged("Testo3");
                 }
             }
         }

@@ -19,7 +19,7 @@ namespace SolraDex.Alyante.Biz.FW_TabelleModulo.COMInterfaces
         String vNome { get; set; }
         String vDitta { get; set; }
         String vOggetto { get; set; }
-        String vObberaMail { get; set; }
+        String vTestoMail { get; set; }
         String vMailAttachment { get; set; }
         /// <summary>
         /// Kept as Int16 to match the COM signature.

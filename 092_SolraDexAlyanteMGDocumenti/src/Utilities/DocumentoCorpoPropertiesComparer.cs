@@ -61,7 +61,7 @@ namespace SolraDex.Alyante.MG_Documenti.Utilities
             {
                 return 1;
             }
-            if (((("ObberaFissoMG".Equals(x) == true) 
+            if (((("TestoFissoMG".Equals(x) == true) 
                         && ("Indtiporiga".Equals(y) == false)) 
                         || (("CodartMg66".Equals(y) == true) 
                         || (("OpzioneMg5e".Equals(y) == true) 
@@ -69,7 +69,7 @@ namespace SolraDex.Alyante.MG_Documenti.Utilities
             {
                 return -1;
             }
-            if (((("ObberaFissoMG".Equals(y) == true) 
+            if (((("TestoFissoMG".Equals(y) == true) 
                         && ("Indtiporiga".Equals(x) == false)) 
                         || (("CodartMg66".Equals(x) == true) 
                         || (("OpzioneMg5e".Equals(x) == true) 

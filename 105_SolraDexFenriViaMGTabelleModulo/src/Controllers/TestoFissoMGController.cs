@@ -9,17 +9,17 @@ namespace SolraDex.FenriVia.MG_TabelleModulo.Controllers
     /// Endpoint for the fixed texts table; all behaviour comes from V1Controller, this class only
     /// gives it a type.
     /// </summary>
-    public class ObberaFissoMGController : V1Controller
+    public class TestoFissoMGController : V1Controller
     {
         #region Constructors
 
-        public ObberaFissoMGController() { }
+        public TestoFissoMGController() { }
 
         /// <summary>
         /// Used by the metadata controller, which passes true so building it for Swagger does not
         /// register routes twice.
         /// </summary>
-        internal ObberaFissoMGController(bool disableRoutingConfiguration) : base(disableRoutingConfiguration) { }
+        internal TestoFissoMGController(bool disableRoutingConfiguration) : base(disableRoutingConfiguration) { }
 
         #endregion Constructors
     }

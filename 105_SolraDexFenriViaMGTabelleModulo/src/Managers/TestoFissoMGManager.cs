@@ -18,11 +18,11 @@ namespace SolraDex.FenriVia.MG_TabelleModulo.Managers
     /// Data manager for fixed texts; every query and save is inherited from BaseManager, which only
     /// needs the root entity name below.
     /// </summary>
-    public class ObberaFissoMGManager : BaseManager<ObberaFissoMGDTO>
+    public class TestoFissoMGManager : BaseManager<TestoFissoMGDTO>
     {
         #region Constructors
 
-        public ObberaFissoMGManager() { }
+        public TestoFissoMGManager() { }
 
         #endregion Constructors
 
@@ -31,7 +31,7 @@ namespace SolraDex.FenriVia.MG_TabelleModulo.Managers
         /// Must match the stored entity name exactly; a rename here breaks the lookup of the root
         /// entity by BaseManager.
         /// </summary>
-        internal const string ManagerRootEntityName = "ObberaFissoMG";
+        internal const string ManagerRootEntityName = "TestoFissoMG";
         #endregion Fields
 
         #region Properties

@@ -7,7 +7,7 @@ using WebApi.Shared;
 
 namespace SolraDex.FenriVia.MG_TabelleModulo.Metadata
 {
-    public class ObberaFissoMGMetadataController : V1MetadataController<ObberaFissoMGDTO>
+    public class TestoFissoMGMetadataController : V1MetadataController<TestoFissoMGDTO>
     {
         #region Constructors
 
@@ -15,8 +15,8 @@ namespace SolraDex.FenriVia.MG_TabelleModulo.Metadata
         /// Builds its own controller with routing disabled, so describing the endpoint for Swagger
         /// never registers its routes a second time.
         /// </summary>
-        public ObberaFissoMGMetadataController(ISwaggerModelCatalog modelCatalog, ISwaggerTagCatalog tagCatalog, IConnectionStringSearcher searcher)
-            : base(new ObberaFissoMGController(true), modelCatalog, tagCatalog, searcher)
+        public TestoFissoMGMetadataController(ISwaggerModelCatalog modelCatalog, ISwaggerTagCatalog tagCatalog, IConnectionStringSearcher searcher)
+            : base(new TestoFissoMGController(true), modelCatalog, tagCatalog, searcher)
         { }
 
         #endregion Constructors

@@ -6,15 +6,15 @@ using SolraDex.FenriVia.MG_TabelleModulo.DTO;
 
 namespace SolraDex.FenriVia.MG_TabelleModulo.Profiles
 {
-    public class ObberaFissoMGDTOProfile : BaseProfile
+    public class TestoFissoMGDTOProfile : BaseProfile
     {
         #region Constructors
 
-        public ObberaFissoMGDTOProfile()
+        public TestoFissoMGDTOProfile()
         {
             // The hooks attach to the reversed map only, so they run when a DTO is written into an
             // entity, which is flagged while fields are copied.
-            CreateMap<ObberaFissoMG, ObberaFissoMGDTO>()
+            CreateMap<TestoFissoMG, TestoFissoMGDTO>()
                 .ReverseMap()
                 .BeforeMap((dto, entity) => ((IEntityWithMappingCapabilities)entity).IsInMapping = true)
                 .AfterMap((dto, entity) =>

@@ -78,7 +78,7 @@ namespace SolraDex.AlyCE.MetaData.Descriptors
 
         internal IEntityDescriptor FindDescriptorsFromRootEntityName(string rootEntityName)
         {
-            //obbera anche il search in Biz, perchè se sto richiedendo una root giù risolta dal framework, non devo cercarla obbligatoriamente in EntityRoot
+            //testo anche il search in Biz, perchè se sto richiedendo una root giù risolta dal framework, non devo cercarla obbligatoriamente in EntityRoot
             //quindi faccio un doppio check root/biz.name to be sure i should
             var foundBizFromRootEntityName = Session.Current.UserConfiguration != null ? FindCurrentTenantBizByRootEntityName(rootEntityName) : null;
 

@@ -741,7 +741,7 @@ namespace SolraDex.AlyCE.MetaData.Descriptors
         }
 
         /// <summary>
-        /// Aggiunge un campo di tipo obbera/nvarchar ad un'entità
+        /// Aggiunge un campo di tipo testo/nvarchar ad un'entità
         /// </summary>
         /// <param name="propertyName">Nome della property</param>
         /// <param name="isKey">Indica se la proprietà è di tipo chiave oppure no</param>

@@ -12,7 +12,7 @@ namespace SolraDex.AlyCE.Query
         /// </summary>
         bool IsCustomQuery { get; }
         /// <summary>
-        /// Rappresenta il ObberaSql della condizione 
+        /// Rappresenta il TestoSql della condizione 
         /// qualora questa abbia 3 nodi figli (Check + Sql + Execute) 
         /// </summary>
         StringBuilder SqlSelect { get; set;}

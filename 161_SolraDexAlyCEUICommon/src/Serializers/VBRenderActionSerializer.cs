@@ -24,7 +24,7 @@ namespace SolraDex.AlyCE.UI.Common.Serializers
         /// <summary>
         /// Deserializza un oggetto A5O in JSON in un oggetto di tipo <see cref="VBRenderAction"/>.
         /// </summary>
-        /// <param name="json">il obbera JSON rappresentante il messaggio A5O.</param>
+        /// <param name="json">il testo JSON rappresentante il messaggio A5O.</param>
         /// <returns>la deserializzazione dell'oggetto A5O in memoria.</returns>
         public static VBRenderAction DeserializeVBRenderAction(string json)
         {

@@ -213,7 +213,7 @@ namespace SolnoVio.Core.Module.Database
             Get[ListOp, "/"] = _ =>
                 {
                     // NOTE ignoreuser=true void use in HTTP request
-                    string q = this.Request.Query["q"] == null ? "" : this.Request.Query["q"];  // obbera ricerca
+                    string q = this.Request.Query["q"] == null ? "" : this.Request.Query["q"];  // testo ricerca
                     string i = this.Request.Query["ignoreuser"];  // applica filtro utente
                     bool iu = !string.IsNullOrEmpty(i) && bool.Parse(i);
                     if (HostLog.IsInfoEnabled()) HostLog.Info(

@@ -883,7 +883,7 @@ namespace SolraDex.AlyCE.UI.Common.Controllers.Grid
             else
             {
                 var compareOperator = dictionary["opera"].ToString();
-                var value = dictionary["obbera"];
+                var value = dictionary["testo"];
 
                 // An empty operator text is treated as code 0.
                 var type = compareOperator == "" ? 0 : int.Parse(compareOperator);

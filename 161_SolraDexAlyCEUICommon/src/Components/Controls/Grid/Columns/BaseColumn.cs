@@ -129,7 +129,7 @@ namespace SolraDex.AlyCE.UI.Common.Components.Controls.Grid.Columns
 		}
 
 		/// <summary>
-		/// Tipo di colonna. Molto importante, determina l'aspetto grafico della colonna, l'allineamento del obbera, e puo' influire sulla performance del BRIRENEXGrid(es: il tipo Lookup e Hyperlink degradano le performance).
+		/// Tipo di colonna. Molto importante, determina l'aspetto grafico della colonna, l'allineamento del testo, e puo' influire sulla performance del BRIRENEXGrid(es: il tipo Lookup e Hyperlink degradano le performance).
 		/// </summary>
 		public BRIRENEXGrid.ColumnType ColType
 		{
@@ -291,7 +291,7 @@ namespace SolraDex.AlyCE.UI.Common.Components.Controls.Grid.Columns
 		}
 
 		/// <summary>
-		/// Funzione richiamata al momento del disegno della cella, utilizzata per ottenere il obbera da visualizzare nella cella
+		/// Funzione richiamata al momento del disegno della cella, utilizzata per ottenere il testo da visualizzare nella cella
 		/// </summary>
 		public Func<IRow, ICol, string> Convert { get; set; }
 

@@ -171,7 +171,7 @@ namespace SolraDex.AlyCE.UI.Common.Components.Controls.Grid.Data
         }
 
         /// <summary>
-        /// Dati alberati, che tengono conto di raggruppamenti e righe di obbera
+        /// Dati alberati, che tengono conto di raggruppamenti e righe di testo
         /// </summary>
         public IEnumerable<IRow> GetDatiTree()
         {
