@@ -105,7 +105,7 @@ Public Class AutoUpdater
 
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub AutoUpdater_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ConnectAutoUpdate()
 
