@@ -53,7 +53,7 @@ namespace WPF_Dispatch
                                 "(@)Connect incoming request from IP:Prot -> {0}:{1}",
                                 ws.RemoteEndpoint.Address.MapToIPv4(),
                                 ws.RemoteEndpoint.Port);
-                            ((Form1)mObj).LogMessage(s);
+                            ((DispatcherForm)mObj).LogMessage(s);
 
                             // mObj is the form passed to the thread; the pipe receives it along
                             // with the socket.
@@ -63,7 +63,7 @@ namespace WPF_Dispatch
                         catch (Exception exception)
                         {
                             var str = "(!)Errorre su accept Server Socket: " + exception.Message;
-                            ((Form1)mObj).LogMessage(str);
+                            ((DispatcherForm)mObj).LogMessage(str);
                         }
                     });
 
@@ -164,7 +164,7 @@ namespace WPF_Dispatch
                                 "(@)Connect incoming SSL request from IP:Prot -> {0}:{1}",
                                 ws.RemoteEndpoint.Address.MapToIPv4(),
                                 ws.RemoteEndpoint.Port);
-                            ((Form1)mObj).LogMessage(s);
+                            ((DispatcherForm)mObj).LogMessage(s);
 
                             var pipe = MPipePool.GetFreePipe(ws, mObj);
                             pipe.Start();
@@ -172,7 +172,7 @@ namespace WPF_Dispatch
                         catch (Exception exception)
                         {
                             var str = "(!)Errorre su accept Server SSL Socket: " + exception.Message;
-                            ((Form1)mObj).LogMessage(str);
+                            ((DispatcherForm)mObj).LogMessage(str);
                         }
                     });
 

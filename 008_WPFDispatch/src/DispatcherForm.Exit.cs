@@ -2,7 +2,7 @@ using System.Windows.Forms;
 
 namespace WPF_Dispatch
 {
-    public partial class Form1
+    public partial class DispatcherForm
     {
         /// <summary>
         /// Mono's Application.Exit (File -> Exit) raises FormClosing but not FormClosed: when the
@@ -11,7 +11,7 @@ namespace WPF_Dispatch
         /// </summary>
         internal void CloseServers()
         {
-            if (WpfGlobal.RestartServer != null) Form1_FormClosed(this, new FormClosedEventArgs(CloseReason.ApplicationExitCall));
+            if (WpfGlobal.RestartServer != null) DispatcherForm_FormClosed(this, new FormClosedEventArgs(CloseReason.ApplicationExitCall));
         }
     }
 }

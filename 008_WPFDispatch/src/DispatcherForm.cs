@@ -19,7 +19,7 @@ using Settings = WPF_Dispatch.Properties.Settings;
 
 namespace WPF_Dispatch
 {
-    public partial class Form1 : Form
+    public partial class DispatcherForm : Form
     {
         #region Membri
         private Thread _thServerExt;
@@ -37,7 +37,7 @@ namespace WPF_Dispatch
 
         #endregion
 
-        public Form1()
+        public DispatcherForm()
         {
             InitializeComponent();
         }
@@ -98,7 +98,7 @@ namespace WPF_Dispatch
             ListInsert(messaggio.ToUpper());
         }
 
-        private void Form1_Load(object sender, EventArgs e)
+        private void DispatcherForm_Load(object sender, EventArgs e)
         {
             InitFileLog();
             LogMessage("($)Avvio server Dispatcher RDP...");
@@ -146,7 +146,7 @@ namespace WPF_Dispatch
             foreach (var fi in dtySrc.EnumerateFiles().Where(f => f.CreationTime < dateRef).ToArray()) File.Delete(fi.FullName);
         }
 
-        private void Form1_FormClosing(object sender, FormClosingEventArgs e)
+        private void DispatcherForm_FormClosing(object sender, FormClosingEventArgs e)
         {
             if (e.CloseReason == CloseReason.UserClosing) {
                 e.Cancel = true;
@@ -158,7 +158,7 @@ namespace WPF_Dispatch
             }
         }
 
-        private void Form1_FormClosed(object sender, FormClosedEventArgs e)
+        private void DispatcherForm_FormClosed(object sender, FormClosedEventArgs e)
         {
             LogMessage("($)Chiusura programma...");
             tChkData.Enabled = false;
@@ -568,7 +568,7 @@ namespace WPF_Dispatch
 
         }
 
-        private void Form1_Shown(object sender, EventArgs e) {
+        private void DispatcherForm_Shown(object sender, EventArgs e) {
             SplashScreen.SplashScreen.ShowSplashScreen();
             toolStripStatusLabel1.Text = $@"APD {Application.ProductName} ver. {Settings.Default.release} (build {Application.ProductVersion})";
             try {

@@ -34,7 +34,7 @@ namespace WPF_Dispatch
 
             Application.EnableVisualStyles();
             Application.SetCompatibleTextRenderingDefault(false);
-            var form = new Form1();
+            var form = new DispatcherForm();
             Application.Run(form);
             form.CloseServers();
         }

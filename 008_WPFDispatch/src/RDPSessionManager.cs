@@ -317,7 +317,7 @@ namespace WPF_Dispatch
 
         public void ReloadSession(string wtsid, string rdpgui)
         {
-            ((Form1)_mParent).ReloadRdp(wtsid,rdpgui);
+            ((DispatcherForm)_mParent).ReloadRdp(wtsid,rdpgui);
         }
     }
 }

@@ -114,7 +114,7 @@ namespace WPF_Dispatch
                         MaxSession = 0
 
                         };
-                    ((Form1)parent).StartRdp(NumLocId,startstr, CSettaggi.Settaggi.RdpServer);
+                    ((DispatcherForm)parent).StartRdp(NumLocId,startstr, CSettaggi.Settaggi.RdpServer);
                     }
                 else
                     {
@@ -122,13 +122,13 @@ namespace WPF_Dispatch
                     String appath = vbrpath + "RdpController\\RdpController.exe";
                     String argv = "--port " + _connectionPort + " --server \"" + CSettaggi.Settaggi.LocalIp + "\" --sessionid \"" + NumLocId + "\"";
 
-                    ((Form1)parent).StartDesktop(NumLocId,appath, argv);
+                    ((DispatcherForm)parent).StartDesktop(NumLocId,appath, argv);
                     }
 
                 }
             catch (Exception e)
                 {
-                ((Form1)parent).LogMessage(String.Format("(!)Errore inizzializzazione server RDP: {0}", e.Message));
+                ((DispatcherForm)parent).LogMessage(String.Format("(!)Errore inizzializzazione server RDP: {0}", e.Message));
                 }
             }
 
@@ -314,7 +314,7 @@ namespace WPF_Dispatch
                     HSignal = null;
                     try
                         {
-                        ((Form1)param).StopRdp(NumLocId, 0);
+                        ((DispatcherForm)param).StopRdp(NumLocId, 0);
                         }
                     catch (Exception) { };
                     OnCloseSession?.Invoke(this);
@@ -409,7 +409,7 @@ namespace WPF_Dispatch
             this.ClientSessionId = "";
             try
                 {
-                ((Form1)_mparent).StopRdp(NumLocId, 0);
+                ((DispatcherForm)_mparent).StopRdp(NumLocId, 0);
                 }
             catch (Exception)
                 { };

@@ -655,14 +655,14 @@ namespace WPF_Dispatch
                                     else
                                     {
                                         string s = $"(!)Socket Ext. chiuso from: {_remoteEndPoint}";
-                                        ((Form1)MLogmsg).LogMessage(s);
+                                        ((DispatcherForm)MLogmsg).LogMessage(s);
                                         Stato = 5;
                                     }
                                 }
                                 catch (Exception E)
                                 {
                                     string s = $"(!)TranPipe.Run ExtSocket read error {E.Message} from: {_remoteEndPoint}";
-                                    ((Form1)MLogmsg).LogMessage(s);
+                                    ((DispatcherForm)MLogmsg).LogMessage(s);
                                     Stato = 5;
                                 }
                             }
@@ -869,7 +869,7 @@ namespace WPF_Dispatch
                                                         else
                                                         {
                                                             CliEndPoint.Send("{\"action\":\"system\",\"sub\":\"execute\",\"value\":-1}\n");
-                                                            ((Form1) MLogmsg).LogMessage("(!)Alias (NULLO) in associazione programma di lancio !!");
+                                                            ((DispatcherForm) MLogmsg).LogMessage("(!)Alias (NULLO) in associazione programma di lancio !!");
                                                         }
                                                     }
                                                 }
@@ -878,7 +878,7 @@ namespace WPF_Dispatch
                                                     #region debug case
                                                     procName = (String)CSettaggi.Settaggi.Alias[param];
                                                     String s1 = $"(@)Avvio programma: {procName}, dektop: Default";
-                                                    ((Form1)MLogmsg).LogMessage(s1);
+                                                    ((DispatcherForm)MLogmsg).LogMessage(s1);
                                                     Desktop mDsk = Desktop.GetCurrent() ;
                                                     mDsk.CreateProcess(procName, Name, "");
                                                     Stato = 3;
@@ -896,7 +896,7 @@ namespace WPF_Dispatch
                                             CliEndPoint.Send("{\"action\":\"system\",\"sub\":\"execute\",\"value\":-2}\n");
                                             string sMex = $"(!)Errore Alias ({param}) in associazione programma di lancio: {e.Message}";
                                             CGlobalLog.Globallog.Log(LogLevel.Error, sMex);
-                                            ((Form1) MLogmsg).LogMessage(sMex);
+                                            ((DispatcherForm) MLogmsg).LogMessage(sMex);
                                             Stato = 5;
                                         }
                                     }
@@ -905,7 +905,7 @@ namespace WPF_Dispatch
                                 {
                                     CliEndPoint.Send("{\"action\":\"system\",\"sub\":\"execute\",\"value\":-3}\n");
                                     CGlobalLog.Globallog.Log(LogLevel.Error, e.Message);
-                                    ((Form1) MLogmsg).LogMessage("(!)Start message error: " + e.Message);
+                                    ((DispatcherForm) MLogmsg).LogMessage("(!)Start message error: " + e.Message);
                                     Stato = 5;
                                 }
                                 _szSendToServerBuffer = "";
@@ -926,7 +926,7 @@ namespace WPF_Dispatch
                                     {
                                         sXML = procName;
                                         sMex = $"(@)Avvio programma: {procName}, dektop: Default";
-                                        ((Form1) MLogmsg).LogMessage(sMex);
+                                        ((DispatcherForm) MLogmsg).LogMessage(sMex);
                                         Desktop mDsk = Desktop.GetCurrent() ;
                                         mDsk.CreateProcess(procName, Name, sXmlFile);
                                     }
@@ -954,7 +954,7 @@ namespace WPF_Dispatch
                                 catch (Exception e)
                                 {
                                     CGlobalLog.Globallog.Log(LogLevel.Error, e.Message);
-                                    ((Form1) MLogmsg).LogMessage("(!) Errore starting new Desktop/Process: TranPipe");
+                                    ((DispatcherForm) MLogmsg).LogMessage("(!) Errore starting new Desktop/Process: TranPipe");
                                     Stato = 5;
                                 }
 
@@ -1004,7 +1004,7 @@ namespace WPF_Dispatch
                                         {
                                             CliEndPoint.Send("{\"action\":\"system\",\"sub\":\"execute\",\"value\":-4}\n");
                                             string s =$"(!)Time-Out avvio attesa connessione da programma:({procName})";
-                                            ((Form1) MLogmsg).LogMessage(s);
+                                            ((DispatcherForm) MLogmsg).LogMessage(s);
                                             Stato = 5;
                                         }
                                     }
@@ -1012,7 +1012,7 @@ namespace WPF_Dispatch
                                 catch (Exception e)
                                 {
                                     CGlobalLog.Globallog.Log(LogLevel.Error, e.Message);
-                                    ((Form1) MLogmsg).LogMessage("(!) Errore start programma: TranPipe");
+                                    ((DispatcherForm) MLogmsg).LogMessage("(!) Errore start programma: TranPipe");
                                 }
                                 _szSendToServerBuffer = "";
 
@@ -1040,7 +1040,7 @@ namespace WPF_Dispatch
                                             catch (Exception ex)
                                             {
                                                 string sMex = $"(@)Info: SOCKET INTERNO CLOSED: {ex.Message}";
-                                                ((Form1)MLogmsg).LogMessage(sMex);
+                                                ((DispatcherForm)MLogmsg).LogMessage(sMex);
                                             }
                                             _szSendToServerBuffer = "";
                                         }
@@ -1051,7 +1051,7 @@ namespace WPF_Dispatch
                                     mBuffer = "";
                                     var sMex = $"(!) Errore gestione PtP: TranPipe: {e.Message}";
                                     CGlobalLog.Globallog.Log(LogLevel.Error, sMex);
-                                    ((Form1) MLogmsg).LogMessage(sMex);
+                                    ((DispatcherForm) MLogmsg).LogMessage(sMex);
                                 }
                                 break;
 
@@ -1069,7 +1069,7 @@ namespace WPF_Dispatch
                                     File.Delete(Environment.GetEnvironmentVariable("VBRPath") + "datisessioni\\" +
                                                 SessionId + ".xml");
                                 string sMex1 = $"(@)Passo in chiusura della pipe: {Name}";
-                                ((Form1) MLogmsg).LogMessage(sMex1);
+                                ((DispatcherForm) MLogmsg).LogMessage(sMex1);
                                 try
                                 {
                                     Thread.Sleep(100);
@@ -1114,7 +1114,7 @@ namespace WPF_Dispatch
                     {
                         CGlobalLog.Globallog.Log(LogLevel.Error, e.Message);
                         string s =$"(!) Errore TranPipe (RUN): {e.Message}";
-                        ((Form1)MLogmsg).LogMessage(s);
+                        ((DispatcherForm)MLogmsg).LogMessage(s);
                         Stato = 5;
                     }
                 }
@@ -1123,7 +1123,7 @@ namespace WPF_Dispatch
             {
                 CGlobalLog.Globallog.Log(LogLevel.Error, e.Message);
                 string s =$"(!) Errore TranPipe (EXIT-RUN): {e.Message}";
-                ((Form1)MLogmsg).LogMessage(s);
+                ((DispatcherForm)MLogmsg).LogMessage(s);
                 Stato = 5;
             }
             _startBuffer.Complete();

@@ -18,7 +18,7 @@ internal static class DispatcherExitHarness
             Console.ReadLine();
             // The web server may answer before the window is shown.
             Form form;
-            while ((form = Application.OpenForms.Cast<Form>().SingleOrDefault(f => f.GetType().Name == "Form1")) == null) Thread.Sleep(100);
+            while ((form = Application.OpenForms.Cast<Form>().SingleOrDefault(f => f.GetType().Name == "DispatcherForm")) == null) Thread.Sleep(100);
             var exit = (ToolStripMenuItem)form.GetType().GetField("exitToolStripMenuItem", BindingFlags.Instance | BindingFlags.NonPublic).GetValue(form);
             form.BeginInvoke((Action)exit.PerformClick);
         }) { IsBackground = true }.Start();
