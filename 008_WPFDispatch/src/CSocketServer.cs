@@ -53,17 +53,17 @@ namespace WPF_Dispatch
                                 "(@)Connect incoming request from IP:Prot -> {0}:{1}",
                                 ws.RemoteEndpoint.Address.MapToIPv4(),
                                 ws.RemoteEndpoint.Port);
-                            ((Form1)mObj).LogMessage(s);
+                            ((DispatcherForm)mObj).LogMessage(s);
 
                             // mObj is the form passed to the thread; the pipe receives it along
                             // with the socket.
-                            var port1 = MPipePool.GetFreePipe(ws, mObj);
-                            port1.Start();
+                            var pipe = MPipePool.GetFreePipe(ws, mObj);
+                            pipe.Start();
                         }
                         catch (Exception exception)
                         {
                             var str = "(!)Errorre su accept Server Socket: " + exception.Message;
-                            ((Form1)mObj).LogMessage(str);
+                            ((DispatcherForm)mObj).LogMessage(str);
                         }
                     });
 
@@ -164,15 +164,15 @@ namespace WPF_Dispatch
                                 "(@)Connect incoming SSL request from IP:Prot -> {0}:{1}",
                                 ws.RemoteEndpoint.Address.MapToIPv4(),
                                 ws.RemoteEndpoint.Port);
-                            ((Form1)mObj).LogMessage(s);
+                            ((DispatcherForm)mObj).LogMessage(s);
 
-                            var port1 = MPipePool.GetFreePipe(ws, mObj);
-                            port1.Start();
+                            var pipe = MPipePool.GetFreePipe(ws, mObj);
+                            pipe.Start();
                         }
                         catch (Exception exception)
                         {
                             var str = "(!)Errorre su accept Server SSL Socket: " + exception.Message;
-                            ((Form1)mObj).LogMessage(str);
+                            ((DispatcherForm)mObj).LogMessage(str);
                         }
                     });
 

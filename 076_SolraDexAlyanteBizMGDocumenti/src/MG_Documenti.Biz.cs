@@ -113,17 +113,17 @@ namespace SolraDex.Alyante.Biz.MG_Documenti
                     // value that is not a decimal throws here.
                     if ((isPriceDiscForce) && (indTipoRiga == 0))
                     {
-                        isNeedUpdateDiscountAndPrices = (decimal)(object)boDoc.GetFieldValue(RecordsetType.DocumentoCorpo, "DO30_PREZZO1") != riga.Prezzo1;
-                        isNeedUpdateDiscountAndPrices = isNeedUpdateDiscountAndPrices || (decimal)(object)boDoc.GetFieldValue(RecordsetType.DocumentoCorpo, "DO30_SCPER1") != riga.Scper1;
-                        isNeedUpdateDiscountAndPrices = isNeedUpdateDiscountAndPrices || (decimal)(object)boDoc.GetFieldValue(RecordsetType.DocumentoCorpo, "DO30_SCPER2") != riga.Scper2;
-                        isNeedUpdateDiscountAndPrices = isNeedUpdateDiscountAndPrices || (decimal)(object)boDoc.GetFieldValue(RecordsetType.DocumentoCorpo, "DO30_SCPER3") != riga.Scper3;
-                        isNeedUpdateDiscountAndPrices = isNeedUpdateDiscountAndPrices || (decimal)(object)boDoc.GetFieldValue(RecordsetType.DocumentoCorpo, "DO30_SCPER4") != riga.Scper4;
-                        isNeedUpdateDiscountAndPrices = isNeedUpdateDiscountAndPrices || (decimal)(object)boDoc.GetFieldValue(RecordsetType.DocumentoCorpo, "DO30_SCPER5") != riga.Scper5;
-                        isNeedUpdateDiscountAndPrices = isNeedUpdateDiscountAndPrices || (decimal)(object)boDoc.GetFieldValue(RecordsetType.DocumentoCorpo, "DO30_SCPER6") != riga.Scper6;
-                        isNeedUpdateDiscountAndPrices = isNeedUpdateDiscountAndPrices || (decimal)(object)boDoc.GetFieldValue(RecordsetType.DocumentoCorpo, "DO30_SCIMP") != riga.Scimp;
-                        isNeedUpdateDiscountAndPrices = isNeedUpdateDiscountAndPrices || (decimal)(object)boDoc.GetFieldValue(RecordsetType.DocumentoCorpo, "DO30_MAGPER1") != riga.Magper1;
-                        isNeedUpdateDiscountAndPrices = isNeedUpdateDiscountAndPrices || (decimal)(object)boDoc.GetFieldValue(RecordsetType.DocumentoCorpo, "DO30_MAGPER2") != riga.Magper2;
-                        isNeedUpdateDiscountAndPrices = isNeedUpdateDiscountAndPrices || (decimal)(object)boDoc.GetFieldValue(RecordsetType.DocumentoCorpo, "DO30_MAGIMP") != riga.Magimp;
+                        isNeedUpdateDiscountAndPrices = (decimal)boDoc.GetFieldValue(RecordsetType.DocumentoCorpo, "DO30_PREZZO1") != riga.Prezzo1;
+                        isNeedUpdateDiscountAndPrices = isNeedUpdateDiscountAndPrices || (decimal)boDoc.GetFieldValue(RecordsetType.DocumentoCorpo, "DO30_SCPER1") != riga.Scper1;
+                        isNeedUpdateDiscountAndPrices = isNeedUpdateDiscountAndPrices || (decimal)boDoc.GetFieldValue(RecordsetType.DocumentoCorpo, "DO30_SCPER2") != riga.Scper2;
+                        isNeedUpdateDiscountAndPrices = isNeedUpdateDiscountAndPrices || (decimal)boDoc.GetFieldValue(RecordsetType.DocumentoCorpo, "DO30_SCPER3") != riga.Scper3;
+                        isNeedUpdateDiscountAndPrices = isNeedUpdateDiscountAndPrices || (decimal)boDoc.GetFieldValue(RecordsetType.DocumentoCorpo, "DO30_SCPER4") != riga.Scper4;
+                        isNeedUpdateDiscountAndPrices = isNeedUpdateDiscountAndPrices || (decimal)boDoc.GetFieldValue(RecordsetType.DocumentoCorpo, "DO30_SCPER5") != riga.Scper5;
+                        isNeedUpdateDiscountAndPrices = isNeedUpdateDiscountAndPrices || (decimal)boDoc.GetFieldValue(RecordsetType.DocumentoCorpo, "DO30_SCPER6") != riga.Scper6;
+                        isNeedUpdateDiscountAndPrices = isNeedUpdateDiscountAndPrices || (decimal)boDoc.GetFieldValue(RecordsetType.DocumentoCorpo, "DO30_SCIMP") != riga.Scimp;
+                        isNeedUpdateDiscountAndPrices = isNeedUpdateDiscountAndPrices || (decimal)boDoc.GetFieldValue(RecordsetType.DocumentoCorpo, "DO30_MAGPER1") != riga.Magper1;
+                        isNeedUpdateDiscountAndPrices = isNeedUpdateDiscountAndPrices || (decimal)boDoc.GetFieldValue(RecordsetType.DocumentoCorpo, "DO30_MAGPER2") != riga.Magper2;
+                        isNeedUpdateDiscountAndPrices = isNeedUpdateDiscountAndPrices || (decimal)boDoc.GetFieldValue(RecordsetType.DocumentoCorpo, "DO30_MAGIMP") != riga.Magimp;
 
                         if (isNeedUpdateDiscountAndPrices == true)
                         {
@@ -383,7 +383,7 @@ namespace SolraDex.Alyante.Biz.MG_Documenti
                                     boDoc.CambiaDocCorpoCodSpesa(riga.GetPropertyValue("CodspesaMg04"), true);
                                     break;
                                 case "CodtestofixMg62":
-                                    boDoc.CambiaDocCorpoObberaFix(riga.GetPropertyValue("CodtestofixMg62"));
+                                    boDoc.CambiaDocCorpoTestoFix(riga.GetPropertyValue("CodtestofixMg62"));
                                     break;
                                 case "Costotot":
                                     boDoc.CambiaDocCorpoCostoTot(riga.Costotot);
@@ -787,7 +787,7 @@ namespace SolraDex.Alyante.Biz.MG_Documenti
                                 case "EsclusioneSpesaMG3":
                                 case "EsclusioneSpesaMG4":
                                 case "SpesaVariaMG":
-                                case "ObberaFissoMG":
+                                case "TestoFissoMG":
                                 case "StatoAttualeCO":
                                 case "RigaRiferimenti":
                                 case "RigaLotti":
@@ -883,7 +883,7 @@ namespace SolraDex.Alyante.Biz.MG_Documenti
                             if (!string.IsNullOrEmpty(fixText))
                             {
                                 boDoc.AddNewDocCorpo(false, 0, 0, true);
-                                boDoc.CambiaDocCorpoObberaFix(codeFixText);
+                                boDoc.CambiaDocCorpoTestoFix(codeFixText);
                                 boDoc.UpdateDocCorpo(false, true, false, false, false, false, false);
                             }
                         }

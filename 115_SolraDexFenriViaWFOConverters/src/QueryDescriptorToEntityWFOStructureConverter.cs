@@ -49,10 +49,8 @@ namespace SolraDex.FenriVia.WFO.Converters
             CreateValuesSection(xEntity, query, entityInfos);
             CreateRowsSection(xEntity, query, entityInfos);
 
-            var xDocument = new XDocument(new XDeclaration("1.0", "utf-8", "yes"),
+            return new XDocument(new XDeclaration("1.0", "utf-8", "yes"),
                                           xEntity);
-
-            return xDocument;
         }
 
         private void CreateKeysSection(XElement xEntity, QueryDescriptor query, EntityWFOConvertionInformations entityInfos)
@@ -414,8 +412,8 @@ namespace SolraDex.FenriVia.WFO.Converters
                             {
                                 // In child rows the current state is written as a plain string of
                                 // length 50, not as a state list as in VALORI.
-                                var rel2 = rel.DependentEntityDescriptor.InternalRelations.Single(r => r.DependentEntityDescriptor.EntityName.Equals("StatoAttualeCO"));
-                                if (rel2 == null)
+                                var statoAttualeRel = rel.DependentEntityDescriptor.InternalRelations.Single(r => r.DependentEntityDescriptor.EntityName.Equals("StatoAttualeCO"));
+                                if (statoAttualeRel == null)
                                 {
                                     if (Logger.IsWarnEnabled())
                                     {
@@ -425,7 +423,7 @@ namespace SolraDex.FenriVia.WFO.Converters
                                 }
 
                                 xColumn.Add(new XElement("NOME", element.Alias));
-                                xColumn.Add(new XElement("LABEL", rel2.Descriptions.Description));
+                                xColumn.Add(new XElement("LABEL", statoAttualeRel.Descriptions.Description));
                                 xColumn.Add(new XElement("TIPO", StringType));
                                 xColumn.Add(new XElement("DIMENSIONE", "50"));
                                 xRow.Add(xColumn);
@@ -586,8 +584,7 @@ namespace SolraDex.FenriVia.WFO.Converters
 
             config.Add(list);
 
-            var xDocument = new XDocument(new XDeclaration("1.0", "utf-8", "yes"), config);
-            return xDocument;
+            return new XDocument(new XDeclaration("1.0", "utf-8", "yes"), config);
         }
 
         public XDocument ConvertToApplicationEventsList(IEnumerable<ApplicationEvent> events)
@@ -605,8 +602,7 @@ namespace SolraDex.FenriVia.WFO.Converters
 
             config.Add(list);
 
-            var xDocument = new XDocument(new XDeclaration("1.0", "utf-8", "yes"), config);
-            return xDocument;
+            return new XDocument(new XDeclaration("1.0", "utf-8", "yes"), config);
         }
 
         public XDocument ConvertToApplicationServicesList(IEnumerable<ApplicationService> services)
@@ -665,8 +661,7 @@ namespace SolraDex.FenriVia.WFO.Converters
 
             config.Add(list);
 
-            var xDocument = new XDocument(new XDeclaration("1.0", "utf-8", "yes"), config);
-            return xDocument;
+            return new XDocument(new XDeclaration("1.0", "utf-8", "yes"), config);
         }
 
         public XDocument GetAttributeStructure(QueryDescriptor query, EntityWFOConvertionInformations infos, string attributeName)
@@ -694,8 +689,7 @@ namespace SolraDex.FenriVia.WFO.Converters
                 }
             }
 
-            var xDocument = new XDocument(new XDeclaration("1.0", "utf-8", "yes"), xEntity);
-            return xDocument;
+            return new XDocument(new XDeclaration("1.0", "utf-8", "yes"), xEntity);
         }
     }
 }

@@ -133,7 +133,7 @@ namespace SolraDex.AlyCE.Dal
 
                 var paramIdUtente = cmd.CreateParameter();
                 paramIdUtente.ParameterName = "@IDUTENTE";
-                paramIdUtente.Value = ((Session)ServerSession.Current).UserAccount.UserId;
+                paramIdUtente.Value = ServerSession.Current.UserAccount.UserId;
                 cmd.Parameters.Add(paramIdUtente);
 
                 var paramTipoSet = cmd.CreateParameter();
@@ -258,7 +258,7 @@ namespace SolraDex.AlyCE.Dal
                     // The company code is kept as a string in the user configuration and parsed as
                     // decimal here, so a non-numeric company code throws FormatException before
                     // the procedure runs.
-                    paramDitta.Value = decimal.Parse(((Session)ServerSession.Current).UserConfiguration.CompanyCode);
+                    paramDitta.Value = decimal.Parse(ServerSession.Current.UserConfiguration.CompanyCode);
                     cmd.Parameters.Add(paramDitta);
 
                     var paramFlusso = cmd.CreateParameter();
@@ -309,7 +309,7 @@ namespace SolraDex.AlyCE.Dal
 
                     var paramDitta = cmd.CreateParameter();
                     paramDitta.ParameterName = "@DITTA";
-                    paramDitta.Value = decimal.Parse(((Session)ServerSession.Current).UserConfiguration.CompanyCode);
+                    paramDitta.Value = decimal.Parse(ServerSession.Current.UserConfiguration.CompanyCode);
                     cmd.Parameters.Add(paramDitta);
 
                     var paramCodice = cmd.CreateParameter();
@@ -391,7 +391,7 @@ namespace SolraDex.AlyCE.Dal
 
         internal RangeValueState GetActualState(BaseEntity statoAttuale, short codeStato)
         {
-            if (codeStato == 0 || statoAttuale == (BaseEntity)null)
+            if (codeStato == 0 || statoAttuale == null)
                 return null;
 
             var idFlusso = Convert.ToInt16(statoAttuale.GetPropertyValue(IdflussoCo4b));
@@ -400,9 +400,7 @@ namespace SolraDex.AlyCE.Dal
             // state always carries a date.
             DateTime? dataVal = tmpDataVal != null ? Convert.ToDateTime(tmpDataVal) : DateTime.Today;
 
-            var actualState = GetActualState(idFlusso, codeStato, dataVal);
-
-            return actualState;
+            return GetActualState(idFlusso, codeStato, dataVal);
         }
 
         public RangeValueState GetActualState(short idFlusso, short idStato, DateTime? dataValidita = null)
@@ -483,7 +481,7 @@ namespace SolraDex.AlyCE.Dal
 
                 var paramDitta = cmd.CreateParameter();
                 paramDitta.ParameterName = "@DITTA";
-                paramDitta.Value = decimal.Parse(((Session)ServerSession.Current).UserConfiguration.CompanyCode);
+                paramDitta.Value = decimal.Parse(ServerSession.Current.UserConfiguration.CompanyCode);
                 cmd.Parameters.Add(paramDitta);
 
                 var paramFlusso = cmd.CreateParameter();
@@ -534,11 +532,11 @@ namespace SolraDex.AlyCE.Dal
 
                 // An empty validity date from the procedure leaves dataValidita at today, set at
                 // the start of the method.
-                var tmp = paramDataIniz.Value.ToString();
-                if (string.IsNullOrEmpty(tmp))
+                var dataIniz = paramDataIniz.Value.ToString();
+                if (string.IsNullOrEmpty(dataIniz))
                     return;
 
-                dataValidita = DateTime.Parse(tmp);
+                dataValidita = DateTime.Parse(dataIniz);
             }
         }
 
@@ -581,7 +579,7 @@ namespace SolraDex.AlyCE.Dal
 
                 var paramDitta = cmd.CreateParameter();
                 paramDitta.ParameterName = "@DITTA";
-                paramDitta.Value = decimal.Parse(((Session)ServerSession.Current).UserConfiguration.CompanyCode);
+                paramDitta.Value = decimal.Parse(ServerSession.Current.UserConfiguration.CompanyCode);
                 cmd.Parameters.Add(paramDitta);
 
                 var paramCodice = cmd.CreateParameter();
@@ -596,7 +594,7 @@ namespace SolraDex.AlyCE.Dal
 
                 var paramIdUtC = cmd.CreateParameter();
                 paramIdUtC.ParameterName = "@IDUTENTECORRENTE";
-                paramIdUtC.Value = ((Session)ServerSession.Current).UserAccount.UserId;
+                paramIdUtC.Value = ServerSession.Current.UserAccount.UserId;
                 cmd.Parameters.Add(paramIdUtC);
 
                 var sr = cmd.ExecuteReader();
@@ -679,7 +677,7 @@ namespace SolraDex.AlyCE.Dal
 
                 var paramDitta = cmd.CreateParameter();
                 paramDitta.ParameterName = "@DITTA";
-                paramDitta.Value = decimal.Parse(((Session)ServerSession.Current).UserConfiguration.CompanyCode);
+                paramDitta.Value = decimal.Parse(ServerSession.Current.UserConfiguration.CompanyCode);
                 cmd.Parameters.Add(paramDitta);
 
                 var paramGuid = cmd.CreateParameter();
@@ -689,7 +687,7 @@ namespace SolraDex.AlyCE.Dal
 
                 var paramIdUtC = cmd.CreateParameter();
                 paramIdUtC.ParameterName = "@IDUTENTECORRENTE";
-                paramIdUtC.Value = ((Session)ServerSession.Current).UserAccount.UserId;
+                paramIdUtC.Value = ServerSession.Current.UserAccount.UserId;
                 cmd.Parameters.Add(paramIdUtC);
 
                 var sr = cmd.ExecuteReader();
@@ -794,8 +792,8 @@ namespace SolraDex.AlyCE.Dal
 
         public bool InitializeStatoAttuale(BaseEntity entity, RangeValueItem item)
         {
-            RangeValueState tmp = item as RangeValueState;
-            if (tmp == null)
+            RangeValueState state = item as RangeValueState;
+            if (state == null)
             {
                 if (Logger.IsWarnEnabled())
                     Logger.Warn("InitializeStatoAttuale non sarà eseguito perchè il RangeValueItem passato non è un RangeValueState.");
@@ -803,7 +801,7 @@ namespace SolraDex.AlyCE.Dal
             }
 
             // The item's Code holds the state id as text, so it must parse to a short.
-            return InitializeStatoAttuale(entity, Convert.ToInt16(tmp.Code), tmp.IdFlusso, tmp.DataValidita);
+            return InitializeStatoAttuale(entity, Convert.ToInt16(state.Code), state.IdFlusso, state.DataValidita);
         }
 
         public bool InitializeStatoAttuale(BaseEntity entity, short idStato = 0, short idFlusso = 0, DateTime? dataValidita = null)
@@ -923,7 +921,7 @@ namespace SolraDex.AlyCE.Dal
 
                 var paramDitta = cmd.CreateParameter();
                 paramDitta.ParameterName = "@DITTA";
-                paramDitta.Value = decimal.Parse(((Session)ServerSession.Current).UserConfiguration.CompanyCode);
+                paramDitta.Value = decimal.Parse(ServerSession.Current.UserConfiguration.CompanyCode);
                 cmd.Parameters.Add(paramDitta);
 
                 var paramCodice = cmd.CreateParameter();
@@ -944,7 +942,7 @@ namespace SolraDex.AlyCE.Dal
 
                 var paramIdUtC = cmd.CreateParameter();
                 paramIdUtC.ParameterName = "@IDUTENTECORRENTE";
-                paramIdUtC.Value = ((Session)ServerSession.Current).UserAccount.UserId;
+                paramIdUtC.Value = ServerSession.Current.UserAccount.UserId;
                 cmd.Parameters.Add(paramIdUtC);
 
                 var sr = cmd.ExecuteReader();
@@ -1099,7 +1097,7 @@ namespace SolraDex.AlyCE.Dal
 
                     var param = dbCommand.CreateParameter();
                     param.ParameterName = "@IdUtente";
-                    param.Value = ((Session)ServerSession.Current).UserAccount.UserId;
+                    param.Value = ServerSession.Current.UserAccount.UserId;
                     dbCommand.Parameters.Add(param);
 
                     param = dbCommand.CreateParameter();

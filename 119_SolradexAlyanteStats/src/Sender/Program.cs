@@ -62,7 +62,7 @@ namespace Solradex.Alyante.Stats.Sender
         static void Main(string[] args)
         {
             // Recupero ultimo invio
-            int StatRecafId = 0;
+            int StatRecordID = 0;
 
             try
             {
@@ -94,14 +94,14 @@ namespace Solradex.Alyante.Stats.Sender
                 }
 
                 // Inserisco nuovo record di controllo
-                StatRecafId = InsertStartRecord();
-                if (StatRecafId == 0)
+                StatRecordID = InsertStartRecord();
+                if (StatRecordID == 0)
                 {
                     Log.Singleton<LogWriter>.Instance.Write("ERRORE - Creazione nuovo record di invio fallito.");
                     Log.Singleton<LogWriter>.Instance.Write("------------- FINE -------------");
                     return;
                 }
-                Log.Singleton<LogWriter>.Instance.Write("Creato nuovo record di invio numero: " + StatRecafId.ToString());
+                Log.Singleton<LogWriter>.Instance.Write("Creato nuovo record di invio numero: " + StatRecordID.ToString());
 
                 // Creo XML
                 string uuid;
@@ -115,7 +115,7 @@ namespace Solradex.Alyante.Stats.Sender
                 if (res == 0 && response.IsSuccess())
                 {
                     Log.Singleton<LogWriter>.Instance.Write("Invio effettuato con successo!");
-                    UpdateStartRecord(StatRecafId, enm_result.OK);
+                    UpdateStartRecord(StatRecordID, enm_result.OK);
                     // Runs only after a successful send and after the log row is marked OK. It
                     // empties exactly the three tables read by AddMenuStats, AddLanStats and
                     // AddReportStat.
@@ -124,7 +124,7 @@ namespace Solradex.Alyante.Stats.Sender
                 else
                 {
                     Log.Singleton<LogWriter>.Instance.Write("Invio fallito!");
-                    UpdateStartRecord(StatRecafId, enm_result.ERRORI);
+                    UpdateStartRecord(StatRecordID, enm_result.ERRORI);
                 }
                 Log.Singleton<LogWriter>.Instance.Write("------------- FINE -------------");
             }
@@ -132,8 +132,8 @@ namespace Solradex.Alyante.Stats.Sender
             {
                 // Closes the log row on any unexpected failure. Otherwise it stays open with
                 // FLGCOMPLETED = 0 and blocks later runs until the send timeout expires.
-                if (StatRecafId != 0)
-                    UpdateStartRecord(StatRecafId, enm_result.ERRORI);
+                if (StatRecordID != 0)
+                    UpdateStartRecord(StatRecordID, enm_result.ERRORI);
                 Log.Singleton<LogWriter>.Instance.Write("Errore generico in Main. Errore: ", ex);
             }
         }
@@ -325,10 +325,9 @@ namespace Solradex.Alyante.Stats.Sender
             SingleMessage.MType.Scheduling.NextDate = Next.Year.ToString("0000") + Next.Month.ToString("00") + Next.Day.ToString("00");
             SingleMessage.Sender.SenderType = SenderType.Alyante;
 
-            string iuuid = GetServerDatabaseUUID();
-            uuid = iuuid;
+            uuid = GetServerDatabaseUUID();
             // Nessuna instanza attiva in installazione
-            if (iuuid == "")
+            if (uuid == "")
                 return null;
 
             SingleMessage.Sender.Installation.CId = uuid;
@@ -473,7 +472,7 @@ namespace Solradex.Alyante.Stats.Sender
         /// </summary>
         private static void AddLanStats(NetworkInfo nn)
         {
-            using (SqlCommand com1 = new SqlCommand(" SELECT		ISNULL(FW5I_PCNAME,'?')		AS FW5I_PCNAME, \n" +
+            using (SqlCommand comm = new SqlCommand(" SELECT		ISNULL(FW5I_PCNAME,'?')		AS FW5I_PCNAME, \n" +
                                                     " 			ISNULL(FW5I_INDTIPO,0) AS FW5I_INDTIPO, \n" +
                                                     " 			CASE ISNULL(FW5I_INDTIPO,0) WHEN 0 THEN 'DBServer' WHEN 1 THEN 'Client' END AS DESCRTIPO, \n" +
                                                     " 			ISNULL(FW5I_USERNAME,'?')			AS FW5I_USERNAME, \n" +
@@ -496,7 +495,7 @@ namespace Solradex.Alyante.Stats.Sender
                                                     " 			ISNULL(FW5I_OFFICEVER,'?')			AS FW5I_OFFICEVER \n" +
                                                     " FROM		FW5I_LANSTAT  \n", _conn))
             {
-                using (SqlDataReader rd = com1.ExecuteReader())
+                using (SqlDataReader rd = comm.ExecuteReader())
                 {
                     if (rd != null)
                     {
@@ -610,10 +609,10 @@ namespace Solradex.Alyante.Stats.Sender
                             // The stored password is decoded before use because the portal client
                             // needs it in readable form.
                             TPWSPWDAUTH = DecryptPWD(sv["FW90_PWDAUTH"].ToString());
-                            string memain;
+                            string verMain;
                             string hotfix;
-                            GetVersioniPolyedro(out memain, out hotfix);
-                            pr.Custom.VersionePolyedroMain = memain;
+                            GetVersioniPolyedro(out verMain, out hotfix);
+                            pr.Custom.VersionePolyedroMain = verMain;
                             pr.Custom.VersionePolyedroBugFix = hotfix;
                         }
                     }

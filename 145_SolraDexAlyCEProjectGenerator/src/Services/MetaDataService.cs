@@ -348,8 +348,7 @@ namespace SolraDex.AlyCE.ProjectGenerator.Services
 
         internal static MultiplicityTypeEnum GetDependentMultiplicityForInternal(IRelationDescriptor relation)
         {
-            var multiplicity = relation.GetDependantMultiplicity();
-            return multiplicity;
+            return relation.GetDependantMultiplicity();
             
         }
 
@@ -547,7 +546,7 @@ namespace SolraDex.AlyCE.ProjectGenerator.Services
         /// Same order as above, but without the entity itself. An entity with no base class yields
         /// nothing.
         /// </summary>
-        internal static IEnumerable<IEntityDescriptor> GetBaseEntityDescriptors2(IEntityDescriptor entityDescriptor)
+        internal static IEnumerable<IEntityDescriptor> GetBaseEntityDescriptors(IEntityDescriptor entityDescriptor)
         {
             if (!entityDescriptor.HasBaseClass())
             {
@@ -771,7 +770,7 @@ namespace SolraDex.AlyCE.ProjectGenerator.Services
         /// </summary>
         internal static bool CanGenerateComponent(string componentName, byte customizationLevel)
         {
-            var componentDescriptor = ((IDescriptorProvider) SolraDex.AlyCE.MetaData.Descriptors.DescriptorProvider.Instance).ReadComponentDescriptor(componentName);
+            var componentDescriptor = SolraDex.AlyCE.MetaData.Descriptors.DescriptorProvider.Instance.ReadComponentDescriptor(componentName);
             return componentDescriptor.CustomizationLevel == customizationLevel;
         }
     }

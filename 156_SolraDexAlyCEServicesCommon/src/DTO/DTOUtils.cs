@@ -87,11 +87,9 @@ namespace SolraDex.AlyCE.Services.Common.DTO
 
             Type type = dto.GetType();
             PropertyInfo[] propInfos = type.GetProperties(BindingFlags.Public | BindingFlags.Instance);
-            var retval = propInfos
+            return propInfos
                 .Where(p => !string.Equals(p.Name, "ExtensionData"))
                 .ToList();
-
-            return retval;
         }
 
         /// <summary>
@@ -254,8 +252,7 @@ namespace SolraDex.AlyCE.Services.Common.DTO
 
                     if (!string.Equals(destinationProperty.Name, dtoPropertyName, StringComparison.OrdinalIgnoreCase)) continue;
 
-                    var sourceProperty = propertyMap.SourceMember as PropertyInfo;
-                    return sourceProperty;
+                    return propertyMap.SourceMember as PropertyInfo;
                 }
             }
 
@@ -280,8 +277,7 @@ namespace SolraDex.AlyCE.Services.Common.DTO
 
                     if (!string.Equals(sourceProperty.Name, entityPropertyName, StringComparison.OrdinalIgnoreCase)) continue;
 
-                    var destinationProperty = propertyMap.DestinationMember as PropertyInfo;
-                    return destinationProperty;
+                    return propertyMap.DestinationMember as PropertyInfo;
                 }
             }
 
