@@ -69,10 +69,11 @@ Public Class AutoUpdater
                     ' Only this second reply is checked; whatever the first read received is not
                     ' examined.
                     iStreamLen = netStream.Read(readArr, 0, readArr.Length)
-                    recv = Encoding.ASCII.GetString(readArr)
+                    recv = Encoding.ASCII.GetString(readArr, 0, iStreamLen)
 
-                    ' The whole 513-byte buffer is decoded, so Substring never throws here, and
-                    ' only the first two characters decide.
+                    ' Only the bytes just read are decoded; a reply shorter than two characters
+                    ' makes Substring throw, which the Catch below reports. Only the first two
+                    ' characters decide.
                     If recv.Substring(0, 2) = "OK" Then
                         ' there's an update available
                         Dim updProc As Process = Process.Start("JalvotroUpdater.exe")
