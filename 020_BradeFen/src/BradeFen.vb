@@ -1155,7 +1155,9 @@ Public Class CLSFW_Persone
     End Property
     Public ReadOnly Property GetValue(ByVal index As Integer) As CLSFW_Persona
         Get
-            Return _ObjectRef.persons.GetValue(index)
+            Dim persona As New CLSFW_Persona
+            persona.Bind(_ObjectRef.persons(index))
+            Return persona
         End Get
     End Property
     Public Sub SetValue(ByVal index As Integer, ByVal value As Object) Implements CLSFW_Persone_.SetValue
