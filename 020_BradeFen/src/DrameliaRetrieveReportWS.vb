@@ -181,10 +181,11 @@ Public Class DrameliaRetrieveReportWS
                 ' mFilePath is joined without a separator, so it must end with one: "C:\out\" and
                 ' code 12345 in PDF give "C:\out\12345.pdf". FileMode.Create overwrites an
                 ' existing file of that name.
-                Dim flusso As New FileStream(mFilePath & FileName, FileMode.Create)
-                flusso.Write(documento, 0, documento.Length)
+                Using flusso As New FileStream(mFilePath & FileName, FileMode.Create)
+                    flusso.Write(documento, 0, documento.Length)
 
-                flusso.Close()
+                    flusso.Close()
+                End Using
                 Return True
             End If
             Return False                                                    'Report non ottenuto
