@@ -647,11 +647,14 @@ Public Class DrameliaWS
             SBuyReport.buyReportParams = SBuyReportParameters
             Try
                 SBuyReportResponse = Me.threeSteps.buyReport(SBuyReport)
-                If SBuyReportResponse.buyResult IsNot Nothing Then
+                If SBuyReportResponse.buyResult IsNot Nothing AndAlso SBuyReportResponse.buyResult.error Is Nothing Then
                     Return SBuyReportResponse.buyResult.requestCode.Value
-                Else
+                ElseIf SBuyReportResponse.buyResult IsNot Nothing Then
                     ' Response dovrebbe contenere l'informazione relativa all'errore
-                    Me.ErrorCode = SBuyReportResponse.buyResult.error.errorType.ToString()
+                    Me.ErrorCode = CType(SBuyReportResponse.buyResult.error.errorType.Value, Integer)
+                    Return ""
+                Else
+                    Me.ErrorCode = "98"
                     Return ""
                 End If
             Catch Eccezione As System.Net.WebException
@@ -667,8 +670,8 @@ Public Class DrameliaWS
                 ' empty string.
                 Return Nothing
             Catch Eccezione As Exception
-                ' Here a non-network exception is reported as 99, the same code as a timeout.
-                Me.ErrorCode = "99"
+                ' Here a non-network exception is reported as 98, like the other failures.
+                Me.ErrorCode = "98"
                 Debug.Print("Eccezione: " & Eccezione.Message)
                 Return ""
             Finally
