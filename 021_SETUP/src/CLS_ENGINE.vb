@@ -437,7 +437,7 @@ ERR_SETUP:
 
             If Not isNet Then
                 If IsActiveXComponent(FileInfo.Name) Then
-                    UnregisterActiveXComponent(FileInfo.FullName, (FileInfo.Extension.ToUpper = "EXE"))
+                    UnregisterActiveXComponent(FileInfo.FullName, (FileInfo.Extension.ToUpper = ".EXE"))
                 End If
             End If
 
@@ -669,6 +669,7 @@ ERR_SETUP:
                 File.SetAccessControl(DestinationFilePath, acl)
 
                 File.SetAttributes(DestinationFilePath, IO.FileAttributes.Normal)
+                File.Delete(DestinationFilePath)
 
                 If File.Exists(DestinationFilePath) Then
 
@@ -1050,7 +1051,7 @@ ERR_SETUP:
         If isNet Then
         Else
             If IsActiveXComponent(FileInfoOri.Name) Then
-                RegisterActiveXComponent(DestinationFilePath, (FileInfoDest.Extension.ToUpper = "EXE"))
+                RegisterActiveXComponent(DestinationFilePath, (FileInfoDest.Extension.ToUpper = ".EXE"))
                 FabiusRegister(FileInfoOri.Name)
                 Exit Sub
             End If
@@ -1222,9 +1223,12 @@ ERR_SETUP_4:
 
 ERR_EXTRACT:
                     Err.Clear()
+                    On Error Resume Next
+                    ErroriInstallazione = True
+                    mMainForm.Txt_ErroriInst.Text = mMainForm.Txt_ErroriInst.Text & "File " & DestinationFilePath & " non aggiornato." & vbCrLf
                     Dim filetmp As String() = {".tmp", ".PendingOverwrite"}
                     For Each ext As String In filetmp
-                        Dim app2 As String = DestinationDirectoryPath & ext
+                        Dim app2 As String = DestinationFilePath & ext
                         If File.Exists(app2) Then File.Delete(app2)
                     Next
 
@@ -1570,6 +1574,7 @@ ERR_SETUP:
 
 ERR_SETUP:
         MsgBox("Errore n. " & Err.Number & " " & Err.Description & ". " & "GetModuli", MsgBoxStyle.Critical, LabelMsgboxApplicazione)
+        If reader IsNot Nothing Then reader.Close()
 
     End Function
 
