@@ -82,7 +82,8 @@ Private Interface IShellLinkA
     Sub SetDescription(<MarshalAs(UnmanagedType.LPStr)> ByVal pszName As _
                        String)
 
-    Sub GetWorkingDirectory(ByVal pszDir As StringBuilder, ByVal cch As Integer)
+    Sub GetWorkingDirectory(<Out(), _
+        MarshalAs(UnmanagedType.LPStr)> ByVal pszDir As StringBuilder, ByVal cch As Integer)
 
     Sub SetWorkingDirectory(<MarshalAs(UnmanagedType.LPStr)> ByVal pszDir As _
                             String)
@@ -243,9 +244,8 @@ Public Function GetSystemFolderPath(ByVal hwnd As IntPtr, ByVal Id As Integer) A
     If (SHGetSpecialFolderLocation(hwnd, Id, IDL) = 0) Then
         If (SHGetPathFromIDList(IDL, sBuffer) <> 0) Then
             ReturnString = sBuffer.ToString()
-        Else
-            CoTaskMemFree(IDL)
         End If
+        CoTaskMemFree(IDL)
     End If
 
     Return ReturnString
