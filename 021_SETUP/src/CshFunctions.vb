@@ -90,7 +90,7 @@ Friend Module MDL_TASKLIST
         SHGFI_ICONLOCATION = &H1000           'get icon location
         SHGFI_EXETYPE = &H2000                'return exe type
         SHGFI_SYSICONINDEX = &H4000           'get system icon index
-        SHGFI_LINKOVERLAY = &HFFFF8000        'put a link overlay on icon
+        SHGFI_LINKOVERLAY = &H8000            'put a link overlay on icon
         SHGFI_SELECTED = &H10000              'show icon in selected state
         SHGFI_ATTR_SPECIFIED = &H20000        'get only specified attributes
         ''' <summary>
