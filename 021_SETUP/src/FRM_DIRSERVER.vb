@@ -92,6 +92,7 @@ ErrHandler:
         Dim sPath As String = Space(512) 'Holds dir.
         Dim RC As Integer
         RC = SHGetPathFromIDList(IDL, sPath)
+        If IDL <> 0 Then System.Runtime.InteropServices.Marshal.FreeCoTaskMem(New IntPtr(IDL))
 
         'If Successfull return 
         If RC Then
