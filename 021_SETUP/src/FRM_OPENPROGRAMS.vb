@@ -70,7 +70,7 @@ ErrorHandler:
 		' For example, 48 bytes returned means 12 ids, in a(1) to a(12).
 		Sum = lpcbNeeded / 4 'turn byte count into array index.
 		For I = 1 To Sum
-			hProcess = MDL_SETUP.OpenProcess(&H410, 0, a(I))
+			hProcess = MDL_SETUP.OpenProcess(&H411, 0, a(I))
 			' Skips failed opens and this setup process.
 			If (hProcess) And (a(I) <> GetCurrentProcessId) Then
 				Sum = EnumProcessModules(hProcess, ModList(1), 200, lReturn)
