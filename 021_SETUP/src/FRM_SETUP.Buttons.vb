@@ -62,8 +62,8 @@ Partial Friend Class FRM_SETUP
         Dim i As Short
         Dim objItem As ListViewItem
 
-        Select Case UBound(Moduli)
-            Case Is = Nothing
+        Select Case If(Moduli Is Nothing, -1, UBound(Moduli))
+            Case Is < 0
                 MsgBox("Moduli non caricati, verificare la presenza del file " & My.Application.Info.DirectoryPath & "\Moduli.csv", MsgBoxStyle.Exclamation, LabelMsgboxApplicazione)
                 Cmd_Avanti.Enabled = False
             Case Else
