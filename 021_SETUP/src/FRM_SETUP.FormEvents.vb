@@ -17,6 +17,9 @@ Partial Friend Class FRM_SETUP
         On Error GoTo gestione_errori
 
         If PannelloCorrente = tsEnumPannelli.tsFine Then
+            If System.IO.File.Exists(Environ("TEMP") & "\ScriptLog.ini") Then
+                System.IO.File.Delete(Environ("TEMP") & "\ScriptLog.ini")
+            End If
             ' Removal deletes the shortcuts by the same name CreateShellLink gives them, then
             ' unregisters, then End terminates the whole process.
             If InstallMode = tsEnumInstallType.tsInstallUninstall Then
@@ -49,9 +52,6 @@ Partial Friend Class FRM_SETUP
                 TextStream = Nothing
                 Me.Close()
                 End
-            End If
-            If System.IO.File.Exists(Environ("TEMP") & "\ScriptLog.ini") Then
-                System.IO.File.Delete(Environ("TEMP") & "\ScriptLog.ini")
             End If
         Else
             ' Database-only mode closes without asking. Other modes ask first, because leaving now
@@ -304,7 +304,7 @@ gestione_errori:
         ErroriInstallazione = False
 
         ' A failure creating the Crystal folder goes to ErroreCrystal, which shows a message and
-        ' ends Load. Engine, the drive list, DestinationDirectory and Main are then never set up.
+        ' then lets Load go on with the rest of the setup.
         On Error GoTo ErroreCrystal
 
         CrystalDirectory = WindowsDirectory() & "\Crystal"
@@ -366,6 +366,7 @@ gestione_errori:
 ErroreCrystal:
         MsgBox("Errore nella creazione della cartella Crystal" & vbCrLf & Err.Description & " in Form_Load", MsgBoxStyle.OKOnly + MsgBoxStyle.Critical, LabelApplicazione)
         Err.Clear()
+        Resume Next
     End Sub
 
     Private Sub GetVersione()
