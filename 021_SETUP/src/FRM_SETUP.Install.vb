@@ -126,6 +126,7 @@ If Authomatic Then
 End If
 
 salta_userfile:
+On Error GoTo -1
 On Error GoTo gestione_errore
 If listaPending.Count > 0 Then
 
@@ -303,6 +304,7 @@ Public Function BrowseFolder(ByRef hwnd As Integer, ByRef DialogTitle As String)
         ' buffer. Only the text before the first Chr(0) is kept.
         selectedPath = Space(512)
         itemIDList = SHGetPathFromIDList(itemID, selectedPath)
+        Marshal.FreeCoTaskMem(New IntPtr(itemID))
         ' A zero result, for example after the dialog is cancelled, returns an empty string. An
         ' error shows a message and returns Nothing.
         If (itemIDList) Then
@@ -529,7 +531,7 @@ Private Sub picList_Click(ByVal eventSender As Object, ByVal eventArgs As EventA
     Private Sub Txt_DirLocale_TextChanged(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles Txt_DirLocale.TextChanged
         Dim DI As System.IO.DriveInfo
         ' An incomplete or invalid path while typing raises errors that are ignored here. The
-        ' remaining statements still run, so the labels may keep earlier values.
+        ' remaining statements still run, so a drive that cannot be read shows 0 KB available.
         On Error Resume Next
         ' Uninstall needs no space check, so the labels are left as they are.
         If InstallMode <> tsEnumInstallType.tsInstallUninstall Then
@@ -544,6 +546,7 @@ Private Sub picList_Click(ByVal eventSender As Object, ByVal eventArgs As EventA
             End If
 
 
+            AvailableSpace = 0
             AvailableSpace = DI.AvailableFreeSpace
 
             ' trasformo in KB i valori restituiti
