@@ -84,9 +84,9 @@ Partial Class FRM_SETUP
                 Exit Sub
             End If
 
-            ' Under Option Compare Text this comparison ignores case, so "Secret" and "secret"
-            ' count as matching.
-            If _TXT_MSDEPWD_0.Text <> _TXT_MSDEPWD_1.Text Then
+            ' This comparison is ordinal despite Option Compare Text, so "Secret" and "secret"
+            ' do not count as matching.
+            If String.Compare(_TXT_MSDEPWD_0.Text, _TXT_MSDEPWD_1.Text, StringComparison.Ordinal) <> 0 Then
                 MsgBox("Digitare nuovamente la password", MsgBoxStyle.Exclamation, LabelMsgboxApplicazione)
                 Exit Sub
             End If
@@ -389,9 +389,10 @@ Partial Class FRM_SETUP
                     If MsgBox("Non è possibile stabilire una connessione con il database." & vbCrLf & "Si desidera proseguire comunque nell'installazione?", MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question, LabelMsgboxApplicazione) = MsgBoxResult.No Then Exit Sub
                 Else
                     If Cn.State = ConnectionState.Closed Then
-                        If MsgBox("Non è possibile stabilire una connessione con il database." & vbCrLf & "Si desidera proseguire comunque nell'installazione?", MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question, LabelMsgboxApplicazione) = MsgBoxResult.No Then Exit Sub
+                        If MsgBox("Non è possibile stabilire una connessione con il database." & vbCrLf & "Si desidera proseguire comunque nell'installazione?", MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question, LabelMsgboxApplicazione) = MsgBoxResult.No Then Cn.Dispose() : Exit Sub
                     End If
                 End If
+                If Cn IsNot Nothing Then Cn.Dispose()
 
                 SaLogin = Trim(Txt_SaLogin.Text)
                 SaPassword = Trim(Txt_SaPassword.Text)
@@ -540,6 +541,7 @@ NEW_DVD:
             'controllo directory
             If Not Directory.Exists(DestinationDirectory) Then
                 MsgBox("Directory destinazione inesistente o irraggiungibile: " & DestinationDirectory, MsgBoxStyle.Exclamation, LabelMsgboxApplicazione)
+                EnableButtons()
                 Exit Sub
             End If
 
@@ -552,6 +554,7 @@ NEW_DVD:
                 If Not Directory.Exists(SourceDirectory) Then
                     MsgBox("Directory sorgente inesistente o irraggiungibile: " & SourceDirectory, MsgBoxStyle.Exclamation, LabelMsgboxApplicazione)
                     StartServices()
+                    EnableButtons()
                     Exit Sub
                 End If
 
