@@ -93,7 +93,7 @@ Partial Friend Class FRM_SETUP
         For Each obj In Controls
             ' Controls without a BackColor are skipped through Resume Next. Only direct children
             ' of the form are changed.
-            obj.BackColor = System.Drawing.ColorTranslator.ToOle(System.Drawing.Color.White)
+            obj.BackColor = System.Drawing.Color.White
         Next obj
         Me.BackColor = System.Drawing.Color.White
     End Sub
