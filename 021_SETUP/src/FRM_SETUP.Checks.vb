@@ -306,8 +306,9 @@ Partial Friend Class FRM_SETUP
                     VERSIONEAPP = True
                 Else
                     ' Placeholder build for installations without VERSIONESETUP. VERSIONEAPP is
-                    ' not set to True in this branch, so the build comparisons do not use it.
+                    ' set to False in this branch, so the build comparisons do not use it.
                     buildInstallata = "0000000000"
+                    VERSIONEAPP = False
                 End If
                 Return True
             Else
@@ -548,7 +549,7 @@ Partial Friend Class FRM_SETUP
         Try
 
             'Recupera l'eventuale file di configurazione per i prerequisiti
-            If System.IO.File.Exists("CHECKSETUP") Then
+            If System.IO.File.Exists(ApplicationPath & "\CHECKSETUP") Then
 
                 Dim txtPrg As String = ReadIniValue(ApplicationPath & "\CHECKSETUP", "CheckRuntime", "Programs", False)
 
