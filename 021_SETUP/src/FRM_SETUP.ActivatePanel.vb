@@ -253,6 +253,7 @@ Partial Friend Class FRM_SETUP
                             ' is overwritten with "D:" as well, and the server and module panels
                             ' later build their paths from it.
                             intbarra = InStr(3, CrystalDirectoryServer, "\", CompareMethod.Text) - 1
+                            If intbarra > 0 Then
                             strCurrentInstLocation = MDL_SETUP.Left(CrystalDirectoryServer, intbarra)
                             strdirectory = MDL_SETUP.Left(CrystalDirectoryServer, intbarra) & "\Windows\Crystal"
                             CrystalDirectoryServer = strdirectory
@@ -264,6 +265,7 @@ Partial Friend Class FRM_SETUP
                                 MsgBox("La cartella proposta non esiste o non è raggiungibile.", MsgBoxStyle.Information, LabelMsgboxApplicazione)
                             End If
                             strdirectory = ""
+                            End If
                         End If
                     End If
                 End If
