@@ -144,7 +144,7 @@ Module MDL_SETUP
 
     Private Declare Function RegCreateKey Lib "advapi32.dll" Alias "RegCreateKeyA" (ByVal hKey As Integer, ByVal lpSubKey As String, ByRef phkResult As Integer) As Integer
     Private Declare Function RegCreateKeyEx Lib "advapi32.dll" Alias "RegCreateKeyExA" (ByVal hKey As Integer, ByVal lpSubKey As String, ByVal reserved As Integer, ByVal lpClass As String, ByVal dwOptions As Integer, ByVal samDesired As Integer, ByRef lpSecurityAttributes As SECURITY_ATTRIBUTES, ByRef phkResult As Integer, ByRef lpdwDisposition As Integer) As Integer
-    Private Declare Function RegSetValueEx Lib "advapi32.dll" Alias "RegSetValueExA" (ByVal hKey As Integer, ByVal lpValueName As String, ByVal reserved As Integer, ByVal dwType As Integer, ByRef lpData As Object, ByVal cbData As Integer) As Integer
+    Private Declare Function RegSetValueEx Lib "advapi32.dll" Alias "RegSetValueExA" (ByVal hKey As Integer, ByVal lpValueName As String, ByVal reserved As Integer, ByVal dwType As Integer, ByVal lpData As String, ByVal cbData As Integer) As Integer
     Private Declare Function RegDeleteKey Lib "advapi32.dll" Alias "RegDeleteKeyA" (ByVal hKey As Integer, ByVal lpSubKey As String) As Integer
     Private Declare Function RegEnumKey Lib "advapi32.dll" Alias "RegEnumKeyA" (ByVal hKey As Integer, ByVal dwIndex As Integer, ByVal lpName As String, ByVal cbName As Integer) As Integer
     Private Declare Function RegQueryValueEx Lib "advapi32.dll" Alias "RegQueryValueExA" (ByVal hKey As Integer, ByVal lpValueName As String, ByVal lpReserved As Integer, ByRef lpType As Integer, ByRef lpData As Object, ByRef lpcbData As Integer) As Integer
@@ -339,7 +339,7 @@ ErrorHandler:
 
             ErroriInstallazione = True
 
-            MainForm.Txt_ErroriInst.Text = MainForm.Txt_ErroriInst.Text & "File " & ActiveXFileName & " non " & IIf(hProc = PROC_REG, "", "de") & "registrato." & vbCrLf
+            MainForm.Txt_ErroriInst.Text = MainForm.Txt_ErroriInst.Text & "File " & ActiveXFileName & " non " & IIf(ProcedureName = PROC_REG, "", "de") & "registrato." & vbCrLf
             FreeLibrary(hLib)
             If hSubLib <> 0 Then FreeLibrary(hSubLib)
             Exit Sub
@@ -372,7 +372,7 @@ ErrorHandler:
 
                     ErroriInstallazione = True
 
-                    If hProc = PROC_REG Then
+                    If ProcedureName = PROC_REG Then
 
                         MainForm.Txt_ErroriInst.Text = MainForm.Txt_ErroriInst.Text & "File " & ActiveXFileName & " non registrato." & vbCrLf
 
@@ -381,6 +381,9 @@ ErrorHandler:
                         MainForm.Txt_ErroriInst.Text = MainForm.Txt_ErroriInst.Text & "File " & ActiveXFileName & " non deregistrato." & vbCrLf
 
                     End If
+
+                    CloseHandle(hThread)
+                    RetVal = True
 
                     ' andare avanti anche se non registrato
 
@@ -393,10 +396,7 @@ ErrorHandler:
 
                         Case vbRetry
 
-                            FreeLibrary(hLib)
-                            If hSubLib <> 0 Then FreeLibrary(hSubLib)
-                            ReturnCode = GetExitCodeThread(hThread, ReturnCode)
-                            ExitThread(ReturnCode)
+                            CloseHandle(hThread)
 
                             RetVal = True ' esce dal ciclo Loop
 
@@ -404,10 +404,7 @@ ErrorHandler:
 
                         Case Else 'vecchio MsgCase vbYes  'And vbNo / Cancel viene gestito qui
 
-                            FreeLibrary(hLib)
-                            If hSubLib <> 0 Then FreeLibrary(hSubLib)
-                            ReturnCode = GetExitCodeThread(hThread, ReturnCode)
-                            ExitThread(ReturnCode)
+                            CloseHandle(hThread)
 
                             ' termina la registrazione
 
@@ -541,8 +538,8 @@ ErrorHandler:
 
                 Case WAIT_OBJECT_0
 
+                    CloseHandle(pi.hThread)
                     CloseHandle(pi.hProcess)
-                    FreeLibrary(pi.hProcess)
                     RetVal2 = True
 
                 Case Else
@@ -551,17 +548,15 @@ ErrorHandler:
 
                     If RetVal3 = vbRetry Then
 
-                        FreeLibrary(pi.hProcess)
-                        ReturnCode = GetExitCodeProcess(pi.hProcess, ReturnCode)
-                        ExitProcess(ReturnCode)
+                        CloseHandle(pi.hThread)
+                        CloseHandle(pi.hProcess)
                         RetVal2 = True
                         RegisterVBL(FilePath)
 
                     Else
 
-                        FreeLibrary(pi.hProcess)
-                        ReturnCode = GetExitCodeProcess(pi.hProcess, ReturnCode)
-                        ExitProcess(ReturnCode)
+                        CloseHandle(pi.hThread)
+                        CloseHandle(pi.hProcess)
                         RetVal2 = True
 
                     End If
@@ -628,11 +623,14 @@ ErrorHandler:
 
         End While
 
+        FHandle.Close()
+
         Exit Sub
 
 ErrorHandler:
 
         ShowError(Err, "RegisterVBLAdvanced")
+        If FHandle IsNot Nothing Then FHandle.Close()
 
 
     End Sub
@@ -641,11 +639,11 @@ ErrorHandler:
 
         On Error GoTo ErrorHandler
 
-        Dim dummy As String
+        Dim dummy As String = Space(255)
 
-        GetSystemDirectory(dummy, 255)
+        Dim Copied As Integer = GetSystemDirectory(dummy, 255)
 
-        Dim Result As String = Trim(dummy)
+        Dim Result As String = Trim(Left(dummy, Copied))
 
         Return Result
 
@@ -1655,7 +1653,7 @@ ErrorHandler:
 
         If Not IO.Directory.Exists(WindowsDirectory()) Then
 
-            MsgBox("Cartella di Windows '" & WindowsDirectory() & "' non riconosciuta." & MsgBoxStyle.Critical, LabelMsgboxApplicazione)
+            MsgBox("Cartella di Windows '" & WindowsDirectory() & "' non riconosciuta.", MsgBoxStyle.Critical, LabelMsgboxApplicazione)
             Exit Sub
 
         End If
@@ -1817,7 +1815,6 @@ ErrorHandler:
         Loop
 
         CloseHandle(ProcessId)
-        CloseHandle(ShellId)
 
         System.Windows.Forms.Application.DoEvents()
 
@@ -2038,9 +2035,9 @@ ErrorHandler:
     Public Function DllUnregisterServer(ByVal pfile As String) As Boolean
         Try
             Dim domain As AppDomain = AppDomain.CreateDomain("Executor")
-            ' AppDomain.Load resolves pfile as an assembly name, not a file path. Any failure
-            ' returns False.
-            Dim asm As Reflection.Assembly = domain.Load(pfile)
+            ' pfile is the assembly's file path, as in DllRegisterServer. Its bytes are loaded, so
+            ' the file stays free to be replaced or deleted. Any failure returns False.
+            Dim asm As Reflection.Assembly = Reflection.Assembly.Load(IO.File.ReadAllBytes(pfile))
             Dim regServices As New Runtime.InteropServices.RegistrationServices()
             Dim bResult As Boolean = regServices.UnregisterAssembly(asm)
             asm = Nothing
