@@ -127,6 +127,9 @@ Public Module CryptoModule
 
         hResult = CryptAcquireContext(hCryptProv, KEY_CONTAINER, _
           SERVICE_PROVIDER, _
+          PROV_RSA_FULL, 0)
+        If hResult = 0 Then hResult = CryptAcquireContext(hCryptProv, KEY_CONTAINER, _
+          SERVICE_PROVIDER, _
           PROV_RSA_FULL, CRYPT_NEWKEYSET)
         If hResult = 0 Then
             HandleError("Error during CryptAcquireContext For a new key container." & vbCrLf & _
@@ -235,7 +238,7 @@ L_ERROR:
         Dim lCounter As Integer
 
         ByteToStr = ""
-        For lCounter = LBound(ByteArray) To LBound(ByteArray) + lLength
+        For lCounter = LBound(ByteArray) To LBound(ByteArray) + lLength - 1
             ByteToStr = ByteToStr & Chr(ByteArray(lCounter))
         Next
 
@@ -309,6 +312,7 @@ L_ERROR:
         Else
             getSalt = keyData
         End If
+        CryptReleaseContext(cryptContext, 0)
     End Function
 
     Private Function AsciiToString(ByVal codice As String) As String
