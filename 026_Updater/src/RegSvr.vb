@@ -128,6 +128,10 @@ Public Class RegSvr
     ' terminates the thread.
     Friend Declare Sub ExitThread Lib "kernel32" (ByVal dwExitCode As Integer)
 
+    ' Terminate another thread by its handle.
+    Friend Declare Function TerminateThread Lib "kernel32" _
+        (ByVal hThread As Integer, ByVal dwExitCode As Integer) As Integer
+
 #End Region
 
 
@@ -163,7 +167,7 @@ Public Class RegSvr
 
         ' The delegate is valid only while hLib stays loaded.
         Dim methodInvoker As PointerToMethodInvoker = System.Runtime.InteropServices.Marshal.GetDelegateForFunctionPointer(procAddress, GetType(PointerToMethodInvoker))
-        methodInvoker()
+        System.Runtime.InteropServices.Marshal.ThrowExceptionForHR(methodInvoker())
 
     End Sub
 
@@ -187,8 +191,8 @@ Public Class RegSvr
     End Sub
 
     ''' <summary>
-    ''' A load failure, a missing export or a failed thread creation returns silently and throws
-    ''' nothing. Only a failed wait throws.
+    ''' A missing export or a failed thread creation returns silently and throws nothing. A failed
+    ''' load or a failed wait throws.
     ''' </summary>
     Public Sub RegisterUnRegisterActiveXComponent(ByVal ActiveXFileName As String, ByVal ProcedureName As String)
         Dim LibraryHandle As Integer
@@ -201,8 +205,7 @@ Public Class RegSvr
 
         LibraryHandle = 0
 
-        ' Capture Err.LastDllError
-        Dim LastDllError As Integer = System.Runtime.InteropServices.Marshal.GetLastWin32Error
+        Dim LastDllError As Integer
         '
         ' Check if the dll to load is zHexGrid.  Due to bug in VB Loadlibrary not working
         ' Microsoft says to change zHexGrid to use the unicows.dll.  LoadLibrary("unicows.dll"),
@@ -218,6 +221,12 @@ Public Class RegSvr
         '
         LibraryHandle = LoadLibrary(ActiveXFileName)
         If LibraryHandle = Nothing Then
+            LastDllError = System.Runtime.InteropServices.Marshal.GetLastWin32Error
+            If Not unicowsLibraryHandle = Nothing Then
+                ' Free
+                FreeLibrary(unicowsLibraryHandle)
+            End If
+            Throw New System.ComponentModel.Win32Exception(LastDllError, ActiveXFileName & If(ProcedureName = PROC_REG, " non registrato.", " non deregistrato."))
         Else
 
             ' Get the address of the DllmainEntrypoint
@@ -261,22 +270,24 @@ Public Class RegSvr
                                 End If
                                 Registered = True
                             Case WAIT_FAILED
+                                LastDllError = System.Runtime.InteropServices.Marshal.GetLastWin32Error
                                 If ProcedureName = PROC_REG Then
-                                    ' LastDllError was captured when the method started, so the
-                                    ' exception carries that earlier code, not the error from the
-                                    ' wait.
+                                    ' LastDllError is read straight after the failed wait, so the
+                                    ' exception carries the error from the wait.
                                     Throw New System.ComponentModel.Win32Exception(LastDllError, ActiveXFileName & " non registrato.")
                                 Else
                                     Throw New System.ComponentModel.Win32Exception(LastDllError, ActiveXFileName & " non deregistrato.")
                                 End If
                             Case Else ' scenario is that thread got this far ok
+                                WaitReturn = GetExitCodeThread(ThreadHandle, WaitReturn)
+                                TerminateThread(ThreadHandle, WaitReturn)
+                                WaitForSingleObject(ThreadHandle, INFINITE)
+                                CloseHandle(ThreadHandle)
                                 FreeLibrary(LibraryHandle)
                                 If Not unicowsLibraryHandle = Nothing Then
                                     ' Free
                                     FreeLibrary(unicowsLibraryHandle)
                                 End If
-                                WaitReturn = GetExitCodeThread(ThreadHandle, WaitReturn)
-                                ExitThread(WaitReturn)
                                 Registered = True
                         End Select
                     Loop
@@ -286,7 +297,7 @@ Public Class RegSvr
     End Sub
 
     ''' <summary>
-    ''' Blocks until the command exits and shows a message only when the exit code is not zero. The
+    ''' Blocks until the command exits and shows a message when it cannot start or the exit code is not zero. The
     ''' child process inherits handles and uses the current directory.
     ''' </summary>
     Public Sub ExecCmd(ByVal CommandLineToExecute As String)
@@ -301,6 +312,11 @@ Public Class RegSvr
         ret = CreateProcess(Nothing, CommandLineToExecute,
             0, 0, 1, NORMAL_PRIORITY_CLASS, 0,
             vbNullString, StartInfo, proc)
+        If ret = 0 Then
+            MsgBox("Unable to start " & CommandLineToExecute & " : " & System.Runtime.InteropServices.Marshal.GetLastWin32Error(),
+                    MsgBoxStyle.Exclamation, Nothing)
+            Exit Sub
+        End If
 
         ' Wait for the shelled application to finish:
         ret = WaitForSingleObject(proc.hProcess, INFINITE)
