@@ -163,6 +163,7 @@ ErrTrap:
                 UninstallDirectory(CurDestDirectoryPath)
                 CurDestDirectoryPath = DestinationDirectory & "\" & Modulo & "\Runtime"
                 DirNumFiles = GetDirectoryFileCount(CurDestDirectoryPath, True)
+                DirCurNumFiles = 0
                 UninstallDirectoryRuntime(CurDestDirectoryPath)
             Case Else
                 CurDestDirectoryPath = DestinationDirectory & "\" & Modulo
@@ -699,6 +700,8 @@ ErrTrapDateLess:
             DirCurNumFiles = DirCurNumFiles + 1
             mMainForm.Bar_Progress.Value = (DirCurNumFiles / DirNumFiles) * 100
         Next CurFileEntry
+        ZipManager.Dispose()
+        ZipManager = Nothing
 
         If isNet Then
             ' Registrazione tlb
@@ -715,6 +718,8 @@ ErrTrapDateLess:
 
         Exit Sub
 ErrTrap:
+        If ZipManager IsNot Nothing Then ZipManager.Dispose()
+        ZipManager = Nothing
         ShowError(Err, "UpgradeDirectoryZip")
     End Sub
 
@@ -966,6 +971,7 @@ ErrTrap:
             ExecuteSingleScript = False
             Exit Function
         End If
+        CloseHandle(topprocess.hThread)
         ' With an unlimited wait, 0 means the process has ended. Any other result comes from the
         ' wait itself, not from a time limit.
         ret = WaitForSingleObject(topprocess.hProcess, INFINITE)
@@ -977,7 +983,7 @@ ErrTrap:
             If MsgBox("Timeout nell'esecuzione. SQLScript modulo " & Modulo & "; file " & FileScript.Name, MsgBoxStyle.RetryCancel Or MsgBoxStyle.Critical, LabelMsgboxApplicazione) = MsgBoxResult.Retry Then
                 FreeLibrary(topprocess.hProcess)
                 ret = GetExitCodeProcess(topprocess.hProcess, ret)
-                ExitProcess(ret)
+                TerminateProcess(topprocess.hProcess, ret)
 
                 CloseHandle(topprocess.hProcess)
 
@@ -986,7 +992,7 @@ ErrTrap:
             Else
                 FreeLibrary(topprocess.hProcess)
                 ret = GetExitCodeProcess(topprocess.hProcess, ret)
-                ExitProcess(ret)
+                TerminateProcess(topprocess.hProcess, ret)
                 CloseHandle(topprocess.hProcess)
 
                 ExecuteSingleScript = False
@@ -1143,13 +1149,15 @@ ErrTrap:
         Frm_AskOpt.Lbl_Commento.Text = "Lo script " & ScriptFile & " risulta già eseguito, la sua esecuzione potrebbe portare alla perdita di alcuni dati. Eseguire lo script?"
         Frm_AskOpt.ShowDialog()
         System.Windows.Forms.Application.DoEvents()
+        Dim Scelta As Short = Frm_AskOpt.ButtonPressed
+        Frm_AskOpt.Dispose()
         ' ButtonPressed 0 runs this script. 1 runs it and all later ones without asking. 2 skips
         ' it. 3 skips it and all later ones.
-        If Frm_AskOpt.ButtonPressed = 0 Then
+        If Scelta = 0 Then
             RieseguiScript = True
             Exit Function
         End If
-        Select Case Frm_AskOpt.ButtonPressed
+        Select Case Scelta
             Case 1
                 RieseguiScript = True
                 SovrascriviTutti = True
@@ -1220,7 +1228,7 @@ ErrTrap:
         Return GetRstScript
 ErrTrap:
         Err.Clear()
-        Resume
+        Resume Next
     End Function
 
     Friend Function GetRstScriptDirectory(ByVal ModuloDir As DirectoryInfo, ByVal RstScript As DataTable) As DataTable
@@ -1382,6 +1390,7 @@ ErrTrap:
 ErrTrap:
         ' A line with fewer than four fields, or any read error, ends here with a message and a
         ' Nothing result.
+        If fstr IsNot Nothing Then fstr.Close()
         MsgBox("Errore n. " & Err.Number & " " & Err.Description & ". GetModuli", MsgBoxStyle.Critical, LabelMsgboxApplicazione)
     End Function
 
@@ -1418,8 +1427,10 @@ ErrTrap:
         str = str & " DATA_TYPE = 'char' "
         cmdSource = New SqlCommand(str, Gcon_Connect)
         rsSource = cmdSource.ExecuteReader()
+        Dim DaConvertire As Boolean = rsSource.Read
+        rsSource.Close()
 
-        If rsSource.Read Then
+        If DaConvertire Then
             ' A column in the primary key cannot be altered while the constraint exists. The key
             ' is dropped, the column is widened to varchar(20), and the key is recreated on
             ' release, module and file name.
@@ -1428,13 +1439,13 @@ ErrTrap:
             cmdTarget.ExecuteNonQuery()
         End If
 
-        rsSource.Close()
         rsSource = Nothing
         cmdSource = Nothing
         cmdTarget = Nothing
 
         Exit Sub
 ErrTrap:
+        If rsSource IsNot Nothing Then rsSource.Close()
         Err.Clear()
     End Sub
 End Class
