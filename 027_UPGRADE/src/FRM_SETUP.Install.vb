@@ -198,6 +198,7 @@ ENDUNINSTALL:
 		' path lookup fails and the result is "".
 		szPath = Space(512)
 		r = SHGetPathFromIDList(dwIList, szPath)
+		System.Runtime.InteropServices.Marshal.FreeCoTaskMem(New IntPtr(dwIList))
 		If r Then
 			x = InStr(szPath, Chr(0))
 			BrowseFolder = Microsoft.VisualBasic.Left(szPath, x - 1)
@@ -227,7 +228,7 @@ BrowseFolder_Error:
 	Private Sub Txt_DirLocale_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Txt_DirLocale.TextChanged
 		Dim DiskInfo As System.IO.DriveInfo
 		' Errors are skipped line by line. If the drive of the typed path cannot be read,
-		' AvailableSpace keeps its earlier value.
+		' AvailableSpace is shown as 0.
 		On Error Resume Next
 		' Uninstall mode hides the space labels, so no disk check is done.
 		If InstallMode <> tsEnumInstallType.tsInstallUninstall Then
@@ -239,6 +240,7 @@ BrowseFolder_Error:
 			Else
 				RequiredSpace = 318836736
 			End If
+			AvailableSpace = 0
 			AvailableSpace = DiskInfo.AvailableFreeSpace
 			RequiredSpace = RequiredSpace / 1024
 			AvailableSpace = AvailableSpace / 1024
