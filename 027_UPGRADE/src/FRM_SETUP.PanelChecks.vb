@@ -161,12 +161,14 @@ Partial Friend Class FRM_SETUP
 
                 If Not IO.Directory.Exists(DestinationDirectory) Then
                     MsgBox("Directory destinazione inesistente o irraggiungibile", MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, LabelMsgboxApplicazione)
+                    EnableButtons()
                     Exit Sub
                 End If
 
                 If InstallMode = tsEnumInstallType.tsInstallClient Or InstallMode = tsEnumInstallType.tsInstallServer Then
                     If Not IO.Directory.Exists(SourceDirectory) Then
                         MsgBox("Directory sorgente inesistente o irraggiungibile", MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, LabelMsgboxApplicazione)
+                        EnableButtons()
                         Exit Sub
                     End If
                     Install(Engine.GetModuli())
@@ -253,7 +255,7 @@ ChkError:
         For Each Ele In Me.Controls
             ' The element is late-bound and errors are resumed, so controls that reject the value
             ' keep their color.
-            Ele.BackColor = System.Drawing.ColorTranslator.ToOle(System.Drawing.Color.White)
+            Ele.BackColor = System.Drawing.Color.White
         Next
         Fme_Pulsantiera.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
         Me.BackColor = System.Drawing.Color.White
@@ -532,9 +534,9 @@ EndProc:
         Dim strDir() As String  ' per tokenizzazione ottenere la sottostringa dopo la stringa "SolraDex Software"
 
         Pos1 = InStrRev(Txt_DirLocale.Text, "\")
-        ' A path ending in a backslash gives a start position of 0, which raises an error and
-        ' returns False through ErrHand.
-        Pos2 = InStrRev(Txt_DirLocale.Text, "\", Len(Txt_DirLocale.Text) - Pos1)
+        ' A path ending in a backslash leaves an empty last segment, so the comparison below
+        ' fails and False is returned.
+        Pos2 = InStrRev(Txt_DirLocale.Text, "\", Pos1 - 1)
         CurrentLen = Len(Txt_DirLocale.Text)
 
         Cartella = Microsoft.VisualBasic.Right(Txt_DirLocale.Text, CurrentLen - Pos2)
