@@ -177,6 +177,7 @@ ErrorHandler:
         List2.Visible = False
         List3.Visible = False
         List4.Visible = False
+        picListUser.Image = ImageList1.Images.Item(3)
         picLstComp.Image = ImageList1.Images.Item(3)
         picListPath.Image = ImageList1.Images.Item(3)
         List5Sistema.Visible = False
@@ -194,6 +195,7 @@ ErrorHandler:
         List1.Visible = False
         List3.Visible = False
         List4.Visible = False
+        picListUser.Image = ImageList1.Images.Item(3)
         picList.Image = ImageList1.Images.Item(3)
         picListPath.Image = ImageList1.Images.Item(3)
         List5Sistema.Visible = False
@@ -211,6 +213,7 @@ ErrorHandler:
         List1.Visible = False
         List2.Visible = False
         List4.Visible = False
+        picListUser.Image = ImageList1.Images.Item(3)
         picList.Image = ImageList1.Images.Item(3)
         picLstComp.Image = ImageList1.Images.Item(3)
         List5Sistema.Visible = False
