@@ -31,7 +31,11 @@ Partial Friend Class FRM_SETUP
         Cmd_AllineaDB.Enabled = False
         NumDatabase = 0
         LST_DATABASE.Items.Clear()
-        If OpenConnection(False, "") = False Then Exit Function
+        If OpenConnection(False, "") = False Then
+            Cmd_AllineaDB.Enabled = True
+            Me.Cursor = System.Windows.Forms.Cursors.Default
+            Exit Function
+        End If
 
         SqlStr = "EXEC sp_databases"
 
@@ -39,8 +43,8 @@ Partial Friend Class FRM_SETUP
         RstDB = CarichiDB.ExecuteReader
 
         Do While RstDB.Read
-            If RstDB("DATABASE_NAME").ToString <> "master" Or RstDB("DATABASE_NAME").ToString <> "model" _
-            Or RstDB("DATABASE_NAME").ToString <> "msdb" Or RstDB("DATABASE_NAME").ToString <> "tempdb" Then
+            If RstDB("DATABASE_NAME").ToString <> "master" And RstDB("DATABASE_NAME").ToString <> "model" _
+            And RstDB("DATABASE_NAME").ToString <> "msdb" And RstDB("DATABASE_NAME").ToString <> "tempdb" Then
 
                 If IsTMSdatabase(RstDB("DATABASE_NAME").ToString) Then
 
@@ -49,6 +53,7 @@ Partial Friend Class FRM_SETUP
                     ' into subitem 1, which Cmd_AllineaDB_Click reads back as Versione.
                     Cn = OpenADOConnect("Microsoft SQL Server 2005", SaWorkstation, RstDB("DATABASE_NAME"), SaLogin, SaPassword)
                     Ritorno = ReadVersion(SaWorkstation, RstDB("DATABASE_NAME").ToString, Cn)
+                    Cn.Close()
 
                     LsvDatabase = LST_DATABASE.Items.Add(RstDB("DATABASE_NAME").ToString)
                     LsvDatabase.SubItems.Add(Ritorno)
@@ -143,8 +148,8 @@ Partial Friend Class FRM_SETUP
 
             End If
 
-            ' This stops the run when no folder was chosen and none was found.
-            If ScriptDirectory = "" Then
+            ' This stops the run when the chosen folder is missing and none was found.
+            If Not Directory.Exists(ScriptDirectory) Then
                 MsgBox("Cartella Script su CD-ROM non trovata o non raggiungibile. Specificare il percorso delle cartella 'Script' nel pannello precedente.", MsgBoxStyle.Exclamation, LabelMsgboxApplicazione)
                 Exit Sub
             End If
@@ -202,6 +207,7 @@ L0:
         Me.Cursor = System.Windows.Forms.Cursors.Default
         Bar_Progress.Value = 0
         Bar_Progress.Visible = False
+        EnableButtons()
 
     End Sub
 
@@ -391,7 +397,7 @@ L0:
             Case tsEnumPannelli.tsScegliLocale
                 Select Case InstallMode
                     Case tsEnumInstallType.tsInstallClient
-                        ActivatePanel(tsEnumPannelli.tsScegliLocale)
+                        ActivatePanel(tsEnumPannelli.tsBenvenuto)
 
                     Case tsEnumInstallType.tsInstallServer
                         ActivatePanel(tsEnumPannelli.tsRequisitiMinimiInstallazione)
