@@ -44,6 +44,7 @@ errorHand:
                    & Err().Number & " Descrizione: " & Err().Description, vbCritical + vbOKOnly, _
                    "Errore in fase di connessione al server SQL.")
         End If
+        CloseConnection()
         ' Cleared so a caller's own error handling does not see this error again.
         Err.Clear()
     End Function
@@ -98,6 +99,7 @@ errorHand:
         CloseConnection()
         Return result
 errorHand:
+        CloseConnection()
         Return ""
     End Function
 
@@ -127,10 +129,13 @@ errorHand:
         cmd = New SqlCommand(sSql, cn)
         rs = cmd.ExecuteReader()
         Dim result As Boolean = rs.Read
+        rs.Close()
         rs = Nothing
+        cn.Close()
         cn = Nothing
         Return result
 err:
+        If cn IsNot Nothing Then cn.Dispose()
         Return False
     End Function
 End Module
