@@ -96,11 +96,11 @@ Module MDL_APIDEC
     Public Structure SECURITY_DESCRIPTOR
         Dim Revision As Byte
         Dim Sbz1 As Byte
-        Dim Control As Integer
+        Dim Control As Short
         Dim Owner As Integer
         Dim Group As Integer
-        Dim sACL As ACL
-        Dim Dacl As ACL
+        Dim sACL As Integer
+        Dim Dacl As Integer
     End Structure
 
     Public Structure SID_IDENTIFIER_AUTHORITY
