@@ -52,9 +52,9 @@ Module MDL_REGUTILITY
     Private Const STANDARD_RIGHTS_WRITE As Int32 = &H20000
     Private Const STANDARD_RIGHTS_EXECUTE As Int32 = &H20000
 
-    Private Const KEY_READ As Boolean = ((STANDARD_RIGHTS_READ OrElse KEY_QUERY_VALUE OrElse KEY_ENUMERATE_SUB_KEYS OrElse KEY_NOTIFY) AndAlso (Not SYNCHRONIZE))
-    Private Const KEY_WRITE As Boolean = ((STANDARD_RIGHTS_WRITE OrElse KEY_SET_VALUE OrElse KEY_CREATE_SUB_KEY) AndAlso (Not SYNCHRONIZE))
-    Private Const KEY_EXECUTE As Boolean = ((KEY_READ) AndAlso (Not SYNCHRONIZE))
+    Private Const KEY_READ As Int32 = ((STANDARD_RIGHTS_READ Or KEY_QUERY_VALUE Or KEY_ENUMERATE_SUB_KEYS Or KEY_NOTIFY) And (Not SYNCHRONIZE))
+    Private Const KEY_WRITE As Int32 = ((STANDARD_RIGHTS_WRITE Or KEY_SET_VALUE Or KEY_CREATE_SUB_KEY) And (Not SYNCHRONIZE))
+    Private Const KEY_EXECUTE As Int32 = ((KEY_READ) And (Not SYNCHRONIZE))
     Private hKey As Int32 'Handle of open or created key
     Private MainKeyHandle As Int32 'Handle of main key that we are using
     Private rtn As Int32 'Return value
@@ -113,8 +113,8 @@ Module MDL_REGUTILITY
         '           Entry....the name of the value
         '           Value....the new value
         ParseKey(SubKey, MainKeyHandle)
-        ' MainKeyHandle is module-level and shared by all these routines; ParseKey only assigns it
-        ' when the name passes its format check.
+        ' MainKeyHandle is module-level and shared by all these routines; ParseKey sets it to 0
+        ' when the name fails its format check.
         If MainKeyHandle <> 0 Then 'then we have a successful parsing
             'Open specified key directly below the main key specified above
             'with Set Value access
@@ -196,6 +196,7 @@ Module MDL_REGUTILITY
                     If DisplayErrorMsg = True Then
                         MsgBox(ErrorMsg(rtn), MsgBoxStyle.OkOnly, LabelMsgboxApplicazione)
                     End If
+                    rtn = RegCloseKey(hKey)
                 End If
             Else
                 GetDWORDValue = "Error"
@@ -226,14 +227,14 @@ Module MDL_REGUTILITY
                 ' ReDim to lDataSize gives indices 0 to lDataSize; the data fills 1 to lDataSize
                 ' and index 0 stays unused, so the API gets ByteArray(1) and lDataSize bytes. For
                 ' "AB" the array has 3 slots and the bytes go to 1 and 2. An empty Value leaves
-                ' only index 0, so ByteArray(1) throws IndexOutOfRangeException.
+                ' only index 0, so ByteArray(0) is passed with a size of 0.
                 ReDim ByteArray(lDataSize)
                 For i = 1 To lDataSize
                     ' Asc gives the character code in the current ANSI code page, so each
                     ' character becomes one byte.
                     ByteArray(i) = Asc(Mid(Value, i, 1))
                 Next i
-                rtn = RegSetValueExB(hKey, Entry, 0, REG_BINARY, ByteArray(1), lDataSize)
+                rtn = RegSetValueExB(hKey, Entry, 0, REG_BINARY, ByteArray(Math.Min(1, lDataSize)), lDataSize)
                 If rtn <> ERROR_SUCCESS Then
                     If DisplayErrorMsg = True Then
                         MsgBox(ErrorMsg(rtn))
@@ -283,6 +284,7 @@ Module MDL_REGUTILITY
                     If DisplayErrorMsg = True Then
                         MsgBox(ErrorMsg(rtn))
                     End If
+                    rtn = RegCloseKey(hKey)
                 End If
             Else
                 GetBinaryValue = "Error"
@@ -403,7 +405,7 @@ Module MDL_REGUTILITY
                 If rtn = ERROR_SUCCESS Then
                     rtn = RegCloseKey(hKey)
 
-                    sBuffer = Trim(sBuffer)
+                    sBuffer = RTrim(sBuffer)
                     ' After success lBufferSize counts the bytes copied including the terminating
                     ' null, so one less drops it. For "abc", lBufferSize is 4 and the result is
                     ' "abc"; an empty value gives lBufferSize 1 and "".
@@ -413,6 +415,7 @@ Module MDL_REGUTILITY
                     If DisplayErrorMsg = True Then
                         MsgBox(ErrorMsg(rtn))
                     End If
+                    rtn = RegCloseKey(hKey)
                 End If
             Else
                 GetStringValue = "Error"
@@ -436,9 +439,10 @@ Module MDL_REGUTILITY
         i = InStr(KeyName, "\")
 
         ' Option Compare Text makes this prefix test case-insensitive. A rejected name shows this
-        ' box whatever DisplayErrorMsg says, and returns without assigning Keyhandle.
+        ' box whatever DisplayErrorMsg says, and returns with Keyhandle set to 0.
         If Left(KeyName, 5) <> "HKEY_" Or Right(KeyName, 1) = "\" Then
             MsgBox("Incorrect Format:" & vbLf & vbLf & KeyName)
+            Keyhandle = 0
             Exit Sub
         End If
 
@@ -485,8 +489,8 @@ Module MDL_REGUTILITY
             'with Set Value access
             rtn = RegOpenKeyEx(MainKeyHandle, SubKey, 0, KEY_WRITE, hKey)
             If rtn = ERROR_SUCCESS Then
-                ' Len(Value) counts characters only, so cbData covers no terminating null.
-                rtn = RegSetValueEx(hKey, Entry, 0, REG_SZ, Value, Len(Value))
+                ' Len(Value) counts characters only, so one is added for the terminating null.
+                rtn = RegSetValueEx(hKey, Entry, 0, REG_SZ, Value, Len(Value) + 1)
                 If rtn <> ERROR_SUCCESS Then
                     If DisplayErrorMsg = True Then
                         MsgBox(ErrorMsg(rtn))
