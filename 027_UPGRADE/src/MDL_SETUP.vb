@@ -74,6 +74,7 @@ Module MDL_SETUP
     Public Declare Function GetExitCodeProcess Lib "kernel32" (ByVal hProcess As Integer, ByRef lpExitCode As Integer) As Integer
     Public Declare Sub ExitThread Lib "kernel32" (ByVal dwExitCode As Integer)
     Public Declare Sub ExitProcess Lib "kernel32" (ByVal uExitCode As Integer)
+    Private Declare Function TerminateThread Lib "kernel32" (ByVal hThread As Integer, ByVal dwExitCode As Integer) As Integer
     Public Declare Function FreeLibrary Lib "kernel32" (ByVal hLibModule As Integer) As Integer
     Private Declare Function GetWindowsDirectory Lib "kernel32" Alias "GetWindowsDirectoryA" (ByVal lpBuffer As String, ByVal nSize As Integer) As Integer
     Private Declare Function GetSystemDirectory Lib "kernel32" Alias "GetSystemDirectoryA" (ByVal lpBuffer As String, ByVal nSize As Integer) As Integer
@@ -352,15 +353,19 @@ ChiudiProcedura:
                 ' there is no limit on the number of retries.
                 Rispota = MsgBox("Timeout nella registrazione.", MsgBoxStyle.Critical Or MsgBoxStyle.RetryCancel, LabelMsgboxApplicazione)
                 If Rispota = MsgBoxResult.Retry Then
-                    FreeLibrary(lLibHandle)
                     lWaitResult = GetExitCodeThread(lhandleThread, lWaitResult)
-                    ExitThread(lWaitResult)
+                    TerminateThread(lhandleThread, lWaitResult)
+                    WaitForSingleObject(lhandleThread, INFINITE)
+                    CloseHandle(lhandleThread)
+                    FreeLibrary(lLibHandle)
                     bExit = True
                     RegisterUnRegisterActiveXComponent(ActiveXFileName, ProcedureName)
                 Else
-                    FreeLibrary(lLibHandle)
                     lWaitResult = GetExitCodeThread(lhandleThread, lWaitResult)
-                    ExitThread(lWaitResult)
+                    TerminateThread(lhandleThread, lWaitResult)
+                    WaitForSingleObject(lhandleThread, INFINITE)
+                    CloseHandle(lhandleThread)
+                    FreeLibrary(lLibHandle)
                     bExit = True
                 End If
             End If
@@ -439,7 +444,7 @@ ChiudiProcedura:
 
         RegeditPath = WindowsDirectory() & "\REGEDIT.EXE"
         ' regedit /s imports the .reg/.vbl file silently, with no confirmation prompt.
-        ComandoRegistra = " /s " & FilePath
+        ComandoRegistra = " /s " & gstrQUOTE & FilePath & gstrQUOTE
 
         lprocesso = CreateProcess(RegeditPath, ComandoRegistra, 0, 0, 0, NORMAL_PRIORITY_CLASS, 0, 0, TInfoProcesso, ProcessaInformazioni)
 
@@ -465,6 +470,7 @@ ChiudiProcedura:
 
             If lWaitResult = WAIT_OBJECT_0 Then
                 CloseHandle(ProcessaInformazioni.hProcess)
+                CloseHandle(ProcessaInformazioni.hThread)
                 FreeLibrary(ProcessaInformazioni.hProcess)
                 bExit = True
             Else
@@ -472,13 +478,17 @@ ChiudiProcedura:
                 If Rispota = MsgBoxResult.Retry Then
                     FreeLibrary(ProcessaInformazioni.hProcess)
                     lWaitResult = GetExitCodeProcess(ProcessaInformazioni.hProcess, lWaitResult)
-                    ExitProcess(lWaitResult)
+                    TerminateProcess(ProcessaInformazioni.hProcess, lWaitResult)
+                    CloseHandle(ProcessaInformazioni.hProcess)
+                    CloseHandle(ProcessaInformazioni.hThread)
                     bExit = True
                     RegisterVBL(FilePath)
                 Else
                     FreeLibrary(ProcessaInformazioni.hProcess)
                     lWaitResult = GetExitCodeProcess(ProcessaInformazioni.hProcess, lWaitResult)
-                    ExitProcess(lWaitResult)
+                    TerminateProcess(ProcessaInformazioni.hProcess, lWaitResult)
+                    CloseHandle(ProcessaInformazioni.hProcess)
+                    CloseHandle(ProcessaInformazioni.hThread)
                     bExit = True
                 End If
             End If
@@ -531,15 +541,19 @@ ChiudiProcedura:
                     ' "HKEY_CLASSES_ROOT\Licenses\ABC" gives "ABC", the licence subkey that is
                     ' deleted before being written again.
                     hNewKey = RegDeleteKey(NewHandle, Mid(Key, 28))
+                    RegCloseKey(NewHandle)
                 End If
                 NewHandle = CreateKeyPath("HKEY_CLASSES_ROOT", Key)
                 SetKeyValue(NewHandle, "", Value)
+                RegCloseKey(NewHandle)
             End If
         End While
+        mvReg.Close()
 
         Exit Sub
 ErrHandler:
         ShowError(Err, "RegisterVBLAdvanced")
+        If mvReg IsNot Nothing Then mvReg.Close()
     End Sub
 
     Public Sub RegisterActiveXEXE(ByRef FilePath As String, Optional ByRef RegUnreg As Boolean = True)
@@ -597,6 +611,7 @@ ErrHandler:
 
             If lWaitResult = WAIT_OBJECT_0 Then
                 CloseHandle(ProcessaInformazioni.hProcess)
+                CloseHandle(ProcessaInformazioni.hThread)
                 FreeLibrary(ProcessaInformazioni.hProcess)
                 bExit = True
             Else
@@ -609,13 +624,17 @@ ErrHandler:
                 If Rispota = MsgBoxResult.Retry Then
                     FreeLibrary(ProcessaInformazioni.hProcess)
                     lWaitResult = GetExitCodeProcess(ProcessaInformazioni.hProcess, lWaitResult)
-                    ExitProcess(lWaitResult)
+                    TerminateProcess(ProcessaInformazioni.hProcess, lWaitResult)
+                    CloseHandle(ProcessaInformazioni.hProcess)
+                    CloseHandle(ProcessaInformazioni.hThread)
                     bExit = True
                     RegisterActiveXEXE(FilePath, RegUnreg)
                 Else
                     FreeLibrary(ProcessaInformazioni.hProcess)
                     lWaitResult = GetExitCodeProcess(ProcessaInformazioni.hProcess, lWaitResult)
-                    ExitProcess(lWaitResult)
+                    TerminateProcess(ProcessaInformazioni.hProcess, lWaitResult)
+                    CloseHandle(ProcessaInformazioni.hProcess)
+                    CloseHandle(ProcessaInformazioni.hThread)
                     bExit = True
                 End If
             End If
@@ -728,7 +747,7 @@ ChiudiProcedura:
 
             Index = Index + 1
 
-            Do While Mid(Path, Index, 1) <> "\"
+            Do While (Mid(Path, Index, 1) <> "\" And Len(Path) >= Index)
                 Index = Index + 1
             Loop
 
@@ -890,10 +909,12 @@ ChiudiProcedura:
 
         If RecSet.Read() = False Then
             GetServerVersion = "00.00.00"
+            RecSet.Close()
             Exit Function
         End If
 
         GetServerVersion = RecSet.Item("FW97_VERSIONE")
+        RecSet.Close()
 
         Exit Function
 ChiudiProcedura:
@@ -936,6 +957,7 @@ ChiudiProcedura:
         Else
             ReadVersion = "00.00.00"
         End If
+        RecSource.Close()
         RecSource = Nothing
         Err.Clear()
     End Function
@@ -1075,6 +1097,7 @@ ChiudiPRoc:
                 End If
                 lResult = CreateKeyPath("HKEY_LOCAL_MACHINE", DestinationRegistryPath & "\" & sSubKeyName)
                 SetKeyValue(lResult, "", sValue)
+                RegCloseKey(lResult)
                 RegCloseKey(hKey)
 
                 'apro una sottochiave senza valore ma con delle altre sottochiavi
@@ -1089,6 +1112,7 @@ ChiudiPRoc:
             sSubKeyName = Space(255)
             HandlerRegIndex = HandlerRegIndex + 1
         Loop
+        RegCloseKey(NewKeyHandle)
 
     End Sub
     ''' <summary>
@@ -1101,6 +1125,7 @@ ChiudiPRoc:
         Dim NewKeyHandle As Integer
         Dim LastChar As Short
         Dim NextKey As String
+        Dim PrevKeyHandle As Integer
 
         On Error GoTo ChiudiProcedura
 
@@ -1125,6 +1150,7 @@ ChiudiPRoc:
             ' A segment equal to the root name is skipped, so callers may pass the full path
             ' including the root.
             If NextKey <> FirstLevelKey Then
+                PrevKeyHandle = FirstKeyHandle
                 Select Case RegOpenKey(FirstKeyHandle, NextKey, NewKeyHandle)
                     ' 2 is ERROR_FILE_NOT_FOUND, meaning the key does not exist, so it is created.
                     ' Any other code not listed leaves the handle unchanged and moves on to the
@@ -1137,6 +1163,7 @@ ChiudiPRoc:
                         MsgBox("Si è verificato un errore nell'apertura delle chiave del registro", MsgBoxStyle.Exclamation, LabelMsgboxApplicazione)
                         Exit Do
                 End Select
+                If PrevKeyHandle <> FirstKeyHandle And PrevKeyHandle <> HKEY_LOCAL_MACHINE And PrevKeyHandle <> HKEY_CLASSES_ROOT Then RegCloseKey(PrevKeyHandle)
             End If
 
         Loop While NextKey <> ""
@@ -1512,7 +1539,6 @@ ChiudiPRoc:
         Loop
 
         CloseHandle(ChildPr)
-        CloseHandle(ChildPid)
         System.Windows.Forms.Application.DoEvents()
 
         ShelledAPP = Result
@@ -1551,10 +1577,10 @@ ChiudiPRoc:
             Dim vAd As AppDomain
             Dim vAsm As [Assembly]
             Dim vSI As System.Runtime.InteropServices.RegistrationServices
-            ' The assembly is loaded into a separate domain, which is unloaded after
-            ' unregistration.
+            ' The assembly's bytes are read from its file path, so the file stays free to be
+            ' replaced or deleted. A separate domain is created and unloaded after unregistration.
             vAd = AppDomain.CreateDomain("Executor")
-            vAsm = vAd.Load(pfile)
+            vAsm = System.Reflection.Assembly.Load(System.IO.File.ReadAllBytes(pfile))
             vSI = New System.Runtime.InteropServices.RegistrationServices
             vBln = vSI.UnregisterAssembly(vAsm)
             vAsm = Nothing
