@@ -58,7 +58,7 @@ Public Class cShellLink
     Sub SetIDList(ByVal pidl As Integer)
     Sub GetDescription(<Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.LPStr), Runtime.InteropServices.Out()> ByVal pszName As System.Text.StringBuilder, ByVal cch As Integer)
     Sub SetDescription(<Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.LPStr)> ByVal pszName As String)
-    Sub GetWorkingDirectory(ByVal pszDir As System.Text.StringBuilder, ByVal cch As Integer)
+    Sub GetWorkingDirectory(<Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.LPStr), Runtime.InteropServices.Out()> ByVal pszDir As System.Text.StringBuilder, ByVal cch As Integer)
     Sub SetWorkingDirectory(<Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.LPStr)> ByVal pszDir As String)
     Sub GetArguments(<Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.LPStr), Runtime.InteropServices.Out()> ByVal pszArgs As System.Text.StringBuilder, ByVal cch As Integer)
     Sub SetArguments(<Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.LPStr)> ByVal pszArgs As String)
@@ -179,9 +179,8 @@ Public Class cShellLink
     If SHGetSpecialFolderLocation(hwnd, Id, pidl) = 0& Then
       If SHGetPathFromIDList(pidl, sPath) <> 0& Then
         t_s = sPath.ToString
-      Else
-        CoTaskMemFree(pidl)
       End If
+      CoTaskMemFree(pidl)
     End If
     GetSystemFolderPath = t_s
   End Function
@@ -260,7 +259,7 @@ Public Class cShellLink
           Dim WFD As WIN32_FIND_DATAA
 
           m_sExeName = New System.Text.StringBuilder(MAX_PATH)
-          .GetPath(m_sExeName, MAX_PATH, WFD, SLR_ANY_MATCH)
+          .GetPath(m_sExeName, MAX_PATH, WFD, 0)
 
           m_sWorkDir = New System.Text.StringBuilder(MAX_PATH)
           .GetWorkingDirectory(m_sWorkDir, MAX_PATH)
