@@ -189,6 +189,18 @@ Public Class MESExternalOpener4
                 vw = _app.CreateDashboardView(os, "StatFermiFiltro_DashBoard", True)
             Case ViewTypeEnum4.StatScarti
                 vw = _app.CreateDashboardView(os, "StatScartiFiltro_DashBoard", True)
+            Case ViewTypeEnum4.IntParamEstODL
+                vw = _app.CreateDashboardView(os, "IntParamEstODLFiltro_DashBoard", True)
+            Case ViewTypeEnum4.IntParamEstRis
+                vw = _app.CreateDashboardView(os, "IntParamEstRisFiltro_DashBoard", True)
+            Case ViewTypeEnum4.IntPresenze
+                vw = _app.CreateDashboardView(os, "IntPresenzeFiltro_DashBoard", True)
+            Case ViewTypeEnum4.IntOreDip
+                vw = _app.CreateDashboardView(os, "IntOreDipFiltro_DashBoard", True)
+            Case ViewTypeEnum4.IntStatoImpDich
+                vw = _app.CreateDashboardView(os, "IntStatoImpDichFiltro_DashBoard", True)
+            Case ViewTypeEnum4.EventiDiProdConf
+                vw = _app.CreateDashboardView(os, "IntEventiDiProdConfFiltro_DashBoard", True)
         End Select
         parameters.CreatedView = vw
         parameters.TargetWindow = TargetWindow.NewModalWindow
