@@ -279,9 +279,10 @@ Partial Public Class MESExternalViewControl4
             ' removes it from its previous parent.
             Dim viewControl As Control = cntrl.Controls("viewSitePanel")
             viewControl.Dock = DockStyle.Fill
-            ' Each call adds another panel. The form's resize handler looks only at Controls(0),
-            ' the first panel added.
+            ' Each call adds another panel and brings it to the front. The form's resize handler
+            ' looks only at Controls(0), the panel most recently added.
             Me.Controls.Add(viewControl)
+            viewControl.BringToFront()
 
         Finally
             'ripristina il cursore
