@@ -23,6 +23,7 @@ Public Class MESExternalViewForm4
 
             If panelControl IsNot Nothing AndAlso panelControl.Controls.Count > 0 Then
                 Dim layoutControl As DevExpress.ExpressApp.Win.Layout.XafLayoutControl = TryCast(panelControl.Controls(0), DevExpress.ExpressApp.Win.Layout.XafLayoutControl)
+                If layoutControl Is Nothing Then Exit Sub
                 layoutControl.BeginUpdate()
 
                 For Each ctrl As Control In layoutControl.Controls
