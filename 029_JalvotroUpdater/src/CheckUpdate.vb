@@ -130,9 +130,9 @@ Public Class CheckUpdate
             If File.Exists(serverPath + "FRAMEWORK\EXE\VERSIONESETUP") Then Me.serBuild = Long.Parse(ConfigHelper.IniRead(serverPath + "FRAMEWORK\EXE\VERSIONESETUP", "Setup", "BuildSetup", "", False)).ToString("0000000000")
         Catch
         End Try
-        ' A freshly created EXE folder forces True. Otherwise the result follows CheckVersion,
+        ' A freshly created EXE folder forces False. Otherwise the result follows CheckVersion,
         ' where True means no framework update.
-        Me.IsUpdate = If(directoryManuallyCreated OrElse Me.CheckVersion(), True, False)
+        Me.IsUpdate = If(Not directoryManuallyCreated AndAlso Me.CheckVersion(), True, False)
         ' The flags are set here because CreateModuleList and CreateModuleDictionary read them
         ' later.
         Me.IsUpdatePers = Me.CheckVersionPers()
@@ -323,7 +323,7 @@ Public Class CheckUpdate
                 End If
             Next
 
-        ElseIf Not Me.IsUpdatePers AndAlso File.Exists(Me.serverPath & percorsoEseguibile & nomeFileModuli) Then
+        ElseIf Not Me.IsUpdatePers AndAlso File.Exists(Me.serverPath & percorsoEseguibile & nomeFileModuliPers) Then
             listaModuli.AddRange(ConfigHelper.ReadFromJalvotroModuleFile(Me.serverPath + percorsoEseguibile + nomeFileModuliPers))
         End If
         Return listaModuli
@@ -362,10 +362,12 @@ Public Class CheckUpdate
 
             'Evo 9088
             For Each nomeFileProgetto In nomeFileModuliProgetto
-                listaModuli.AddRange(ConfigHelper.ReadFromJalvotroModuleFile(nomeFileProgetto, column))
+                If Path.GetFileName(nomeFileProgetto) <> nomeFileModuliPers Then
+                    listaModuli.AddRange(ConfigHelper.ReadFromJalvotroModuleFile(nomeFileProgetto, column))
+                End If
             Next
 
-        ElseIf Not Me.IsUpdatePers AndAlso File.Exists(Me.serverPath & percorsoEseguibile & nomeFileModuli) Then
+        ElseIf Not Me.IsUpdatePers AndAlso File.Exists(Me.serverPath & percorsoEseguibile & nomeFileModuliPers) Then
             listaModuli.AddRange(ConfigHelper.ReadFromJalvotroModuleFile(Me.serverPath & percorsoEseguibile & nomeFileModuliPers, column))
         End If
         Return listaModuli
