@@ -78,7 +78,9 @@ Public Class ConfigHelper
             Throw New ArgumentNullException("value")
         Else
             Try
-                WritePrivateProfileString(section, key, Value, file)
+                If WritePrivateProfileString(section, key, Value, file) = 0 Then
+                    Throw New IOException("Impossibile eseguire l'operazione: accesso al file non consentito")
+                End If
             Catch
                 ' Rethrows the original exception with its stack trace unchanged.
                 Throw
@@ -143,8 +145,8 @@ Public Class ConfigHelper
             Throw New Exception(exp.Message, exp)
         End If
         Try
-            ' The leading // makes XPath search the whole document, not only the children of xSea.
-            Dim elem As XmlElement = DirectCast(xSea.SelectSingleNode(String.Format("//add[@key='{0}']", key)), XmlElement)
+            ' The relative path makes XPath search only the children of xSea.
+            Dim elem As XmlElement = DirectCast(xSea.SelectSingleNode(String.Format("add[@key='{0}']", key)), XmlElement)
             If elem IsNot Nothing Then
                 elem.SetAttribute("value", value)
             Else
@@ -446,9 +448,8 @@ Public Class ConfigHelper
         fileName = strLogFilePath & "Log_" & (Now.Date.ToString("ddMMyyyy") + ("_" & (newMaxName + 1) & "_.txt"))
         Do While File.Exists(fileName)
             Dim value As String = fileName
-            ' Field 2 is counted from the start of the whole path. It is the counter only when
-            ' strLogFilePath contains no "_".
-            newMaxName = Int32.Parse((value.Split("_"c)(2)))
+            ' Field 2 is counted from the end of strLogFilePath, so it is always the counter.
+            newMaxName = Int32.Parse((value.Substring(strLogFilePath.Length).Split("_"c)(2)))
             fileName = strLogFilePath & "Log_" & Now.Date.ToString("ddMMyyyy") + ("_" & (newMaxName + 1) & "_.txt")
         Loop
         Return fileName
