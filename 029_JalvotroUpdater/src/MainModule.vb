@@ -172,14 +172,14 @@ Module MainModule
                 End Try
             Next
             If File.Exists(updatepath + "\AutoUpdater.exe") Then
-                ' The relative "AutoUpdater.exe" resolves against the working directory, not
-                ' basepath.
-                If System.IO.File.GetLastWriteTimeUtc(updatepath + "\AutoUpdater.exe") <> System.IO.File.GetLastWriteTimeUtc("AutoUpdater.exe") Then
-                    File.Copy(updatepath + "\AutoUpdater.exe", "AutoUpdater.exe", True)
+                ' The local "AutoUpdater.exe" resolves against basepath, not the working
+                ' directory.
+                If System.IO.File.GetLastWriteTimeUtc(updatepath + "\AutoUpdater.exe") <> System.IO.File.GetLastWriteTimeUtc(basepath & "AutoUpdater.exe") Then
+                    File.Copy(updatepath + "\AutoUpdater.exe", basepath & "AutoUpdater.exe", True)
 
                 End If
             End If
-            Dim [unused] = Process.Start("AutoUpdater.exe")
+            Dim [unused] = Process.Start(basepath & "AutoUpdater.exe")
         End If
 
 
