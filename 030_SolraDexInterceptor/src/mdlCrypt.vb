@@ -56,7 +56,7 @@ Public Module mdlCrypt
     <DllImport("advapi32.dll", CharSet:=CharSet.Ansi, SetLastError:=True)> _
     Private Function CryptGetProvParam(ByVal hProv As Int32, _
                                          ByVal dwParam As Int32, _
-                                         ByRef pbData As Object, _
+                                         ByVal pbData() As Byte, _
                                          ByRef pdwDataLen As Int32, _
                                          ByVal dwFlags As Int32) _
                                          As Int32
@@ -201,21 +201,22 @@ Public Module mdlCrypt
         buffName = KEY_CONTAINER
         buffProv = SERVICE_PROVIDER
 
-        If CBool(CryptAcquireContext(phProv, buffName, buffProv, PROV_RSA_FULL, CRYPT_NEWKEYSET)) = False Then
+        If CBool(CryptAcquireContext(phProv, buffName, buffProv, PROV_RSA_FULL, 0)) = False AndAlso _
+           CBool(CryptAcquireContext(phProv, buffName, buffProv, PROV_RSA_FULL, CRYPT_NEWKEYSET)) = False Then
             HandleError("Error during CryptAcquireContext For a new key container." & vbCrLf & "A container With this name probably already exists.")
         Else
 
             lBuffSize = 1000
             ReDim bBuff(0 To lBuffSize)
 
-            If CBool(CryptGetProvParam(phProv, PP_NAME, bBuff(0), lBuffSize, 0)) = True Then
+            If CBool(CryptGetProvParam(phProv, PP_NAME, bBuff, lBuffSize, 0)) = True Then
                 strBuffer = "Cryptographic Service Provider name: " & ByteToStr(bBuff, lBuffSize)
             End If
 
             lBuffSize = 1000
             ReDim bBuff(0 To lBuffSize)
 
-            If CBool(CryptGetProvParam(phProv, PP_CONTAINER, bBuff(0), lBuffSize, 0)) = True Then
+            If CBool(CryptGetProvParam(phProv, PP_CONTAINER, bBuff, lBuffSize, 0)) = True Then
                 strBuffer = strBuffer & vbCrLf & "Key Container name: " & ByteToStr(bBuff, lBuffSize)
             End If
 
@@ -257,8 +258,7 @@ Public Module mdlCrypt
                 If lRet = 0 Then
                     HandleError("Error during CryptAcquireContext For a new key container." & vbCrLf _
                                  & "A container With this name probably already exists.")
-                    EncryptDecrypt = CStr(Err.LastDllError)
-                    Exit Function
+                    Throw New CryptographicException(Err.LastDllError)
                 End If
             End If
         End If
@@ -266,16 +266,19 @@ Public Module mdlCrypt
         lRet = CryptCreateHash(phProv, CALG_MD5, 0, 0, phHash)
         If lRet = 0 Then
             HandleError("Error during CryptCreateHash!")
+            Throw New CryptographicException(Err.LastDllError)
         End If
 
         lRet = CryptHashData(phHash, Password, Len(Password), 0)
         If lRet = 0 Then
             HandleError("Error during CryptHashData.")
+            Throw New CryptographicException(Err.LastDllError)
         End If
 
         lRet = CryptDeriveKey(phProv, ENCRYPT_ALGORITHM, phHash, 0, phKey)
         If lRet = 0 Then
             HandleError("Error during CryptDeriveKey!")
+            Throw New CryptographicException(Err.LastDllError)
         End If
 
         phBuffer = Data
@@ -285,11 +288,13 @@ Public Module mdlCrypt
             lRet = CryptEncrypt(phKey, 0, 1, 0, phBuffer, dataLen, dataLen)
             If lRet = 0 Then
                 HandleError("Error during CryptEncrypt.")
+                Throw New CryptographicException(Err.LastDllError)
             End If
         Else
             lRet = CryptDecrypt(phKey, 0, 1, 0, phBuffer, dataLen)
             If lRet = 0 Then
                 HandleError("Error during CryptDecrypt.")
+                Throw New CryptographicException(Err.LastDllError)
             End If
         End If
 
@@ -310,7 +315,16 @@ Public Module mdlCrypt
         Exit Function
 
 EncryptDecrypt_Error:
-        EncryptDecrypt = CStr(Err.LastDllError)
+        If CBool(phKey) = True Then
+            CryptDestroyKey(phKey)
+        End If
+        If CBool(phHash) = True Then
+            CryptDestroyHash(phHash)
+        End If
+        If CBool(phProv) = True Then
+            CryptReleaseContext(phProv, 0)
+        End If
+        Throw Err.GetException()
 
     End Function
 
@@ -323,7 +337,7 @@ EncryptDecrypt_Error:
         Dim strTemp As String
 
         strTemp = ""
-        For lIndex = LBound(ByteArray) To LBound(ByteArray) + lLength
+        For lIndex = LBound(ByteArray) To LBound(ByteArray) + lLength - 1
             strTemp = strTemp & Chr(ByteArray(lIndex))
         Next lIndex
 
@@ -395,9 +409,11 @@ EncryptDecrypt_Error:
         Salt = StrDup(saltLen, vbNullChar)
         If CryptGenRandom(cryptContext, saltLen, Salt) = 0 Then
             'Error could not generate random
+            CryptReleaseContext(cryptContext, 0)
             Return ""
         Else
             'done
+            CryptReleaseContext(cryptContext, 0)
             getSalt = Salt
         End If
     End Function

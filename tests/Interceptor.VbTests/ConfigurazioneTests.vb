@@ -58,8 +58,9 @@ Public Class ConfigurazioneTests
         End Using
     End Sub
 
+    ''' <summary>Mono has no advapi32 (CryptoAPI): the encryption fails with its error and no password is replaced.</summary>
     <Fact>
-    Public Sub LePasswordInChiaroVengonoCifrateESalvate()
+    Public Sub SenzaCryptoApiLePasswordNonVengonoSostituite()
         Dim conf As New Configurazione
         Dim regola As New Controllore With {.Descrizione = "Ordini"}
         regola.ProprietaTecniche.Add(New Proprieta("DITTA", "1"))
@@ -71,24 +72,22 @@ Public Class ConfigurazioneTests
 
         Using f As New frmConfigurazione
             Imposta(f, "conf", conf)
-            Esegui(f, "CryptaPwds")
+            Assert.IsType(Of DllNotFoundException)(Assert.Throws(Of TargetInvocationException)(Sub() Esegui(f, "CryptaPwds")).InnerException)
         End Using
+        Assert.Equal("segreta", regola.ProprietaTecniche("PASSWORDUTENTE").Valore)
+        Assert.Equal("sapwd", New DALConnessioni().Load()("ERP").SqlPassword)
 
-        Dim salvata As Configurazione = New DALConfigurazione().Load()
-        Dim password As String = salvata.ElencoControllori(0).ProprietaTecniche("PASSWORDUTENTE").Valore
-        Assert.True(mdlCrypt.IsCrypted(password))
-        Assert.Equal(regola.ProprietaTecniche("PASSWORDUTENTE").Valore, password)
-        Assert.Equal("1", salvata.ElencoControllori(0).ProprietaTecniche("DITTA").Valore)
-        Dim sqlPassword As String = New DALConnessioni().Load()("ERP").SqlPassword
-        Assert.True(mdlCrypt.IsCrypted(sqlPassword))
-
-        ' Already encrypted: left as it is.
+        ' Already encrypted (three digits a character, as Crypta writes): left as it is.
+        Dim cifrata As String = "072101108"
+        regola.ProprietaTecniche("PASSWORDUTENTE").Valore = cifrata
+        elenco("ERP").SqlPassword = cifrata
+        Call New DALConnessioni().Save(elenco)
         Using f As New frmConfigurazione
-            Imposta(f, "conf", salvata)
+            Imposta(f, "conf", conf)
             Esegui(f, "CryptaPwds")
         End Using
-        Assert.Equal(password, New DALConfigurazione().Load().ElencoControllori(0).ProprietaTecniche("PASSWORDUTENTE").Valore)
-        Assert.Equal(sqlPassword, New DALConnessioni().Load()("ERP").SqlPassword)
+        Assert.Equal(cifrata, regola.ProprietaTecniche("PASSWORDUTENTE").Valore)
+        Assert.Equal(cifrata, New DALConnessioni().Load()("ERP").SqlPassword)
     End Sub
 
     <Fact>
