@@ -187,8 +187,7 @@ Public Class MESExternalOpener2
 
         Dim view As DashboardView = Nothing
 
-        ' Only these fourteen values are handled here. The remaining values of the enum are
-        ' handled only in OpenXafViewWithHandle.
+        ' The same values are handled here as in OpenXafViewWithHandle.
         Select Case viewType
             Case ViewTypeEnum2.SinotticoImpianti
                 ' True creates the view as a root view.
@@ -219,6 +218,18 @@ Public Class MESExternalOpener2
                 view = _app.CreateDashboardView(objectSpace, "StatFermiFiltro_DashBoard", True)
             Case ViewTypeEnum2.StatScarti
                 view = _app.CreateDashboardView(objectSpace, "StatScartiFiltro_DashBoard", True)
+            Case ViewTypeEnum2.IntParamEstODL
+                view = _app.CreateDashboardView(objectSpace, "IntParamEstODLFiltro_DashBoard", True)
+            Case ViewTypeEnum2.IntParamEstRis
+                view = _app.CreateDashboardView(objectSpace, "IntParamEstRisFiltro_DashBoard", True)
+            Case ViewTypeEnum2.IntPresenze
+                view = _app.CreateDashboardView(objectSpace, "IntPresenzeFiltro_DashBoard", True)
+            Case ViewTypeEnum2.IntOreDip
+                view = _app.CreateDashboardView(objectSpace, "IntOreDipFiltro_DashBoard", True)
+            Case ViewTypeEnum2.IntStatoImpDich
+                view = _app.CreateDashboardView(objectSpace, "IntStatoImpDichFiltro_DashBoard", True)
+            Case ViewTypeEnum2.EventiDiProdConf
+                view = _app.CreateDashboardView(objectSpace, "IntEventiDiProdConfFiltro_DashBoard", True)
         End Select
 
         svp.CreatedView = view
