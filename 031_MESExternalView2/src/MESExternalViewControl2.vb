@@ -183,10 +183,10 @@ Public Class MESExternalViewControl2
             Dim ce As New CancelEventArgs
             ' Call OnValidating to raise the Control.Validating event.
             Me.OnValidating(ce)
-            ' A cancelled validation returns focus to the active child. With no active child,
-            ' Validated is raised even though Cancel was set.
-            If ce.Cancel AndAlso (Not Me.ActiveControl Is Nothing) Then
-                Me.ActiveControl.Focus()
+            ' A cancelled validation returns focus to the active child, if any. Validated is
+            ' raised only when Cancel was not set.
+            If ce.Cancel Then
+                If Not Me.ActiveControl Is Nothing Then Me.ActiveControl.Focus()
             Else
                 Me.OnValidated(e)
             End If
@@ -242,6 +242,7 @@ Public Class MESExternalViewControl2
             ' A control has one parent, so adding the panel here removes it from the form whose
             ' handle was returned.
             Me.Controls.Add(ctrl)
+            ctrl.BringToFront()
         Finally
             Cursor = ov
         End Try

@@ -56,7 +56,7 @@ Public Class MESExternalViewForm2
             Exit Sub
         End If
 
-        ' Controls(0) is the first panel OpenView added. If it is not a PanelControl, nothing is
+        ' Controls(0) is the panel OpenView added last. If it is not a PanelControl, nothing is
         ' rescaled.
         Dim panel As PanelControl = TryCast(MyMESExternalViewControl.Controls(0), PanelControl)
         If panel IsNot Nothing Then
