@@ -193,6 +193,7 @@ Partial Class GestioneConnessioni
         '
         Me.TextBox7.Location = New System.Drawing.Point(100, 323)
         Me.TextBox7.Name = "TextBox7"
+        Me.TextBox7.Visible = False
         Me.TextBox7.Size = New System.Drawing.Size(314, 20)
         Me.TextBox7.TabIndex = 39
         '
@@ -215,6 +216,7 @@ Partial Class GestioneConnessioni
         '
         Me.TextBox5.Location = New System.Drawing.Point(314, 271)
         Me.TextBox5.Name = "TextBox5"
+        Me.TextBox5.Visible = False
         Me.TextBox5.Size = New System.Drawing.Size(100, 20)
         Me.TextBox5.TabIndex = 30
         '
@@ -230,6 +232,7 @@ Partial Class GestioneConnessioni
         '
         Me.TextBox4.Location = New System.Drawing.Point(100, 271)
         Me.TextBox4.Name = "TextBox4"
+        Me.TextBox4.Visible = False
         Me.TextBox4.Size = New System.Drawing.Size(100, 20)
         Me.TextBox4.TabIndex = 29
         '
@@ -245,6 +248,7 @@ Partial Class GestioneConnessioni
         '
         Me.TextBox3.Location = New System.Drawing.Point(314, 297)
         Me.TextBox3.Name = "TextBox3"
+        Me.TextBox3.Visible = False
         Me.TextBox3.Size = New System.Drawing.Size(100, 20)
         Me.TextBox3.TabIndex = 35
         '
@@ -260,6 +264,7 @@ Partial Class GestioneConnessioni
         '
         Me.TextBox2.Location = New System.Drawing.Point(100, 297)
         Me.TextBox2.Name = "TextBox2"
+        Me.TextBox2.Visible = False
         Me.TextBox2.Size = New System.Drawing.Size(100, 20)
         Me.TextBox2.TabIndex = 33
         '
