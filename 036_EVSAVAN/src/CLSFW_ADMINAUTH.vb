@@ -736,7 +736,7 @@ Public Class CLSFW_ADMINAUTH
 
     ''' <summary>
     ''' Returns one DataObject per line of the file, so the array length always equals the line
-    ''' count. Returns Nothing when the file does not exist or reading fails.
+    ''' count. Returns Nothing when the file does not exist; a read failure is raised to the caller.
     ''' </summary>
     Private Function GetProxyElements(ByVal Reverse_proxy_filepath As String) As DataObject()
         Try
@@ -769,7 +769,7 @@ Public Class CLSFW_ADMINAUTH
             Next
             Return dataobject
         Catch ex As Exception
-            Return Nothing
+            Throw
         End Try
     End Function
 
