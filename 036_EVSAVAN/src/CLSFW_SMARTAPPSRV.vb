@@ -60,16 +60,18 @@ Public Class CLSFW_SMARTAPPSRV
         ' Any failure (no connection string, server unreachable, missing table) is swallowed.
         ' EndPointUrl then keeps its previous value, so a URL set through the property survives
         ' only when no active row is found or the read fails.
+        Dim con As SqlClient.SqlConnection = Nothing
+        Dim cmd As SqlClient.SqlCommand = Nothing
         Try
             Dim select_querystring As String
-            Dim con As New SqlClient.SqlConnection(DbConnectionString)
+            con = New SqlClient.SqlConnection(DbConnectionString)
 
             select_querystring = " SELECT  FW90_URL, FW90_USERNAME, FW90_PWD, FW90_IDPROCEDURATP, " & _
                                   " FW90_SQLSERVER, FW90_SQLDATABASE, FW90_SIGLA, FW90_INDMODAVVIO, FW90_IPDISPATCHER, " & _
                                   " FW90_RAGGRUPPAMENTO, FW90_VOCEMENU " & _
                                   " FROM FW90_TPSERVICES " & _
                                   " WHERE FW90_IDSERVIZIO = 3 AND FW90_FLGATTIVO = 1 "
-            Dim cmd As New SqlClient.SqlCommand
+            cmd = New SqlClient.SqlCommand
             cmd.CommandType = CommandType.Text
             cmd.CommandText = select_querystring
             cmd.Connection = con
@@ -90,6 +92,9 @@ Public Class CLSFW_SMARTAPPSRV
             con = Nothing
         Catch ex As Exception
 
+        Finally
+            If cmd IsNot Nothing Then cmd.Dispose()
+            If con IsNot Nothing Then con.Dispose()
         End Try
     End Sub
     ''' <summary>
@@ -156,8 +161,8 @@ Public Class CLSFW_SMARTAPPSRV
     ''' <remarks></remarks>
     Private Function GetFileFromPath_V2(ByVal pPath As String) As smartAppService.SmartAppFile
         Dim retValue As smartAppService.SmartAppFile
+        Dim file As IO.FileStream = Nothing
         Try
-            Dim file As IO.FileStream
             file = IO.File.Open(pPath, IO.FileMode.Open, IO.FileAccess.Read)
             ' CInt throws OverflowException for files of 2 GB or more, and the Catch turns that
             ' into Nothing.
@@ -180,6 +185,8 @@ Public Class CLSFW_SMARTAPPSRV
 
         Catch ex As Exception
             Return Nothing
+        Finally
+            If file IsNot Nothing Then file.Dispose()
         End Try
 
         GetFileFromPath_V2 = retValue
@@ -194,8 +201,8 @@ Public Class CLSFW_SMARTAPPSRV
         ' Same as GetFileFromPath_V2, but builds the smartAppService.File type that InstallPage
         ' passes to the service.
         Dim retValue As smartAppService.File
+        Dim file As IO.FileStream = Nothing
         Try
-            Dim file As IO.FileStream
             file = IO.File.Open(pPath, IO.FileMode.Open, IO.FileAccess.Read)
             Dim content = New Byte(CInt(file.Length) - 1) {}
             If file.Length > 0 Then
@@ -213,6 +220,8 @@ Public Class CLSFW_SMARTAPPSRV
 
         Catch ex As Exception
             Return Nothing
+        Finally
+            If file IsNot Nothing Then file.Dispose()
         End Try
 
         GetFileFromPath_V3 = retValue
