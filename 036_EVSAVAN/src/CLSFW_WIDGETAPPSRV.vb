@@ -136,7 +136,7 @@ Public Class CLSFW_WIDGETAPPSRV
                 retValue.filename = IO.Path.GetFileName(pPath)
                 retValue.content = content
             Else
-                Return Nothing
+                retValue = Nothing
             End If
 
             file.Close()
