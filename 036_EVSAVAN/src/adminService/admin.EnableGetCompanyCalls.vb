@@ -179,7 +179,7 @@ Namespace adminService
             If (Me.apiGet_company_group_usersOperationCompleted Is Nothing) Then
                 Me.apiGet_company_group_usersOperationCompleted = AddressOf Me.OnapiGet_company_group_usersOperationCompleted
             End If
-            Me.InvokeAsync("apiGet_company_group_users", New Object() {id_company, id_companySpecified, cod_company, cod_companySpecified, sigla_group, enabled, enabledSpecified, page_len, page_lenSpecified, page, pageSpecified}, Me.apiGet_company_group_usersOperationCompleted, userState)
+            Me.InvokeAsync("apiGet_company_group_users", New Object() {id_company, id_companySpecified, sigla_group, enabled, enabledSpecified, page_len, page_lenSpecified, page, pageSpecified}, Me.apiGet_company_group_usersOperationCompleted, userState)
         End Sub
         
         Private Sub OnapiGet_company_group_usersOperationCompleted(ByVal arg As Object)
@@ -208,7 +208,7 @@ Namespace adminService
             If (Me.apiGet_company_groupsOperationCompleted Is Nothing) Then
                 Me.apiGet_company_groupsOperationCompleted = AddressOf Me.OnapiGet_company_groupsOperationCompleted
             End If
-            Me.InvokeAsync("apiGet_company_groups", New Object() {id_company, id_companySpecified, cod_company, cod_companySpecified, page_len, page_lenSpecified, page, pageSpecified}, Me.apiGet_company_groupsOperationCompleted, userState)
+            Me.InvokeAsync("apiGet_company_groups", New Object() {id_company, id_companySpecified, page_len, page_lenSpecified, page, pageSpecified}, Me.apiGet_company_groupsOperationCompleted, userState)
         End Sub
         
         Private Sub OnapiGet_company_groupsOperationCompleted(ByVal arg As Object)
