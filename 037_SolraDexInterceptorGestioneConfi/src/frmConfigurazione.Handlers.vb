@@ -262,6 +262,7 @@ Partial Public Class frmConfigurazione
             Dim xmlSerial2 As New XmlSerializer(GetType(PropertyCodes.Configurazione))
             Dim rdr2 As New StreamReader(nomefileconf)
             conf = CType(xmlSerial2.Deserialize(rdr2), PropertyCodes.Configurazione)
+            rdr2.Dispose()
 
         End If
         Rebind()
