@@ -97,7 +97,9 @@ Partial Public Class frmConfigurazione
             ' Only the length of the old root is used, so the first Len(InGotFocus) characters of
             ' each path are replaced, whatever they are. Example: old root "C:\In", new root
             ' "D:\Data", path "C:\In\A" becomes "D:\Data\A".
-            conn.Percorso = PercorsoOrigineTextBox.Text.ToString & conn.Percorso.Substring(Len(InGotFocus))
+            If conn.Percorso IsNot Nothing AndAlso conn.Percorso.Length >= Len(InGotFocus) Then
+                conn.Percorso = PercorsoOrigineTextBox.Text.ToString & conn.Percorso.Substring(Len(InGotFocus))
+            End If
         Next
     End Sub
 
@@ -271,6 +273,7 @@ Partial Public Class frmConfigurazione
                         Next
                         ValoreTextBox.Text = Path.Combine(proprieta, "LogRegola" & _
                                              Desc & ".LOG")
+                        CType(ProprietaTecnicheBindingSource.Current, Proprieta).Valore = ValoreTextBox.Text
                         Return
                     End If
 
@@ -283,6 +286,7 @@ Partial Public Class frmConfigurazione
                         Next
                         ValoreTextBox.Text = Path.Combine(proprieta, _
                                              "LogRegola" & Desc & ".LOG")
+                        CType(ProprietaTecnicheBindingSource.Current, Proprieta).Valore = ValoreTextBox.Text
                         Return
                     End If
 
@@ -290,6 +294,7 @@ Partial Public Class frmConfigurazione
                     ' is.
                     If Not Path.HasExtension(proprieta) Then
                         ValoreTextBox.Text = Path.ChangeExtension(proprieta, ".LOG")
+                        CType(ProprietaTecnicheBindingSource.Current, Proprieta).Valore = ValoreTextBox.Text
                     End If
                 Catch ex As Exception
                     ' Path methods throw on paths with invalid characters. Focus is sent back so
@@ -349,7 +354,7 @@ Partial Public Class frmConfigurazione
         Dim ErrConn As Boolean = False
 
         ' Verifica se esiste una connessione associata alla regola
-        If ConnessioneComboBox.SelectedValue.ToString <> "" Then
+        If ConnessioneComboBox.SelectedValue IsNot Nothing AndAlso ConnessioneComboBox.SelectedValue.ToString <> "" Then
             ' The scan works by moving the binding source, so the connection list ends on the
             ' matched row, or on the last row when nothing matches.
             ConnessioniBindingSource.MoveFirst()
@@ -397,6 +402,7 @@ Partial Public Class frmConfigurazione
                     frmLkpTracciato = New frmLkpTracciato
                     frmLkpTracciato.strConn = strConn
                     frmLkpTracciato.ShowDialog()
+                    frmLkpTracciato.Dispose()
                 End If
             Else
                 MsgBox("Impossibile stabilire una connessione con la base dati. Verifica connessione.", MsgBoxStyle.Information)
@@ -431,7 +437,7 @@ Partial Public Class frmConfigurazione
                 NumParam = NumParam + 1
             Next
         End If
-        ' The lookup form is hidden, not disposed. A new instance is created on each click.
+        ' The lookup form is hidden here and disposed once ShowDialog returns. A new instance is created on each click.
         Me.frmLkpTracciato.Hide()
     End Sub
 
