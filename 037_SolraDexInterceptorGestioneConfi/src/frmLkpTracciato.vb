@@ -80,7 +80,7 @@ Public Class frmLkpTracciato
             Select Case gridFiltro.Rows(1).Cells("Valore").Value.ToString
                 ' "0" is the blank row added by GetDataStruttura and means every structure.
                 Case "0"
-                    strFilter = strFilter & " and IE21_STRUTTURA LIKE '%'"
+                    strFilter = strFilter & " and Convert(IE21_STRUTTURA, 'System.String') LIKE '%'"
                 Case Else
                     strFilter = strFilter & " and IE21_STRUTTURA='" & gridFiltro.Rows(1).Cells("Valore").Value.ToString & "'"
 
@@ -205,6 +205,7 @@ Public Class frmLkpTracciato
     Private Sub RecordSelection()
 
         Dim strSelection As Object
+        If gridTracciati.SelectedRows.Count = 0 Then Exit Sub
         ' Column lookups by name ignore case, so "Codice" and "Tipo" find CODICE and TIPO. Only
         ' the code is trimmed.
         strSelection = Trim(gridTracciati.SelectedRows(0).Cells("Codice").Value)
