@@ -44,6 +44,7 @@ Inherits System.ServiceProcess.ServiceBase
     Private pause As New Threading.ManualResetEvent(False)
 
     Private myFileStream As FileStream
+    Private ReadOnly logLock As New Object
 
     Public Sub New()
         MyBase.New()
@@ -205,6 +206,7 @@ Inherits System.ServiceProcess.ServiceBase
             Catch exc As Exception
                 writeLogDramelia(dbName & ": Si è verificato un errore in VerificaAcquistoProdottiPerStato: " & exc.Message)
             Finally
+                If connectionADO.State <> ADODB.ObjectStateEnum.adStateClosed Then connectionADO.Close()
                 connectionADO = Nothing
                 l = Nothing
             End Try
@@ -256,6 +258,7 @@ Inherits System.ServiceProcess.ServiceBase
 
                                     ticketNumber = l.ListaRapporti.GetValue(i)
 
+                                    finishCondition = False
                                     Select Case l.ValutaStatoRichiesta(ticketNumber)
                                         Case enumStati.Errore
                                             finishCondition = False
@@ -271,6 +274,7 @@ Inherits System.ServiceProcess.ServiceBase
                                         writeLogDramelia(dbName & ": Download del prodotto con ticket number " & ticketNumber)
                                         ' Mode 0 fetches the PDF and mode 1 the XML, matching the
                                         ' file extensions built below.
+                                        IDGruppo = 0
                                         toBeProcessed = l.DownloadProdotto(ticketNumber, 0)
                                         If toBeProcessed Then
                                             filename = l.FilePath & ticketNumber & ".pdf"
@@ -320,6 +324,7 @@ Inherits System.ServiceProcess.ServiceBase
             Catch exc As Exception
                 writeLogDramelia(dbName & ": Si è verificato un errore in VerificaProdottiDisponibili: " & exc.Message)
             Finally
+                If connectionADO.State <> ADODB.ObjectStateEnum.adStateClosed Then connectionADO.Close()
                 connectionADO = Nothing
                 l = Nothing
             End Try
@@ -396,7 +401,10 @@ Inherits System.ServiceProcess.ServiceBase
         If nodeNumber <= 0 Then
             writeLogDramelia("Errore nelle connessioni string recuperate")
             ' Only requests a stop. The method carries on and leaves connectionStrings empty.
-            If CanStop Then Me.Stop()
+            If CanStop Then
+                Dim stopThread As New Threading.Thread(AddressOf Me.Stop)
+                stopThread.Start()
+            End If
         End If
 
         Dim strArrayListConStrings As New ArrayList
@@ -434,11 +442,13 @@ Inherits System.ServiceProcess.ServiceBase
         Dim objStreamWriter As StreamWriter
         ' Opened for a single line with FileShare.None. Any other open of the same file fails
         ' while this one is held.
-        Me.myFileStream = New FileStream(strLogFile, FileMode.Append, FileAccess.Write, FileShare.None)
-        objStreamWriter = New StreamWriter(Me.myFileStream)
-        objStreamWriter.WriteLine(Date.Now.ToString + " - " + strMessage)
-        objStreamWriter.Close()
-        Me.myFileStream.Close()
+        SyncLock logLock
+            Me.myFileStream = New FileStream(strLogFile, FileMode.Append, FileAccess.Write, FileShare.None)
+            objStreamWriter = New StreamWriter(Me.myFileStream)
+            objStreamWriter.WriteLine(Date.Now.ToString + " - " + strMessage)
+            objStreamWriter.Close()
+            Me.myFileStream.Close()
+        End SyncLock
     End Sub
 
 
