@@ -40,6 +40,8 @@ Public Class MESExternalOpener5
         Dim assemblySimpleName = requestedAssemblyName.Name
         Dim assemblyCulture = requestedAssemblyName.CultureInfo
 
+        If (_MESFolderPath Is Nothing) Then Return Nothing
+
         Dim foundFilePath = FindFilePath(_MESFolderPath, assemblySimpleName & ".dll", assemblyCulture)
 
         If (foundFilePath IsNot Nothing) Then
@@ -214,6 +216,20 @@ Public Class MESExternalOpener5
                 dv = _app.CreateDashboardView(objectSpace, "StatFermiFiltro_DashBoard", True)
             Case ViewTypeEnum5.StatScarti
                 dv = _app.CreateDashboardView(objectSpace, "StatScartiFiltro_DashBoard", True)
+
+            Case ViewTypeEnum5.IntParamEstODL
+                dv = _app.CreateDashboardView(objectSpace, "IntParamEstODLFiltro_DashBoard", True)
+            Case ViewTypeEnum5.IntParamEstRis
+                dv = _app.CreateDashboardView(objectSpace, "IntParamEstRisFiltro_DashBoard", True)
+            Case ViewTypeEnum5.IntPresenze
+                dv = _app.CreateDashboardView(objectSpace, "IntPresenzeFiltro_DashBoard", True)
+            Case ViewTypeEnum5.IntOreDip
+                dv = _app.CreateDashboardView(objectSpace, "IntOreDipFiltro_DashBoard", True)
+
+            Case ViewTypeEnum5.IntStatoImpDich
+                dv = _app.CreateDashboardView(objectSpace, "IntStatoImpDichFiltro_DashBoard", True)
+            Case ViewTypeEnum5.EventiDiProdConf
+                dv = _app.CreateDashboardView(objectSpace, "IntEventiDiProdConfFiltro_DashBoard", True)
         End Select
 
         svp.CreatedView = dv
