@@ -187,16 +187,19 @@ Public Class MESExternalViewControl5
     ''' </summary>
     Private _opener As MESExternalOpener5 = Nothing
 
+    Private _viewPanel As Control = Nothing
+
     Public Sub Initialize(MESFolderPath As String, dbServer As String, dbName As String, UsernameUtente As String, PassUtente As String)
         Dim oldCursor As Cursor = Me.Cursor
 
         Try
             Me.Cursor = Cursors.WaitCursor
-            ' Assigned before the setup calls, so if they throw, the opener is kept half set up
-            ' and OpenView no longer reports it uninitialized.
-            _opener = New MESExternalOpener5
-            _opener.SetMESFolderPath(MESFolderPath)
-            _opener.InitXafApplication(dbServer, dbName, UsernameUtente, PassUtente)
+            ' Assigned only after the setup calls succeed, so if they throw, OpenView still
+            ' reports the opener uninitialized.
+            Dim opener As New MESExternalOpener5
+            opener.SetMESFolderPath(MESFolderPath)
+            opener.InitXafApplication(dbServer, dbName, UsernameUtente, PassUtente)
+            _opener = opener
 
         Finally
             ' Restored in Finally so a failed connection does not leave the wait cursor showing.
@@ -221,11 +224,17 @@ Public Class MESExternalViewControl5
             Dim outPutControl As Control = Control.FromHandle(outputView)
 
             ' Only the panel named viewSitePanel is taken, and adding it here moves it out of its
-            ' former parent. Each call adds another panel, while the form's resize code reads only
-            ' Controls(0), the first view opened.
+            ' former parent. Each call replaces the previous panel and brings the new one to the
+            ' front, so the form's resize code, which reads Controls(0), gets the current view.
             Dim pnlControl As Control = outPutControl.Controls("viewSitePanel")
             pnlControl.Dock = DockStyle.Fill
+            If _viewPanel IsNot Nothing AndAlso _viewPanel IsNot pnlControl Then
+                Me.Controls.Remove(_viewPanel)
+                _viewPanel.Dispose()
+            End If
             Me.Controls.Add(pnlControl)
+            pnlControl.BringToFront()
+            _viewPanel = pnlControl
 
         Finally
             Me.Cursor = oldCursor
