@@ -40,6 +40,7 @@ Public Class MESExternalViewForm5
             If myPnlControl Is Nothing OrElse myPnlControl.Controls.Count = 0 Then Exit Sub
 
             Dim myLayoutControl As XafLayoutControl = TryCast(myPnlControl.Controls(0), XafLayoutControl)
+            If myLayoutControl Is Nothing Then Exit Sub
 
             ' Layout updates stay suspended while every nested frame is rescaled, so EndUpdate
             ' must always be reached.
