@@ -155,7 +155,7 @@ Public Class CLSFW_APPLICATION_DEFAULT
                 'Se la stringa del path prevede un EXE del tipo
                 'C:\Program Files\Microsoft Office\OFFICE11\WINWORD.EXE
                 'devo tenermi tutto anche se lo spazio ingombra
-                pApplicationPath = pApplicationPath.Substring(0, pApplicationPath.LastIndexOf(".exe", StringComparison.OrdinalIgnoreCase) + 5)
+                pApplicationPath = pApplicationPath.Substring(0, Math.Min(pApplicationPath.Length, pApplicationPath.LastIndexOf(".exe", StringComparison.OrdinalIgnoreCase) + 5))
 
             ElseIf pApplicationPath.Contains(".dll") AndAlso WindowsFolder = "" Then
                 'caso start myfilename.chm
