@@ -112,6 +112,7 @@ Public MustInherit Class CLSFW_DIALOGBASE
             DisconnectWebMode()
             WebSGDResponse = Nothing
             commandSD = Nothing
+            Timeout = 60000
             ' A client failure is reported as CANCEL with CLIENT_NON_RISPONDE and is not rethrown,
             ' so the catch in ShowDialog never sees it.
             Action = CLSFW_PUBLICENUM.EnumUserAction.CANCEL
