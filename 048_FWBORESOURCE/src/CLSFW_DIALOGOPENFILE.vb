@@ -154,6 +154,8 @@ Partial Public Class CLSFW_DIALOGOPENFILE
             End If
         Catch ex As Exception
             LogDebug("CLSFW_DIALOGOPENFILE", "ShowDialog errore:" & ex.Message)
+            pFile = Nothing
+            act = CLSFW_PUBLICENUM.EnumUserAction.CANCEL
             SetStatus(CLSFW_PUBLICENUM.EnumStatusType.ERRORE_SCONOSCIUTO, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name & " : " & Reflection.MethodBase.GetCurrentMethod().Name & " : " & ex.Message)
             If RaiseException Then
                 Throw ex
