@@ -117,9 +117,9 @@ Friend Class CLSFW_FILEUTILITY : Implements IDisposable
             Dim DcmTxtRdr As New Xml.XmlTextReader(xmlDocPath)
             DcmTxtRdr.WhitespaceHandling = Xml.WhitespaceHandling.None
             DcmTxtRdr.XmlResolver = Nothing
-            'mi raccordo al tag server_paths 
-            DcmTxtRdr.ReadToFollowing("server_paths")
             Try
+                'mi raccordo al tag server_paths 
+                DcmTxtRdr.ReadToFollowing("server_paths")
 
                 'leggo le info contentute in nel tag server_paths 
                 Do While DcmTxtRdr.Read = True
