@@ -166,6 +166,7 @@ Public Class CLSFW_JSON
         Try
             ' The returned instance holds the nested object itself, not a copy, so its Set and Add
             ' calls change this document too. A value that is not an object returns Nothing.
+            If json(Parameter) Is Nothing Then Return Nothing
             Return New CLSFW_JSON(CType(json(Parameter), JObject))
         Catch ex As Exception
             Return Nothing
