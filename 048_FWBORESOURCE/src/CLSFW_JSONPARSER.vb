@@ -774,6 +774,8 @@ Friend Class CLSFW_JSONPARSER
             parameters.params.OverwriteLog = params.OverwriteLog
             parameters.params.UsernameRS = params.UsernameRS
             parameters.params.PasswordRS = params.PasswordRS
+            parameters.params.OtpRSId = params.OtpRSId
+            parameters.params.OtpRS = params.OtpRS
         End Sub
 
     End Class
@@ -1460,12 +1462,12 @@ Friend Class CLSFW_JSONPARSER
         Else
             ' la risposta ha un errore... tento di capire qual è
             Dim msg As String = Nothing
-            ' The failure text is read from the message's top-level "message" key, and only when
+            ' The failure text is read from the "message" key inside ret, and only when
             ' ret is a JSON object. A null or missing ret leaves msg empty and gives the fixed
             ' text below. A missing ret key makes jo("ret") Nothing, and reading Type then throws
             ' a NullReferenceException in place of the ApplicationException.
             If (jo("ret").Type = JTokenType.Object) Then
-                msg = jo.Value(Of String)("message")
+                msg = jo("ret").Value(Of String)("message")
             End If
 
             If String.IsNullOrEmpty(msg) Then
