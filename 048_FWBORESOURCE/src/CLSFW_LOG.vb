@@ -401,14 +401,14 @@ Public Class CLSFW_LOG
             Throw New Exception("CLSFW_LOG: Non connesso al database")
         Else
             Conn = pDatabase.GetCommand
-            ' These four arguments are positional and must follow the parameter order of
-            ' SPFW_LOGWRITE.
-            Conn.CommandText = "EXECUTE SPFW_LOGWRITE @LogID, @IndTipoMessaggio, @Messaggio, @Importante"
-            Conn.Parameters.Add(Me.GetParameter("@LogID", pLogID, ParameterDirection.Input))
-            Conn.Parameters.Add(Me.GetParameter("@IndTipoMessaggio", MessageType, ParameterDirection.Input))
-            Conn.Parameters.Add(Me.GetParameter("@Messaggio", Message, ParameterDirection.Input))
-            Conn.Parameters.Add(Me.GetParameter("@Importante", Importante, ParameterDirection.Input))
             Try
+                ' These four arguments are positional and must follow the parameter order of
+                ' SPFW_LOGWRITE.
+                Conn.CommandText = "EXECUTE SPFW_LOGWRITE @LogID, @IndTipoMessaggio, @Messaggio, @Importante"
+                Conn.Parameters.Add(Me.GetParameter("@LogID", pLogID, ParameterDirection.Input))
+                Conn.Parameters.Add(Me.GetParameter("@IndTipoMessaggio", MessageType, ParameterDirection.Input))
+                Conn.Parameters.Add(Me.GetParameter("@Messaggio", Message, ParameterDirection.Input))
+                Conn.Parameters.Add(Me.GetParameter("@Importante", Importante, ParameterDirection.Input))
                 Conn.ExecuteNonQuery()
             Catch ex As Exception
                 SetStatus(EnumStatusType.ERRORE_SCONOSCIUTO, System.Reflection.MethodInfo.GetCurrentMethod().DeclaringType.Name & " : " & System.Reflection.MethodInfo.GetCurrentMethod().Name & " : " & ex.Message)
