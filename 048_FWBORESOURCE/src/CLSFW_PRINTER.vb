@@ -66,6 +66,7 @@ Public Class CLSFW_PRINTER
                 LogDebug("CLSFW_PRINTER", "TaskWait - END")
             End If
         Catch ex As Exception
+            isWaiting = False
             LogError("CLSFW_PRINTER", String.Format("TaskWait: {0}", ex.Message))
         End Try
     End Sub
@@ -871,7 +872,7 @@ Public Class CLSFW_PRINTER
     Friend Sub InitializeLocalPrinter()
         Try
             LogDebug("CLSFW_PRINTER", "InitializeLocalPrinter inizio")
-            LogDebug("CLSFW_PRINTER", "Initializzazione stampante " & PrinterName)
+            LogDebug("CLSFW_PRINTER", "Initializzazione stampante " & pPrinterName)
 
             'Create the object to access the local printer using the System.Drawing.Printing
             prtSettings = New System.Drawing.Printing.PrinterSettings()
@@ -1277,11 +1278,10 @@ Public Class CLSFW_PRINTER
         ' copied.
         pCurrentPaperSource = Resource.CurrentPaperSource
         pIsDefault = Resource.pIsDefault
-        ' These two assignments copy references, so the copy and the source share the same
-        ' dictionaries: a size or tray added to or removed from one shows up in the other. The
-        ' custom format dictionaries below are copied entry by entry instead.
-        pAvaiblePaperSource = Resource.pAvaiblePaperSource
-        pAvaiblePaperSize = Resource.pAvaiblePaperSize
+        ' These two dictionaries are copied into new instances, so the copy and the source do
+        ' not share them. The custom format dictionaries below are copied entry by entry.
+        pAvaiblePaperSource = New Dictionary(Of Integer, String)(Resource.pAvaiblePaperSource)
+        pAvaiblePaperSize = New Dictionary(Of String, Integer)(Resource.pAvaiblePaperSize)
         pDriver = Resource.pDriver
         pPort = Resource.pPort
         pCurrentPaperSizeIndex = Resource.pCurrentPaperSizeIndex
