@@ -24,12 +24,12 @@ Partial Public Class CLSFW_PRINTERS
     ''' <summary>
     ''' Waits at most 60 s for the background load. On timeout Wait returns without an exception, so
     ''' callers then see only the printers loaded so far. If the load task faulted, the error is
-    ''' caught here and only logged. isWaiting stops a second caller from starting another wait
-    ''' while one is in progress.
+    ''' caught here and only logged. isWaiting records that a wait is in progress; every caller
+    ''' waits for the load.
     ''' </summary>
     Private Sub TaskWait()
         Try
-            If (printersTask IsNot Nothing) AndAlso (Not printersTask.IsCompleted) AndAlso (Not isWaiting) Then
+            If (printersTask IsNot Nothing) AndAlso (Not printersTask.IsCompleted) Then
                 LogDebug("CLSFW_PRINTERS", $"TaskWait - START: isCanceled {printersTask.IsCanceled} isFaulted {printersTask.IsFaulted} isCompleted: {printersTask.IsCompleted}")
                 isWaiting = True
                 printersTask.Wait(60000)
@@ -113,7 +113,9 @@ Partial Public Class CLSFW_PRINTERS
     End Sub
 
     Public Overloads Sub Dispose()
-        printersTask.Dispose()
+        If (printersTask IsNot Nothing) AndAlso printersTask.IsCompleted Then
+            printersTask.Dispose()
+        End If
         Call Dispose(True)
         GC.SuppressFinalize(Me)
 
