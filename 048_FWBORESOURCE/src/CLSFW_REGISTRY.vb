@@ -137,7 +137,12 @@ Public Class CLSFW_REGISTRY
 
         If Me.Position = CLSFW_PUBLICENUM.EnumResourcePosition.CLIENT Then
             Try
-                WriteRemoteRegistry(Key, ValueName, Value)
+                If Not WriteRemoteRegistry(Key, ValueName, Value) Then
+                    SetStatus(CLSFW_PUBLICENUM.EnumStatusType.ERRORE_SCONOSCIUTO, _
+                    System.Reflection.MethodInfo.GetCurrentMethod().DeclaringType.Name & " : " & _
+                    System.Reflection.MethodInfo.GetCurrentMethod().Name & " : " & _
+                    "Scrittura registro non riuscita")
+                End If
             Catch ex As Exception
                 SetStatus(CLSFW_PUBLICENUM.EnumStatusType.ERRORE_SCONOSCIUTO, _
                 System.Reflection.MethodInfo.GetCurrentMethod().DeclaringType.Name & " : " & _
@@ -194,7 +199,7 @@ Public Class CLSFW_REGISTRY
     ''' </summary>
     Protected Function WriteRemoteRegistry(ByVal Key As String, ByVal ValueName As String, ByVal Value As Object, Optional ByVal Type As CLSFW_PUBLICENUM.EnumRegistryType = CLSFW_PUBLICENUM.EnumRegistryType.NormalString) As Boolean
         Dim oRet As Boolean = False
-        Dim aCmd As New CLSFW_JSONPARSER.CMD_WebSGDWriteRegistry(Me.Handle, Me.GetNewReqID, Key, ValueName, Value, 1)
+        Dim aCmd As New CLSFW_JSONPARSER.CMD_WebSGDWriteRegistry(Me.Handle, Me.GetNewReqID, Key, ValueName, Value, Type)
         Try
             ConnectWebMode()
             If CLSFW_JSONPARSER.DeserializeResponseWriteReg(SendWebSGDCommand(aCmd.GetSerializedObject, False)).status = 1 Then
@@ -217,6 +222,7 @@ Public Class CLSFW_REGISTRY
 
 
     Public Overridable Sub SetRegistryValueByType(ByVal Key As String, ByVal ValueName As String, ByVal Value As Object, ByVal Type As CLSFW_PUBLICENUM.EnumRegistryType)
+        ResetStatus()
         If Me.Position = CLSFW_PUBLICENUM.EnumResourcePosition.CLIENT Then
             Try
                 WriteRemoteRegistry(Key, ValueName, Value, Type)
