@@ -172,7 +172,7 @@ Public Class CLSFW_SIGNDEVICES
 
             webresponse = SendWebSGDCommand(cmd.GetSerializedObject(), False)
 
-            LogDebug("CLSFW_SIGNDEVICES", "Sign: SendWebSGDCommand-->" + cmd.GetSerializedObject().ToString())
+            LogDebug("CLSFW_SIGNDEVICES", "Sign: SendWebSGDCommand--> method=" + method.ToString() + " mode=" + mode.ToString())
             LogDebug("CLSFW_SIGNDEVICES", "Sign: response-->" + webresponse)
 
             'test json response
