@@ -143,7 +143,7 @@ Public Class CLSFW_VBRSOCKET
             'Clear status 
             Call ResetStatus()
 
-            If CheckIfConnect() Then
+            If CheckIfConnect() OrElse (mSocket IsNot Nothing AndAlso ((Not mSocket.Closed) Or mStdSocket.Connected)) Then
                 Return True
             End If
 
@@ -228,7 +228,7 @@ Public Class CLSFW_VBRSOCKET
         If Not disposed Then
 
             If disp Then
-                If mConnected Then Call Disconnect()
+                Call Disconnect()
                 If Not ReceiveHandle Is Nothing Then
                     ReceiveHandle.Close()
                 End If
@@ -260,8 +260,8 @@ Public Class CLSFW_VBRSOCKET
     Public Function Disconnect() As Boolean
         If ReceiveHandle IsNot Nothing Then ReceiveHandle.Set()
 
-        ' Sockets and pipe are closed here only after "pipe_ready" has set mConnected.
-        If Not mConnected Then Return mConnected
+        ' Returns at once only when nothing is open and the dispatcher never confirmed the connection.
+        If Not mConnected AndAlso Not _piepConnected AndAlso (mSocket Is Nothing OrElse (mSocket.Closed AndAlso Not mStdSocket.Connected)) Then Return mConnected
 
         Call ResetStatus()
 
@@ -365,7 +365,6 @@ Public Class CLSFW_VBRSOCKET
                 ' restored.
                 mStdSocket.Blocking = True
                 mStdSocket.Send(writer, writer.Length, SocketFlags.None)
-                mSocket.SendText(message + vbLf)
                 mStdSocket.Blocking = False
             Catch ex As Exception
                 SetStatus(EnumStatusType.VBRSOCKET_IMPOSSIBILE_INVIARE_DATI, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name & " : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " : " & "Impossibile inviare dati - " & ex.Message)
@@ -420,7 +419,10 @@ Public Class CLSFW_VBRSOCKET
                                     ' too.
                                     Line1 = Line1.Replace(vbLf, "").Replace(vbCr, "")
                                     If Line1 <> "" Then
-                                        HandleClientRequest(Line1)
+                                        Try
+                                            HandleClientRequest(Line1)
+                                        Catch
+                                        End Try
                                     End If
                                 Next
                                 Data = ""
@@ -461,11 +463,10 @@ Public Class CLSFW_VBRSOCKET
                 ReturnValue = System.Text.Encoding.ASCII.GetString(Buffer, 0, bytesRec)
 
             Catch ex As SocketException
-                SetStatus(EnumStatusType.VBRSOCKET_ERRORE_RICEZIONE_DATI, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name & " : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " : " & "Errore nella ricezione dei dati -  " & ex.Message)
-
                 ' 10035 is the Winsock would-block code: the non-blocking socket had nothing to
                 ' read. It is not logged.
                 If ex.ErrorCode <> 10035 Then
+                    SetStatus(EnumStatusType.VBRSOCKET_ERRORE_RICEZIONE_DATI, System.Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name & " : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " : " & "Errore nella ricezione dei dati -  " & ex.Message)
 
                     LogDebug("VBRSocket", "Receive error: " + ex.Message)
 
