@@ -543,7 +543,7 @@ Public Class CustomPaperSizeManager
 			End If
 
 			'---
-			Dim startOfUsefulData = buffer.ToInt32()
+			Dim startOfUsefulData = buffer.ToInt64()
 			Dim structSize = Marshal.SizeOf(GetType(Externals.FORM_INFO_1))
 
 			' When no forms are returned, bytesReceived is 0 and this creates an empty array.
