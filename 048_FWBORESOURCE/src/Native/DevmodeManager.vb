@@ -116,7 +116,8 @@ Public Class DevmodeManager
 
 		Dim hPrinter As IntPtr = IntPtr.Zero
 		Try
-			Dim defaults = New Externals.PRINTER_DEFAULTS With {.DesiredAccess = Externals.PRINTER_ACCESS_MASK.PRINTER_ACCESS_USE}
+			' &HF000C is PRINTER_ALL_ACCESS, which level-2 SetPrinter requires.
+			Dim defaults = New Externals.PRINTER_DEFAULTS With {.DesiredAccess = CType(&HF000C, Externals.PRINTER_ACCESS_MASK)}
 
 			If Not Externals.OpenPrinter(dm.PrinterName, hPrinter, defaults) Then
 				Throw New Win32Exception(Marshal.GetLastWin32Error())
@@ -171,7 +172,8 @@ Public Class DevmodeManager
 						Marshal.StructureToPtr(printerInfo, pNewPrinterInfo, False)
 
 						If Not Externals.SetPrinter(hPrinter, 2, pNewPrinterInfo, 0) Then
-							Trace.WriteLine("ignored: all should be ok")
+							Trace.WriteLine("SetPrinter failed: " & Marshal.GetLastWin32Error().ToString())
+							Return False
 						End If
 					End Using
 
