@@ -227,7 +227,7 @@ Partial Public Class MainForm
                 StatusBar1.Text = "Connesso a " & nomeDb & " visualizzazione " & TypeLog & "    (F5 = Refresh)"
             Catch e As Exception
                 StatusBar1.Text = "Errore connessione!"
-                MessageBox.Show(e.InnerException.Message)
+                MessageBox.Show(If(e.InnerException IsNot Nothing, e.InnerException.Message, e.Message))
                 DataGridView1.DataSource = Nothing
             End Try
         ElseIf gridSelected.Equals("grid2") Then
@@ -254,7 +254,7 @@ Partial Public Class MainForm
             Catch e As Exception
 
                 StatusBar1.Text = "Errore connessione!"
-                MessageBox.Show(e.InnerException.Message)
+                MessageBox.Show(If(e.InnerException IsNot Nothing, e.InnerException.Message, e.Message))
                 DataGridView2.DataSource = Nothing
             End Try
         ElseIf gridSelected.Equals("grid3") Then
@@ -280,7 +280,7 @@ Partial Public Class MainForm
             Catch e As Exception
 
                 StatusBar1.Text = "Errore connessione!"
-                MessageBox.Show(e.InnerException.Message)
+                MessageBox.Show(If(e.InnerException IsNot Nothing, e.InnerException.Message, e.Message))
                 DataGridView1.DataSource = Nothing
             End Try
         End If
@@ -529,6 +529,7 @@ Partial Public Class MainForm
         dresult = MessageBox.Show("Rimuovere tutte le notifiche elaborate nella  Lista elaborazione import\export del db " & nomeDb & "?", "Avviso", MessageBoxButtons.YesNo, MessageBoxIcon.Warning)
         If dresult = DialogResult.Yes Then
 
+            DbHelper.ConnectionString = "Data Source=" & server & ";Initial Catalog=" & nomeDb & ";Uid=" & user & ";Pwd=" & crypt.DecryptData(pass)
             strQuery = " DELETE FROM IE4A_PREIMPORT "
             strQuery += " WHERE ((SELECT IE49_INDSTATO FROM IE49_TODO "
             strQuery += "     WHERE IE49_ID = IE4A_ID_IE49) IN (90, 91, 92, 93, 98, 99)) "
@@ -552,6 +553,7 @@ Partial Public Class MainForm
     ''' </summary>
     Private Sub deleteAllNotice(nomeDb As String)
         Dim strQuery As String
+        DbHelper.ConnectionString = "Data Source=" & server & ";Initial Catalog=" & nomeDb & ";Uid=" & user & ";Pwd=" & crypt.DecryptData(pass)
 
         ' Counts rows that are still unprocessed on either flag and not marked invalid. When the
         ' database has workflow tables, the LEFT JOIN with IS NULL leaves out notifications that
@@ -571,21 +573,21 @@ Partial Public Class MainForm
             If dresult = DialogResult.Yes Then
                 ' Yes also removes rows whose summary flag is still 0, as long as
                 ' FW8I_FLGELABORATA is 1.
-                strQuery = strQuery & " WHERE FW8I_FLGELABORATA = 1 or isnull(FW8I_INDVALIDA, 0) = 1 " & If(DbHelper.HasWFO, " AND FW8Y_ID_FW8H IS NULL ", "")
+                strQuery = strQuery & " WHERE (FW8I_FLGELABORATA = 1 or isnull(FW8I_INDVALIDA, 0) = 1) " & If(DbHelper.HasWFO, " AND FW8Y_ID_FW8H IS NULL ", "")
             Else
                 ' No removes only rows with both flags set, plus the invalid ones.
-                strQuery = strQuery & " WHERE (FW8I_FLGELABORATA = 1 AND FW8I_FLGELABRIEP = 1) or isnull(FW8I_INDVALIDA, 0) = 1 " & If(DbHelper.HasWFO, " AND FW8Y_ID_FW8H IS NULL ", "")
+                strQuery = strQuery & " WHERE ((FW8I_FLGELABORATA = 1 AND FW8I_FLGELABRIEP = 1) or isnull(FW8I_INDVALIDA, 0) = 1) " & If(DbHelper.HasWFO, " AND FW8Y_ID_FW8H IS NULL ", "")
             End If
 
         Else
-            strQuery = strQuery & " WHERE (FW8I_FLGELABORATA = 1 AND FW8I_FLGELABRIEP = 1) or isnull(FW8I_INDVALIDA, 0) = 1 " & If(DbHelper.HasWFO, " AND FW8Y_ID_FW8H IS NULL ", "")
+            strQuery = strQuery & " WHERE ((FW8I_FLGELABORATA = 1 AND FW8I_FLGELABRIEP = 1) or isnull(FW8I_INDVALIDA, 0) = 1) " & If(DbHelper.HasWFO, " AND FW8Y_ID_FW8H IS NULL ", "")
         End If
 
         If Not String.IsNullOrEmpty(nomeDb) Then
             DbHelper.ConnectionString = "Data Source=" & server & ";Initial Catalog=" & nomeDb & ";Uid=" & user & ";Pwd=" & crypt.DecryptData(pass)
 
             Try
-                DataGridView1.DataSource = DbHelper.ExecuteNonQuery(System.Data.CommandType.Text, strQuery)
+                DbHelper.ExecuteNonQuery(System.Data.CommandType.Text, strQuery)
                 StatusBar1.Text = "Eliminate notifiche elaborate su " & nomeDb & " !"
                 initGridView(nomeDb)
             Catch ex As Exception
@@ -602,6 +604,7 @@ Partial Public Class MainForm
     ''' </summary>
     Private Sub deleteAllWFONotice(nomeDb As String)
         Dim strQuery As String
+        DbHelper.ConnectionString = "Data Source=" & server & ";Initial Catalog=" & nomeDb & ";Uid=" & user & ";Pwd=" & crypt.DecryptData(pass)
 
         strQuery = "SELECT COUNT(*) FROM FW8I_MONLOGATT  WITH (NOLOCK)
             INNER JOIN FW8H_MONREGISTRAZ  WITH (NOLOCK) ON FW8I_ATTREG_FW8H = FW8H_ID  
@@ -629,7 +632,7 @@ Partial Public Class MainForm
             DbHelper.ConnectionString = "Data Source=" & server & ";Initial Catalog=" & nomeDb & ";Uid=" & user & ";Pwd=" & crypt.DecryptData(pass)
 
             Try
-                DataGridView1.DataSource = DbHelper.ExecuteNonQuery(System.Data.CommandType.Text, strQuery)
+                DbHelper.ExecuteNonQuery(System.Data.CommandType.Text, strQuery)
                 StatusBar1.Text = "Eliminate notifiche elaborate su " & nomeDb & " !"
                 initGridView(nomeDb)
             Catch ex As Exception
