@@ -216,8 +216,8 @@ Partial Public Class MainForm
                 notices(0) = noticeType.disable
                 notices(1) = noticeType.disable
             ElseIf Me.rbtnDisableSingle.Checked = True Then
-                notices(0) = noticeType.riepilogativa
-                notices(1) = noticeType.disable
+                notices(0) = noticeType.disable
+                notices(1) = noticeType.riepilogativa
             ElseIf Me.rbtnDisableGroup.Checked = True Then
                 notices(0) = noticeType.realtime
                 notices(1) = noticeType.disable
@@ -361,8 +361,12 @@ Partial Public Class MainForm
 
                 Catch ex As Exception
                     writeErrorLog(ex.ToString)
+                    MessageBox.Show("Errore inaspettato: consultare il file log", "Errore", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Exit Sub
                 End Try
             End If
+        Else
+            Exit Sub
         End If
 
         If App = tsTypeApp.tsMonitorEvent Then
@@ -450,6 +454,8 @@ Partial Public Class MainForm
 
         If ValidateDrameliaConfig() Then
             saveDrameliaSettings()
+        Else
+            Exit Sub
         End If
 
         Dim res As DialogResult = MessageBox.Show("Impostazioni memorizzate con successo" & vbNewLine _
