@@ -17,16 +17,16 @@ Partial Public Class MainForm
             GridsVisibility(False)
         ElseIf e.Node.Name = "nodeRoot" Or e.Node.Name = "nodeSettings" Then
             App = tsTypeApp.tsMonitorEvent
-            refreshServiceControl()
             GridsVisibility(False)
+            refreshServiceControl()
         ElseIf e.Node.Name = "nodeRootInt" Or e.Node.Name = "nodeSettingsInt" Then
             App = tsTypeApp.tsInterceptor
-            refreshServiceControl()
             GridsVisibility(False)
+            refreshServiceControl()
         ElseIf e.Node.Name = "nodeRootDramelia" Or e.Node.Name = "nodeSettingsDramelia" Then
             App = tsTypeApp.tsDramelia
-            refreshServiceControl()
             GridsVisibility(False)
+            refreshServiceControl()
         End If
         SetNavigatorBtn()
 
@@ -52,20 +52,23 @@ Partial Public Class MainForm
                 panelSettings.Visible = True
                 RichTextBox1.Visible = True
                 TabControl1.SelectTab("TabEventi")
-                GridsVisibility(False)
+                DataGridView1.Hide()
+                DataGridView2.Hide()
                 refreshSpitter()
             ElseIf e.Node.Name = "nodeRootInt" Then
                 isLogSection = False
                 panelSettings.Visible = True
                 RichTextBox1.Visible = True
-                GridsVisibility(False)
+                DataGridView1.Hide()
+                DataGridView2.Hide()
                 TabControl1.SelectTab("TabInterceptor")
                 refreshSpitter()
             ElseIf e.Node.Name = "nodeRootDramelia" Then
                 isLogSection = False
                 panelSettings.Visible = True
                 RichTextBox1.Visible = True
-                GridsVisibility(False)
+                DataGridView1.Hide()
+                DataGridView2.Hide()
                 TabControl1.SelectTab("TabDramelia")
                 refreshSpitter()
             ElseIf e.Node.Name = "nodeRootConnection" Then
@@ -148,21 +151,24 @@ Partial Public Class MainForm
             isLogSection = False
             panelSettings.Visible = True
             RichTextBox1.Visible = False
-            GridsVisibility(False)
+            DataGridView1.Hide()
+            DataGridView2.Hide()
             TabControl1.SelectTab("TabEventi")
             refreshSpitter()
         ElseIf e.Node.Name = "nodeSettingsInt" Then
             isLogSection = False
             panelSettings.Visible = True
             RichTextBox1.Visible = False
-            GridsVisibility(False)
+            DataGridView1.Hide()
+            DataGridView2.Hide()
             TabControl1.SelectTab("TabInterceptor")
             refreshSpitter()
         ElseIf e.Node.Name = "nodeSettingsDramelia" Then
             isLogSection = False
             panelSettings.Visible = True
             RichTextBox1.Visible = False
-            GridsVisibility(False)
+            DataGridView1.Hide()
+            DataGridView2.Hide()
             TabControl1.SelectTab("TabDramelia")
             refreshSpitter()
         ElseIf e.Node.Parent.Name = "nodeDatabases" Then
@@ -213,34 +219,29 @@ Partial Public Class MainForm
                 service.Refresh()
                 SetStartType()
                 ButtonsVisibility(True)
-                ' The status checks below run after this one and set lblInfo and the buttons
-                ' again. For a Running or Stopped service, their text and enabled state are what
-                ' stays on screen.
+                ' The status checks below run only when a database is configured.
                 If Not dbconfig Then
                     lblInfo.Text = "Servizio (JalvotroMonitorEventService) non configurato correttamente, nessun database risulta essere configurato"
                     btnStart.Enabled = False
                     btnStop.Enabled = False
                     TreeView1.Nodes("nodeRoot").ImageIndex = 1
-                End If
                 ' Only Running, Stopped and StopPending are handled. Any other state leaves the
                 ' label, status bar, buttons and icon as they were before.
-                If service.Status = ServiceControllerStatus.Running Then
+                ElseIf service.Status = ServiceControllerStatus.Running Then
                     lblInfo.ForeColor = Color.Black
                     lblInfo.Text = "Stato del servizio (JalvotroMonitorEventService): Avviato "
                     StatusBar1.Text = "Il Servizio " + service.DisplayName + " è attualmente avviato"
                     btnStart.Enabled = False
                     btnStop.Enabled = True
                     TreeView1.Nodes("nodeRoot").ImageIndex = 0
-                End If
-                If service.Status = ServiceControllerStatus.Stopped Then
+                ElseIf service.Status = ServiceControllerStatus.Stopped Then
                     lblInfo.ForeColor = Color.Red
                     lblInfo.Text = "Stato del servizio (JalvotroMonitorEventService): Interrotto "
                     StatusBar1.Text = "Il Servizio " + service.DisplayName + " è attualmente interrotto"
                     btnStart.Enabled = True
                     btnStop.Enabled = False
                     TreeView1.Nodes("nodeRoot").ImageIndex = 1
-                End If
-                If service.Status = ServiceControllerStatus.StopPending Then
+                ElseIf service.Status = ServiceControllerStatus.StopPending Then
                     lblInfo.ForeColor = Color.Red
                     lblInfo.Text = "Stato del servizio (JalvotroMonitorEventService): In interruzione attendere la terminazione "
                     StatusBar1.Text = "Il Servizio " + service.DisplayName + " è in interruzione, attendere la fine dell'elaborazione in corso "
