@@ -511,7 +511,7 @@ Partial Public Class MainForm
         Catch e As Exception
             Debug.WriteLine(e.Message)
         Finally
-            ComboBox1.SelectedItem = result - 2
+            ComboBox1.SelectedItem = result
         End Try
     End Sub
 
