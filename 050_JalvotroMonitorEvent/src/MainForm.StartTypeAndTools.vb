@@ -115,6 +115,8 @@ Partial Public Class MainForm
 
 
                 If hService < 1 Then
+                    unlockRes = UnlockServiceDatabase(lockManager)
+                    result = CloseServiceHandle(hSCManager)
                     Throw New Exception("Impossibile modificare il servizio")
                 Else
 
@@ -231,7 +233,7 @@ Partial Public Class MainForm
 
     End Sub
 
-    Private Sub TabControl1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.Click
+    Private Sub TabControl1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.Click, TabControl1.SelectedIndexChanged
         ' Tab order and enum order differ: tab 2 is Dramelia and tab 3 is Interceptor.
         Select Case TabControl1.SelectedIndex
             Case 0

@@ -152,9 +152,10 @@ Public Class MonitorConsoleTests
             Monitor.WriteServiceConfig(db, Settings(logs), "DITTA1")
             Using frm As MainForm = OpenConsole()
                 ' The Interceptor tab reads its service's state from the Windows service manager,
-                ' which Mono does not implement: the click's error reaches the application.
+                ' which Mono does not implement: a switch to the tab and a click on it fail, and the click's
+                ' error reaches the application.
                 Dim tabs As TabControl = Monitor.Find(Of TabControl)(frm, "TabControl1")
-                tabs.SelectedIndex = 3
+                Assert.ThrowsAny(Of Exception)(Sub() tabs.SelectedIndex = 3)
                 clickError = Assert.ThrowsAny(Of Exception)(Sub() Monitor.Click(frm, "TabControl1")).InnerException
                 Dim app As Object = Activator.CreateInstance(GetType(MainForm).Assembly.GetType("JalvotroMonitorEvent.My.MyApplication", True), True)
                 app.GetType().GetProperty("MainForm", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).SetValue(app, frm)
