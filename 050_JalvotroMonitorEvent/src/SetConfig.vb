@@ -36,6 +36,7 @@ Public Class SetConfig
         Try
             xmlDoc.Load(configFile)
         Catch ex As Exception
+            Throw
         End Try
 
         Return xmlDoc.DocumentElement(elementParent).ChildNodes.Count
@@ -465,7 +466,7 @@ Public Class SetConfig
             If element.Name = elementParent AndAlso element.ChildNodes.Count > 0 Then
                 For Each child As XmlNode In element.ChildNodes
                     If child.Name = elementTag Then
-                        strReturn = child.Value
+                        strReturn = child.InnerText
 
                         Exit For
                     End If
