@@ -66,7 +66,7 @@ Public Class frmRestoreConf
         Else
             BtnRestore.Enabled = False
         End If
-        DataGridConf.Sort(DataGridConf.Columns(0), System.ComponentModel.ListSortDirection.Descending)
+        DataGridConf.Sort(DataGridConf.Columns(1), System.ComponentModel.ListSortDirection.Descending)
         If DataGridConf.Rows.Count > 0 Then
             ' The click handler reads CurrentRow, so a row must be selected whenever the button is
             ' enabled.
@@ -108,10 +108,15 @@ Public Class frmRestoreConf
         config1 = Mid(sConfig, 1, posPuntoVirgola - 1)
         config2 = Mid(sConfig, posPuntoVirgola + 1)
 
+        If Not My.Computer.FileSystem.FileExists(pathXmlBkp & config2) Then
+            MsgBox("File configurazione connessione non presente!", MsgBoxStyle.Critical)
+            Exit Sub
+        End If
+
         'La configurazione dei parametri dovrebbe essere sempre presente...
         If My.Computer.FileSystem.FileExists(pathXmlBkp & config1) Then
-            ' If the connections file is missing below, this parameter file has already been
-            ' replaced.
+            ' The connections file was checked above, so this parameter file is only replaced
+            ' when both backups exist.
             My.Computer.FileSystem.CopyFile(pathXmlBkp & config1, pathXml & "InterceptorConfig.xml", True)
         Else
             MsgBox("File configurazione parametri non presente!", MsgBoxStyle.Critical)
