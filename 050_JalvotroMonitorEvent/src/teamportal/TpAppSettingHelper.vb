@@ -66,12 +66,14 @@ Public Class TpAppSettingHelper
         xNodeAdd = xBase.SelectSingleNode("add[@key='tportal_enabled']")
         If (xNodeAdd Is Nothing) Then xNodeAdd = BuildXmlNodeAdd(xBase, "tportal_enabled")
         xAttributeValue = xNodeAdd.Attributes("value")
+        If (xAttributeValue Is Nothing) Then xAttributeValue = xNodeAdd.Attributes.Append(_xmlConfig.CreateAttribute("value"))
         ' Writes "True" or "False", which ParseAsBoolean reads back ignoring case.
         xAttributeValue.Value = Me.tpEnabled.ToString
 
         xNodeAdd = xBase.SelectSingleNode("add[@key='tportal_urlendpoint']")
         If (xNodeAdd Is Nothing) Then xNodeAdd = BuildXmlNodeAdd(xBase, "tportal_urlendpoint")
         xAttributeValue = xNodeAdd.Attributes("value")
+        If (xAttributeValue Is Nothing) Then xAttributeValue = xNodeAdd.Attributes.Append(_xmlConfig.CreateAttribute("value"))
         xAttributeValue.Value = Me.tpUrlEndPoint.ToString()
 
         _xmlConfig.Save(_configFile)
