@@ -376,7 +376,7 @@ Public Class JalvotroMonitorEventService
         If cConnCount <= 0 Then
             writeErrorLog("Il Servizio JalvotroMonitorEventService non possiede alcuna configurazione riguardante la sezione database, potrebbe non essere configurato correttamente")
             If Me.CanStop Then
-                Me.Stop()
+                Task.Factory.StartNew(Sub() Me.Stop())
             End If
         End If
         ' The list is rebuilt on every scheduled run. Entries that fail to load are left out of
@@ -427,9 +427,9 @@ Public Class JalvotroMonitorEventService
 
     Private Function CheckWfoByConnString(ByVal s As String) As Boolean
         Dim cs = TeamPortalServiceClient.ConnStringHelper.BuildFromADODBConnection(s)
-        Dim sqlConnection1 As System.Data.SqlClient.SqlConnection
+        Dim sqlConnection1 As System.Data.SqlClient.SqlConnection = Nothing
         Dim cmd As System.Data.SqlClient.SqlCommand
-        Dim reader As System.Data.SqlClient.SqlDataReader
+        Dim reader As System.Data.SqlClient.SqlDataReader = Nothing
         Dim result As Boolean = False
         Dim returnValue As Integer = 0
         Try
@@ -450,6 +450,9 @@ Public Class JalvotroMonitorEventService
             sqlConnection1 = Nothing
         Catch ex As Exception
             writeErrorLog("Errore in CheckWfoByConnString: " & ex.Message)
+        Finally
+            If reader IsNot Nothing Then reader.Close()
+            If sqlConnection1 IsNot Nothing Then sqlConnection1.Close()
         End Try
         ' Any error yields False, so the database is treated as not workflow-enabled.
         Return result
@@ -523,13 +526,13 @@ Public Class JalvotroMonitorEventService
             End If
 
             ' gestione Polyedro
+            Dim sqlConnection1 As System.Data.SqlClient.SqlConnection = Nothing
+            Dim reader As System.Data.SqlClient.SqlDataReader = Nothing
             Try
 
 
                 Dim cs = TeamPortalServiceClient.ConnStringHelper.BuildFromADODBConnection(connectionString)
-                Dim sqlConnection1 As System.Data.SqlClient.SqlConnection
                 Dim cmd As System.Data.SqlClient.SqlCommand
-                Dim reader As System.Data.SqlClient.SqlDataReader
                 Dim result As Boolean = False
                 Dim returnValue As Integer = 0
                 sqlConnection1 = New SqlClient.SqlConnection(cs)
@@ -620,6 +623,9 @@ Public Class JalvotroMonitorEventService
 
             Catch ex As Exception
                 writeErrorLog("Errore in ElaboraRealtime: " & ex.Message)
+            Finally
+                If reader IsNot Nothing Then reader.Close()
+                If sqlConnection1 IsNot Nothing Then sqlConnection1.Dispose()
             End Try
 
 continueloop:
@@ -900,8 +906,8 @@ chiudi:
         Const msgFormat As String = "{0} : {1}"
         Diagnostics.Debug.WriteLine(String.Format(msgFormat, Date.Now.ToString("G", MCulture), strMessage))
         ' There is one file per day, named LogMonitorEventi_ followed by yyyyMMdd and ".txt".
-        ' Unlike LogFileName, there is no fallback to basepath.
-        Dim fileName As String = Path.Combine(pathFileLog, "LogMonitorEventi_" & Now.Date.ToString("yyyyMMdd") & ".txt")
+        ' Like LogFileName, it falls back to basepath when no log folder is set.
+        Dim fileName As String = Path.Combine(If(String.IsNullOrEmpty(pathFileLog), basepath, pathFileLog), "LogMonitorEventi_" & Now.Date.ToString("yyyyMMdd") & ".txt")
         writeTxtFile(strMessage, fileName)
     End Sub
 
@@ -918,16 +924,19 @@ chiudi:
             End If
         End Get
     End Property
+    Private ReadOnly logLock As New Object
     Private Sub writeTxtFile(ByVal strMessage As String, ByVal strLogFile As String)
         ' The file is opened in append mode (created if missing) and closed after each message, so
         ' it is not held open between writes.
-        Using logstream = New FileStream(strLogFile, FileMode.Append, FileAccess.Write, FileShare.None)
-            Using log As StreamWriter = New StreamWriter(logstream)
-                log.WriteLine("{0} - {1}", DateTime.Now.ToString("G", MCulture), strMessage)
-                log.Close()
+        SyncLock logLock
+            Using logstream = New FileStream(strLogFile, FileMode.Append, FileAccess.Write, FileShare.None)
+                Using log As StreamWriter = New StreamWriter(logstream)
+                    log.WriteLine("{0} - {1}", DateTime.Now.ToString("G", MCulture), strMessage)
+                    log.Close()
+                End Using
+                logstream.Close()
             End Using
-            logstream.Close()
-        End Using
+        End SyncLock
     End Sub
 
     Public Function GetRegValue(ByVal Hive As RegistryHive, ByVal Key As String, ByVal ValueName As String, Optional ByRef ErrInfo As String = "") As String
