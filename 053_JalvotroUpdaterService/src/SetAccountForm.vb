@@ -149,15 +149,17 @@ Public Class SetAccountForm
     Private Function CheckIfUserExist(ByVal dom As String, ByVal usr As String) As Boolean
         Dim sqlQuery As String = "SELECT * FROM Win32_UserAccount WHERE Name='" & EscapeWql(usr) & "' AND Domain='" & EscapeWql(dom) & "'"
         Dim objWMIService As New ObjectQuery(sqlQuery)
-        Dim objWMISearcher As New ManagementObjectSearcher(objWMIService)
-        Dim objWMICollection As ManagementObjectCollection = objWMISearcher.Get()
+        Using objWMISearcher As New ManagementObjectSearcher(objWMIService)
+            Using objWMICollection As ManagementObjectCollection = objWMISearcher.Get()
 
-        ' Any matching Win32_UserAccount row counts as an existing account.
-        If objWMICollection.Count > 0 Then
-            Return True
-        Else
-            Return False
-        End If
+                ' Any matching Win32_UserAccount row counts as an existing account.
+                If objWMICollection.Count > 0 Then
+                    Return True
+                Else
+                    Return False
+                End If
+            End Using
+        End Using
 
     End Function
 
