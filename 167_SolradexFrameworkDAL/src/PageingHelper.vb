@@ -26,7 +26,7 @@ Public Class PageingHelper
 
         Dim intOrd, i As Integer
 
-        sOrderBy = QuerySqlORDERPart.ToString
+        sOrderBy = QuerySqlORDERPart
 
         If String.IsNullOrEmpty(sOrderBy) Then
             If String.IsNullOrEmpty(DefaultOrderField) Then
