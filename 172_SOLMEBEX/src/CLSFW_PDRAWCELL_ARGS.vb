@@ -1,4 +1,5 @@
 Imports DevExpress.XtraPivotGrid
+Imports System.Collections.Generic
 ''' <summary>
 ''' With ClassInterfaceType.None, COM clients see only IPDRAWCELLInterface.
 ''' </summary>
@@ -28,6 +29,11 @@ Public Class CLSFW_PDRAWCELL_ARGS
     Private _FontStyle As enm_PFONTSTYLES
     Private _FontSize As Int32
     Private _TextHAlign As enm_PHORIZALIGN
+
+    ''' <summary>
+    ''' Fonts built by the font setters, shared and reused so repeated draws do not create new handles.
+    ''' </summary>
+    Private Shared ReadOnly _FontCache As New Dictionary(Of String, Font)
 
     Public Property ObjectRef() As Object Implements IPDRAWCELLInterface.ObjectRef
         Get
@@ -113,7 +119,7 @@ Public Class CLSFW_PDRAWCELL_ARGS
             _FontName = value
             ' The new font keeps the current size but resets the style to Regular. FontSize
             ' likewise keeps only the family. Set FontStyle last or it is lost.
-            Dim newFont As New Font(value, _ObjectRef.Appearance.Font.Size)
+            Dim newFont As Font = GetCachedFont(value, _ObjectRef.Appearance.Font.Size, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, 1)
             _ObjectRef.Appearance.Font = newFont
         End Set
     End Property
@@ -124,7 +130,7 @@ Public Class CLSFW_PDRAWCELL_ARGS
         End Get
         Set(value As Integer)
             _FontSize = value
-            Dim newFont As New Font(_ObjectRef.Appearance.Font.FontFamily, value)
+            Dim newFont As Font = GetCachedFont(_ObjectRef.Appearance.Font.FontFamily.Name, value, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, 1)
             _ObjectRef.Appearance.Font = newFont
         End Set
     End Property
@@ -135,7 +141,8 @@ Public Class CLSFW_PDRAWCELL_ARGS
         End Get
         Set(value As enm_PFONTSTYLES)
             _FontStyle = value
-            Dim newFont As New Font(_ObjectRef.Appearance.Font, value)
+            Dim curFont As Font = _ObjectRef.Appearance.Font
+            Dim newFont As Font = GetCachedFont(curFont.FontFamily.Name, curFont.Size, CType(value, System.Drawing.FontStyle), curFont.Unit, curFont.GdiCharSet)
             _ObjectRef.Appearance.Font = newFont
         End Set
     End Property
@@ -154,5 +161,17 @@ Public Class CLSFW_PDRAWCELL_ARGS
 
     Public Sub New()
     End Sub
+
+    Private Shared Function GetCachedFont(family As String, size As Single, style As System.Drawing.FontStyle, unit As System.Drawing.GraphicsUnit, charSet As Byte) As Font
+        Dim key As String = family & "|" & size.ToString("R", System.Globalization.CultureInfo.InvariantCulture) & "|" & CInt(style).ToString() & "|" & CInt(unit).ToString() & "|" & charSet.ToString()
+        SyncLock _FontCache
+            Dim f As Font = Nothing
+            If Not _FontCache.TryGetValue(key, f) Then
+                f = New Font(family, size, style, unit, charSet)
+                _FontCache.Add(key, f)
+            End If
+            Return f
+        End SyncLock
+    End Function
 
 End Class
