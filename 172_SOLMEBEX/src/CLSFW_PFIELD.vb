@@ -102,9 +102,11 @@ Public Class CLSFW_PFIELD
 
         End Get
         Set(ByVal value As enm_PAREA)
-            ' Only cached. The bound field's area is not changed here, and once bound the getter
-            ' replaces this value with the grid's.
+            ' Cached, and also written to the bound field's area once bound.
             _Area = value
+            If _IsBound = True Then
+                GetBoundField.Area = value
+            End If
 
         End Set
     End Property
@@ -312,7 +314,7 @@ Public Class CLSFW_PFIELD
             If _IsBound = True Then
                 ' Applies straight away only when the current editor is a combo box. Otherwise it
                 ' waits for the next FieldEdit.
-                If GetBoundField.FieldEdit.EditorTypeName = "ComboBoxEdit" Then
+                If GetBoundField.FieldEdit IsNot Nothing AndAlso GetBoundField.FieldEdit.EditorTypeName = "ComboBoxEdit" Then
                     CType(GetBoundField.FieldEdit, RepositoryItemComboBox).TextEditStyle = _FieldEditTextEditStyle
                 End If
 
