@@ -58,11 +58,11 @@ Partial Public Class InteropUserControl
                 case1AvoidCounter.Item(j) += itemSpanCount
             Next
             prevItemLevel = cellLevel
-            ' Last-level cells are written only when exactly one data field is shown, and they
-            ' skip the window check. With several data fields they are left out.
+            ' Last-level cells are written only when exactly one data field is shown, and only
+            ' inside the window. With several data fields they are left out.
             If cell.IsLastFieldLevel Then
                 Dim dataLevels = PGRID_NET.GetFieldsByArea(PivotArea.DataArea)
-                If dataLevels.Count = 1 Then
+                If dataLevels.Count = 1 AndAlso cell.Item.MaxLastLevelIndex >= colInizio AndAlso cell.Item.MinLastLevelIndex <= colInizio + colCount Then
                     widget_log_warn("widget_get_column_header", String.Format("cell '{0}' isLastFieldLevel && singleDataItemShown", cell.DisplayText))
                     'dataLevels = 1 valore quando c'è solo 1 dato mostrato (valore della griglia, nelle header column area)
                     Dim [ColumnHeaderAreaCell] = widget_get_column_header_cell(cell, Math.Min(itemSpanCount, colCount), False)
@@ -271,10 +271,10 @@ Partial Public Class InteropUserControl
     Private Function widget_get_column_values(ByVal colonna As CLSFW_PFIELD) As String
         Dim fieldValues As Object = DirectCast(colonna.GetBoundField, PivotGridField).FilterValues.ValuesIncluded
         Dim s As String = "["
-        ' The loop converts each included filter value to String and wraps it in quotes as it
-        ' stands.
+        ' The loop converts each included filter value to String, encodes it and wraps it in
+        ' quotes.
         For Each item As String In fieldValues
-            s = String.Format("{0}""{1}"",", s, item)
+            s = String.Format("{0}""{1}"",", s, widget_html_encode(item))
         Next
         If s.Length > 1 Then
             s = s.Remove(s.Length - 1, 1)
@@ -420,7 +420,7 @@ Partial Public Class InteropUserControl
                                           Optional rowCount As Integer = 20,
                                           Optional colCount As Integer = 20) As String
         Dim pgcells As PivotGridCells = PGRID_NET.Cells
-        If rowInizio >= pgcells.RowCount Then rowInizio = pgcells.RowCount - 1
+        If rowInizio >= pgcells.RowCount Then rowInizio = Math.Max(pgcells.RowCount - 1, 0)
         ' Both ends are inclusive and clamped to the last index. Example: RowCount 8 with the
         ' defaults gives rows 0 to 7.
         Dim rowFine As Integer = rowInizio + rowCount
@@ -429,7 +429,7 @@ Partial Public Class InteropUserControl
         ' colInizio 15, colFine becomes 9, then colInizio becomes 9, giving one column.
         Dim colFine As Integer = colInizio + colCount
         If colFine >= pgcells.ColumnCount Then colFine = pgcells.ColumnCount - 1
-        If colInizio >= pgcells.ColumnCount Then colInizio = pgcells.ColumnCount - 1
+        If colInizio >= pgcells.ColumnCount Then colInizio = Math.Max(pgcells.ColumnCount - 1, 0)
 
         Dim sb As New StringBuilder
         ' "m" lists the column order of each data row: "pkid" for the row index, then each column
@@ -484,9 +484,9 @@ Partial Public Class InteropUserControl
                 args.DataField = field.ToString()
                 args.Area = CType(field.Area, enm_PAREA)
                 If args.ValueType = enm_PVALUETYPE.VALUE Then
-                    args.DisplayText = CStr(myEvent.GetFieldValue(myEvent.ColumnField))
+                    args.DisplayText = CStr(myEvent.GetFieldValue(If(field.Area = PivotArea.RowArea, myEvent.RowField, myEvent.ColumnField)))
                 ElseIf args.ValueType = enm_PVALUETYPE.TOTAL Then
-                    args.DisplayText = CStr("Total " & myEvent.GetFieldValue(myEvent.ColumnField))
+                    args.DisplayText = CStr("Total " & myEvent.GetFieldValue(If(field.Area = PivotArea.RowArea, myEvent.RowField, myEvent.ColumnField)))
                 ElseIf args.ValueType = enm_PVALUETYPE.GRANDTOTAL Then
                     args.DisplayText = "Totale generale"
                 End If
