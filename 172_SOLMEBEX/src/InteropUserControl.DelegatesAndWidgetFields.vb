@@ -121,7 +121,7 @@ exit_loop_y:
       If can_edit Then
         sb.AppendFormat("""fieldEdit"":{0},", CInt(f.FieldEdit))
         sb.AppendFormat("""fieldEditType"":{0},", CInt(f.FieldEditType))
-        sb.AppendFormat("""fieldEditMask"":""{0}"",", f.FieldEditMask)
+        sb.AppendFormat("""fieldEditMask"":""{0}"",", If(f.FieldEditMask, String.Empty).Replace("\", "\\").Replace("""", "\"""))
         ' GetFieldEditComboValuesArray throws unless the field is editable, which can_edit
         ' guarantees here.
         If f.FieldEdit = enm_PEDITORS.COMBOBOX_EDIT Then
