@@ -603,7 +603,7 @@ Partial Public Class InteropUserControl
             ' For Y = 0 the far corner is moved to row 1. With both corners on row 0 the rectangle
             ' would have no height and nothing would be selected.
             If Y > 0 Then
-                PGRID_NET.Cells.Selection = New Rectangle(New Point(0, Y), New Point(PGRID_NET.Cells.ColumnCount, Y))
+                PGRID_NET.Cells.Selection = New Rectangle(New Point(0, Y), New System.Drawing.Size(PGRID_NET.Cells.ColumnCount, 1))
             Else
                 PGRID_NET.Cells.Selection = New Rectangle(New Point(0, Y), New Point(PGRID_NET.Cells.ColumnCount, Y + 1))
             End If
