@@ -46,14 +46,19 @@ Partial Public Class InteropUserControl
                     ' not only this one.
                     DevExpress.XtraPivotGrid.Localization.PivotGridLocalizer.Active = New MYPGRIDLocalizer(gcls_MULTILINGUA) With {.Log = AddressOf widget_log_debug}
 
-                    Dim cn As New OleDbConnection(_ConnectionString)
-                    Dim da As New OleDbDataAdapter(_QueryString, cn)
-                    Dim ds As New DataSet
-                    da.Fill(ds, "myDataSet")
-                    PGRID_NET.DataSource = ds.Tables("myDataSet")
-                    ds.Dispose()
-                    ds = Nothing
-                    da.Dispose()
+                    Using cn As New OleDbConnection(_ConnectionString)
+                        Using da As New OleDbDataAdapter(_QueryString, cn)
+                            Dim ds As New DataSet
+                            Try
+                                da.Fill(ds, "myDataSet")
+                                PGRID_NET.DataSource = ds.Tables("myDataSet")
+                            Finally
+                                ds.Dispose()
+                            End Try
+                            ds = Nothing
+                            da.Dispose()
+                        End Using
+                    End Using
 
                     PGRID_NET.Appearance.FieldValue.TextOptions.HAlignment = _FieldValueHAlign
                     PGRID_NET.Appearance.FieldValueTotal.TextOptions.HAlignment = _FieldValueTotalHAlign
@@ -195,18 +200,23 @@ Partial Public Class InteropUserControl
 
         _PGRIDErrorContext = "PGRIDLoadNewData"
         Try
-            Dim cn As New OleDbConnection(_ConnectionString)
-            ' The new query is stored before filling, so it is kept even when the fill fails.
-            _QueryString = queryString
-            Dim da As New OleDbDataAdapter(_QueryString, cn)
-            Dim ds As New DataSet
-            da.Fill(ds, "myDataSet")
-            PGRID_NET.DataSource = ds.Tables("myDataSet")
-            widget_send_grid_schema()
-            widget_send_refresh_dati()
-            ds.Dispose()
-            ds = Nothing
-            da.Dispose()
+            Using cn As New OleDbConnection(_ConnectionString)
+                ' The new query is stored before filling, so it is kept even when the fill fails.
+                _QueryString = queryString
+                Using da As New OleDbDataAdapter(_QueryString, cn)
+                    Dim ds As New DataSet
+                    Try
+                        da.Fill(ds, "myDataSet")
+                        PGRID_NET.DataSource = ds.Tables("myDataSet")
+                        widget_send_grid_schema()
+                        widget_send_refresh_dati()
+                    Finally
+                        ds.Dispose()
+                    End Try
+                    ds = Nothing
+                    da.Dispose()
+                End Using
+            End Using
         Catch ex As Exception
             BRIRENEXErrorHandler(Err.Number & " - " & Err.Description)
             ' On failure the grid is refreshed on whatever data source it already had.
