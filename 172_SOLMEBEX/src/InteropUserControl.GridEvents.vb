@@ -228,7 +228,7 @@ Partial Public Class InteropUserControl
                 myevent.CellValue = args.Value
 
                 myevent.Focused = args.Focused
-                myevent.FontName = args.Appearance.Font.FontFamily.ToString
+                myevent.FontName = args.Appearance.Font.FontFamily.Name
                 myevent.FontSize = CInt(args.Appearance.Font.Size)
                 myevent.FontStyle = CType(args.Appearance.Font.Style, enm_PFONTSTYLES)
                 myevent.TextHAlign = args.Appearance.TextOptions.HAlignment
@@ -263,7 +263,7 @@ Partial Public Class InteropUserControl
                 myevent.BackColor = ActiveXControlHelpers.GetOleColorFromColor(args.Appearance.BackColor)
                 myevent.ForeColor = ActiveXControlHelpers.GetOleColorFromColor(args.Appearance.ForeColor)
                 myevent.ValueDisplayText = args.DisplayText
-                myevent.FontName = args.Appearance.Font.FontFamily.ToString
+                myevent.FontName = args.Appearance.Font.FontFamily.Name
                 myevent.FontSize = CInt(args.Appearance.Font.Size)
                 myevent.FontStyle = CType(args.Appearance.Font.Style, enm_PFONTSTYLES)
                 myevent.TextHAlign = args.Appearance.TextOptions.HAlignment
@@ -408,7 +408,7 @@ Partial Public Class InteropUserControl
                         If resto <> 0 Then
                             ' The shift keeps the sign of the scroll direction: positive when X
                             ' grew, negative otherwise.
-                            resto = CInt(IIf(args.NewValue.X > args.OldValue.X, resto, -resto))
+                            resto = CInt(IIf(args.NewValue.X > args.OldValue.X, dataFieldsCount - resto, -resto))
                             newCoord = New Point(args.NewValue.X + resto, args.NewValue.Y)
                             PGRID_NET.LeftTopCoord = newCoord
                             ultimoResto = resto
@@ -530,6 +530,8 @@ Partial Public Class InteropUserControl
             ' Items are re-enabled on every opening before the flags are applied, so a flag
             ' cleared since the last opening takes effect.
             ContextMenuStrip1.Items("LayoutMenuItem").Enabled = True
+            ContextMenuStrip1.Items("LayoutMenuItem").Visible = True
+            ToolStripSeparator1.Visible = True
             ' The key differs in case from the item name. Lookup by key in a
             ' ToolStripItemCollection ignores case, so this finds LayoutMenuItem.
             Dim myTools As ToolStripMenuItem = CType(ContextMenuStrip1.Items("LayoutmenuItem"), ToolStripMenuItem)
