@@ -141,6 +141,7 @@ Partial Public Class InteropUserControl
         Catch ex As Exception
             ' A failure in the group query is reported, but the saved-layout query still runs.
             BRIRENEXErrorHandler(Err.Number & " - " & Err.Description)
+            conn.Close()
         End Try
 
         'Carico layout salvati
@@ -277,6 +278,12 @@ Partial Public Class InteropUserControl
         ' An empty path ends the export before anything is written.
         If NomeFile = "" Then Exit Sub
         PGRID_NET.ExportToXls(NomeFile)
+        If Err.Number <> 0 Then
+            _PGRIDErrorContext = "ExportToXls"
+            BRIRENEXErrorHandler(Err.Number & " - " & Err.Description)
+            objFile.Close()
+            Exit Sub
+        End If
 
         objFile.Close()
         Dim objExc As New FWBO_RESOURCE.CLSFW_APPLICATION_EXCEL
@@ -654,9 +661,11 @@ L0:
                         _CodiceLingua = "ITA"
                     End If
 
-                    ' A user without a preferred group returns DBNull here. The Integer assignment
-                    ' then throws, and the function returns False.
-                    _idProfiloDefault = objrec.Item("FW00_ID_FW06")
+                    ' A user without a preferred group returns DBNull here, and the current value
+                    ' is kept.
+                    If Not objrec.Item("FW00_ID_FW06") Is DBNull.Value Then
+                        _idProfiloDefault = objrec.Item("FW00_ID_FW06")
+                    End If
 
                     ' With no FW52 row the user may customize layouts. With a row, only a flag of
                     ' 1 allows it.
