@@ -123,6 +123,9 @@ Partial Public Class InteropUserControl
             Dim v = parametri("values").Value
             Dim numcol As Integer = 0
             For Each col In v
+                Do While Not grid.Columns(numcol).Visible
+                    numcol += 1
+                Loop
                 Dim numrow As Integer = 0
                 For Each elem As Object In col
                     Dim cell = grid.Rows(numrow).Cells(numcol)
@@ -225,7 +228,7 @@ Partial Public Class InteropUserControl
             Dim row = rows(i)
             Dim cells = row.Cells.Cast(Of DataGridViewCell).Where(Function(c) c.Visible).ToList
             For k As Integer = 0 To cells.Count - 1
-                Dim cell = row.Cells(k)
+                Dim cell = cells(k)
                 If TypeOf cell Is DataGridViewTextBoxCell Then
                     s.AppendFormat("""{0}""", widget_html_encode(cell.Value))
                 ElseIf TypeOf cell Is DataGridViewCheckBoxCell Then
@@ -259,7 +262,7 @@ Partial Public Class InteropUserControl
         If frm.chkShowAll.Enabled Then
             s.Append("""showAll"":{")
             s.AppendFormat("""t"":""{0}"",", widget_html_encode(frm.chkShowAll.Text))
-            s.AppendFormat("""c"":{0},", szBool(frm.chkShowAll.Checked))
+            s.AppendFormat("""c"":{0}", szBool(frm.chkShowAll.Checked))
             s.Append("},")
         End If
 
@@ -512,7 +515,7 @@ Partial Public Class InteropUserControl
     Private ReadOnly Property ParentHexI As String Implements VBRInterfaces.Widget.ParentHex
         Get
             ' "H" followed by the parent handle in hexadecimal.
-            Return "H" & Hex(Me.Parent)
+            Return "H" & Hex(ParentProxy)
         End Get
     End Property
 
