@@ -93,9 +93,9 @@ Partial Public Class InteropUserControl
                 widget_log_warn(NameOf(widget_riceve_row_changeexpanded), "expanded value not modified")
             End If
 
-            Dim COLS_NUM As Integer = CInt(parametri("t").Value)
+            Dim COLS_NUM As Integer = CInt(parametri("l").Value)
             Dim ROWS_NUM As Integer = CInt(parametri("t").Value)
-            widget_send_row_changeexpanded(COLS_NUM, ROWS_NUM)
+            widget_send_row_changeexpanded(ROWS_NUM, COLS_NUM)
         Catch ex As Exception
             widget_log_error(NameOf(widget_riceve_row_changeexpanded), ex)
         End Try
