@@ -96,7 +96,9 @@ Public Class ConfigHelper
         Else
             Try
                 ' Always writes the key VersioneApp in section [Setup].
-                WritePrivateProfileString("Setup", "VersioneApp", version, file)
+                If WritePrivateProfileString("Setup", "VersioneApp", version, file) = 0 Then
+                    Throw New IOException("Impossibile eseguire l'operazione: accesso al file non consentito")
+                End If
             Catch ex As Exception
                 Throw New Exception(ex.Message, ex)
             End Try
@@ -180,7 +182,7 @@ Public Class ConfigHelper
             Dim elem As XmlElement
 
             For Each k As String In values.Keys ' keys
-                elem = DirectCast(xSea.SelectSingleNode(String.Format("//add[@key='{0}']", k)), XmlElement)
+                elem = DirectCast(xSea.SelectSingleNode(String.Format("add[@key='{0}']", k)), XmlElement)
                 If elem IsNot Nothing Then
                     elem.SetAttribute("value", values.Item(k))
                 Else
@@ -210,7 +212,7 @@ Public Class ConfigHelper
             If xSea Is Nothing Then
                 Throw New InvalidOperationException("appSettings section not found in config file.")
             End If
-            xSea.RemoveChild(xSea.SelectSingleNode(String.Format("//add[@key='{0}']", key)))
+            xSea.RemoveChild(xSea.SelectSingleNode(String.Format("add[@key='{0}']", key)))
             xd.Save(xdocPath)
         Catch e As NullReferenceException
             Throw New Exception(String.Format("The key {0} does not exist.", key), e)
@@ -244,7 +246,7 @@ Public Class ConfigHelper
             xmldoc.XmlResolver = Nothing
             xmldoc.Load(xmldocument)
             Dim xSea As XmlNode = xmldoc.SelectSingleNode("//appSettings")
-            elem = DirectCast(xSea.SelectSingleNode(String.Format("//add[@key='{0}']", attributevalue)), XmlElement)
+            elem = DirectCast(xSea.SelectSingleNode(String.Format("add[@key='{0}']", attributevalue)), XmlElement)
 
             Return elem.Attributes.Item("value").Value
         Catch ex As FileNotFoundException
@@ -270,7 +272,7 @@ Public Class ConfigHelper
             xmldoc.Load(xmldocument)
             Dim xSea As XmlNode = xmldoc.SelectSingleNode("//appSettings")
             For Each attv As String In attributes
-                elem = DirectCast(xSea.SelectSingleNode(String.Format("//add[@key='{0}']", attv)), XmlElement)
+                elem = DirectCast(xSea.SelectSingleNode(String.Format("add[@key='{0}']", attv)), XmlElement)
                 ' A name repeated in the list makes Dictionary.Add throw an ArgumentException,
                 ' which none of the handlers below catch.
                 d.Add(attv, elem.Attributes.Item("value").Value)
@@ -300,7 +302,7 @@ Public Class ConfigHelper
             xmldoc.Load(xmldocument)
             Dim xSea As XmlNode = xmldoc.SelectSingleNode("//appSettings")
             For Each s_attributes As String In attributes.Keys
-                elem = DirectCast(xSea.SelectSingleNode(String.Format("//add[@key='{0}']", s_attributes)), XmlElement)
+                elem = DirectCast(xSea.SelectSingleNode(String.Format("add[@key='{0}']", s_attributes)), XmlElement)
                 d.Add(s_attributes, elem.Attributes.Item("value").Value)
                 i += 1
             Next
