@@ -98,10 +98,11 @@ Public Class ConfigHelper
         If String.IsNullOrEmpty(Value) Then
             Throw New ArgumentNullException("value")
         End If
-        ' The API signals failure through its return value, not by throwing. Only the argument
-        ' checks above raise errors here.
+        ' The API signals failure through its return value, not by throwing.
         Try
-            WritePrivateProfileString(section, key, Value, file)
+            If WritePrivateProfileString(section, key, Value, file) = 0 Then
+                Throw New IOException("Impossibile eseguire l'operazione: accesso al file non consentito")
+            End If
         Catch
             Throw
         End Try
@@ -125,7 +126,9 @@ Public Class ConfigHelper
         Try
             Dim _setup As String = "Setup"
             Dim _versioneApp As String = "VersioneApp"
-            WritePrivateProfileString(_setup, _versioneApp, version, file)
+            If WritePrivateProfileString(_setup, _versioneApp, version, file) = 0 Then
+                Throw New IOException("Impossibile eseguire l'operazione: accesso al file non consentito")
+            End If
         Catch ex As Exception
             Throw New Exception(ex.Message, ex)
 
@@ -199,12 +202,11 @@ Public Class ConfigHelper
             Throw New Exception(ex.Message, ex)
 
         End If
-        ' The path starts with //, so the first add element with this key anywhere in the document
-        ' is matched, not only under appSettings. A key containing an apostrophe makes the
-        ' expression invalid and ends in the wrapper below.
+        ' The relative path matches only the add elements under appSettings. A key containing an
+        ' apostrophe makes the expression invalid and ends in the wrapper below.
         Try
             'Create xml element to store add key/value.
-            Dim xmlElement As XmlElement = DirectCast(xmlAppSettings.SelectSingleNode(String.Format("//add[@key='{0}']", key)), XmlElement)
+            Dim xmlElement As XmlElement = DirectCast(xmlAppSettings.SelectSingleNode(String.Format("add[@key='{0}']", key)), XmlElement)
             'If key already exists in app settings then update value, else add.
             If xmlElement IsNot Nothing Then
                 xmlElement.SetAttribute("value", value)
@@ -247,7 +249,7 @@ Public Class ConfigHelper
             'Create xml element to store add key/value.
 
             For Each key As String In values.Keys
-                Dim xmlElement As XmlElement = DirectCast(xmlAppSettings.SelectSingleNode(String.Format("//add[@key='{0}']", key)), XmlElement)
+                Dim xmlElement As XmlElement = DirectCast(xmlAppSettings.SelectSingleNode(String.Format("add[@key='{0}']", key)), XmlElement)
                 'If key already exists in app settings then update value, else add.
                 If xmlElement IsNot Nothing Then
                     xmlElement.SetAttribute("value", values.Item(key))
@@ -285,7 +287,7 @@ Public Class ConfigHelper
                 Throw New InvalidOperationException("appSettings section not found in config file.")
             Else
                 'Remove key from app settings then save updated configuration file.
-                xmlAppSettings.RemoveChild(xmlAppSettings.SelectSingleNode(String.Format("//add[@key='{0}']", key)))
+                xmlAppSettings.RemoveChild(xmlAppSettings.SelectSingleNode(String.Format("add[@key='{0}']", key)))
                 _document.Save(xdocPath)
             End If
         Catch ex As NullReferenceException
@@ -328,7 +330,7 @@ Public Class ConfigHelper
         Try
             doc.Load(xmldocument)
             Dim xmlAppSettings As XmlNode = doc.SelectSingleNode("//appSettings")
-            Dim xmlElement As XmlElement = DirectCast(xmlAppSettings.SelectSingleNode(String.Format("//add[@key='{0}']", attributevalue)), XmlElement)
+            Dim xmlElement As XmlElement = DirectCast(xmlAppSettings.SelectSingleNode(String.Format("add[@key='{0}']", attributevalue)), XmlElement)
             Return xmlElement.Attributes("value").Value
         Catch ex As FileNotFoundException
             Throw New Exception(ex.Message, ex)
@@ -357,7 +359,7 @@ Public Class ConfigHelper
             doc.Load(xmldocument)
             Dim xmlAppSettings As XmlNode = doc.SelectSingleNode("//appSettings")
             For Each key As String In attributes
-                xmlElement = DirectCast(xmlAppSettings.SelectSingleNode(String.Format("//add[@key='{0}']", key)), XmlElement)
+                xmlElement = DirectCast(xmlAppSettings.SelectSingleNode(String.Format("add[@key='{0}']", key)), XmlElement)
                 ' A key listed twice makes Add throw ArgumentException, which is not among the
                 ' handled types.
                 dictValues.Add(key, xmlElement.Attributes("value").Value)
@@ -394,7 +396,7 @@ Public Class ConfigHelper
             Dim xmlAppSettings As XmlNode = doc.SelectSingleNode("//appSettings")
 
             For Each key As String In attributes.Keys
-                xmlElement = DirectCast(xmlAppSettings.SelectSingleNode(String.Format("//add[@key='{0}']", key)), XmlElement)
+                xmlElement = DirectCast(xmlAppSettings.SelectSingleNode(String.Format("add[@key='{0}']", key)), XmlElement)
                 values.Add(key, xmlElement.Attributes("value").Value)
                 j += 1
             Next key
@@ -569,10 +571,9 @@ Public Class ConfigHelper
         Dim strNameFile As String = strLogFilePath + "Log_" + Now.Date.ToString("ddMMyyyy") + "_" + (iLog + 1).ToString + "_.txt"
 
         While (File.Exists(strNameFile))
-            ' The number is read back as the third "_" field, which holds only if strLogFilePath
-            ' contains no "_". With _1_ and _2_ present, the loop ends on Log_ddMMyyyy_3_.txt, the
-            ' first free name.
-            iLog = Integer.Parse(strNameFile.Split("_")(2))
+            ' The number is read back as the third "_" field after strLogFilePath. With _1_ and _2_
+            ' present, the loop ends on Log_ddMMyyyy_3_.txt, the first free name.
+            iLog = Integer.Parse(strNameFile.Substring(strLogFilePath.Length).Split("_")(2))
             strNameFile = strLogFilePath + "Log_" + Now.Date.ToString("ddMMyyyy") + "_" + (iLog + 1).ToString + "_.txt"
         End While
         Return strNameFile
