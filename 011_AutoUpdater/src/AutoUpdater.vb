@@ -76,7 +76,7 @@ Public Class AutoUpdater
                     ' characters decide.
                     If recv.Substring(0, 2) = "OK" Then
                         ' there's an update available
-                        Dim updProc As Process = Process.Start("JalvotroUpdater.exe")
+                        Dim updProc As Process = Process.Start(basePath & "JalvotroUpdater.exe")
                         updProc = Nothing
                         ' This is the main form, so closing it ends the application. Finally still
                         ' runs after Return.
