@@ -40,7 +40,7 @@ Module MainModule
             ' already running.
             If (System.Diagnostics.Process.GetProcessesByName("Configurazione").Length = 0) Then
                 Try
-                    System.Diagnostics.Process.Start("Configurazione.exe")
+                    System.Diagnostics.Process.Start(basepath & "Configurazione.exe")
                 Catch ex As Exception
                     MessageBox.Show("Impossibile avviare il software di configurazione" & vbCrLf & "Errore :" & ex.Message, "Config", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 End Try
