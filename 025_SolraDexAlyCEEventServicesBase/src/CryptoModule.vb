@@ -1,6 +1,7 @@
 Imports Microsoft.VisualBasic.ControlChars
 Imports SolraDex.AlyCE.Shared
 Imports System.Runtime.InteropServices
+Imports System.Security.Cryptography
 
 Public Module CryptoModule
     Const MS_DEF_PROV = "Microsoft Base Cryptographic Provider v1.0"
@@ -18,7 +19,7 @@ Public Module CryptoModule
     Private Declare Function CryptGetProvParam Lib "advapi32.dll" _
         (ByVal hProv As Integer,
          ByVal dwParam As Integer,
-         ByRef pbData As Object,
+         ByVal pbData() As Byte,
          ByRef pdwDataLen As Integer,
          ByVal dwFlags As Integer) As Integer
 
@@ -137,14 +138,14 @@ Public Module CryptoModule
         Else
             lLength = 1000
             ReDim ByteArray(lLength)
-            hResult = CryptGetProvParam(hCryptProv, PP_NAME, ByteArray(0), lLength, 0&)
+            hResult = CryptGetProvParam(hCryptProv, PP_NAME, ByteArray, lLength, 0&)
             If hResult Then
                 r = "Cryptographic Service Provider name: " & ByteToStr(ByteArray, lLength)
             End If
 
             lLength = 1000
             ReDim ByteArray(lLength)
-            hResult = CryptGetProvParam(hCryptProv, PP_CONTAINER, ByteArray(0), lLength, 0)
+            hResult = CryptGetProvParam(hCryptProv, PP_CONTAINER, ByteArray, lLength, 0)
             If hResult Then
                 r = r & vbCr & vbLf & "Key Container name: " & ByteToStr(ByteArray, lLength)
             End If
@@ -184,20 +185,28 @@ Public Module CryptoModule
                 If hResult = 0 Then
                     HandleError("Error during CryptAcquireContext For a new key container." & vbCrLf & _
                       "A container With this name probably already exists.")
-                    EncryptDecrypt = Err.LastDllError
-                    Exit Function
+                    Throw New CryptographicException(Err.LastDllError)
                 End If
             End If
         End If
 
         hResult = CryptCreateHash(hCryptProv, CALG_MD5, 0, 0, hHash)
-        If hResult = 0 Then HandleError("Error during CryptCreateHash!")
+        If hResult = 0 Then
+            HandleError("Error during CryptCreateHash!")
+            Throw New CryptographicException(Err.LastDllError)
+        End If
 
         hResult = CryptHashData(hHash, Password, Len(Password), 0)
-        If hResult = 0 Then HandleError("Error during CryptHashData.")
+        If hResult = 0 Then
+            HandleError("Error during CryptHashData.")
+            Throw New CryptographicException(Err.LastDllError)
+        End If
 
         hResult = CryptDeriveKey(hCryptProv, ENCRYPT_ALGORITHM, hHash, 0, hKey)
-        If hResult = 0 Then HandleError("Error during CryptDeriveKey!")
+        If hResult = 0 Then
+            HandleError("Error during CryptDeriveKey!")
+            Throw New CryptographicException(Err.LastDllError)
+        End If
 
         Buffer = Data
         lLen = Len(Data)
@@ -205,11 +214,17 @@ Public Module CryptoModule
         If Encrypt Then
             'Do the encryption
             hResult = CryptEncrypt(hKey, 0, 1, 0, Buffer, lLen, lLen)
-            If hResult = 0 Then HandleError("Error during CryptEncrypt.")
+            If hResult = 0 Then
+                HandleError("Error during CryptEncrypt.")
+                Throw New CryptographicException(Err.LastDllError)
+            End If
         Else
             'Decrypt data
             hResult = CryptDecrypt(hKey, 0&, 1, 0&, Buffer, lLen)
-            If hResult = 0 Then HandleError("Error during CryptDecrypt.")
+            If hResult = 0 Then
+                HandleError("Error during CryptDecrypt.")
+                Throw New CryptographicException(Err.LastDllError)
+            End If
         End If
 
         EncryptDecrypt = Mid(Buffer, 1, lLen)
@@ -223,7 +238,10 @@ Public Module CryptoModule
 
         Exit Function
 L_ERROR:
-        EncryptDecrypt = Err.LastDllError
+        If hKey Then CryptDestroyKey(hKey)
+        If hHash Then CryptDestroyHash(hHash)
+        If hCryptProv Then CryptReleaseContext(hCryptProv, 0)
+        Throw Err.GetException()
     End Function
 
 
