@@ -20,4 +20,10 @@ Public Class PageingHelperTests
         Assert.Contains("ORDER BY ID ASC", sql)
         Assert.StartsWith("SELECT (CASE WHEN COUNT(*) > 25 THEN 25 ELSE COUNT(*) END) AS NUMRECORD", PageingHelper.QueryNumeroRecordDisponibili("FROM T", "", 25))
     End Sub
+
+    <Fact>
+    Public Sub MissingOrderByTakesTheDefaultOrder()
+        Dim sql As String = PageingHelper.PagedQueryString(10, 10, 1, "SELECT ID", "FROM T", "", Nothing, "ID")
+        Assert.Contains("ORDER BY ID ASC", sql)
+    End Sub
 End Class
