@@ -22,6 +22,12 @@ Public Class ConnStringAndCryptoTests
     End Sub
 
     <Fact>
+    Public Sub AdoConnectionWithoutUsernameKeepsThePasswordOutOfTheMessage()
+        Dim ex = Assert.Throws(Of InvalidOperationException)(Function() ConnStringHelper.BuildADOConnectionFromSqlConnection("Data Source=x;Initial Catalog=y;Password=Segreto1"))
+        Assert.DoesNotContain("Segreto1", ex.Message)
+    End Sub
+
+    <Fact>
     Public Sub PasswordStoredAsAsciiCodesIsRecovered()
         Assert.Equal("Abc", CryptoModule.RecuperaPassword("065098099"))
         Assert.True(CryptoModule.IsCrypted("065098099"))
