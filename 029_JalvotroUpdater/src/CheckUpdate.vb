@@ -304,7 +304,6 @@ Public Class CheckUpdate
             listaModuli.AddRange(ConfigHelper.ReadFromJalvotroModuleFile(Me.serverPath + percorsoEseguibile + nomeFileModuli))
             listaModuli.AddRange(ConfigHelper.ReadFromJalvotroModuleFile(Me.serverPath + percorsoEseguibile + nomeFileModuliPers))
 
-            'Evo 9088
             For Each nomeFileProgetto In nomeFileModuliProgetto
                 ' The Moduli_*.csv pattern also matches Moduli_pers.csv. Exclude it so
                 ' customization folders are listed only in the branch that asks for them.
@@ -316,7 +315,6 @@ Public Class CheckUpdate
         ElseIf Not Me.IsUpdate AndAlso File.Exists(Me.serverPath & percorsoEseguibile & nomeFileModuli) Then
             listaModuli.AddRange(ConfigHelper.ReadFromJalvotroModuleFile(Me.serverPath + percorsoEseguibile + nomeFileModuli))
 
-            'Evo 9088
             For Each nomeFileProgetto In nomeFileModuliProgetto
                 If Path.GetFileName(nomeFileProgetto) <> nomeFileModuliPers Then
                     listaModuli.AddRange(ConfigHelper.ReadFromJalvotroModuleFile(nomeFileProgetto))
@@ -350,7 +348,6 @@ Public Class CheckUpdate
             listaModuli.AddRange(ConfigHelper.ReadFromJalvotroModuleFile(Me.serverPath & percorsoEseguibile & nomeFileModuli, column))
             listaModuli.AddRange(ConfigHelper.ReadFromJalvotroModuleFile(Me.serverPath & percorsoEseguibile & nomeFileModuliPers, column))
 
-            'Evo 9088
             For Each nomeFileProgetto In nomeFileModuliProgetto
                 If Path.GetFileName(nomeFileProgetto) <> nomeFileModuliPers Then
                     listaModuli.AddRange(ConfigHelper.ReadFromJalvotroModuleFile(nomeFileProgetto, column))
@@ -360,7 +357,6 @@ Public Class CheckUpdate
         ElseIf Not Me.IsUpdate AndAlso File.Exists(Me.serverPath & percorsoEseguibile & nomeFileModuli) Then
             listaModuli.AddRange(ConfigHelper.ReadFromJalvotroModuleFile(Me.serverPath & percorsoEseguibile & nomeFileModuli, column))
 
-            'Evo 9088
             For Each nomeFileProgetto In nomeFileModuliProgetto
                 If Path.GetFileName(nomeFileProgetto) <> nomeFileModuliPers Then
                     listaModuli.AddRange(ConfigHelper.ReadFromJalvotroModuleFile(nomeFileProgetto, column))
@@ -396,7 +392,6 @@ Public Class CheckUpdate
             listaDefaultNome.AddRange(ConfigHelper.ReadFromJalvotroModuleFile(serverPath & percorsoEseguibile & nomeFileModuli, 1))
             listaDefaultValore.AddRange(ConfigHelper.ReadFromJalvotroModuleFile(serverPath & percorsoEseguibile & nomeFileModuli, 0))
 
-            'Evo 9088
             For Each nomeFileProgetto In nomeFileModuliProgetto
                 If Path.GetFileName(nomeFileProgetto) <> nomeFileModuliPers Then
                     listaDefaultNome.AddRange(ConfigHelper.ReadFromJalvotroModuleFile(nomeFileProgetto, 1))
