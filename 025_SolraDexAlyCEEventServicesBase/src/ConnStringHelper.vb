@@ -131,17 +131,13 @@ Public Class ConnStringHelper
             End If
         Next
 
-        If String.IsNullOrEmpty(server) Then Throw New InvalidOperationException(String.Format _
-            ("Expected NOT NULL Server name from connection string"))
+        If String.IsNullOrEmpty(server) Then Throw New InvalidOperationException("Expected NOT NULL Server name from connection string")
 
-        If String.IsNullOrEmpty(database) Then Throw New InvalidOperationException(String.Format _
-            ("Expected NOT NULL Database name from connection string"))
+        If String.IsNullOrEmpty(database) Then Throw New InvalidOperationException("Expected NOT NULL Database name from connection string")
 
-        If String.IsNullOrEmpty(user) Then Throw New InvalidOperationException(String.Format _
-             ("Expected NOT NULL Username from connection string"))
+        If String.IsNullOrEmpty(user) Then Throw New InvalidOperationException("Expected NOT NULL Username from connection string")
 
-        If String.IsNullOrEmpty(pwd) Then Throw New InvalidOperationException(String.Format _
-             ("Expected NOT NULL Password from connection string"))
+        If String.IsNullOrEmpty(pwd) Then Throw New InvalidOperationException("Expected NOT NULL Password from connection string")
 
 
         Return String.Format("Provider=SQLOLEDB;server={0};uid={1};pwd={2};database={3};OLE DB Services=-1", _
