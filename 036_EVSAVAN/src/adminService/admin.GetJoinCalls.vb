@@ -277,14 +277,14 @@ Namespace adminService
         End Sub
         
         ''' <summary>
-        ''' Both id_company and cod_company can be passed. Their Specified flags decide which of
-        ''' them actually go out.
+        ''' As in the blocking call, only id_user and id_company go out; login_name and cod_company
+        ''' are not sent.
         ''' </summary>
         Public Overloads Sub apiGet_user_info_for_companyAsync(ByVal id_user As Integer, ByVal id_userSpecified As Boolean, ByVal login_name As String, ByVal id_company As Integer, ByVal id_companySpecified As Boolean, ByVal cod_company As Integer, ByVal cod_companySpecified As Boolean, ByVal userState As Object)
             If (Me.apiGet_user_info_for_companyOperationCompleted Is Nothing) Then
                 Me.apiGet_user_info_for_companyOperationCompleted = AddressOf Me.OnapiGet_user_info_for_companyOperationCompleted
             End If
-            Me.InvokeAsync("apiGet_user_info_for_company", New Object() {id_user, id_userSpecified, login_name, id_company, id_companySpecified, cod_company, cod_companySpecified}, Me.apiGet_user_info_for_companyOperationCompleted, userState)
+            Me.InvokeAsync("apiGet_user_info_for_company", New Object() {id_user, id_userSpecified, id_company, id_companySpecified}, Me.apiGet_user_info_for_companyOperationCompleted, userState)
         End Sub
         
         Private Sub OnapiGet_user_info_for_companyOperationCompleted(ByVal arg As Object)
