@@ -33,16 +33,18 @@ Public Class CLSFW_WIDGETAPPSRV
         ' Errors are swallowed, and EndPointUrl keeps its previous value when no active row exists
         ' or the query fails. The query reads the same FW90_TPSERVICES row (FW90_IDSERVIZIO = 3)
         ' as CLSFW_SMARTAPPSRV, so both classes target the URL stored in that row.
+        Dim con As SqlClient.SqlConnection = Nothing
+        Dim cmd As SqlClient.SqlCommand = Nothing
         Try
             Dim select_querystring As String
-            Dim con As New SqlClient.SqlConnection(DbConnectionString)
+            con = New SqlClient.SqlConnection(DbConnectionString)
 
             select_querystring = " SELECT  FW90_URL, FW90_USERNAME, FW90_PWD, FW90_IDPROCEDURATP, " & _
                                   " FW90_SQLSERVER, FW90_SQLDATABASE, FW90_SIGLA, FW90_INDMODAVVIO, FW90_IPDISPATCHER, " & _
                                   " FW90_RAGGRUPPAMENTO, FW90_VOCEMENU " & _
                                   " FROM FW90_TPSERVICES " & _
                                   " WHERE FW90_IDSERVIZIO = 3 AND FW90_FLGATTIVO = 1 "
-            Dim cmd As New SqlClient.SqlCommand
+            cmd = New SqlClient.SqlCommand
             cmd.CommandType = CommandType.Text
             cmd.CommandText = select_querystring
             cmd.Connection = con
@@ -61,6 +63,9 @@ Public Class CLSFW_WIDGETAPPSRV
             con = Nothing
         Catch ex As Exception
 
+        Finally
+            If cmd IsNot Nothing Then cmd.Dispose()
+            If con IsNot Nothing Then con.Dispose()
         End Try
     End Sub
     ''' <summary>
@@ -122,8 +127,8 @@ Public Class CLSFW_WIDGETAPPSRV
     ''' <remarks></remarks>
     Private Function GetFileFromPath(ByVal pPath As String) As wappService.File
         Dim retValue As wappService.File
+        Dim file As IO.FileStream = Nothing
         Try
-            Dim file As IO.FileStream
             file = IO.File.Open(pPath, IO.FileMode.Open, IO.FileAccess.Read)
             ' CInt throws OverflowException for files of 2 GB or more, and that ends in the Catch
             ' returning Nothing.
@@ -145,6 +150,8 @@ Public Class CLSFW_WIDGETAPPSRV
 
         Catch ex As Exception
             Return Nothing
+        Finally
+            If file IsNot Nothing Then file.Dispose()
         End Try
 
         GetFileFromPath = retValue
