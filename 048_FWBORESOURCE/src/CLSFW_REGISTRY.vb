@@ -225,7 +225,12 @@ Public Class CLSFW_REGISTRY
         ResetStatus()
         If Me.Position = CLSFW_PUBLICENUM.EnumResourcePosition.CLIENT Then
             Try
-                WriteRemoteRegistry(Key, ValueName, Value, Type)
+                If Not WriteRemoteRegistry(Key, ValueName, Value, Type) Then
+                    SetStatus(CLSFW_PUBLICENUM.EnumStatusType.ERRORE_SCONOSCIUTO, _
+                    System.Reflection.MethodInfo.GetCurrentMethod().DeclaringType.Name & " : " & _
+                    System.Reflection.MethodInfo.GetCurrentMethod().Name & " : " & _
+                    "Scrittura registro non riuscita")
+                End If
             Catch ex As Exception
                 SetStatus(CLSFW_PUBLICENUM.EnumStatusType.ERRORE_SCONOSCIUTO, _
                 System.Reflection.MethodInfo.GetCurrentMethod().DeclaringType.Name & " : " & _
