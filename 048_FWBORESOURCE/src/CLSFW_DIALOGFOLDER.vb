@@ -120,6 +120,8 @@ Partial Public Class CLSFW_DIALOGFOLDER
             End If
 
         Catch ex As Exception
+            pFolder = Nothing
+            act = CLSFW_PUBLICENUM.EnumUserAction.CANCEL
             SetStatus(CLSFW_PUBLICENUM.EnumStatusType.ERRORE_SCONOSCIUTO, Reflection.MethodBase.GetCurrentMethod().DeclaringType.Name & " : " & Reflection.MethodBase.GetCurrentMethod().Name & " : " & ex.Message)
             If RaiseException Then
                 Throw ex
