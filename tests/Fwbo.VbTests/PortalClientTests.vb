@@ -43,6 +43,27 @@ Public Class PortalClientTests
     End Sub
 
     <Fact>
+    Public Sub AsyncCompanyListingsSendThePagingValues()
+        Using host As New SoapHost()
+            Dim admin As New adminService.admin() With {.Url = host.Prefix & "admin.asmx"}
+            Dim done As New Threading.CountdownEvent(2)
+            AddHandler admin.apiGet_company_groupsCompleted, Sub(s, e) done.Signal()
+            AddHandler admin.apiGet_company_group_usersCompleted, Sub(s, e) done.Signal()
+            admin.apiGet_company_groupsAsync(5, True, 0, False, 50, True, 2, True, "gruppi")
+            admin.apiGet_company_group_usersAsync(5, True, 0, False, "VEND", True, True, 20, True, 3, True, "utenti")
+            Assert.True(done.Wait(10000))
+
+            Dim groups As String = host.Requests.Single(Function(r) r.Item1 = "apiGet_company_groups").Item2
+            Assert.Contains("<page_len>50</page_len>", groups)
+            Assert.Contains("<page>2</page>", groups)
+            Dim users As String = host.Requests.Single(Function(r) r.Item1 = "apiGet_company_group_users").Item2
+            Assert.Contains("<sigla_group>VEND</sigla_group>", users)
+            Assert.Contains("<page_len>20</page_len>", users)
+            Assert.Contains("<page>3</page>", users)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub MenuManagerUpdatesTheProcedureDsn()
         Using host As New SoapHost()
             host.Answers("aggiorna_dsn_procedura") = "<aggiorna_dsn_proceduraResponse xmlns=""http://www.solradex.com/webservices/pw/types""><result><errcod>ok</errcod><retcod>0</retcod></result></aggiorna_dsn_proceduraResponse>"
