@@ -85,4 +85,39 @@ Public Class WebModeTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub RegistryWriteOnTheClientReportsARefusalAndSendsTheRequestedType()
+        Dim accepted As Integer = 0
+        Using agent As New WebSgdAgent(Function(cmd) New JObject(New JProperty("status", accepted), New JProperty("ret", 0)))
+            agent.EnterWebMode()
+            Dim reg As New CLSFW_REGISTRY()
+            reg.SetRegistryValue("HKEY_CURRENT_USER\Software\Alyante", "Cartella", "C:\Dati")
+            Assert.Equal(CLSFW_PUBLICENUM.EnumStatusType.ERRORE_SCONOSCIUTO, reg.Status)
+
+            ' 4 is the DWORD kind.
+            accepted = 1
+            reg.SetRegistryValueByType("HKEY_CURRENT_USER\Software\Alyante", "Righe", 40, CType(4, CLSFW_PUBLICENUM.EnumRegistryType))
+            Assert.Equal(CLSFW_PUBLICENUM.EnumStatusType.OK, reg.Status)
+            Assert.Equal(4, agent.Commands.Last()("parameters").Value(Of Integer)("valueType"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RemoteSignSendsTheOtpWithTheCredentials()
+        Using agent As New WebSgdAgent(Function(cmd) New JObject(New JProperty("status", 1), New JProperty("ret", "")))
+            agent.EnterWebMode()
+            Dim devices As New CLSFW_SIGNDEVICES()
+            devices.AddParameter(CLSFW_SIGNDEVICES.SignParams.UsernameRS, "mario")
+            devices.AddParameter(CLSFW_SIGNDEVICES.SignParams.PasswordRS, "segreta")
+            devices.AddParameter(CLSFW_SIGNDEVICES.SignParams.OtpRSId, "sms")
+            devices.AddParameter(CLSFW_SIGNDEVICES.SignParams.OtpRS, "123456")
+            Assert.True(devices.Sign("C:\Dati\contratto.pdf", CLSFW_SIGNDEVICES.SignMode.fc_single, CLSFW_SIGNDEVICES.SignMethod.fc_action_sign))
+
+            Dim params As JToken = agent.Commands.Single()("parameters")("params")
+            Assert.Equal("mario", params.Value(Of String)("UsernameRS"))
+            Assert.Equal("sms", params.Value(Of String)("OtpRSId"))
+            Assert.Equal("123456", params.Value(Of String)("OtpRS"))
+        End Using
+    End Sub
+
 End Class
