@@ -161,6 +161,20 @@ Public Class DrameliaWSTests
     End Sub
 
     <Fact>
+    Public Sub AcquistaProdottoAzienda_AnswerWithoutBuyResultGives98()
+        Using f As New LinceServices("u", "p"), empty As New SoapListener(Function(b) SoapListener.Envelope("<ns:buyReportResponse xmlns:ns=""http://www.lince.it/WSCorporate_1/ThreeStepService""/>"))
+            Dim c = f.Client()
+            c.CompanyParameters = New CLSFW_AziendaParametri With {.PartitaIva = "01234567890"}
+            Dim azienda = c.CercaAzienda3S()
+            Dim prodotto = c.ListaProdottiAzienda(azienda).ProdottiAzienda.GetValue(0)
+            c.BuyParameters = New CLSFW_ParametriAcquisto With {.Lingua = Lingua.ITALIANO, .Canale = Canale.WEB}
+            c.Address = empty.Address
+            Assert.Equal("", c.AcquistaProdottoAzienda(azienda, prodotto))
+            Assert.Equal("98", c.ErrorCode)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub FaultAndTransportErrors_GiveTheirCodes()
         Using fault As New SoapListener(Function(b) SoapListener.Fault("server down"))
             Dim c = New DrameliaWS.DrameliaWS With {.Address = fault.Address, .Timeout = 10}
