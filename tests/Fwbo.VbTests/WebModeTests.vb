@@ -120,4 +120,18 @@ Public Class WebModeTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub UnconfirmedDispatcherLinkIsReusedAndClosedOnDispose()
+        Using agent As New WebSgdAgent(Function(cmd) New JObject(New JProperty("status", 1))) With {.ConfirmRegistration = False}
+            agent.EnterWebMode()
+            Dim link As New CLSFW_VBRSOCKET()
+            Assert.True(link.Connect())
+            Assert.True(link.Connect())
+            Assert.False(link.Connected)
+            link.Dispose()
+            Assert.True(agent.Closed.Wait(5000))
+            Assert.Equal(1, agent.Connections)
+        End Using
+    End Sub
+
 End Class

@@ -16,6 +16,11 @@ Friend NotInheritable Class WebSgdAgent
     Private ReadOnly _listener As TcpListener
     Private ReadOnly _answer As Func(Of JObject, JObject)
     Public ReadOnly Commands As New List(Of JObject)
+    ''' <summary>False: the registration is never answered, so the link stays unconfirmed.</summary>
+    Public ConfirmRegistration As Boolean = True
+    Public Connections As Integer
+    ''' <summary>Set when a connection ends.</summary>
+    Public ReadOnly Closed As New ManualResetEventSlim()
 
     Public Sub New(ByVal answer As Func(Of JObject, JObject))
         _answer = answer
@@ -41,7 +46,14 @@ Friend NotInheritable Class WebSgdAgent
         Try
             While True
                 Dim client As TcpClient = _listener.AcceptTcpClient()
-                Dim t As New Thread(Sub() Serve(client)) With {.IsBackground = True}
+                Interlocked.Increment(Connections)
+                Dim t As New Thread(Sub()
+                                        Try
+                                            Serve(client)
+                                        Finally
+                                            Closed.Set()
+                                        End Try
+                                    End Sub) With {.IsBackground = True}
                 t.Start()
             End While
         Catch ex As Exception
@@ -84,7 +96,7 @@ Friend NotInheritable Class WebSgdAgent
                     For Each line As String In Encoding.UTF8.GetString(data).Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
                         Dim msg As JObject = JObject.Parse(line)
                         If msg("pipe_id") IsNot Nothing Then
-                            Send(s, "{""action"":""system"",""status"":""pipe_ready""}")
+                            If ConfirmRegistration Then Send(s, "{""action"":""system"",""status"":""pipe_ready""}")
                         Else
                             SyncLock Commands
                                 Commands.Add(msg)
