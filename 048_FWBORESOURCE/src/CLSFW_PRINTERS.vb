@@ -19,21 +19,17 @@ Partial Public Class CLSFW_PRINTERS
 
     Private PrinterUtility As CLSFW_PRINTERUTILITY
     Private printersTask As Task = Nothing
-    Private isWaiting As Boolean = False
 
     ''' <summary>
     ''' Waits at most 60 s for the background load. On timeout Wait returns without an exception, so
     ''' callers then see only the printers loaded so far. If the load task faulted, the error is
-    ''' caught here and only logged. isWaiting records that a wait is in progress; every caller
-    ''' waits for the load.
+    ''' caught here and only logged. Every caller waits for the load.
     ''' </summary>
     Private Sub TaskWait()
         Try
             If (printersTask IsNot Nothing) AndAlso (Not printersTask.IsCompleted) Then
                 LogDebug("CLSFW_PRINTERS", $"TaskWait - START: isCanceled {printersTask.IsCanceled} isFaulted {printersTask.IsFaulted} isCompleted: {printersTask.IsCompleted}")
-                isWaiting = True
                 printersTask.Wait(60000)
-                isWaiting = False
                 LogDebug("CLSFW_PRINTERS", $"TaskWait - END")
             End If
         Catch ex As Exception
