@@ -161,16 +161,21 @@ Public Class DrameliaWSTests
     End Sub
 
     <Fact>
-    Public Sub AcquistaProdottoAzienda_AnswerWithoutBuyResultGives98()
-        Using f As New LinceServices("u", "p"), empty As New SoapListener(Function(b) SoapListener.Envelope("<ns:buyReportResponse xmlns:ns=""http://www.lince.it/WSCorporate_1/ThreeStepService""/>"))
+    Public Sub AcquistaProdottoAzienda_AnswerWithoutResultOrWithAnErrorGivesItsCode()
+        Dim result As String = ""
+        Using f As New LinceServices("u", "p"), buy As New SoapListener(Function(b) SoapListener.Envelope("<ns:buyReportResponse xmlns:ns=""http://www.lince.it/WSCorporate_1/ThreeStepService"">" & result & "</ns:buyReportResponse>"))
             Dim c = f.Client()
             c.CompanyParameters = New CLSFW_AziendaParametri With {.PartitaIva = "01234567890"}
             Dim azienda = c.CercaAzienda3S()
             Dim prodotto = c.ListaProdottiAzienda(azienda).ProdottiAzienda.GetValue(0)
             c.BuyParameters = New CLSFW_ParametriAcquisto With {.Lingua = Lingua.ITALIANO, .Canale = Canale.WEB}
-            c.Address = empty.Address
+            c.Address = buy.Address
             Assert.Equal("", c.AcquistaProdottoAzienda(azienda, prodotto))
             Assert.Equal("98", c.ErrorCode)
+
+            result = "<buyResult><error><errorType>INSUFFICENT_CREDIT</errorType></error></buyResult>"
+            Assert.Equal("", c.AcquistaProdottoAzienda(azienda, prodotto))
+            Assert.Equal("4", c.ErrorCode)
         End Using
     End Sub
 
