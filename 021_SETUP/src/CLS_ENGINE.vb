@@ -658,7 +658,7 @@ ERR_SETUP:
             Application.DoEvents()
 
             DestinationFilePath = FileInfo.FullName
-            UnregisterActiveXComponent(DestinationFilePath, (FileInfo.Extension.ToUpper = "EXE"))
+            UnregisterActiveXComponent(DestinationFilePath, (FileInfo.Extension.ToUpper = ".EXE"))
 
             File.Delete(FileInfo.FullName)
 
@@ -1030,7 +1030,7 @@ ERR_SETUP:
                 ' file is still in place.
                 If Not isNet Then
                     If IsActiveXComponent(FileInfoDest.Name) Then
-                        UnregisterActiveXComponent(FileInfoDest.FullName, (FileInfoDest.Extension.ToUpper = "EXE"))
+                        UnregisterActiveXComponent(FileInfoDest.FullName, (FileInfoDest.Extension.ToUpper = ".EXE"))
                     End If
 
                     ' Setting Archive replaces every attribute, which clears ReadOnly. File.Copy
@@ -1208,7 +1208,7 @@ ERR_SETUP_4:
             If fileChanged = True Then
                 If Not isNet Then
                     If IsActiveXComponent(FileInfoDest.Name) Then
-                        UnregisterActiveXComponent(FileInfoDest.FullName, (FileInfoDest.Extension.ToUpper = "EXE"))
+                        UnregisterActiveXComponent(FileInfoDest.FullName, (FileInfoDest.Extension.ToUpper = ".EXE"))
                     End If
                 End If
 
@@ -1246,7 +1246,7 @@ ERR_EXTRACT:
         If isNet Then
         Else
             If IsActiveXComponent(myFileUnzipOri) Then
-                RegisterActiveXComponent(DestinationFilePath, (FileInfoDest.Extension.ToUpper = "EXE"))
+                RegisterActiveXComponent(DestinationFilePath, (FileInfoDest.Extension.ToUpper = ".EXE"))
                 FabiusRegister(myFileUnzipOri)
                 Exit Sub
             End If
