@@ -858,6 +858,7 @@ ERR_SUB:
         For Each CurFileEntry As ZipEntry In ZipManager
             If CurFileEntry.FileName <> "" Then UpgradeFileZip(CurFileEntry, DestinationDirectoryPath, isNet)
             If StopExecution Then
+                ZipManager.Dispose()
                 Exit Sub
             End If
             On Error Resume Next
@@ -866,6 +867,7 @@ ERR_SUB:
             Err.Clear()
             On Error GoTo ERR_SETUP
         Next
+        ZipManager.Dispose()
 
         If isNet Then
             For Each FileInfoDest In DirectoryInfoDest.GetFiles
@@ -877,6 +879,7 @@ ERR_SUB:
         Exit Sub
 
 ERR_SETUP:
+        If ZipManager IsNot Nothing Then ZipManager.Dispose()
         ShowError(Err, "UpgradeDirectoryZip")
     End Sub
     ''' <summary>
