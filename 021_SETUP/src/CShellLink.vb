@@ -316,7 +316,7 @@ Public Function GetLinkInfo(ByVal sLinkFile As String) As Boolean
                     ' Each getter gets a fresh MAX_PATH buffer and that same size as its limit, so
                     ' capacity and limit must change together.
                     m_sExeName = New StringBuilder(MAX_PATH)
-                    .GetPath(m_sExeName, MAX_PATH, FileData, 2)
+                    .GetPath(m_sExeName, MAX_PATH, FileData, 0)
 
                     m_sWorkDir = New StringBuilder(MAX_PATH)
                     .GetWorkingDirectory(m_sWorkDir, MAX_PATH)
