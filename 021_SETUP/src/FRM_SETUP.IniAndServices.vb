@@ -132,6 +132,7 @@ loc_err:
 
             'Comunque vada tra Worst ed Best Case spazio necessario per elevato è circa 81MB
             RequiredSpace = 84725000
+            AvailableSpace = 0
             AvailableSpace = drv.AvailableFreeSpace
             ' Shown in KB. For example, 84,725,000 bytes becomes about 82,739 KB.
             RequiredSpace = RequiredSpace / 1024
