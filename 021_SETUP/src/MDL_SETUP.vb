@@ -505,7 +505,7 @@ ErrorHandler:
         Dim RetVal3 As MsgBoxResult
 
         ' regedit /s imports the .reg/.vbl file without prompting.
-        retval = CreateProcess(WindowsDirectory() & "\REGEDIT.EXE", " /s " & FilePath, 0, 0, False, NORMAL_PRIORITY_CLASS, 0, 0, si, pi)
+        retval = CreateProcess(WindowsDirectory() & "\REGEDIT.EXE", " /s " & gstrQUOTE & FilePath & gstrQUOTE, 0, 0, False, NORMAL_PRIORITY_CLASS, 0, 0, si, pi)
 
         If retval = 0 Then
 
