@@ -726,8 +726,8 @@ ErrorHandler:
 
         Dim pInx As Short
 
-        ' A UNC path keeps "\\server\share" as its first unit, so it must contain a backslash
-        ' after the share name. Example: "\\srv\sh\d" returns "\\srv\sh".
+        ' A UNC path keeps "\\server\share" as its first unit, which ends at the backslash
+        ' after the share name or at the end. Example: "\\srv\sh\d" returns "\\srv\sh".
         If Left(Path, 2) = "\\" Then
 
             pInx = 3
@@ -740,7 +740,7 @@ ErrorHandler:
 
             pInx = pInx + 1
 
-            Do Until Mid(Path, pInx, 1) = "\"
+            Do Until Mid(Path, pInx, 1) = "\" Or Len(Path) + 1 <= pInx
 
                 pInx = pInx + 1
 
