@@ -1317,8 +1317,9 @@ ErrorHandler:
 
         Dim RetCode As Integer
 
-        ' For ANSI REG_SZ, Len(Value) is the byte count without the terminating NUL.
-        RetCode = RegSetValueEx(OpenKey, Name, 0, REG_SZ, Value, Len(Value))
+        ' For ANSI REG_SZ, Len(Value) is the byte count without the terminating NUL, so one is
+        ' added for it.
+        RetCode = RegSetValueEx(OpenKey, Name, 0, REG_SZ, Value, Len(Value) + 1)
 
         Exit Sub
 
@@ -1724,8 +1725,8 @@ ErrorHandler:
 
         ritorno = RegCreateKey(HKEY_CURRENT_USER, "Software\Microsoft\Windows\CurrentVersion\Runonce", hKey)
         ' The value name must equal the one AnnullaRiavviaInstaller deletes. The byte count is the
-        ' ANSI length of the command without its terminator.
-        ritorno = RegSetValueEx(hKey, "Jalvotro Sprint Setup", 0, REG_SZ, My.Application.Info.DirectoryPath & "\Jalvotro Sprint Setup.exe -MSDE ", Len(My.Application.Info.DirectoryPath & "\Jalvotro Sprint Setup.exe -MSDE "))
+        ' ANSI length of the command and its terminator.
+        ritorno = RegSetValueEx(hKey, "Jalvotro Sprint Setup", 0, REG_SZ, My.Application.Info.DirectoryPath & "\Jalvotro Sprint Setup.exe -MSDE ", Len(My.Application.Info.DirectoryPath & "\Jalvotro Sprint Setup.exe -MSDE ") + 1)
 
         ritorno = RegCloseKey(hKey)
 
