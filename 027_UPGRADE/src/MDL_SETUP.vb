@@ -1239,9 +1239,9 @@ ChiudiProcedura:
 
         On Error GoTo ChiudiProcedura
 
-        ' The ANSI API counts bytes, which here equals the character count. The terminating null
-        ' is not included in the count.
-        Result = RegSetValueEx(OpenKey, Name, 0, REG_SZ, Value, Len(Value))
+        ' The ANSI API counts bytes, which here equals the character count. One is added for the
+        ' terminating null.
+        Result = RegSetValueEx(OpenKey, Name, 0, REG_SZ, Value, Len(Value) + 1)
 
         Exit Sub
 ChiudiProcedura:
@@ -1470,7 +1470,7 @@ ChiudiProcedura:
         nomeValoreAppl = "Jalvotro Sprint Setup"
         newAppl = My.Application.Info.DirectoryPath & "\Jalvotro Sprint Setup.exe -MSDE "
         statusRegistro = RegCreateKey(HKEY_CURRENT_USER, valoreStrChiave, newHandle)
-        statusRegistro = RegSetValueEx(newHandle, nomeValoreAppl, 0, REG_SZ, newAppl, Len(newAppl))
+        statusRegistro = RegSetValueEx(newHandle, nomeValoreAppl, 0, REG_SZ, newAppl, Len(newAppl) + 1)
 
         statusRegistro = RegCloseKey(newHandle)
 
