@@ -612,12 +612,14 @@ ErrorHandler:
                     ' name under Licenses ("ABC" in the example). That subkey is deleted before
                     ' the value is written again.
                     RegDeleteKey(LngResult, Mid(KeyPath, 28))
+                    RegCloseKey(LngResult)
 
                 End If
 
                 hKey = CreateKeyPath("HKEY_CLASSES_ROOT", KeyPath)
 
                 SetKeyValue(hKey, "", KeyValue)
+                RegCloseKey(hKey)
 
             End If
 
@@ -1180,6 +1182,7 @@ ErrorHandler:
 
                 hKeyDest = CreateKeyPath("HKEY_LOCAL_MACHINE", DestinationRegistryPath & "\" & ArrayKey)
                 SetKeyValue(hKeyDest, "", Constant_Val)
+                RegCloseKey(hKeyDest)
                 RegCloseKey(hKey1)
                 ' The copy recurses once per tree level. Only each key's default value is copied,
                 ' from HKEY_CLASSES_ROOT to the same relative path under HKEY_LOCAL_MACHINE.
@@ -1192,6 +1195,7 @@ ErrorHandler:
             ArrayKey = Space(255)
 
         Loop
+        RegCloseKey(hKeySource)
 
     End Sub
 
@@ -1200,6 +1204,7 @@ ErrorHandler:
         Dim CurrKey As String
         Dim CurrKeyHandle As Integer
         Dim NewKeyHandle As Integer
+        Dim PrevKeyHandle As Integer
         Dim Inx As Short
 
         Inx = 1
@@ -1228,6 +1233,7 @@ ErrorHandler:
             Inx = Inx + Len(CurrKey) + 1
             If CurrKey <> FirstLevelKey Then
                 '  ----- apro le chiavi
+                PrevKeyHandle = CurrKeyHandle
                 Select Case RegOpenKey(CurrKeyHandle, CurrKey, NewKeyHandle)
                     ' A missing key is created, so the whole path exists afterwards. Any other
                     ' open error stops the walk and returns the handle reached so far.
@@ -1239,6 +1245,7 @@ ErrorHandler:
                         MsgBox("Si è verificato un errore nell'apertura delle chiave del registro", MsgBoxStyle.Exclamation, LabelMsgboxApplicazione)
                         Exit Do
                 End Select
+                If PrevKeyHandle <> CurrKeyHandle And PrevKeyHandle <> HKEY_LOCAL_MACHINE And PrevKeyHandle <> HKEY_CLASSES_ROOT Then RegCloseKey(PrevKeyHandle)
             End If
             CurrKey = GetFirstKey(Mid(KeyPath, Inx))
         Loop Until CurrKey = ""
