@@ -336,6 +336,7 @@ ERR_SETUP:
 
                 DestinationPath = DestinationDirectory & "\" & Modulo & "\Runtime"
                 DirNumFiles = GetDirectoryFileCount(DestinationPath, True)
+                DirCurNumFiles = 0
                 Call UninstallDirectoryRuntime(DestinationPath)
 
                 DestinationPath = DestinationDirectory & "\" & Modulo & "\Immagini"
