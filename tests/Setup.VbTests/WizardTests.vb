@@ -139,4 +139,62 @@ Public Class WizardTests
         End Try
     End Sub
 
+    ''' <summary>The upgrade wizard in client mode, on the folder panel (1), answering any message box.</summary>
+    Private Shared Function ClientFolderPanel(ByVal messages As List(Of String)) As Form
+        Dim frm As Form = CType(Wizard.Create(UpgradeProgram, "UPGRADE.FRM_SETUP"), Form)
+        frm.Show()
+        Wizard.Call(frm, "OnActivated", EventArgs.Empty)
+        Using Wizard.AnswerMessageBoxes(messages)
+            ' "Aggiornamento client" on the welcome panel.
+            Wizard.Call(Wizard.Find(Of Label)(frm, "_Lbl_Install_1"), "OnClick", EventArgs.Empty)
+        End Using
+        Assert.Equal(1, CInt(Wizard.Field(frm, "PannelloCorrente")))
+        Return frm
+    End Function
+
+    <Fact>
+    Public Sub UpgradeWizardGoesBackFromTheFolderPanelInClientMode()
+        Dim messages As New List(Of String)
+        Using frm As Form = ClientFolderPanel(messages)
+            Using Wizard.AnswerMessageBoxes(messages)
+                Wizard.Find(Of Button)(frm, "Cmd_Indietro").PerformClick()
+            End Using
+            Assert.Equal(0, CInt(Wizard.Field(frm, "PannelloCorrente")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UpgradeWizardAcceptsTheProductFolderBelowSeveralFolders()
+        Using frm As Form = CType(Wizard.Create(UpgradeProgram, "UPGRADE.FRM_SETUP"), Form)
+            Dim product As String = CStr(UpgradeProgram.GetType("UPGRADE.MDL_SETUP").GetField("LabelApplicazione").GetValue(Nothing))
+            Wizard.Find(Of TextBox)(frm, "Txt_DirLocale").Text = "D:\Programmi\Aziende\SolraDex Software\" & product
+            Assert.True(CBool(Wizard.Call(frm, "VerificaPercorsoInstallazione")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UpgradeWizardKeepsItsButtonsWhenTheDestinationIsMissing()
+        Dim messages As New List(Of String)
+        Using frm As Form = ClientFolderPanel(messages)
+            Dim upgradeModule As Type = UpgradeProgram.GetType("UPGRADE.MDL_SETUP")
+            Dim destination As Reflection.FieldInfo = upgradeModule.GetField("DestinationDirectory")
+            Dim panel As Reflection.FieldInfo = frm.GetType().GetField("PannelloCorrente")
+            Dim before As Object = destination.GetValue(Nothing)
+            Try
+                destination.SetValue(Nothing, Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N")))
+                ' The modules panel (5).
+                panel.SetValue(frm, [Enum].ToObject(panel.FieldType, 5))
+                messages.Clear()
+                Using Wizard.AnswerMessageBoxes(messages)
+                    Wizard.Find(Of Button)(frm, "Cmd_Avanti").PerformClick()
+                End Using
+                Assert.Equal("Directory destinazione inesistente o irraggiungibile", Assert.Single(messages))
+                Assert.True(Wizard.Find(Of Button)(frm, "Cmd_Avanti").Enabled)
+                Assert.True(Wizard.Find(Of Button)(frm, "Cmd_Indietro").Enabled)
+            Finally
+                destination.SetValue(Nothing, before)
+            End Try
+        End Using
+    End Sub
+
 End Class
