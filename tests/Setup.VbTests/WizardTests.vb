@@ -197,4 +197,36 @@ Public Class WizardTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub SetupWizardListsASingleModule()
+        Dim messages As New List(Of String)
+        Using frm As Form = CType(Wizard.Create(SetupProgram, "SETUP.FRM_SETUP"), Form)
+            Dim moduleType As Type = SetupProgram.GetType("SETUP.MDL_APIDEC+Modulo", True)
+            ' Held as ValueType, so that the fields are set on this one box and not on copies.
+            Dim one As ValueType = CType(Activator.CreateInstance(moduleType), ValueType)
+            moduleType.GetField("Chiave").SetValue(one, "K1")
+            moduleType.GetField("Label").SetValue(one, "Magazzino")
+            Dim moduli As Array = Array.CreateInstance(moduleType, 1)
+            moduli.SetValue(one, 0)
+            Using Wizard.AnswerMessageBoxes(messages)
+                Wizard.Call(frm, "CaricaModuli", moduli)
+            End Using
+            Assert.Empty(messages)
+            Assert.Equal("Magazzino", Assert.Single(Wizard.Find(Of ListView)(frm, "Lvw_Moduli").Items.Cast(Of ListViewItem)()).Text)
+            Assert.True(Wizard.Find(Of Button)(frm, "Cmd_Avanti").Enabled)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub BothWizardsTakeAShareWithNoFolderAsOnePathPart()
+        Dim messages As New List(Of String)
+        Using Wizard.AnswerMessageBoxes(messages)
+            For Each program As Reflection.Assembly In {SetupProgram, UpgradeProgram}
+                Dim getFirstDir As Reflection.MethodInfo = program.GetType(program.GetName().Name & ".MDL_SETUP").GetMethod("GetFirstDir")
+                Assert.Equal("\\srv\share", getFirstDir.Invoke(Nothing, New Object() {"\\srv\share"}))
+            Next
+        End Using
+        Assert.Empty(messages)
+    End Sub
+
 End Class
