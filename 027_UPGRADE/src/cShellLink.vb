@@ -239,8 +239,6 @@ Public Class cShellLink
 
     Try
 
-      'Some arguments for the file resolution.
-      Const SLR_ANY_MATCH As Short = &H2
       ' This shadows the class constant with the same value, typed Short. Each buffer holds at
       ' most 260 characters including the terminator.
       Const MAX_PATH As Short = 260
