@@ -254,17 +254,17 @@ Partial Friend Class FRM_SETUP
                             ' later build their paths from it.
                             intbarra = InStr(3, CrystalDirectoryServer, "\", CompareMethod.Text) - 1
                             If intbarra > 0 Then
-                            strCurrentInstLocation = MDL_SETUP.Left(CrystalDirectoryServer, intbarra)
-                            strdirectory = MDL_SETUP.Left(CrystalDirectoryServer, intbarra) & "\Windows\Crystal"
-                            CrystalDirectoryServer = strdirectory
-                            If Not Directory.Exists(strdirectory) Then
-                                ' The proposed path is shown, and the form repainted, before the
-                                ' message box so the user sees it behind the dialog.
-                                Me.Txt_DirCrystal.Text = CrystalDirectoryServer
-                                System.Windows.Forms.Application.DoEvents()
-                                MsgBox("La cartella proposta non esiste o non è raggiungibile.", MsgBoxStyle.Information, LabelMsgboxApplicazione)
-                            End If
-                            strdirectory = ""
+                                strCurrentInstLocation = MDL_SETUP.Left(CrystalDirectoryServer, intbarra)
+                                strdirectory = MDL_SETUP.Left(CrystalDirectoryServer, intbarra) & "\Windows\Crystal"
+                                CrystalDirectoryServer = strdirectory
+                                If Not Directory.Exists(strdirectory) Then
+                                    ' The proposed path is shown, and the form repainted, before the
+                                    ' message box so the user sees it behind the dialog.
+                                    Me.Txt_DirCrystal.Text = CrystalDirectoryServer
+                                    System.Windows.Forms.Application.DoEvents()
+                                    MsgBox("La cartella proposta non esiste o non è raggiungibile.", MsgBoxStyle.Information, LabelMsgboxApplicazione)
+                                End If
+                                strdirectory = ""
                             End If
                         End If
                     End If
