@@ -290,6 +290,7 @@ L0:
 
         If PannelloCorrente = tsEnumPannelli.tsFine Then
 
+            If File.Exists(Environ("TEMP") & "\ScriptLog.ini") Then File.Delete(Environ("TEMP") & "\ScriptLog.ini")
             If InstallMode = tsEnumInstallType.tsInstallUninstall Then
 
                 ' Uninstall removes the application shortcut from both the common Start menu and
@@ -317,8 +318,7 @@ L0:
 
                 UnregisterApplication()
 
-                ' End follows Close and stops the whole process, so in uninstall mode the temp
-                ' file deletion after this If block never runs.
+                ' End follows Close and stops the whole process.
                 Me.Close()
                 End
 
@@ -355,9 +355,6 @@ L0:
 
             End If
 
-            ' In the install path Close does not stop this handler, so this still runs after the
-            ' form has been closed.
-            If File.Exists(Environ("TEMP") & "\ScriptLog.ini") Then File.Delete(Environ("TEMP") & "\ScriptLog.ini")
         Else
 
             ' In database-only mode leaving loses no install step, so the form closes without
