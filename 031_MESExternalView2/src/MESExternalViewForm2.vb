@@ -63,9 +63,11 @@ Public Class MESExternalViewForm2
             If panel.Controls.Count = 0 Then
                 Exit Sub
             End If
-            ' If the panel's first child is not an XafLayoutControl, layoutControl is Nothing and
-            ' BeginUpdate throws.
+            ' If the panel's first child is not an XafLayoutControl, nothing is rescaled.
             Dim layoutControl As XafLayoutControl = TryCast(panel.Controls(0), XafLayoutControl)
+            If layoutControl Is Nothing Then
+                Exit Sub
+            End If
 
             layoutControl.BeginUpdate()
             For Each ctrl As Control In layoutControl.Controls
