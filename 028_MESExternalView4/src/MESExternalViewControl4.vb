@@ -226,8 +226,8 @@ Partial Public Class MESExternalViewControl4
             If Me.CausesValidation Then
                 Dim ea As New System.ComponentModel.CancelEventArgs
                 Me.OnValidating(ea)
-                If ea.Cancel AndAlso Me.ActiveControl IsNot Nothing Then
-                    Me.ActiveControl.Focus()
+                If ea.Cancel Then
+                    If Me.ActiveControl IsNot Nothing Then Me.ActiveControl.Focus()
                 Else
                     Me.OnValidated(e)
                 End If

@@ -173,9 +173,9 @@ Public Class MESExternalViewControl5
             ' Raise .NET validation events, and pay attention to the cancel arg
             Dim validationArgs As System.ComponentModel.CancelEventArgs = New CancelEventArgs()
             OnValidating(validationArgs)
-            If validationArgs.Cancel AndAlso ActiveControl IsNot Nothing Then
+            If validationArgs.Cancel Then
                 ' Reset focus to the control that had focus before the validation was canceled
-                ActiveControl.Focus()
+                If ActiveControl IsNot Nothing Then ActiveControl.Focus()
             Else
                 OnValidated(e)
             End If
