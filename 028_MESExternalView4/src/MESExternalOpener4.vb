@@ -31,6 +31,7 @@ Public Class MESExternalOpener4
         Dim name As New System.Reflection.AssemblyName(args.Name)
         Dim assemblyName As String = name.Name
         Dim culture As System.Globalization.CultureInfo = name.CultureInfo
+        If _MESFolderPath Is Nothing Then Return Nothing
         Dim path As String = FindFilePath(_MESFolderPath, assemblyName & ".dll", culture)
 
         If path IsNot Nothing Then

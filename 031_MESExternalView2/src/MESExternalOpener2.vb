@@ -31,8 +31,7 @@ Public Class MESExternalOpener2
     ''' <summary>
     ''' Resolves assemblies the runtime cannot find by searching the MES folder and its subfolders
     ''' for the name as a ".dll", then as an ".exe". It returns Nothing when neither exists, so the
-    ''' load fails as it would without this handler. It depends on SetMESFolderPath having been
-    ''' called first.
+    ''' load fails as it would without this handler. Before SetMESFolderPath it finds nothing.
     ''' </summary>
     Private Function ad_AssemblyResolve(sender As System.Object, args As System.ResolveEventArgs) As System.Reflection.Assembly
         Dim FoundAssembly As System.Reflection.Assembly = Nothing
@@ -42,6 +41,7 @@ Public Class MESExternalOpener2
 
         FileName = AssemblyName.Name
         Dim culture As CultureInfo = AssemblyName.CultureInfo
+        If (_MESFolderPath Is Nothing) Then Return Nothing
         'Check aplication's dlls
         FilePath = FindFilePath(_MESFolderPath, FileName & ".dll", culture)
         If (FilePath IsNot Nothing) Then
