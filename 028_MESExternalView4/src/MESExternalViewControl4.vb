@@ -236,8 +236,8 @@ Partial Public Class MESExternalViewControl4
     End Sub
 
     ''' <summary>
-    ''' Creates a new opener on every call and replaces any earlier one. The folder path is set
-    ''' before the application is created.
+    ''' Creates a new opener on every call and, once it is set up, replaces any earlier one. The
+    ''' folder path is set before the application is created.
     ''' </summary>
     Public Sub Initialize(MESFolderPath As String, dbServer As String, dbName As String, UsernameUtente As String, PassUtente As String)
         ' Restored in Finally so a failed initialization does not leave the wait cursor showing.
@@ -247,11 +247,12 @@ Partial Public Class MESExternalViewControl4
             Me.Cursor = Cursors.WaitCursor
 
             'Questa classe crea l'applicazione
-            _opener = New MESExternalOpener4()
+            Dim opener As New MESExternalOpener4()
             'setta la cartella principale di MESE
-            _opener.SetMESFolderPath(MESFolderPath)
+            opener.SetMESFolderPath(MESFolderPath)
             'crea l'oggetto XafApplication
-            _opener.InitXafApplication(dbServer, dbName, UsernameUtente, PassUtente)
+            opener.InitXafApplication(dbServer, dbName, UsernameUtente, PassUtente)
+            _opener = opener
         Finally
             'ripristina il cursore
             Me.Cursor = cursore

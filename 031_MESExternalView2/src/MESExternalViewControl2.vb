@@ -198,8 +198,8 @@ Public Class MESExternalViewControl2
 
 #Region "Questo codice e' l'interop reale"
     ''' <summary>
-    ''' Must run before OpenView. Each call replaces the opener. The cursor is restored even when
-    ''' initialisation throws, and the exception reaches the host.
+    ''' Must run before OpenView. Each call that succeeds replaces the opener. The cursor is
+    ''' restored even when initialisation throws, and the exception reaches the host.
     ''' </summary>
     Public Sub Initialize(ByVal MESFolderPath As String, _
                                     ByVal dbServer As String, _
@@ -209,9 +209,10 @@ Public Class MESExternalViewControl2
         Dim ov As Cursor = Cursor
         Try
             Cursor = Cursors.WaitCursor
-            _opener = New MESExternalOpener2
-            _opener.SetMESFolderPath(MESFolderPath)
-            _opener.InitXafApplication(dbServer, dbName, UsernameUtente, PassUtente)
+            Dim opener As New MESExternalOpener2
+            opener.SetMESFolderPath(MESFolderPath)
+            opener.InitXafApplication(dbServer, dbName, UsernameUtente, PassUtente)
+            _opener = opener
         Finally
             Cursor = ov
         End Try
