@@ -84,6 +84,60 @@ Public Class MesViewTests
         Assert.Equal("", MESExternalView5.MESExternalOpener5.DataFormat(" "))
     End Sub
 
+    <Fact>
+    Public Sub LaVistaApertaPerUltimaEQuellaMostrata()
+        PreparaMes("segreta")
+        Using f4 As New MESExternalView4.MESExternalViewForm4, f2 As New MESExternalView2.MESExternalViewForm2, f5 As New MESExternalView5.MESExternalViewForm5
+            f4.Initialize(CartellaMes, Server, NomeDb, "admin", "")
+            f4.OpenView(1, MESExternalView4.ViewTypeEnum4.SitOrd)
+            f4.OpenView(2, MESExternalView4.ViewTypeEnum4.SitOrd)
+            Assert.Equal({"ODL-900"}, OrdiniMostrati(f4, f4.Controls(0).Controls(0)))
+            f2.Initialize(CartellaMes, Server, NomeDb, "admin", "")
+            f2.OpenView(1, MESExternalView2.ViewTypeEnum2.SitOrd)
+            f2.OpenView(2, MESExternalView2.ViewTypeEnum2.SitOrd)
+            Assert.Equal({"ODL-900"}, OrdiniMostrati(f2, f2.Controls(0).Controls(0)))
+            f5.Initialize(CartellaMes, Server, NomeDb, "admin", "")
+            f5.OpenView(1, MESExternalView5.ViewTypeEnum5.SitOrd)
+            f5.OpenView(2, MESExternalView5.ViewTypeEnum5.SitOrd)
+            Assert.Equal({"ODL-900"}, OrdiniMostrati(f5, f5.Controls(0).Controls(0)))
+        End Using
+    End Sub
+
+    ''' <summary>Runs apri, which shows a view in a modal window of its own, and returns the employees listed there, closing it.</summary>
+    Private Shared Function DipendentiInFinestra(ByVal apri As Action) As String()
+        Dim dipendenti As String() = Nothing
+        Using t As New Timer With {.Interval = 100}
+            AddHandler t.Tick, Sub()
+                                   For Each finestra As Form In Application.OpenForms.Cast(Of Form)().Where(Function(w) w.Visible AndAlso w.Modal).ToList()
+                                       Dim grid As DataGridView = CType(finestra.Controls.Find("grid", True).Single(), DataGridView)
+                                       dipendenti = grid.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells("Dipendente").Value)).ToArray()
+                                       finestra.Close()
+                                   Next
+                               End Sub
+            t.Start()
+            apri()
+        End Using
+        Return dipendenti
+    End Function
+
+    <Fact>
+    Public Sub LaVistaDellePresenzeSiApreInUnaFinestraASe()
+        PreparaMes("segreta")
+        Sql.Answer("[IntPresenze]", {"Azienda:Int32", "Dipendente"}, {1, "Rossi"}, {2, "Bianchi"})
+        Dim opener4 As New MESExternalView4.MESExternalOpener4
+        opener4.SetMESFolderPath(CartellaMes)
+        opener4.InitXafApplication(Server, NomeDb, "admin", "")
+        Assert.Equal({"Rossi"}, DipendentiInFinestra(Sub() opener4.OpenXafView(1, MESExternalView4.ViewTypeEnum4.IntPresenze)))
+        Dim opener2 As New MESExternalView2.MESExternalOpener2
+        opener2.SetMESFolderPath(CartellaMes)
+        opener2.InitXafApplication(Server, NomeDb, "admin", "")
+        Assert.Equal({"Bianchi"}, DipendentiInFinestra(Sub() opener2.OpenXafView(2, MESExternalView2.ViewTypeEnum2.IntPresenze)))
+        Dim opener5 As New MESExternalView5.MESExternalOpener5
+        opener5.SetMESFolderPath(CartellaMes)
+        opener5.InitXafApplication(Server, NomeDb, "admin", "")
+        Assert.Equal({"Rossi"}, DipendentiInFinestra(Sub() opener5.OpenXafView(1, MESExternalView5.ViewTypeEnum5.IntPresenze)))
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         Sql.Dispose()
         Try
