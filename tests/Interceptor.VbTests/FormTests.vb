@@ -33,6 +33,23 @@ Public Class FormTests
     End Sub
 
     <Fact>
+    Public Sub GestioneConnessioniMostraLaConnessioneNeiCampiDiDettaglio()
+        Dim elenco As New Connessioni
+        elenco.Add(New Connessione With {.Codice = "ERP", .Server = "srv", .NomeDb = "erpdb", .UtenteSql = "sa", .SqlPassword = "pwd", .Descrizione = "Gestionale"})
+        Call New DALConnessioni().Save(elenco)
+
+        Using f As New SolraDex.Interceptor.GestioneConnessioni.GestioneConnessioni
+            f.Show()
+            Application.DoEvents()
+            ' What the user sees at the place of each field's bound box.
+            Dim mostrati As IEnumerable(Of String) = {"ServerTextBox", "NomeDbTextBox", "UtenteSqlTextBox", "SqlPasswordTextBox", "TextBox1"}.
+                Select(Function(nome) Controllo(Of TextBox)(f, nome)).
+                Select(Function(box) f.GetChildAtPoint(New Drawing.Point(box.Left + 5, box.Top + 5), GetChildAtPointSkip.Invisible).Text)
+            Assert.Equal({"srv", "erpdb", "sa", "pwd", "Gestionale"}, mostrati)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CodiciProprietaCaricaModificaESalvaIlFileIndicato()
         Dim tipi As New TipiProprieta
         tipi.Add(New TipoProprieta With {.Codice = "DITTA", .Descrizione = "Ditta"})
