@@ -120,4 +120,28 @@ Public Class ConfigurazioneTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub LaRicercaTracciatiConLaStrutturaVuotaMostraTutteLeStrutture()
+        Using db As New FakeSqlServer()
+            db.Answer("IE25_TRACCIATI",
+                      New Object() {"IE25_TRACCIATO", "IE25_DESCRIZIONE", "IE21_STRUTTURA:Int32", "IE21_DESCRIZIONE", "IE37_DESCRIZIONE", "IE25_TABELLA", "TIPO"},
+                      New Object() {"ORDINI", "Ordini clienti", 1, "Documenti", Nothing, "DO11", "Import"},
+                      New Object() {"ARTICOLI", "Anagrafica articoli", 2, "Articoli", Nothing, "MG87", "Import"})
+            db.Answer("ORDER BY IE21_DESCRIZIONE", New Object() {"IE21_STRUTTURA:Int32", "IE21_DESCRIZIONE"},
+                      New Object() {0, ""}, New Object() {2, "Articoli"}, New Object() {1, "Documenti"})
+
+            Using f As New frmLkpTracciato With {.strConn = db.ConnectionString}
+                f.Show()
+                Application.DoEvents()
+                Dim tracciati As BindingSource = CType(f.GetType().GetProperty("TracciatiBindingSource", Membri).GetValue(f), BindingSource)
+                Dim codici As Func(Of String()) = Function() tracciati.Cast(Of DataRowView)().Select(Function(r) CStr(r("IE25_TRACCIATO"))).ToArray()
+                Dim filtro As DataGridView = CType(f.GetType().GetProperty("gridFiltro", Membri).GetValue(f), DataGridView)
+                filtro.Rows(1).Cells("Valore").Value = 1
+                Assert.Equal({"ORDINI"}, codici())
+                filtro.Rows(1).Cells("Valore").Value = 0
+                Assert.Equal({"ORDINI", "ARTICOLI"}, codici())
+            End Using
+        End Using
+    End Sub
+
 End Class
