@@ -437,7 +437,8 @@ Partial Public Class frmConfigurazione
                 NumParam = NumParam + 1
             Next
         End If
-        ' The lookup form is hidden here and disposed once ShowDialog returns. A new instance is created on each click.
+        ' The lookup form is hidden here and disposed once ShowDialog returns. A new instance is
+        ' created on each click.
         Me.frmLkpTracciato.Hide()
     End Sub
 
