@@ -347,6 +347,12 @@ L0:
         ' Exports the aggregated summary values rather than the grid's visual layout.
         Dim db As DevExpress.XtraPivotGrid.PivotGridSummaryDataSource = PGRID_NET.CreateSummaryDataSource
         db.ExportToXml(NomeFile, True)
+        If Err.Number <> 0 Then
+            _PGRIDErrorContext = "ExportToXml"
+            BRIRENEXErrorHandler(Err.Number & " - " & Err.Description)
+            objFile.Close()
+            Exit Sub
+        End If
 
         objFile.Close()
         Dim objBr As New FWBO_RESOURCE.CLSFW_APPLICATION_BROWSER
@@ -370,6 +376,12 @@ L0:
         NomeFile = objFile.ServerAbsolutePath
         If NomeFile = "" Then Exit Sub
         PGRID_NET.ExportToHtml(NomeFile)
+        If Err.Number <> 0 Then
+            _PGRIDErrorContext = "ExportToHtml"
+            BRIRENEXErrorHandler(Err.Number & " - " & Err.Description)
+            objFile.Close()
+            Exit Sub
+        End If
 
         objFile.Close()
         Dim objBr As New FWBO_RESOURCE.CLSFW_APPLICATION_BROWSER
@@ -397,6 +409,12 @@ L0:
         opz.DocumentOptions.Title = "Nome report - esportazione dati"
 
         PGRID_NET.ExportToPdf(NomeFile, opz)
+        If Err.Number <> 0 Then
+            _PGRIDErrorContext = "ExportToPdf"
+            BRIRENEXErrorHandler(Err.Number & " - " & Err.Description)
+            objFile.Close()
+            Exit Sub
+        End If
 
         objFile.Close()
         Dim objPDF As New FWBO_RESOURCE.CLSFW_APPLICATION_DEFAULT
