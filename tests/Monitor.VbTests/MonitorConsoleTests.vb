@@ -100,6 +100,37 @@ Public Class MonitorConsoleTests
     End Sub
 
     <Fact>
+    Public Sub SavingWithTheSingleNoticeDisabledKeepsTheGroupNotice()
+        Dim logs As String = Monitor.TempFolder()
+        Using db As New FakeSqlServer()
+            Monitor.WriteServiceConfig(db, Settings(logs), "DITTA1")
+            Using frm As MainForm = OpenConsole()
+                Monitor.Find(Of RadioButton)(frm, "rbtnDisableSingle").Checked = True
+                Monitor.Call(frm, "RegistraMonitorEventiSettings")
+            End Using
+        End Using
+        Dim saved As New Xml.XmlDocument
+        saved.Load(Monitor.ConsoleConfig)
+        Dim value = Function(key As String) saved.SelectSingleNode("/configuration/appSettings/add[@key='" & key & "']/@value")?.Value
+        Assert.Equal({"0", "2", "06:15"}, {value("notice1"), value("notice2"), value("timer2")})
+        Directory.Delete(logs, True)
+    End Sub
+
+    <Fact>
+    Public Sub DeleteAllNoticesOfADatabaseReportsItOnTheStatusBar()
+        Dim logs As String = Monitor.TempFolder()
+        Using db As New FakeSqlServer()
+            Monitor.WriteServiceConfig(db, Settings(logs), "DITTA1", "DITTA2")
+            Using frm As MainForm = OpenConsole()
+                Monitor.Call(frm, "deleteAllNotice", "DITTA1")
+                Assert.Equal("Eliminate notifiche elaborate su DITTA1 !", Monitor.Find(Of Control)(frm, "StatusBar1").Text)
+            End Using
+            Assert.Single(db.Executed("DELETE w FROM FW8I_MONLOGATT"))
+        End Using
+        Directory.Delete(logs, True)
+    End Sub
+
+    <Fact>
     Public Sub InfoTestsTheSelectedDatabaseOrAsksForOne()
         Dim logs As String = Monitor.TempFolder()
         Dim messages As New List(Of String)
