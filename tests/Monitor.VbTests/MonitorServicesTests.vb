@@ -83,6 +83,38 @@ Public Class MonitorServicesTests
         Directory.Delete(logs, True)
     End Sub
 
+    <Fact>
+    Public Sub MonitorServiceStopsWhenARunFindsNoDatabase()
+        Dim logs As String = Monitor.TempFolder()
+        Using db As New FakeSqlServer()
+            Monitor.WriteServiceConfig(db, MonitorSettings(logs))
+            Using service As New ServiceDomain("JalvotroMonitorEventService.exe", "JalvotroMonitorEventService.JalvotroMonitorEventService", "JalvotroMonitorEventService.exe.config")
+                service.Start()
+                ' The run asks for the stop, which waits for that run to end.
+                Dim log As String = ServiceDomain.WaitForText(logs & "LogMonitorEventi_" & Today() & ".txt", "Servizio interrotto")
+                Assert.Contains("Servizio interrotto", log)
+            End Using
+        End Using
+        Directory.Delete(logs, True)
+    End Sub
+
+    <Fact>
+    Public Sub DrameliaServiceStopsWhenARunFindsNoDatabase()
+        Dim logs As String = Monitor.TempFolder()
+        Using db As New FakeSqlServer()
+            Monitor.WriteServiceConfig(db, DrameliaSettings(logs))
+            Using service As New ServiceDomain("DrameliaService.exe", "DrameliaService.DrameliaService", "JalvotroMonitorEventService.exe.config")
+                service.Start()
+                ' The one-minute tick, run now: it asks for the stop, which waits for that tick to end.
+                Threading.Tasks.Task.Run(Sub() service.Call("TimeChecker", Nothing, Nothing))
+                Dim log As String = ServiceDomain.WaitForText(logs & "LogDramelia_" & Today() & ".txt", "Servizio Dramelia interrotto")
+                Assert.Contains("Errore nelle connessioni string recuperate", log)
+                Assert.Contains("Servizio Dramelia interrotto", log)
+            End Using
+        End Using
+        Directory.Delete(logs, True)
+    End Sub
+
     Private Shared Sub AnswerDrameliaTables(ByVal db As FakeSqlServer)
         db.Answer("OBJECT_ID('LE01_AZIENDESERVIZI'", New Object() {"TABELLE:Int32"}, New Object() {1})
     End Sub
