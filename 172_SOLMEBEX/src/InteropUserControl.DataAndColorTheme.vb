@@ -48,15 +48,10 @@ Partial Public Class InteropUserControl
 
                     Using cn As New OleDbConnection(_ConnectionString)
                         Using da As New OleDbDataAdapter(_QueryString, cn)
-                            Dim ds As New DataSet
-                            Try
+                            Using ds As New DataSet
                                 da.Fill(ds, "myDataSet")
                                 PGRID_NET.DataSource = ds.Tables("myDataSet")
-                            Finally
-                                ds.Dispose()
-                            End Try
-                            ds = Nothing
-                            da.Dispose()
+                            End Using
                         End Using
                     End Using
 
@@ -204,17 +199,12 @@ Partial Public Class InteropUserControl
                 ' The new query is stored before filling, so it is kept even when the fill fails.
                 _QueryString = queryString
                 Using da As New OleDbDataAdapter(_QueryString, cn)
-                    Dim ds As New DataSet
-                    Try
+                    Using ds As New DataSet
                         da.Fill(ds, "myDataSet")
                         PGRID_NET.DataSource = ds.Tables("myDataSet")
                         widget_send_grid_schema()
                         widget_send_refresh_dati()
-                    Finally
-                        ds.Dispose()
-                    End Try
-                    ds = Nothing
-                    da.Dispose()
+                    End Using
                 End Using
             End Using
         Catch ex As Exception
