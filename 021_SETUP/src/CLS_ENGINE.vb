@@ -336,6 +336,7 @@ ERR_SETUP:
 
                 DestinationPath = DestinationDirectory & "\" & Modulo & "\Runtime"
                 DirNumFiles = GetDirectoryFileCount(DestinationPath, True)
+                DirCurNumFiles = 0
                 Call UninstallDirectoryRuntime(DestinationPath)
 
                 DestinationPath = DestinationDirectory & "\" & Modulo & "\Immagini"
@@ -437,7 +438,7 @@ ERR_SETUP:
 
             If Not isNet Then
                 If IsActiveXComponent(FileInfo.Name) Then
-                    UnregisterActiveXComponent(FileInfo.FullName, (FileInfo.Extension.ToUpper = "EXE"))
+                    UnregisterActiveXComponent(FileInfo.FullName, (FileInfo.Extension.ToUpper = ".EXE"))
                 End If
             End If
 
@@ -658,7 +659,7 @@ ERR_SETUP:
             Application.DoEvents()
 
             DestinationFilePath = FileInfo.FullName
-            UnregisterActiveXComponent(DestinationFilePath, (FileInfo.Extension.ToUpper = "EXE"))
+            UnregisterActiveXComponent(DestinationFilePath, (FileInfo.Extension.ToUpper = ".EXE"))
 
             File.Delete(FileInfo.FullName)
 
@@ -669,6 +670,7 @@ ERR_SETUP:
                 File.SetAccessControl(DestinationFilePath, acl)
 
                 File.SetAttributes(DestinationFilePath, IO.FileAttributes.Normal)
+                File.Delete(DestinationFilePath)
 
                 If File.Exists(DestinationFilePath) Then
 
@@ -857,6 +859,7 @@ ERR_SUB:
         For Each CurFileEntry As ZipEntry In ZipManager
             If CurFileEntry.FileName <> "" Then UpgradeFileZip(CurFileEntry, DestinationDirectoryPath, isNet)
             If StopExecution Then
+                ZipManager.Dispose()
                 Exit Sub
             End If
             On Error Resume Next
@@ -865,6 +868,7 @@ ERR_SUB:
             Err.Clear()
             On Error GoTo ERR_SETUP
         Next
+        ZipManager.Dispose()
 
         If isNet Then
             For Each FileInfoDest In DirectoryInfoDest.GetFiles
@@ -876,6 +880,7 @@ ERR_SUB:
         Exit Sub
 
 ERR_SETUP:
+        If ZipManager IsNot Nothing Then ZipManager.Dispose()
         ShowError(Err, "UpgradeDirectoryZip")
     End Sub
     ''' <summary>
@@ -1029,7 +1034,7 @@ ERR_SETUP:
                 ' file is still in place.
                 If Not isNet Then
                     If IsActiveXComponent(FileInfoDest.Name) Then
-                        UnregisterActiveXComponent(FileInfoDest.FullName, (FileInfoDest.Extension.ToUpper = "EXE"))
+                        UnregisterActiveXComponent(FileInfoDest.FullName, (FileInfoDest.Extension.ToUpper = ".EXE"))
                     End If
 
                     ' Setting Archive replaces every attribute, which clears ReadOnly. File.Copy
@@ -1050,7 +1055,7 @@ ERR_SETUP:
         If isNet Then
         Else
             If IsActiveXComponent(FileInfoOri.Name) Then
-                RegisterActiveXComponent(DestinationFilePath, (FileInfoDest.Extension.ToUpper = "EXE"))
+                RegisterActiveXComponent(DestinationFilePath, (FileInfoDest.Extension.ToUpper = ".EXE"))
                 FabiusRegister(FileInfoOri.Name)
                 Exit Sub
             End If
@@ -1207,7 +1212,7 @@ ERR_SETUP_4:
             If fileChanged = True Then
                 If Not isNet Then
                     If IsActiveXComponent(FileInfoDest.Name) Then
-                        UnregisterActiveXComponent(FileInfoDest.FullName, (FileInfoDest.Extension.ToUpper = "EXE"))
+                        UnregisterActiveXComponent(FileInfoDest.FullName, (FileInfoDest.Extension.ToUpper = ".EXE"))
                     End If
                 End If
 
@@ -1222,9 +1227,12 @@ ERR_SETUP_4:
 
 ERR_EXTRACT:
                     Err.Clear()
+                    On Error Resume Next
+                    ErroriInstallazione = True
+                    mMainForm.Txt_ErroriInst.Text = mMainForm.Txt_ErroriInst.Text & "File " & DestinationFilePath & " non aggiornato." & vbCrLf
                     Dim filetmp As String() = {".tmp", ".PendingOverwrite"}
                     For Each ext As String In filetmp
-                        Dim app2 As String = DestinationDirectoryPath & ext
+                        Dim app2 As String = DestinationFilePath & ext
                         If File.Exists(app2) Then File.Delete(app2)
                     Next
 
@@ -1242,7 +1250,7 @@ ERR_EXTRACT:
         If isNet Then
         Else
             If IsActiveXComponent(myFileUnzipOri) Then
-                RegisterActiveXComponent(DestinationFilePath, (FileInfoDest.Extension.ToUpper = "EXE"))
+                RegisterActiveXComponent(DestinationFilePath, (FileInfoDest.Extension.ToUpper = ".EXE"))
                 FabiusRegister(myFileUnzipOri)
                 Exit Sub
             End If
@@ -1570,6 +1578,7 @@ ERR_SETUP:
 
 ERR_SETUP:
         MsgBox("Errore n. " & Err.Number & " " & Err.Description & ". " & "GetModuli", MsgBoxStyle.Critical, LabelMsgboxApplicazione)
+        If reader IsNot Nothing Then reader.Close()
 
     End Function
 

@@ -82,7 +82,8 @@ Private Interface IShellLinkA
     Sub SetDescription(<MarshalAs(UnmanagedType.LPStr)> ByVal pszName As _
                        String)
 
-    Sub GetWorkingDirectory(ByVal pszDir As StringBuilder, ByVal cch As Integer)
+    Sub GetWorkingDirectory(<Out(), _
+        MarshalAs(UnmanagedType.LPStr)> ByVal pszDir As StringBuilder, ByVal cch As Integer)
 
     Sub SetWorkingDirectory(<MarshalAs(UnmanagedType.LPStr)> ByVal pszDir As _
                             String)
@@ -243,9 +244,8 @@ Public Function GetSystemFolderPath(ByVal hwnd As IntPtr, ByVal Id As Integer) A
     If (SHGetSpecialFolderLocation(hwnd, Id, IDL) = 0) Then
         If (SHGetPathFromIDList(IDL, sBuffer) <> 0) Then
             ReturnString = sBuffer.ToString()
-        Else
-            CoTaskMemFree(IDL)
         End If
+        CoTaskMemFree(IDL)
     End If
 
     Return ReturnString
@@ -316,7 +316,7 @@ Public Function GetLinkInfo(ByVal sLinkFile As String) As Boolean
                     ' Each getter gets a fresh MAX_PATH buffer and that same size as its limit, so
                     ' capacity and limit must change together.
                     m_sExeName = New StringBuilder(MAX_PATH)
-                    .GetPath(m_sExeName, MAX_PATH, FileData, 2)
+                    .GetPath(m_sExeName, MAX_PATH, FileData, 0)
 
                     m_sWorkDir = New StringBuilder(MAX_PATH)
                     .GetWorkingDirectory(m_sWorkDir, MAX_PATH)

@@ -253,17 +253,19 @@ Partial Friend Class FRM_SETUP
                             ' is overwritten with "D:" as well, and the server and module panels
                             ' later build their paths from it.
                             intbarra = InStr(3, CrystalDirectoryServer, "\", CompareMethod.Text) - 1
-                            strCurrentInstLocation = MDL_SETUP.Left(CrystalDirectoryServer, intbarra)
-                            strdirectory = MDL_SETUP.Left(CrystalDirectoryServer, intbarra) & "\Windows\Crystal"
-                            CrystalDirectoryServer = strdirectory
-                            If Not Directory.Exists(strdirectory) Then
-                                ' The proposed path is shown, and the form repainted, before the
-                                ' message box so the user sees it behind the dialog.
-                                Me.Txt_DirCrystal.Text = CrystalDirectoryServer
-                                System.Windows.Forms.Application.DoEvents()
-                                MsgBox("La cartella proposta non esiste o non è raggiungibile.", MsgBoxStyle.Information, LabelMsgboxApplicazione)
+                            If intbarra > 0 Then
+                                strCurrentInstLocation = MDL_SETUP.Left(CrystalDirectoryServer, intbarra)
+                                strdirectory = MDL_SETUP.Left(CrystalDirectoryServer, intbarra) & "\Windows\Crystal"
+                                CrystalDirectoryServer = strdirectory
+                                If Not Directory.Exists(strdirectory) Then
+                                    ' The proposed path is shown, and the form repainted, before the
+                                    ' message box so the user sees it behind the dialog.
+                                    Me.Txt_DirCrystal.Text = CrystalDirectoryServer
+                                    System.Windows.Forms.Application.DoEvents()
+                                    MsgBox("La cartella proposta non esiste o non è raggiungibile.", MsgBoxStyle.Information, LabelMsgboxApplicazione)
+                                End If
+                                strdirectory = ""
                             End If
-                            strdirectory = ""
                         End If
                     End If
                 End If

@@ -93,7 +93,7 @@ Partial Friend Class FRM_SETUP
         For Each obj In Controls
             ' Controls without a BackColor are skipped through Resume Next. Only direct children
             ' of the form are changed.
-            obj.BackColor = System.Drawing.ColorTranslator.ToOle(System.Drawing.Color.White)
+            obj.BackColor = System.Drawing.Color.White
         Next obj
         Me.BackColor = System.Drawing.Color.White
     End Sub
@@ -132,6 +132,7 @@ loc_err:
 
             'Comunque vada tra Worst ed Best Case spazio necessario per elevato è circa 81MB
             RequiredSpace = 84725000
+            AvailableSpace = 0
             AvailableSpace = drv.AvailableFreeSpace
             ' Shown in KB. For example, 84,725,000 bytes becomes about 82,739 KB.
             RequiredSpace = RequiredSpace / 1024

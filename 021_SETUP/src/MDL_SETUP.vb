@@ -144,7 +144,7 @@ Module MDL_SETUP
 
     Private Declare Function RegCreateKey Lib "advapi32.dll" Alias "RegCreateKeyA" (ByVal hKey As Integer, ByVal lpSubKey As String, ByRef phkResult As Integer) As Integer
     Private Declare Function RegCreateKeyEx Lib "advapi32.dll" Alias "RegCreateKeyExA" (ByVal hKey As Integer, ByVal lpSubKey As String, ByVal reserved As Integer, ByVal lpClass As String, ByVal dwOptions As Integer, ByVal samDesired As Integer, ByRef lpSecurityAttributes As SECURITY_ATTRIBUTES, ByRef phkResult As Integer, ByRef lpdwDisposition As Integer) As Integer
-    Private Declare Function RegSetValueEx Lib "advapi32.dll" Alias "RegSetValueExA" (ByVal hKey As Integer, ByVal lpValueName As String, ByVal reserved As Integer, ByVal dwType As Integer, ByRef lpData As Object, ByVal cbData As Integer) As Integer
+    Private Declare Function RegSetValueEx Lib "advapi32.dll" Alias "RegSetValueExA" (ByVal hKey As Integer, ByVal lpValueName As String, ByVal reserved As Integer, ByVal dwType As Integer, ByVal lpData As String, ByVal cbData As Integer) As Integer
     Private Declare Function RegDeleteKey Lib "advapi32.dll" Alias "RegDeleteKeyA" (ByVal hKey As Integer, ByVal lpSubKey As String) As Integer
     Private Declare Function RegEnumKey Lib "advapi32.dll" Alias "RegEnumKeyA" (ByVal hKey As Integer, ByVal dwIndex As Integer, ByVal lpName As String, ByVal cbName As Integer) As Integer
     Private Declare Function RegQueryValueEx Lib "advapi32.dll" Alias "RegQueryValueExA" (ByVal hKey As Integer, ByVal lpValueName As String, ByVal lpReserved As Integer, ByRef lpType As Integer, ByRef lpData As Object, ByRef lpcbData As Integer) As Integer
@@ -339,7 +339,7 @@ ErrorHandler:
 
             ErroriInstallazione = True
 
-            MainForm.Txt_ErroriInst.Text = MainForm.Txt_ErroriInst.Text & "File " & ActiveXFileName & " non " & IIf(hProc = PROC_REG, "", "de") & "registrato." & vbCrLf
+            MainForm.Txt_ErroriInst.Text = MainForm.Txt_ErroriInst.Text & "File " & ActiveXFileName & " non " & IIf(ProcedureName = PROC_REG, "", "de") & "registrato." & vbCrLf
             FreeLibrary(hLib)
             If hSubLib <> 0 Then FreeLibrary(hSubLib)
             Exit Sub
@@ -372,7 +372,7 @@ ErrorHandler:
 
                     ErroriInstallazione = True
 
-                    If hProc = PROC_REG Then
+                    If ProcedureName = PROC_REG Then
 
                         MainForm.Txt_ErroriInst.Text = MainForm.Txt_ErroriInst.Text & "File " & ActiveXFileName & " non registrato." & vbCrLf
 
@@ -381,6 +381,9 @@ ErrorHandler:
                         MainForm.Txt_ErroriInst.Text = MainForm.Txt_ErroriInst.Text & "File " & ActiveXFileName & " non deregistrato." & vbCrLf
 
                     End If
+
+                    CloseHandle(hThread)
+                    RetVal = True
 
                     ' andare avanti anche se non registrato
 
@@ -393,10 +396,7 @@ ErrorHandler:
 
                         Case vbRetry
 
-                            FreeLibrary(hLib)
-                            If hSubLib <> 0 Then FreeLibrary(hSubLib)
-                            ReturnCode = GetExitCodeThread(hThread, ReturnCode)
-                            ExitThread(ReturnCode)
+                            CloseHandle(hThread)
 
                             RetVal = True ' esce dal ciclo Loop
 
@@ -404,10 +404,7 @@ ErrorHandler:
 
                         Case Else 'vecchio MsgCase vbYes  'And vbNo / Cancel viene gestito qui
 
-                            FreeLibrary(hLib)
-                            If hSubLib <> 0 Then FreeLibrary(hSubLib)
-                            ReturnCode = GetExitCodeThread(hThread, ReturnCode)
-                            ExitThread(ReturnCode)
+                            CloseHandle(hThread)
 
                             ' termina la registrazione
 
@@ -508,7 +505,7 @@ ErrorHandler:
         Dim RetVal3 As MsgBoxResult
 
         ' regedit /s imports the .reg/.vbl file without prompting.
-        retval = CreateProcess(WindowsDirectory() & "\REGEDIT.EXE", " /s " & FilePath, 0, 0, False, NORMAL_PRIORITY_CLASS, 0, 0, si, pi)
+        retval = CreateProcess(WindowsDirectory() & "\REGEDIT.EXE", " /s " & gstrQUOTE & FilePath & gstrQUOTE, 0, 0, False, NORMAL_PRIORITY_CLASS, 0, 0, si, pi)
 
         If retval = 0 Then
 
@@ -541,8 +538,8 @@ ErrorHandler:
 
                 Case WAIT_OBJECT_0
 
+                    CloseHandle(pi.hThread)
                     CloseHandle(pi.hProcess)
-                    FreeLibrary(pi.hProcess)
                     RetVal2 = True
 
                 Case Else
@@ -551,17 +548,15 @@ ErrorHandler:
 
                     If RetVal3 = vbRetry Then
 
-                        FreeLibrary(pi.hProcess)
-                        ReturnCode = GetExitCodeProcess(pi.hProcess, ReturnCode)
-                        ExitProcess(ReturnCode)
+                        CloseHandle(pi.hThread)
+                        CloseHandle(pi.hProcess)
                         RetVal2 = True
                         RegisterVBL(FilePath)
 
                     Else
 
-                        FreeLibrary(pi.hProcess)
-                        ReturnCode = GetExitCodeProcess(pi.hProcess, ReturnCode)
-                        ExitProcess(ReturnCode)
+                        CloseHandle(pi.hThread)
+                        CloseHandle(pi.hProcess)
                         RetVal2 = True
 
                     End If
@@ -617,22 +612,27 @@ ErrorHandler:
                     ' name under Licenses ("ABC" in the example). That subkey is deleted before
                     ' the value is written again.
                     RegDeleteKey(LngResult, Mid(KeyPath, 28))
+                    RegCloseKey(LngResult)
 
                 End If
 
                 hKey = CreateKeyPath("HKEY_CLASSES_ROOT", KeyPath)
 
                 SetKeyValue(hKey, "", KeyValue)
+                RegCloseKey(hKey)
 
             End If
 
         End While
+
+        FHandle.Close()
 
         Exit Sub
 
 ErrorHandler:
 
         ShowError(Err, "RegisterVBLAdvanced")
+        If FHandle IsNot Nothing Then FHandle.Close()
 
 
     End Sub
@@ -641,11 +641,11 @@ ErrorHandler:
 
         On Error GoTo ErrorHandler
 
-        Dim dummy As String
+        Dim dummy As String = Space(255)
 
-        GetSystemDirectory(dummy, 255)
+        Dim Copied As Integer = GetSystemDirectory(dummy, 255)
 
-        Dim Result As String = Trim(dummy)
+        Dim Result As String = Trim(Left(dummy, Copied))
 
         Return Result
 
@@ -728,8 +728,8 @@ ErrorHandler:
 
         Dim pInx As Short
 
-        ' A UNC path keeps "\\server\share" as its first unit, so it must contain a backslash
-        ' after the share name. Example: "\\srv\sh\d" returns "\\srv\sh".
+        ' A UNC path keeps "\\server\share" as its first unit, which ends at the backslash
+        ' after the share name or at the end. Example: "\\srv\sh\d" returns "\\srv\sh".
         If Left(Path, 2) = "\\" Then
 
             pInx = 3
@@ -742,7 +742,7 @@ ErrorHandler:
 
             pInx = pInx + 1
 
-            Do Until Mid(Path, pInx, 1) = "\"
+            Do Until Mid(Path, pInx, 1) = "\" Or Len(Path) + 1 <= pInx
 
                 pInx = pInx + 1
 
@@ -1182,6 +1182,7 @@ ErrorHandler:
 
                 hKeyDest = CreateKeyPath("HKEY_LOCAL_MACHINE", DestinationRegistryPath & "\" & ArrayKey)
                 SetKeyValue(hKeyDest, "", Constant_Val)
+                RegCloseKey(hKeyDest)
                 RegCloseKey(hKey1)
                 ' The copy recurses once per tree level. Only each key's default value is copied,
                 ' from HKEY_CLASSES_ROOT to the same relative path under HKEY_LOCAL_MACHINE.
@@ -1194,6 +1195,7 @@ ErrorHandler:
             ArrayKey = Space(255)
 
         Loop
+        RegCloseKey(hKeySource)
 
     End Sub
 
@@ -1202,6 +1204,7 @@ ErrorHandler:
         Dim CurrKey As String
         Dim CurrKeyHandle As Integer
         Dim NewKeyHandle As Integer
+        Dim PrevKeyHandle As Integer
         Dim Inx As Short
 
         Inx = 1
@@ -1230,6 +1233,7 @@ ErrorHandler:
             Inx = Inx + Len(CurrKey) + 1
             If CurrKey <> FirstLevelKey Then
                 '  ----- apro le chiavi
+                PrevKeyHandle = CurrKeyHandle
                 Select Case RegOpenKey(CurrKeyHandle, CurrKey, NewKeyHandle)
                     ' A missing key is created, so the whole path exists afterwards. Any other
                     ' open error stops the walk and returns the handle reached so far.
@@ -1241,6 +1245,7 @@ ErrorHandler:
                         MsgBox("Si è verificato un errore nell'apertura delle chiave del registro", MsgBoxStyle.Exclamation, LabelMsgboxApplicazione)
                         Exit Do
                 End Select
+                If PrevKeyHandle <> CurrKeyHandle And PrevKeyHandle <> HKEY_LOCAL_MACHINE And PrevKeyHandle <> HKEY_CLASSES_ROOT Then RegCloseKey(PrevKeyHandle)
             End If
             CurrKey = GetFirstKey(Mid(KeyPath, Inx))
         Loop Until CurrKey = ""
@@ -1319,8 +1324,9 @@ ErrorHandler:
 
         Dim RetCode As Integer
 
-        ' For ANSI REG_SZ, Len(Value) is the byte count without the terminating NUL.
-        RetCode = RegSetValueEx(OpenKey, Name, 0, REG_SZ, Value, Len(Value))
+        ' For ANSI REG_SZ, Len(Value) is the byte count without the terminating NUL, so one is
+        ' added for it.
+        RetCode = RegSetValueEx(OpenKey, Name, 0, REG_SZ, Value, Len(Value) + 1)
 
         Exit Sub
 
@@ -1655,7 +1661,7 @@ ErrorHandler:
 
         If Not IO.Directory.Exists(WindowsDirectory()) Then
 
-            MsgBox("Cartella di Windows '" & WindowsDirectory() & "' non riconosciuta." & MsgBoxStyle.Critical, LabelMsgboxApplicazione)
+            MsgBox("Cartella di Windows '" & WindowsDirectory() & "' non riconosciuta.", MsgBoxStyle.Critical, LabelMsgboxApplicazione)
             Exit Sub
 
         End If
@@ -1726,8 +1732,8 @@ ErrorHandler:
 
         ritorno = RegCreateKey(HKEY_CURRENT_USER, "Software\Microsoft\Windows\CurrentVersion\Runonce", hKey)
         ' The value name must equal the one AnnullaRiavviaInstaller deletes. The byte count is the
-        ' ANSI length of the command without its terminator.
-        ritorno = RegSetValueEx(hKey, "Jalvotro Sprint Setup", 0, REG_SZ, My.Application.Info.DirectoryPath & "\Jalvotro Sprint Setup.exe -MSDE ", Len(My.Application.Info.DirectoryPath & "\Jalvotro Sprint Setup.exe -MSDE "))
+        ' ANSI length of the command and its terminator.
+        ritorno = RegSetValueEx(hKey, "Jalvotro Sprint Setup", 0, REG_SZ, My.Application.Info.DirectoryPath & "\Jalvotro Sprint Setup.exe -MSDE ", Len(My.Application.Info.DirectoryPath & "\Jalvotro Sprint Setup.exe -MSDE ") + 1)
 
         ritorno = RegCloseKey(hKey)
 
@@ -1817,7 +1823,6 @@ ErrorHandler:
         Loop
 
         CloseHandle(ProcessId)
-        CloseHandle(ShellId)
 
         System.Windows.Forms.Application.DoEvents()
 
@@ -2038,9 +2043,9 @@ ErrorHandler:
     Public Function DllUnregisterServer(ByVal pfile As String) As Boolean
         Try
             Dim domain As AppDomain = AppDomain.CreateDomain("Executor")
-            ' AppDomain.Load resolves pfile as an assembly name, not a file path. Any failure
-            ' returns False.
-            Dim asm As Reflection.Assembly = domain.Load(pfile)
+            ' pfile is the assembly's file path, as in DllRegisterServer. Its bytes are loaded, so
+            ' the file stays free to be replaced or deleted. Any failure returns False.
+            Dim asm As Reflection.Assembly = Reflection.Assembly.Load(IO.File.ReadAllBytes(pfile))
             Dim regServices As New Runtime.InteropServices.RegistrationServices()
             Dim bResult As Boolean = regServices.UnregisterAssembly(asm)
             asm = Nothing

@@ -31,6 +31,7 @@ Public Class MESExternalOpener4
         Dim name As New System.Reflection.AssemblyName(args.Name)
         Dim assemblyName As String = name.Name
         Dim culture As System.Globalization.CultureInfo = name.CultureInfo
+        If _MESFolderPath Is Nothing Then Return Nothing
         Dim path As String = FindFilePath(_MESFolderPath, assemblyName & ".dll", culture)
 
         If path IsNot Nothing Then
@@ -189,6 +190,18 @@ Public Class MESExternalOpener4
                 vw = _app.CreateDashboardView(os, "StatFermiFiltro_DashBoard", True)
             Case ViewTypeEnum4.StatScarti
                 vw = _app.CreateDashboardView(os, "StatScartiFiltro_DashBoard", True)
+            Case ViewTypeEnum4.IntParamEstODL
+                vw = _app.CreateDashboardView(os, "IntParamEstODLFiltro_DashBoard", True)
+            Case ViewTypeEnum4.IntParamEstRis
+                vw = _app.CreateDashboardView(os, "IntParamEstRisFiltro_DashBoard", True)
+            Case ViewTypeEnum4.IntPresenze
+                vw = _app.CreateDashboardView(os, "IntPresenzeFiltro_DashBoard", True)
+            Case ViewTypeEnum4.IntOreDip
+                vw = _app.CreateDashboardView(os, "IntOreDipFiltro_DashBoard", True)
+            Case ViewTypeEnum4.IntStatoImpDich
+                vw = _app.CreateDashboardView(os, "IntStatoImpDichFiltro_DashBoard", True)
+            Case ViewTypeEnum4.EventiDiProdConf
+                vw = _app.CreateDashboardView(os, "IntEventiDiProdConfFiltro_DashBoard", True)
         End Select
         parameters.CreatedView = vw
         parameters.TargetWindow = TargetWindow.NewModalWindow

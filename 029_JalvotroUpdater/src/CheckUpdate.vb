@@ -130,9 +130,9 @@ Public Class CheckUpdate
             If File.Exists(serverPath + "FRAMEWORK\EXE\VERSIONESETUP") Then Me.serBuild = Long.Parse(ConfigHelper.IniRead(serverPath + "FRAMEWORK\EXE\VERSIONESETUP", "Setup", "BuildSetup", "", False)).ToString("0000000000")
         Catch
         End Try
-        ' A freshly created EXE folder forces True. Otherwise the result follows CheckVersion,
+        ' A freshly created EXE folder forces False. Otherwise the result follows CheckVersion,
         ' where True means no framework update.
-        Me.IsUpdate = If(directoryManuallyCreated OrElse Me.CheckVersion(), True, False)
+        Me.IsUpdate = If(Not directoryManuallyCreated AndAlso Me.CheckVersion(), True, False)
         ' The flags are set here because CreateModuleList and CreateModuleDictionary read them
         ' later.
         Me.IsUpdatePers = Me.CheckVersionPers()
@@ -304,7 +304,6 @@ Public Class CheckUpdate
             listaModuli.AddRange(ConfigHelper.ReadFromJalvotroModuleFile(Me.serverPath + percorsoEseguibile + nomeFileModuli))
             listaModuli.AddRange(ConfigHelper.ReadFromJalvotroModuleFile(Me.serverPath + percorsoEseguibile + nomeFileModuliPers))
 
-            'Evo 9088
             For Each nomeFileProgetto In nomeFileModuliProgetto
                 ' The Moduli_*.csv pattern also matches Moduli_pers.csv. Exclude it so
                 ' customization folders are listed only in the branch that asks for them.
@@ -316,14 +315,13 @@ Public Class CheckUpdate
         ElseIf Not Me.IsUpdate AndAlso File.Exists(Me.serverPath & percorsoEseguibile & nomeFileModuli) Then
             listaModuli.AddRange(ConfigHelper.ReadFromJalvotroModuleFile(Me.serverPath + percorsoEseguibile + nomeFileModuli))
 
-            'Evo 9088
             For Each nomeFileProgetto In nomeFileModuliProgetto
                 If Path.GetFileName(nomeFileProgetto) <> nomeFileModuliPers Then
                     listaModuli.AddRange(ConfigHelper.ReadFromJalvotroModuleFile(nomeFileProgetto))
                 End If
             Next
 
-        ElseIf Not Me.IsUpdatePers AndAlso File.Exists(Me.serverPath & percorsoEseguibile & nomeFileModuli) Then
+        ElseIf Not Me.IsUpdatePers AndAlso File.Exists(Me.serverPath & percorsoEseguibile & nomeFileModuliPers) Then
             listaModuli.AddRange(ConfigHelper.ReadFromJalvotroModuleFile(Me.serverPath + percorsoEseguibile + nomeFileModuliPers))
         End If
         Return listaModuli
@@ -350,7 +348,6 @@ Public Class CheckUpdate
             listaModuli.AddRange(ConfigHelper.ReadFromJalvotroModuleFile(Me.serverPath & percorsoEseguibile & nomeFileModuli, column))
             listaModuli.AddRange(ConfigHelper.ReadFromJalvotroModuleFile(Me.serverPath & percorsoEseguibile & nomeFileModuliPers, column))
 
-            'Evo 9088
             For Each nomeFileProgetto In nomeFileModuliProgetto
                 If Path.GetFileName(nomeFileProgetto) <> nomeFileModuliPers Then
                     listaModuli.AddRange(ConfigHelper.ReadFromJalvotroModuleFile(nomeFileProgetto, column))
@@ -360,12 +357,13 @@ Public Class CheckUpdate
         ElseIf Not Me.IsUpdate AndAlso File.Exists(Me.serverPath & percorsoEseguibile & nomeFileModuli) Then
             listaModuli.AddRange(ConfigHelper.ReadFromJalvotroModuleFile(Me.serverPath & percorsoEseguibile & nomeFileModuli, column))
 
-            'Evo 9088
             For Each nomeFileProgetto In nomeFileModuliProgetto
-                listaModuli.AddRange(ConfigHelper.ReadFromJalvotroModuleFile(nomeFileProgetto, column))
+                If Path.GetFileName(nomeFileProgetto) <> nomeFileModuliPers Then
+                    listaModuli.AddRange(ConfigHelper.ReadFromJalvotroModuleFile(nomeFileProgetto, column))
+                End If
             Next
 
-        ElseIf Not Me.IsUpdatePers AndAlso File.Exists(Me.serverPath & percorsoEseguibile & nomeFileModuli) Then
+        ElseIf Not Me.IsUpdatePers AndAlso File.Exists(Me.serverPath & percorsoEseguibile & nomeFileModuliPers) Then
             listaModuli.AddRange(ConfigHelper.ReadFromJalvotroModuleFile(Me.serverPath & percorsoEseguibile & nomeFileModuliPers, column))
         End If
         Return listaModuli
@@ -394,7 +392,6 @@ Public Class CheckUpdate
             listaDefaultNome.AddRange(ConfigHelper.ReadFromJalvotroModuleFile(serverPath & percorsoEseguibile & nomeFileModuli, 1))
             listaDefaultValore.AddRange(ConfigHelper.ReadFromJalvotroModuleFile(serverPath & percorsoEseguibile & nomeFileModuli, 0))
 
-            'Evo 9088
             For Each nomeFileProgetto In nomeFileModuliProgetto
                 If Path.GetFileName(nomeFileProgetto) <> nomeFileModuliPers Then
                     listaDefaultNome.AddRange(ConfigHelper.ReadFromJalvotroModuleFile(nomeFileProgetto, 1))

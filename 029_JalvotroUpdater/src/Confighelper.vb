@@ -78,7 +78,9 @@ Public Class ConfigHelper
             Throw New ArgumentNullException("value")
         Else
             Try
-                WritePrivateProfileString(section, key, Value, file)
+                If WritePrivateProfileString(section, key, Value, file) = 0 Then
+                    Throw New IOException("Impossibile eseguire l'operazione: accesso al file non consentito")
+                End If
             Catch
                 ' Rethrows the original exception with its stack trace unchanged.
                 Throw
@@ -94,7 +96,9 @@ Public Class ConfigHelper
         Else
             Try
                 ' Always writes the key VersioneApp in section [Setup].
-                WritePrivateProfileString("Setup", "VersioneApp", version, file)
+                If WritePrivateProfileString("Setup", "VersioneApp", version, file) = 0 Then
+                    Throw New IOException("Impossibile eseguire l'operazione: accesso al file non consentito")
+                End If
             Catch ex As Exception
                 Throw New Exception(ex.Message, ex)
             End Try
@@ -143,8 +147,8 @@ Public Class ConfigHelper
             Throw New Exception(exp.Message, exp)
         End If
         Try
-            ' The leading // makes XPath search the whole document, not only the children of xSea.
-            Dim elem As XmlElement = DirectCast(xSea.SelectSingleNode(String.Format("//add[@key='{0}']", key)), XmlElement)
+            ' The relative path makes XPath search only the children of xSea.
+            Dim elem As XmlElement = DirectCast(xSea.SelectSingleNode(String.Format("add[@key='{0}']", key)), XmlElement)
             If elem IsNot Nothing Then
                 elem.SetAttribute("value", value)
             Else
@@ -178,7 +182,7 @@ Public Class ConfigHelper
             Dim elem As XmlElement
 
             For Each k As String In values.Keys ' keys
-                elem = DirectCast(xSea.SelectSingleNode(String.Format("//add[@key='{0}']", k)), XmlElement)
+                elem = DirectCast(xSea.SelectSingleNode(String.Format("add[@key='{0}']", k)), XmlElement)
                 If elem IsNot Nothing Then
                     elem.SetAttribute("value", values.Item(k))
                 Else
@@ -208,7 +212,7 @@ Public Class ConfigHelper
             If xSea Is Nothing Then
                 Throw New InvalidOperationException("appSettings section not found in config file.")
             End If
-            xSea.RemoveChild(xSea.SelectSingleNode(String.Format("//add[@key='{0}']", key)))
+            xSea.RemoveChild(xSea.SelectSingleNode(String.Format("add[@key='{0}']", key)))
             xd.Save(xdocPath)
         Catch e As NullReferenceException
             Throw New Exception(String.Format("The key {0} does not exist.", key), e)
@@ -242,7 +246,7 @@ Public Class ConfigHelper
             xmldoc.XmlResolver = Nothing
             xmldoc.Load(xmldocument)
             Dim xSea As XmlNode = xmldoc.SelectSingleNode("//appSettings")
-            elem = DirectCast(xSea.SelectSingleNode(String.Format("//add[@key='{0}']", attributevalue)), XmlElement)
+            elem = DirectCast(xSea.SelectSingleNode(String.Format("add[@key='{0}']", attributevalue)), XmlElement)
 
             Return elem.Attributes.Item("value").Value
         Catch ex As FileNotFoundException
@@ -268,7 +272,7 @@ Public Class ConfigHelper
             xmldoc.Load(xmldocument)
             Dim xSea As XmlNode = xmldoc.SelectSingleNode("//appSettings")
             For Each attv As String In attributes
-                elem = DirectCast(xSea.SelectSingleNode(String.Format("//add[@key='{0}']", attv)), XmlElement)
+                elem = DirectCast(xSea.SelectSingleNode(String.Format("add[@key='{0}']", attv)), XmlElement)
                 ' A name repeated in the list makes Dictionary.Add throw an ArgumentException,
                 ' which none of the handlers below catch.
                 d.Add(attv, elem.Attributes.Item("value").Value)
@@ -298,7 +302,7 @@ Public Class ConfigHelper
             xmldoc.Load(xmldocument)
             Dim xSea As XmlNode = xmldoc.SelectSingleNode("//appSettings")
             For Each s_attributes As String In attributes.Keys
-                elem = DirectCast(xSea.SelectSingleNode(String.Format("//add[@key='{0}']", s_attributes)), XmlElement)
+                elem = DirectCast(xSea.SelectSingleNode(String.Format("add[@key='{0}']", s_attributes)), XmlElement)
                 d.Add(s_attributes, elem.Attributes.Item("value").Value)
                 i += 1
             Next
@@ -446,9 +450,8 @@ Public Class ConfigHelper
         fileName = strLogFilePath & "Log_" & (Now.Date.ToString("ddMMyyyy") + ("_" & (newMaxName + 1) & "_.txt"))
         Do While File.Exists(fileName)
             Dim value As String = fileName
-            ' Field 2 is counted from the start of the whole path. It is the counter only when
-            ' strLogFilePath contains no "_".
-            newMaxName = Int32.Parse((value.Split("_"c)(2)))
+            ' Field 2 is counted from the end of strLogFilePath, so it is always the counter.
+            newMaxName = Int32.Parse((value.Substring(strLogFilePath.Length).Split("_"c)(2)))
             fileName = strLogFilePath & "Log_" & Now.Date.ToString("ddMMyyyy") + ("_" & (newMaxName + 1) & "_.txt")
         Loop
         Return fileName

@@ -183,10 +183,10 @@ Public Class MESExternalViewControl2
             Dim ce As New CancelEventArgs
             ' Call OnValidating to raise the Control.Validating event.
             Me.OnValidating(ce)
-            ' A cancelled validation returns focus to the active child. With no active child,
-            ' Validated is raised even though Cancel was set.
-            If ce.Cancel AndAlso (Not Me.ActiveControl Is Nothing) Then
-                Me.ActiveControl.Focus()
+            ' A cancelled validation returns focus to the active child, if any. Validated is
+            ' raised only when Cancel was not set.
+            If ce.Cancel Then
+                If Not Me.ActiveControl Is Nothing Then Me.ActiveControl.Focus()
             Else
                 Me.OnValidated(e)
             End If
@@ -198,8 +198,8 @@ Public Class MESExternalViewControl2
 
 #Region "Questo codice e' l'interop reale"
     ''' <summary>
-    ''' Must run before OpenView. Each call replaces the opener. The cursor is restored even when
-    ''' initialisation throws, and the exception reaches the host.
+    ''' Must run before OpenView. Each call that succeeds replaces the opener. The cursor is
+    ''' restored even when initialisation throws, and the exception reaches the host.
     ''' </summary>
     Public Sub Initialize(ByVal MESFolderPath As String, _
                                     ByVal dbServer As String, _
@@ -209,9 +209,10 @@ Public Class MESExternalViewControl2
         Dim ov As Cursor = Cursor
         Try
             Cursor = Cursors.WaitCursor
-            _opener = New MESExternalOpener2
-            _opener.SetMESFolderPath(MESFolderPath)
-            _opener.InitXafApplication(dbServer, dbName, UsernameUtente, PassUtente)
+            Dim opener As New MESExternalOpener2
+            opener.SetMESFolderPath(MESFolderPath)
+            opener.InitXafApplication(dbServer, dbName, UsernameUtente, PassUtente)
+            _opener = opener
         Finally
             Cursor = ov
         End Try
@@ -242,6 +243,7 @@ Public Class MESExternalViewControl2
             ' A control has one parent, so adding the panel here removes it from the form whose
             ' handle was returned.
             Me.Controls.Add(ctrl)
+            ctrl.BringToFront()
         Finally
             Cursor = ov
         End Try

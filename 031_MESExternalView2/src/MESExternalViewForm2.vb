@@ -56,16 +56,18 @@ Public Class MESExternalViewForm2
             Exit Sub
         End If
 
-        ' Controls(0) is the first panel OpenView added. If it is not a PanelControl, nothing is
+        ' Controls(0) is the panel OpenView added last. If it is not a PanelControl, nothing is
         ' rescaled.
         Dim panel As PanelControl = TryCast(MyMESExternalViewControl.Controls(0), PanelControl)
         If panel IsNot Nothing Then
             If panel.Controls.Count = 0 Then
                 Exit Sub
             End If
-            ' If the panel's first child is not an XafLayoutControl, layoutControl is Nothing and
-            ' BeginUpdate throws.
+            ' If the panel's first child is not an XafLayoutControl, nothing is rescaled.
             Dim layoutControl As XafLayoutControl = TryCast(panel.Controls(0), XafLayoutControl)
+            If layoutControl Is Nothing Then
+                Exit Sub
+            End If
 
             layoutControl.BeginUpdate()
             For Each ctrl As Control In layoutControl.Controls

@@ -141,6 +141,7 @@ Partial Public Class InteropUserControl
         Catch ex As Exception
             ' A failure in the group query is reported, but the saved-layout query still runs.
             BRIRENEXErrorHandler(Err.Number & " - " & Err.Description)
+            conn.Close()
         End Try
 
         'Carico layout salvati
@@ -277,6 +278,12 @@ Partial Public Class InteropUserControl
         ' An empty path ends the export before anything is written.
         If NomeFile = "" Then Exit Sub
         PGRID_NET.ExportToXls(NomeFile)
+        If Err.Number <> 0 Then
+            _PGRIDErrorContext = "ExportToXls"
+            BRIRENEXErrorHandler(Err.Number & " - " & Err.Description)
+            objFile.Close()
+            Exit Sub
+        End If
 
         objFile.Close()
         Dim objExc As New FWBO_RESOURCE.CLSFW_APPLICATION_EXCEL
@@ -340,6 +347,12 @@ L0:
         ' Exports the aggregated summary values rather than the grid's visual layout.
         Dim db As DevExpress.XtraPivotGrid.PivotGridSummaryDataSource = PGRID_NET.CreateSummaryDataSource
         db.ExportToXml(NomeFile, True)
+        If Err.Number <> 0 Then
+            _PGRIDErrorContext = "ExportToXml"
+            BRIRENEXErrorHandler(Err.Number & " - " & Err.Description)
+            objFile.Close()
+            Exit Sub
+        End If
 
         objFile.Close()
         Dim objBr As New FWBO_RESOURCE.CLSFW_APPLICATION_BROWSER
@@ -363,6 +376,12 @@ L0:
         NomeFile = objFile.ServerAbsolutePath
         If NomeFile = "" Then Exit Sub
         PGRID_NET.ExportToHtml(NomeFile)
+        If Err.Number <> 0 Then
+            _PGRIDErrorContext = "ExportToHtml"
+            BRIRENEXErrorHandler(Err.Number & " - " & Err.Description)
+            objFile.Close()
+            Exit Sub
+        End If
 
         objFile.Close()
         Dim objBr As New FWBO_RESOURCE.CLSFW_APPLICATION_BROWSER
@@ -390,6 +409,12 @@ L0:
         opz.DocumentOptions.Title = "Nome report - esportazione dati"
 
         PGRID_NET.ExportToPdf(NomeFile, opz)
+        If Err.Number <> 0 Then
+            _PGRIDErrorContext = "ExportToPdf"
+            BRIRENEXErrorHandler(Err.Number & " - " & Err.Description)
+            objFile.Close()
+            Exit Sub
+        End If
 
         objFile.Close()
         Dim objPDF As New FWBO_RESOURCE.CLSFW_APPLICATION_DEFAULT
@@ -654,9 +679,11 @@ L0:
                         _CodiceLingua = "ITA"
                     End If
 
-                    ' A user without a preferred group returns DBNull here. The Integer assignment
-                    ' then throws, and the function returns False.
-                    _idProfiloDefault = objrec.Item("FW00_ID_FW06")
+                    ' A user without a preferred group returns DBNull here, and the current value
+                    ' is kept.
+                    If Not objrec.Item("FW00_ID_FW06") Is DBNull.Value Then
+                        _idProfiloDefault = objrec.Item("FW00_ID_FW06")
+                    End If
 
                     ' With no FW52 row the user may customize layouts. With a row, only a flag of
                     ' 1 allows it.

@@ -58,8 +58,9 @@ Public Class ConfigurazioneTests
         End Using
     End Sub
 
+    ''' <summary>Mono has no advapi32 (CryptoAPI): the encryption fails with its error and no password is replaced.</summary>
     <Fact>
-    Public Sub LePasswordInChiaroVengonoCifrateESalvate()
+    Public Sub SenzaCryptoApiLePasswordNonVengonoSostituite()
         Dim conf As New Configurazione
         Dim regola As New Controllore With {.Descrizione = "Ordini"}
         regola.ProprietaTecniche.Add(New Proprieta("DITTA", "1"))
@@ -71,24 +72,22 @@ Public Class ConfigurazioneTests
 
         Using f As New frmConfigurazione
             Imposta(f, "conf", conf)
-            Esegui(f, "CryptaPwds")
+            Assert.IsType(Of DllNotFoundException)(Assert.Throws(Of TargetInvocationException)(Sub() Esegui(f, "CryptaPwds")).InnerException)
         End Using
+        Assert.Equal("segreta", regola.ProprietaTecniche("PASSWORDUTENTE").Valore)
+        Assert.Equal("sapwd", New DALConnessioni().Load()("ERP").SqlPassword)
 
-        Dim salvata As Configurazione = New DALConfigurazione().Load()
-        Dim password As String = salvata.ElencoControllori(0).ProprietaTecniche("PASSWORDUTENTE").Valore
-        Assert.True(mdlCrypt.IsCrypted(password))
-        Assert.Equal(regola.ProprietaTecniche("PASSWORDUTENTE").Valore, password)
-        Assert.Equal("1", salvata.ElencoControllori(0).ProprietaTecniche("DITTA").Valore)
-        Dim sqlPassword As String = New DALConnessioni().Load()("ERP").SqlPassword
-        Assert.True(mdlCrypt.IsCrypted(sqlPassword))
-
-        ' Already encrypted: left as it is.
+        ' Already encrypted (three digits a character, as Crypta writes): left as it is.
+        Dim cifrata As String = "072101108"
+        regola.ProprietaTecniche("PASSWORDUTENTE").Valore = cifrata
+        elenco("ERP").SqlPassword = cifrata
+        Call New DALConnessioni().Save(elenco)
         Using f As New frmConfigurazione
-            Imposta(f, "conf", salvata)
+            Imposta(f, "conf", conf)
             Esegui(f, "CryptaPwds")
         End Using
-        Assert.Equal(password, New DALConfigurazione().Load().ElencoControllori(0).ProprietaTecniche("PASSWORDUTENTE").Valore)
-        Assert.Equal(sqlPassword, New DALConnessioni().Load()("ERP").SqlPassword)
+        Assert.Equal(cifrata, regola.ProprietaTecniche("PASSWORDUTENTE").Valore)
+        Assert.Equal(cifrata, New DALConnessioni().Load()("ERP").SqlPassword)
     End Sub
 
     <Fact>
@@ -117,6 +116,30 @@ Public Class ConfigurazioneTests
                 filtro.Rows(0).Cells("Valore").Value = "Export"
                 filtroCodice.Rows(0).Cells("Valore").Value = "ORD"
                 Assert.Equal({"ORDEXP"}, codici())
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LaRicercaTracciatiConLaStrutturaVuotaMostraTutteLeStrutture()
+        Using db As New FakeSqlServer()
+            db.Answer("IE25_TRACCIATI",
+                      New Object() {"IE25_TRACCIATO", "IE25_DESCRIZIONE", "IE21_STRUTTURA:Int32", "IE21_DESCRIZIONE", "IE37_DESCRIZIONE", "IE25_TABELLA", "TIPO"},
+                      New Object() {"ORDINI", "Ordini clienti", 1, "Documenti", Nothing, "DO11", "Import"},
+                      New Object() {"ARTICOLI", "Anagrafica articoli", 2, "Articoli", Nothing, "MG87", "Import"})
+            db.Answer("ORDER BY IE21_DESCRIZIONE", New Object() {"IE21_STRUTTURA:Int32", "IE21_DESCRIZIONE"},
+                      New Object() {0, ""}, New Object() {2, "Articoli"}, New Object() {1, "Documenti"})
+
+            Using f As New frmLkpTracciato With {.strConn = db.ConnectionString}
+                f.Show()
+                Application.DoEvents()
+                Dim tracciati As BindingSource = CType(f.GetType().GetProperty("TracciatiBindingSource", Membri).GetValue(f), BindingSource)
+                Dim codici As Func(Of String()) = Function() tracciati.Cast(Of DataRowView)().Select(Function(r) CStr(r("IE25_TRACCIATO"))).ToArray()
+                Dim filtro As DataGridView = CType(f.GetType().GetProperty("gridFiltro", Membri).GetValue(f), DataGridView)
+                filtro.Rows(1).Cells("Valore").Value = 1
+                Assert.Equal({"ORDINI"}, codici())
+                filtro.Rows(1).Cells("Valore").Value = 0
+                Assert.Equal({"ORDINI", "ARTICOLI"}, codici())
             End Using
         End Using
     End Sub

@@ -139,4 +139,94 @@ Public Class WizardTests
         End Try
     End Sub
 
+    ''' <summary>The upgrade wizard in client mode, on the folder panel (1), answering any message box.</summary>
+    Private Shared Function ClientFolderPanel(ByVal messages As List(Of String)) As Form
+        Dim frm As Form = CType(Wizard.Create(UpgradeProgram, "UPGRADE.FRM_SETUP"), Form)
+        frm.Show()
+        Wizard.Call(frm, "OnActivated", EventArgs.Empty)
+        Using Wizard.AnswerMessageBoxes(messages)
+            ' "Aggiornamento client" on the welcome panel.
+            Wizard.Call(Wizard.Find(Of Label)(frm, "_Lbl_Install_1"), "OnClick", EventArgs.Empty)
+        End Using
+        Assert.Equal(1, CInt(Wizard.Field(frm, "PannelloCorrente")))
+        Return frm
+    End Function
+
+    <Fact>
+    Public Sub UpgradeWizardGoesBackFromTheFolderPanelInClientMode()
+        Dim messages As New List(Of String)
+        Using frm As Form = ClientFolderPanel(messages)
+            Using Wizard.AnswerMessageBoxes(messages)
+                Wizard.Find(Of Button)(frm, "Cmd_Indietro").PerformClick()
+            End Using
+            Assert.Equal(0, CInt(Wizard.Field(frm, "PannelloCorrente")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UpgradeWizardAcceptsTheProductFolderBelowSeveralFolders()
+        Using frm As Form = CType(Wizard.Create(UpgradeProgram, "UPGRADE.FRM_SETUP"), Form)
+            Dim product As String = CStr(UpgradeProgram.GetType("UPGRADE.MDL_SETUP").GetField("LabelApplicazione").GetValue(Nothing))
+            Wizard.Find(Of TextBox)(frm, "Txt_DirLocale").Text = "D:\Programmi\Aziende\SolraDex Software\" & product
+            Assert.True(CBool(Wizard.Call(frm, "VerificaPercorsoInstallazione")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UpgradeWizardKeepsItsButtonsWhenTheDestinationIsMissing()
+        Dim messages As New List(Of String)
+        Using frm As Form = ClientFolderPanel(messages)
+            Dim upgradeModule As Type = UpgradeProgram.GetType("UPGRADE.MDL_SETUP")
+            Dim destination As Reflection.FieldInfo = upgradeModule.GetField("DestinationDirectory")
+            Dim panel As Reflection.FieldInfo = frm.GetType().GetField("PannelloCorrente")
+            Dim before As Object = destination.GetValue(Nothing)
+            Try
+                destination.SetValue(Nothing, Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N")))
+                ' The modules panel (5).
+                panel.SetValue(frm, [Enum].ToObject(panel.FieldType, 5))
+                messages.Clear()
+                Using Wizard.AnswerMessageBoxes(messages)
+                    Wizard.Find(Of Button)(frm, "Cmd_Avanti").PerformClick()
+                End Using
+                Assert.Equal("Directory destinazione inesistente o irraggiungibile", Assert.Single(messages))
+                Assert.True(Wizard.Find(Of Button)(frm, "Cmd_Avanti").Enabled)
+                Assert.True(Wizard.Find(Of Button)(frm, "Cmd_Indietro").Enabled)
+            Finally
+                destination.SetValue(Nothing, before)
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SetupWizardListsASingleModule()
+        Dim messages As New List(Of String)
+        Using frm As Form = CType(Wizard.Create(SetupProgram, "SETUP.FRM_SETUP"), Form)
+            Dim moduleType As Type = SetupProgram.GetType("SETUP.MDL_APIDEC+Modulo", True)
+            ' Held as ValueType, so that the fields are set on this one box and not on copies.
+            Dim one As ValueType = CType(Activator.CreateInstance(moduleType), ValueType)
+            moduleType.GetField("Chiave").SetValue(one, "K1")
+            moduleType.GetField("Label").SetValue(one, "Magazzino")
+            Dim moduli As Array = Array.CreateInstance(moduleType, 1)
+            moduli.SetValue(one, 0)
+            Using Wizard.AnswerMessageBoxes(messages)
+                Wizard.Call(frm, "CaricaModuli", moduli)
+            End Using
+            Assert.Empty(messages)
+            Assert.Equal("Magazzino", Assert.Single(Wizard.Find(Of ListView)(frm, "Lvw_Moduli").Items.Cast(Of ListViewItem)()).Text)
+            Assert.True(Wizard.Find(Of Button)(frm, "Cmd_Avanti").Enabled)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub BothWizardsTakeAShareWithNoFolderAsOnePathPart()
+        Dim messages As New List(Of String)
+        Using Wizard.AnswerMessageBoxes(messages)
+            For Each program As Reflection.Assembly In {SetupProgram, UpgradeProgram}
+                Dim getFirstDir As Reflection.MethodInfo = program.GetType(program.GetName().Name & ".MDL_SETUP").GetMethod("GetFirstDir")
+                Assert.Equal("\\srv\share", getFirstDir.Invoke(Nothing, New Object() {"\\srv\share"}))
+            Next
+        End Using
+        Assert.Empty(messages)
+    End Sub
+
 End Class
