@@ -160,6 +160,17 @@ Public Class MESExternalOpener4
         Dim source As New ShowViewSource(_app.CreateFrame(TemplateContext.View), Nothing)
 
         GlobalSettingsHelper.Instance.AziendaCorrente = CType(codAzienda, Decimal)
+        Dim vw As DashboardView = CreateDashboard(os, viewType)
+        parameters.CreatedView = vw
+        parameters.TargetWindow = TargetWindow.NewModalWindow
+        _app.ShowViewStrategy.ShowView(parameters, source)
+    End Sub
+
+    ''' <summary>
+    ''' Creates the dashboard view that viewType names, in the given object space, as a root view;
+    ''' Nothing for a value that no case names. OpenXafView and OpenXafViewWithHandle both use it.
+    ''' </summary>
+    Private Function CreateDashboard(os As IObjectSpace, viewType As ViewTypeEnum4) As DashboardView
         Dim vw As DashboardView = Nothing
         Select Case viewType
             Case ViewTypeEnum4.SinotticoImpianti
@@ -190,10 +201,12 @@ Public Class MESExternalOpener4
                 vw = _app.CreateDashboardView(os, "StatFermiFiltro_DashBoard", True)
             Case ViewTypeEnum4.StatScarti
                 vw = _app.CreateDashboardView(os, "StatScartiFiltro_DashBoard", True)
+
             Case ViewTypeEnum4.IntParamEstODL
                 vw = _app.CreateDashboardView(os, "IntParamEstODLFiltro_DashBoard", True)
             Case ViewTypeEnum4.IntParamEstRis
                 vw = _app.CreateDashboardView(os, "IntParamEstRisFiltro_DashBoard", True)
+
             Case ViewTypeEnum4.IntPresenze
                 vw = _app.CreateDashboardView(os, "IntPresenzeFiltro_DashBoard", True)
             Case ViewTypeEnum4.IntOreDip
@@ -202,11 +215,10 @@ Public Class MESExternalOpener4
                 vw = _app.CreateDashboardView(os, "IntStatoImpDichFiltro_DashBoard", True)
             Case ViewTypeEnum4.EventiDiProdConf
                 vw = _app.CreateDashboardView(os, "IntEventiDiProdConfFiltro_DashBoard", True)
+
         End Select
-        parameters.CreatedView = vw
-        parameters.TargetWindow = TargetWindow.NewModalWindow
-        _app.ShowViewStrategy.ShowView(parameters, source)
-    End Sub
+        Return vw
+    End Function
 
     Public Function OpenXafViewWithHandle(codAzienda As Integer, viewType As ViewTypeEnum4,
                          Optional doSetParent As Boolean = False,
@@ -221,53 +233,7 @@ Public Class MESExternalOpener4
 
         Dim win = DirectCast(_app.CreateWindow(TemplateContext.ApplicationWindow, New List(Of Controller)(), True), WinWindow)
 
-        Dim vw As DashboardView = Nothing
-
-        Select Case viewType
-            Case ViewTypeEnum4.SinotticoImpianti
-                vw = _app.CreateDashboardView(os, "SinotticoImpianti_Dashboard", True)
-            Case ViewTypeEnum4.SinotticoOperatori
-                vw = _app.CreateDashboardView(os, "SinotticoOperatori_Dashboard", True)
-            Case ViewTypeEnum4.SitOrd
-                vw = _app.CreateDashboardView(os, "SitOrdFiltro_DashBoard", True)
-            Case ViewTypeEnum4.OrdInMacc
-                vw = _app.CreateDashboardView(os, "IntOrdInMaccFiltro_DashBoard", True)
-            Case ViewTypeEnum4.OrdSosp
-                vw = _app.CreateDashboardView(os, "IntOrdSospFiltro_DashBoard", True)
-            Case ViewTypeEnum4.DichDiProd
-                vw = _app.CreateDashboardView(os, "IntDichDiProdFiltro_DashBoard", True)
-            Case ViewTypeEnum4.FermiPerMacc
-                vw = _app.CreateDashboardView(os, "IntFermiPerMaccFiltro_DashBoard", True)
-            Case ViewTypeEnum4.FermiPerOper
-                vw = _app.CreateDashboardView(os, "IntFermiPerOperFiltro_DashBoard", True)
-            Case ViewTypeEnum4.Scarti
-                vw = _app.CreateDashboardView(os, "IntScartiFiltro_DashBoard", True)
-            Case ViewTypeEnum4.MatScar
-                vw = _app.CreateDashboardView(os, "IntMatScarFiltro_DashBoard", True)
-            Case ViewTypeEnum4.IntLotti
-                vw = _app.CreateDashboardView(os, "IntLottiFiltro_DashBoard", True)
-            Case ViewTypeEnum4.StatProd
-                vw = _app.CreateDashboardView(os, "StatProdFiltro_DashBoard", True)
-            Case ViewTypeEnum4.StatFermi
-                vw = _app.CreateDashboardView(os, "StatFermiFiltro_DashBoard", True)
-            Case ViewTypeEnum4.StatScarti
-                vw = _app.CreateDashboardView(os, "StatScartiFiltro_DashBoard", True)
-
-            Case ViewTypeEnum4.IntParamEstODL
-                vw = _app.CreateDashboardView(os, "IntParamEstODLFiltro_DashBoard", True)
-            Case ViewTypeEnum4.IntParamEstRis
-                vw = _app.CreateDashboardView(os, "IntParamEstRisFiltro_DashBoard", True)
-
-            Case ViewTypeEnum4.IntPresenze
-                vw = _app.CreateDashboardView(os, "IntPresenzeFiltro_DashBoard", True)
-            Case ViewTypeEnum4.IntOreDip
-                vw = _app.CreateDashboardView(os, "IntOreDipFiltro_DashBoard", True)
-            Case ViewTypeEnum4.IntStatoImpDich
-                vw = _app.CreateDashboardView(os, "IntStatoImpDichFiltro_DashBoard", True)
-            Case ViewTypeEnum4.EventiDiProdConf
-                vw = _app.CreateDashboardView(os, "IntEventiDiProdConfFiltro_DashBoard", True)
-
-        End Select
+        Dim vw As DashboardView = CreateDashboard(os, viewType)
 
         win.SetView(vw)
 

@@ -185,12 +185,22 @@ Public Class MESExternalOpener2
         ' it also changes the company for views that are already open.
         GlobalSettingsHelper.Instance.AziendaCorrente = codAzienda
 
-        Dim view As DashboardView = Nothing
+        Dim view As DashboardView = CreateDashboard(objectSpace, viewType)
 
-        ' The same values are handled here as in OpenXafViewWithHandle.
+        svp.CreatedView = view
+        svp.TargetWindow = TargetWindow.NewModalWindow
+
+        _app.ShowViewStrategy.ShowView(svp, svs)
+    End Sub
+
+    ''' <summary>
+    ''' Creates the dashboard view that viewType names, in the given object space, as a root view;
+    ''' Nothing for a value that no case names. OpenXafView and OpenXafViewWithHandle both use it.
+    ''' </summary>
+    Private Function CreateDashboard(objectSpace As IObjectSpace, viewType As ViewTypeEnum2) As DashboardView
+        Dim view As DashboardView = Nothing
         Select Case viewType
             Case ViewTypeEnum2.SinotticoImpianti
-                ' True creates the view as a root view.
                 view = _app.CreateDashboardView(objectSpace, "SinotticoImpianti_Dashboard", True)
             Case ViewTypeEnum2.SinotticoOperatori
                 view = _app.CreateDashboardView(objectSpace, "SinotticoOperatori_Dashboard", True)
@@ -231,12 +241,8 @@ Public Class MESExternalOpener2
             Case ViewTypeEnum2.EventiDiProdConf
                 view = _app.CreateDashboardView(objectSpace, "IntEventiDiProdConfFiltro_DashBoard", True)
         End Select
-
-        svp.CreatedView = view
-        svp.TargetWindow = TargetWindow.NewModalWindow
-
-        _app.ShowViewStrategy.ShowView(svp, svs)
-    End Sub
+        Return view
+    End Function
 
     Public Function OpenXafViewWithHandle(codAzienda As Integer, viewType As ViewTypeEnum2, Optional doSetParent As Boolean = False, Optional handleParent As Integer = 0) As Integer Implements IMESExternalOpener2.OpenXafViewWithHandle
 
@@ -250,49 +256,7 @@ Public Class MESExternalOpener2
 
         ' The window starts with no extra controllers and is created as the main window.
         Dim wind As DevExpress.ExpressApp.Win.WinWindow = _app.CreateWindow(TemplateContext.ApplicationWindow, New List(Of Controller)(), True)
-        Dim view As DevExpress.ExpressApp.DashboardView = Nothing
-        Select Case viewType
-            Case ViewTypeEnum2.SinotticoImpianti
-                view = _app.CreateDashboardView(objectSpace, "SinotticoImpianti_Dashboard", True)
-            Case ViewTypeEnum2.SinotticoOperatori
-                view = _app.CreateDashboardView(objectSpace, "SinotticoOperatori_Dashboard", True)
-            Case ViewTypeEnum2.SitOrd
-                view = _app.CreateDashboardView(objectSpace, "SitOrdFiltro_DashBoard", True)
-            Case ViewTypeEnum2.OrdInMacc
-                view = _app.CreateDashboardView(objectSpace, "IntOrdInMaccFiltro_DashBoard", True)
-            Case ViewTypeEnum2.OrdSosp
-                view = _app.CreateDashboardView(objectSpace, "IntOrdSospFiltro_DashBoard", True)
-            Case ViewTypeEnum2.DichDiProd
-                view = _app.CreateDashboardView(objectSpace, "IntDichDiProdFiltro_DashBoard", True)
-            Case ViewTypeEnum2.FermiPerMacc
-                view = _app.CreateDashboardView(objectSpace, "IntFermiPerMaccFiltro_DashBoard", True)
-            Case ViewTypeEnum2.FermiPerOper
-                view = _app.CreateDashboardView(objectSpace, "IntFermiPerOperFiltro_DashBoard", True)
-            Case ViewTypeEnum2.Scarti
-                view = _app.CreateDashboardView(objectSpace, "IntScartiFiltro_DashBoard", True)
-            Case ViewTypeEnum2.MatScar
-                view = _app.CreateDashboardView(objectSpace, "IntMatScarFiltro_DashBoard", True)
-            Case ViewTypeEnum2.IntLotti
-                view = _app.CreateDashboardView(objectSpace, "IntLottiFiltro_DashBoard", True)
-            Case ViewTypeEnum2.StatProd
-                view = _app.CreateDashboardView(objectSpace, "StatProdFiltro_DashBoard", True)
-            Case ViewTypeEnum2.StatFermi
-                view = _app.CreateDashboardView(objectSpace, "StatFermiFiltro_DashBoard", True)
-            Case ViewTypeEnum2.StatScarti
-                view = _app.CreateDashboardView(objectSpace, "StatScartiFiltro_DashBoard", True)
-            Case ViewTypeEnum2.IntParamEstODL
-                view = _app.CreateDashboardView(objectSpace, "IntParamEstODLFiltro_DashBoard", True)
-            Case ViewTypeEnum2.IntParamEstRis
-                view = _app.CreateDashboardView(objectSpace, "IntParamEstRisFiltro_DashBoard", True)
-            Case ViewTypeEnum2.IntPresenze
-                view = _app.CreateDashboardView(objectSpace, "IntPresenzeFiltro_DashBoard", True)
-            Case ViewTypeEnum2.IntOreDip
-                view = _app.CreateDashboardView(objectSpace, "IntOreDipFiltro_DashBoard", True)
-            Case ViewTypeEnum2.IntStatoImpDich
-                view = _app.CreateDashboardView(objectSpace, "IntStatoImpDichFiltro_DashBoard", True)
-            Case ViewTypeEnum2.EventiDiProdConf
-                view = _app.CreateDashboardView(objectSpace, "IntEventiDiProdConfFiltro_DashBoard", True)
-        End Select
+        Dim view As DevExpress.ExpressApp.DashboardView = CreateDashboard(objectSpace, viewType)
         wind.SetView(view)
         ' The controls are created before the handle is read, so the form already holds the
         ' dashboard when it is reparented.

@@ -184,6 +184,19 @@ Public Class MESExternalOpener5
         GlobalSettingsHelper.Instance.AziendaCorrente = codAzienda
 
         ' Set the view instance.
+        Dim dv As DashboardView = CreateDashboard(objectSpace, viewType)
+
+        svp.CreatedView = dv
+        svp.TargetWindow = TargetWindow.NewModalWindow
+        _app.ShowViewStrategy.ShowView(svp, show)
+
+    End Sub
+
+    ''' <summary>
+    ''' Creates the dashboard view that viewType names, in the given object space, as a root view;
+    ''' Nothing for a value that no case names. OpenXafView and OpenXafViewWithHandle both use it.
+    ''' </summary>
+    Private Function CreateDashboard(objectSpace As IObjectSpace, viewType As ViewTypeEnum5) As DashboardView
         Dim dv As DashboardView = Nothing
         Select Case viewType
             Case ViewTypeEnum5.SinotticoImpianti
@@ -202,7 +215,6 @@ Public Class MESExternalOpener5
                 dv = _app.CreateDashboardView(objectSpace, "IntFermiPerMaccFiltro_DashBoard", True)
             Case ViewTypeEnum5.FermiPerOper
                 dv = _app.CreateDashboardView(objectSpace, "IntFermiPerOperFiltro_DashBoard", True)
-
             Case ViewTypeEnum5.Scarti
                 dv = _app.CreateDashboardView(objectSpace, "IntScartiFiltro_DashBoard", True)
 
@@ -230,13 +242,11 @@ Public Class MESExternalOpener5
                 dv = _app.CreateDashboardView(objectSpace, "IntStatoImpDichFiltro_DashBoard", True)
             Case ViewTypeEnum5.EventiDiProdConf
                 dv = _app.CreateDashboardView(objectSpace, "IntEventiDiProdConfFiltro_DashBoard", True)
+
+
         End Select
-
-        svp.CreatedView = dv
-        svp.TargetWindow = TargetWindow.NewModalWindow
-        _app.ShowViewStrategy.ShowView(svp, show)
-
-    End Sub
+        Return dv
+    End Function
 
     Public Function OpenXafViewWithHandle(codAzienda As Integer, viewType As ViewTypeEnum5, Optional doSetParent As Boolean = False, Optional handleParent As Integer = 0) As Integer Implements IMESExternalOpener5.OpenXafViewWithHandle
         If (Me._app Is Nothing) Then
@@ -254,53 +264,7 @@ Public Class MESExternalOpener5
 
         Dim iwin As DevExpress.ExpressApp.Win.WinWindow = _app.CreateWindow(TemplateContext.ApplicationWindow, New List(Of Controller)(), True)
 
-        Select Case viewType
-            Case ViewTypeEnum5.SinotticoImpianti
-                dv = _app.CreateDashboardView(objectSpace, "SinotticoImpianti_Dashboard", True)
-            Case ViewTypeEnum5.SinotticoOperatori
-                dv = _app.CreateDashboardView(objectSpace, "SinotticoOperatori_Dashboard", True)
-            Case ViewTypeEnum5.SitOrd
-                dv = _app.CreateDashboardView(objectSpace, "SitOrdFiltro_DashBoard", True)
-            Case ViewTypeEnum5.OrdInMacc
-                dv = _app.CreateDashboardView(objectSpace, "IntOrdInMaccFiltro_DashBoard", True)
-            Case ViewTypeEnum5.OrdSosp
-                dv = _app.CreateDashboardView(objectSpace, "IntOrdSospFiltro_DashBoard", True)
-            Case ViewTypeEnum5.DichDiProd
-                dv = _app.CreateDashboardView(objectSpace, "IntDichDiProdFiltro_DashBoard", True)
-            Case ViewTypeEnum5.FermiPerMacc
-                dv = _app.CreateDashboardView(objectSpace, "IntFermiPerMaccFiltro_DashBoard", True)
-            Case ViewTypeEnum5.FermiPerOper
-                dv = _app.CreateDashboardView(objectSpace, "IntFermiPerOperFiltro_DashBoard", True)
-            Case ViewTypeEnum5.Scarti
-                dv = _app.CreateDashboardView(objectSpace, "IntScartiFiltro_DashBoard", True)
-
-            Case ViewTypeEnum5.MatScar
-                dv = _app.CreateDashboardView(objectSpace, "IntMatScarFiltro_DashBoard", True)
-            Case ViewTypeEnum5.IntLotti
-                dv = _app.CreateDashboardView(objectSpace, "IntLottiFiltro_DashBoard", True)
-            Case ViewTypeEnum5.StatProd
-                dv = _app.CreateDashboardView(objectSpace, "StatProdFiltro_DashBoard", True)
-            Case ViewTypeEnum5.StatFermi
-                dv = _app.CreateDashboardView(objectSpace, "StatFermiFiltro_DashBoard", True)
-            Case ViewTypeEnum5.StatScarti
-                dv = _app.CreateDashboardView(objectSpace, "StatScartiFiltro_DashBoard", True)
-
-            Case ViewTypeEnum5.IntParamEstODL
-                dv = _app.CreateDashboardView(objectSpace, "IntParamEstODLFiltro_DashBoard", True)
-            Case ViewTypeEnum5.IntParamEstRis
-                dv = _app.CreateDashboardView(objectSpace, "IntParamEstRisFiltro_DashBoard", True)
-            Case ViewTypeEnum5.IntPresenze
-                dv = _app.CreateDashboardView(objectSpace, "IntPresenzeFiltro_DashBoard", True)
-            Case ViewTypeEnum5.IntOreDip
-                dv = _app.CreateDashboardView(objectSpace, "IntOreDipFiltro_DashBoard", True)
-
-            Case ViewTypeEnum5.IntStatoImpDich
-                dv = _app.CreateDashboardView(objectSpace, "IntStatoImpDichFiltro_DashBoard", True)
-            Case ViewTypeEnum5.EventiDiProdConf
-                dv = _app.CreateDashboardView(objectSpace, "IntEventiDiProdConfFiltro_DashBoard", True)
-
-
-        End Select
+        dv = CreateDashboard(objectSpace, viewType)
 
         iwin.SetView(dv)
         dv.CreateControls()
