@@ -978,10 +978,8 @@ ErrTrap:
         If ret = 0 Then
             'esecuzione terminata
             CloseHandle(topprocess.hProcess)
-            FreeLibrary(topprocess.hProcess)
         Else
             If MsgBox("Timeout nell'esecuzione. SQLScript modulo " & Modulo & "; file " & FileScript.Name, MsgBoxStyle.RetryCancel Or MsgBoxStyle.Critical, LabelMsgboxApplicazione) = MsgBoxResult.Retry Then
-                FreeLibrary(topprocess.hProcess)
                 ret = GetExitCodeProcess(topprocess.hProcess, ret)
                 TerminateProcess(topprocess.hProcess, ret)
 
@@ -990,7 +988,6 @@ ErrTrap:
                 ExecuteSingleScript(Server, Database, Login, Password, Path, Modulo, EnableLog)
                 Exit Function
             Else
-                FreeLibrary(topprocess.hProcess)
                 ret = GetExitCodeProcess(topprocess.hProcess, ret)
                 TerminateProcess(topprocess.hProcess, ret)
                 CloseHandle(topprocess.hProcess)

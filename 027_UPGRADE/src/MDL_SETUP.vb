@@ -471,12 +471,10 @@ ChiudiProcedura:
             If lWaitResult = WAIT_OBJECT_0 Then
                 CloseHandle(ProcessaInformazioni.hProcess)
                 CloseHandle(ProcessaInformazioni.hThread)
-                FreeLibrary(ProcessaInformazioni.hProcess)
                 bExit = True
             Else
                 Rispota = MsgBox("Timeout nella registrazione.", MsgBoxStyle.Critical Or MsgBoxStyle.RetryCancel, LabelMsgboxApplicazione)
                 If Rispota = MsgBoxResult.Retry Then
-                    FreeLibrary(ProcessaInformazioni.hProcess)
                     lWaitResult = GetExitCodeProcess(ProcessaInformazioni.hProcess, lWaitResult)
                     TerminateProcess(ProcessaInformazioni.hProcess, lWaitResult)
                     CloseHandle(ProcessaInformazioni.hProcess)
@@ -484,7 +482,6 @@ ChiudiProcedura:
                     bExit = True
                     RegisterVBL(FilePath)
                 Else
-                    FreeLibrary(ProcessaInformazioni.hProcess)
                     lWaitResult = GetExitCodeProcess(ProcessaInformazioni.hProcess, lWaitResult)
                     TerminateProcess(ProcessaInformazioni.hProcess, lWaitResult)
                     CloseHandle(ProcessaInformazioni.hProcess)
@@ -612,7 +609,6 @@ ErrHandler:
             If lWaitResult = WAIT_OBJECT_0 Then
                 CloseHandle(ProcessaInformazioni.hProcess)
                 CloseHandle(ProcessaInformazioni.hThread)
-                FreeLibrary(ProcessaInformazioni.hProcess)
                 bExit = True
             Else
 
@@ -622,7 +618,6 @@ ErrHandler:
                     Rispota = MsgBox("Timeout nella deregistrazione del file " & FilePath, MsgBoxStyle.Critical Or MsgBoxStyle.RetryCancel, LabelMsgboxApplicazione)
                 End If
                 If Rispota = MsgBoxResult.Retry Then
-                    FreeLibrary(ProcessaInformazioni.hProcess)
                     lWaitResult = GetExitCodeProcess(ProcessaInformazioni.hProcess, lWaitResult)
                     TerminateProcess(ProcessaInformazioni.hProcess, lWaitResult)
                     CloseHandle(ProcessaInformazioni.hProcess)
@@ -630,7 +625,6 @@ ErrHandler:
                     bExit = True
                     RegisterActiveXEXE(FilePath, RegUnreg)
                 Else
-                    FreeLibrary(ProcessaInformazioni.hProcess)
                     lWaitResult = GetExitCodeProcess(ProcessaInformazioni.hProcess, lWaitResult)
                     TerminateProcess(ProcessaInformazioni.hProcess, lWaitResult)
                     CloseHandle(ProcessaInformazioni.hProcess)
