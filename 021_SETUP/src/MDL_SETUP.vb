@@ -2042,7 +2042,6 @@ ErrorHandler:
 
     Public Function DllUnregisterServer(ByVal pfile As String) As Boolean
         Try
-            Dim domain As AppDomain = AppDomain.CreateDomain("Executor")
             ' pfile is the assembly's file path, as in DllRegisterServer. Its bytes are loaded, so
             ' the file stays free to be replaced or deleted. Any failure returns False.
             Dim asm As Reflection.Assembly = Reflection.Assembly.Load(IO.File.ReadAllBytes(pfile))
@@ -2050,7 +2049,6 @@ ErrorHandler:
             Dim bResult As Boolean = regServices.UnregisterAssembly(asm)
             asm = Nothing
             regServices = Nothing
-            AppDomain.Unload(domain)
             Return bResult
         Catch ex As Exception
             Return False

@@ -1568,18 +1568,15 @@ ChiudiPRoc:
     Public Function DllUnregisterServer(ByVal pfile As String) As Boolean
         Try
             Dim vBln As Boolean
-            Dim vAd As AppDomain
             Dim vAsm As [Assembly]
             Dim vSI As System.Runtime.InteropServices.RegistrationServices
             ' The assembly's bytes are read from its file path, so the file stays free to be
-            ' replaced or deleted. A separate domain is created and unloaded after unregistration.
-            vAd = AppDomain.CreateDomain("Executor")
+            ' replaced or deleted.
             vAsm = System.Reflection.Assembly.Load(System.IO.File.ReadAllBytes(pfile))
             vSI = New System.Runtime.InteropServices.RegistrationServices
             vBln = vSI.UnregisterAssembly(vAsm)
             vAsm = Nothing
             vSI = Nothing
-            AppDomain.Unload(vAd)
             DllUnregisterServer = vBln
         Catch ex As Exception
             DllUnregisterServer = False
