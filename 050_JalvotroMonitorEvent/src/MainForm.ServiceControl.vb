@@ -52,23 +52,17 @@ Partial Public Class MainForm
                 panelSettings.Visible = True
                 RichTextBox1.Visible = True
                 TabControl1.SelectTab("TabEventi")
-                DataGridView1.Hide()
-                DataGridView2.Hide()
                 refreshSpitter()
             ElseIf e.Node.Name = "nodeRootInt" Then
                 isLogSection = False
                 panelSettings.Visible = True
                 RichTextBox1.Visible = True
-                DataGridView1.Hide()
-                DataGridView2.Hide()
                 TabControl1.SelectTab("TabInterceptor")
                 refreshSpitter()
             ElseIf e.Node.Name = "nodeRootDramelia" Then
                 isLogSection = False
                 panelSettings.Visible = True
                 RichTextBox1.Visible = True
-                DataGridView1.Hide()
-                DataGridView2.Hide()
                 TabControl1.SelectTab("TabDramelia")
                 refreshSpitter()
             ElseIf e.Node.Name = "nodeRootConnection" Then
@@ -151,24 +145,18 @@ Partial Public Class MainForm
             isLogSection = False
             panelSettings.Visible = True
             RichTextBox1.Visible = False
-            DataGridView1.Hide()
-            DataGridView2.Hide()
             TabControl1.SelectTab("TabEventi")
             refreshSpitter()
         ElseIf e.Node.Name = "nodeSettingsInt" Then
             isLogSection = False
             panelSettings.Visible = True
             RichTextBox1.Visible = False
-            DataGridView1.Hide()
-            DataGridView2.Hide()
             TabControl1.SelectTab("TabInterceptor")
             refreshSpitter()
         ElseIf e.Node.Name = "nodeSettingsDramelia" Then
             isLogSection = False
             panelSettings.Visible = True
             RichTextBox1.Visible = False
-            DataGridView1.Hide()
-            DataGridView2.Hide()
             TabControl1.SelectTab("TabDramelia")
             refreshSpitter()
         ElseIf e.Node.Parent.Name = "nodeDatabases" Then
