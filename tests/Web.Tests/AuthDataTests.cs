@@ -177,4 +177,22 @@ namespace Web.Tests
             Assert.NotNull(document["paths"]["/auth/users/{id}"]["delete"]);
         }
     }
+
+    /// <summary>The in-memory store's demo data.</summary>
+    public class AuthDemoDataTests
+    {
+        [Fact]
+        public void Demo_authorization_gives_only_the_environments_that_the_claim_rows_name()
+        {
+            var folder = System.IO.Path.Combine(System.IO.Path.GetTempPath(), "auth-demo-" + Guid.NewGuid().ToString("n"));
+            System.IO.Directory.CreateDirectory(folder);
+            foreach (var file in new[] { "users.json", "claims.json", "userclaims.json" })
+                System.IO.File.WriteAllText(System.IO.Path.Combine(folder, file), "[]");
+            var store = new SolnoVio.Core.Authentication.Infrastructure.DataBase.AuthStorageInMemory(
+                new SolnoVio.Core.Authentication.Infrastructure.DataBase.FileAuthStorage(folder, folder));
+
+            // The seed claim rows of "demowebapi" name no environment.
+            Assert.Empty(store.Authorization("demowebapi"));
+        }
+    }
 }

@@ -437,18 +437,15 @@ namespace SolnoVio.Core.Authentication.Infrastructure.DataBase
                 this.initDatabase();
             }
 
-            // The environment join matches on the constant 1, not on any field of the user's claim
-            // rows, so the result is the environment with Id 1 repeated once per claim row of that
-            // user. With the seed data, "demowebapi" has nine rows (claims 0 to 7 plus the extra
-            // Role "read") and gets nine copies; "demowebapi2" gets eight; "demowebapi3" has no
-            // claim rows and gets an empty list, as does an unknown username.
+            // Each claim row of the user gives the environment that the row names (EnvId). The seed
+            // rows name none, so every seed user, like an unknown username, gets an empty list.
             var result =
                     (from auth
                     in this._userClaims
                     join user
                     in this._users on auth.UserId equals user.UserId
                     join env
-                    in this._environments on 1 equals env.Id
+                    in this._environments on auth.EnvId equals env.Id
                     where (user.Username == username)
                     select env).ToList();
 
