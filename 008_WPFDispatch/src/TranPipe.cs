@@ -726,6 +726,8 @@ namespace WPF_Dispatch
                                             JObject js = JObject.Parse(_szSendToServerBuffer);
                                             if (js.Value<string>("action") == "system" && js.Value<string>("sub") == "execute")
                                             {
+                                                if (js.Value<string>("sessionID")?.IndexOfAny(new[] { '\\', '/' }) >= 0 || js.Value<string>("sessionID") == "..")
+                                                    throw new ArgumentException("sessionID: " + js.Value<string>("sessionID"));
                                                 SessionId = js.Value<string>("sessionID");
                                                 WorkareaId = js.Value<string>("workareaID");
                                                 try
