@@ -199,6 +199,7 @@ gestione_errore:
             Bar_Progress.Value = 0
             Bar_Progress.Visible = False
 Cursor = Cursors.Default
+ErroriInstallazione = True
 ShowError(Err, "Install")
 
     End Sub

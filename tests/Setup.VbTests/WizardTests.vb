@@ -139,6 +139,24 @@ Public Class WizardTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub SetupWizardReportsAnInstallThatStopped()
+        ' No Ionic.Zip.dll beside the running program: the install stops before any module.
+        Dim messages As New List(Of String)
+        Dim errors As Reflection.FieldInfo = SetupProgram.GetType("SETUP.MDL_SETUP").GetField("ErroriInstallazione")
+        Using frm As Form = CType(Wizard.Create(SetupProgram, "SETUP.FRM_SETUP"), Form)
+            Dim engine As Object = Wizard.Create(SetupProgram, "SETUP.CLS_ENGINE")
+            Wizard.SetProperty(engine, "MainForm", frm)
+            frm.GetType().GetField("Engine", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(frm, engine)
+            errors.SetValue(Nothing, False)
+            Using Wizard.AnswerMessageBoxes(messages)
+                Wizard.Call(frm, "Install", Array.CreateInstance(SetupProgram.GetType("SETUP.MDL_APIDEC+Modulo", True), 0))
+            End Using
+            Assert.Equal("Errore: 100 Libreria Ionic.Zip.dll non trovata in Install", Assert.Single(messages))
+            Assert.True(CBool(errors.GetValue(Nothing)))
+        End Using
+    End Sub
+
     ''' <summary>The upgrade wizard in client mode, on the folder panel (1), answering any message box.</summary>
     Private Shared Function ClientFolderPanel(ByVal messages As List(Of String)) As Form
         Dim frm As Form = CType(Wizard.Create(UpgradeProgram, "UPGRADE.FRM_SETUP"), Form)
