@@ -819,8 +819,7 @@ Public Class Interceptor
                     Dim finfo As New System.IO.FileInfo(fnamexml)
                     If finfo.Exists Then
                         Dim rec As VoceDaGestire = CaricaVdgDaFileXml(fnamexml)
-                        Dim esito As Boolean = InserisciNuovaVoceDaGestire(False, rec.PercorsoCompleto, rec.NomeFile, rec.Momento, rec.InfoConnessione.Codice, _
-                                rec.ProprietaTecniche, rec.ProprietaTipoControllo, rec.DescrizioneRegola, CInt(rec.Trattamento), rec.DataPianificata, CInt(rec.OraPianificata), CInt(rec.MinutoPianificato))
+                        Dim esito As Boolean = InserisciNuovaVoceDaGestire(False, rec)
                         If esito Then
                             System.IO.File.Delete(fnamexml)
                             Toremove.Add(CStr(nomefilexml))

@@ -109,6 +109,27 @@ Public Class InterceptorTests
     End Sub
 
     <Fact>
+    Public Sub VoceAccodataDaUnIntestazioneVieneInseritaAllAvvio()
+        Configura(Regola(EnumStrutturaFile.ConIntestazione))
+        Using db As New Wfo.Tests.FakeSqlServer()
+            db.Answer("FNFW_INUPGRADE", New Object() {"UPDATING:Int32"}, New Object() {0})
+            db.Answer("SPIE_INTERCEPTOR_INSERT", New Object() {"ID:Int32"}, New Object() {41})
+            Dim voce As New VoceDaGestire With {.NomeFile = Path.Combine(Destinazione, "import 1.txt"), .Utente = "mario", .CodiceDitta = 3,
+                                                .Server = "127.0.0.1," & db.Port, .NomeDB = "DITTA1", .SQLUser = "sa", .Trattamento = "0"}
+            Using w As New StreamWriter(Path.Combine(Temporaneo, "import 1.txt.xml"))
+                Call New XmlSerializer(GetType(VoceDaGestire)).Serialize(w, voce)
+            End Using
+
+            Avvia().Arresta()
+
+            Dim inserita As Wfo.Tests.FakeSqlServer.Statement = db.Executed("SPIE_INTERCEPTOR_INSERT").Single()
+            Assert.Equal("mario", CStr(inserita("@UTENTE")).Trim())
+            Assert.Equal(3D, CDec(inserita("@DITTA")))
+        End Using
+        Assert.Empty(Directory.GetFiles(Temporaneo, "*.xml"))
+    End Sub
+
+    <Fact>
     Public Sub VerificaConfrontaCartellaEFiltroSenzaMaiuscole()
         Dim engine As New Motore
         Dim c As New Controllore With {.Percorso = Origine.ToUpper(), .Filtro = "ORD*.TXT"}
