@@ -117,6 +117,11 @@ Partial Public Class MainForm
         Dim SQL As String
         Dim dtAttivazioni As New DataTable
 
+        DbHelper.ConnectionString = "Data Source=" & server & ";" &
+                                    "Initial Catalog=" & nomeDb & ";" &
+                                    "Uid=" & user & ";" &
+                                    "Pwd=" & crypt.DecryptData(pass)
+
         SQL = " SELECT DISTINCT FW8I_ID [Id],"
         SQL += " FW8E_DESCR + ' (' + RTRIM(FW8H_IDATTMON_FW8E) + ') ' [Evento],  "
         SQL += " FW8H_DESCRIZIONE + ' (' + RTRIM(FW8I_ATTREG_FW8H) + ') ' [Attivazione Evento],  "
@@ -145,11 +150,6 @@ Partial Public Class MainForm
             SQL += " WHERE FW8Y_ID_FW8H IS NULL "
         End If
         SQL += " ORDER BY FW8I_DATAINS DESC "
-
-        DbHelper.ConnectionString = "Data Source=" & server & ";" &
-                                    "Initial Catalog=" & nomeDb & ";" &
-                                    "Uid=" & user & ";" &
-                                    "Pwd=" & crypt.DecryptData(pass)
 
         Try
             dtAttivazioni = DbHelper.ExecuteDataSet(CommandType.Text, SQL).Tables(0)

@@ -131,6 +131,24 @@ Public Class MonitorConsoleTests
     End Sub
 
     <Fact>
+    Public Sub TheNoticesOfADatabaseWithoutWorkflowTablesAreReadWithoutThem()
+        Dim logs As String = Monitor.TempFolder()
+        Using db As New FakeSqlServer(), last As New FakeSqlServer()
+            ' The database that the console pointed at last has the workflow tables; the stand-in tells
+            ' databases apart only by server, so that one is on a server of its own.
+            last.Answer("OBJECT_ID", New Object() {"WFO:Int32"}, New Object() {1})
+            db.Answer("FW8I_MONLOGATT", New Object() {"Id:Int32"}, New Object() {1})
+            Monitor.WriteServiceConfig(db, Settings(logs), "DITTA1")
+            Using frm As MainForm = OpenConsole()
+                Solradex.Framework.DAL.DbHelper.ConnectionString = last.ConnectionString
+                Monitor.Call(frm, "readDataFromDb", "DITTA1")
+            End Using
+            Assert.DoesNotContain("FW8Y", db.Executed("FW8I_MONLOGATT").Single().Sql)
+        End Using
+        Directory.Delete(logs, True)
+    End Sub
+
+    <Fact>
     Public Sub InfoTestsTheSelectedDatabaseOrAsksForOne()
         Dim logs As String = Monitor.TempFolder()
         Dim messages As New List(Of String)
