@@ -86,7 +86,8 @@ Public Class CLSFW_ANAGUNI
                     .partita_iva_estera = partitaIvaEstera
                 End If
 
-                .lunghezza_pag = 1000
+                .lunghezza_pag = lunghezzaPag.ToString()
+                .pagina = pagina.ToString()
             End With
 
             objResult = _service.findAnag(objin)

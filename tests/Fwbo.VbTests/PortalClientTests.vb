@@ -78,6 +78,18 @@ Public Class PortalClientTests
     End Sub
 
     <Fact>
+    Public Sub RegistrySearchSendsTheAskedPage()
+        Using host As New SoapHost()
+            host.Answers("findAnag") = "<findAnagResponse xmlns=""http://www.solradex.com/webservices/au/types""><result><codice>0</codice><dati/></result></findAnagResponse>"
+            Dim anag As New CLSFW_ANAGUNI() With {.EndPointUrl = host.Prefix & "au.asmx"}
+            Dim ret As CLSFW_RET_PROCEDURA = anag.FindAnag("tok-9", denominazione:="Rossi", pagina:=3, lunghezzaPag:=25)
+            Assert.False(ret.IsError, ret.ExceptionData)
+            Assert.Contains("<pagina>3</pagina>", host.Requests.Single().Item2)
+            Assert.Contains("<lunghezza_pag>25</lunghezza_pag>", host.Requests.Single().Item2)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub RegistrySearchReportsTheServiceError()
         Using host As New SoapHost()
             host.Answers("findAnag") = "<findAnagResponse xmlns=""http://www.solradex.com/webservices/au/types""><result><codice>5</codice><descrizione>token scaduto</descrizione></result></findAnagResponse>"
