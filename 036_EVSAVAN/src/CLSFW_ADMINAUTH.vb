@@ -220,7 +220,7 @@ Public Class CLSFW_ADMINAUTH
         Try
             initialize_admin()
             _adminsrv.Token = CurrentToken
-            resp = _adminsrv.apiGet_user_info_for_company(pidUser, True, pidCompany, True)
+            resp = _adminsrv.apiGet_user_info_for_company(pidUser, True, Nothing, pidCompany, True, 0, False)
             If resp.status = 0 Then
                 If resp.data IsNot Nothing Then
                     For idx = 0 To resp.data.items.Count - 1

@@ -64,6 +64,24 @@ Public Class PortalClientTests
     End Sub
 
     <Fact>
+    Public Sub AsyncCallsSendEveryValueTheyTake()
+        Using admHost As New SoapHost()
+            Dim admin As New adminService.admin() With {.Url = admHost.Prefix & "admin.asmx"}
+            Dim done As New Threading.CountdownEvent(2)
+            AddHandler admin.apiGet_user_infoCompleted, Sub(s, e) done.Signal()
+            AddHandler admin.apiGet_user_info_for_companyCompleted, Sub(s, e) done.Signal()
+            admin.apiGet_user_infoAsync(0, False, "mario", "utente")
+            admin.apiGet_user_info_for_companyAsync(0, False, "mario", 0, False, 12, True, "azienda")
+            Assert.True(done.Wait(10000))
+
+            Assert.Contains("<login_name>mario</login_name>", admHost.Requests.Single(Function(r) r.Item1 = "apiGet_user_info").Item2)
+            Dim company As String = admHost.Requests.Single(Function(r) r.Item1 = "apiGet_user_info_for_company").Item2
+            Assert.Contains("<login_name>mario</login_name>", company)
+            Assert.Contains("<cod_company>12</cod_company>", company)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub MenuManagerUpdatesTheProcedureDsn()
         Using host As New SoapHost()
             host.Answers("aggiorna_dsn_procedura") = "<aggiorna_dsn_proceduraResponse xmlns=""http://www.solradex.com/webservices/pw/types""><result><errcod>ok</errcod><retcod>0</retcod></result></aggiorna_dsn_proceduraResponse>"

@@ -231,12 +231,11 @@ Namespace adminService
         End Sub
         
         ''' <summary>
-        ''' The synchronous form takes only id_user and its flag. A False id_userSpecified sends a
-        ''' request with no user at all.
+        ''' A False id_userSpecified and no login_name send a request with no user at all.
         ''' </summary>
         <System.Web.Services.Protocols.SoapDocumentMethodAttribute("apiGet_user_info", RequestNamespace:="http://www.solradex.com/webservices/admin/types", ResponseNamespace:="http://www.solradex.com/webservices/admin/types", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
-        Public Function apiGet_user_info(ByVal id_user As Integer, <System.Xml.Serialization.XmlIgnoreAttribute()> ByVal id_userSpecified As Boolean) As <System.Xml.Serialization.XmlElementAttribute("result")> ResponseApiServices
-            Dim results() As Object = Me.Invoke("apiGet_user_info", New Object() {id_user, id_userSpecified})
+        Public Function apiGet_user_info(ByVal id_user As Integer, <System.Xml.Serialization.XmlIgnoreAttribute()> ByVal id_userSpecified As Boolean, Optional ByVal login_name As String = Nothing) As <System.Xml.Serialization.XmlElementAttribute("result")> ResponseApiServices
+            Dim results() As Object = Me.Invoke("apiGet_user_info", New Object() {id_user, id_userSpecified, login_name})
             Return CType(results(0),ResponseApiServices)
         End Function
         
@@ -263,12 +262,12 @@ Namespace adminService
         End Sub
         
         ''' <summary>
-        ''' The company is selected by id_company alone here. Its flag must be True for the id to be
-        ''' sent.
+        ''' The company is selected by id_company or cod_company. Each flag must be True for its value
+        ''' to be sent.
         ''' </summary>
         <System.Web.Services.Protocols.SoapDocumentMethodAttribute("apiGet_user_info_for_company", RequestNamespace:="http://www.solradex.com/webservices/admin/types", ResponseNamespace:="http://www.solradex.com/webservices/admin/types", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
-        Public Function apiGet_user_info_for_company(ByVal id_user As Integer, <System.Xml.Serialization.XmlIgnoreAttribute()> ByVal id_userSpecified As Boolean, ByVal id_company As Integer, <System.Xml.Serialization.XmlIgnoreAttribute()> ByVal id_companySpecified As Boolean) As <System.Xml.Serialization.XmlElementAttribute("result")> ResponseApiServices
-            Dim results() As Object = Me.Invoke("apiGet_user_info_for_company", New Object() {id_user, id_userSpecified, id_company, id_companySpecified})
+        Public Function apiGet_user_info_for_company(ByVal id_user As Integer, <System.Xml.Serialization.XmlIgnoreAttribute()> ByVal id_userSpecified As Boolean, ByVal login_name As String, ByVal id_company As Integer, <System.Xml.Serialization.XmlIgnoreAttribute()> ByVal id_companySpecified As Boolean, ByVal cod_company As Integer, <System.Xml.Serialization.XmlIgnoreAttribute()> ByVal cod_companySpecified As Boolean) As <System.Xml.Serialization.XmlElementAttribute("result")> ResponseApiServices
+            Dim results() As Object = Me.Invoke("apiGet_user_info_for_company", New Object() {id_user, id_userSpecified, login_name, id_company, id_companySpecified, cod_company, cod_companySpecified})
             Return CType(results(0),ResponseApiServices)
         End Function
         
@@ -277,14 +276,14 @@ Namespace adminService
         End Sub
         
         ''' <summary>
-        ''' As in the blocking call, only id_user and id_company go out; login_name and cod_company
-        ''' are not sent.
+        ''' Both id_company and cod_company can be passed. Their Specified flags decide which of
+        ''' them actually go out.
         ''' </summary>
         Public Overloads Sub apiGet_user_info_for_companyAsync(ByVal id_user As Integer, ByVal id_userSpecified As Boolean, ByVal login_name As String, ByVal id_company As Integer, ByVal id_companySpecified As Boolean, ByVal cod_company As Integer, ByVal cod_companySpecified As Boolean, ByVal userState As Object)
             If (Me.apiGet_user_info_for_companyOperationCompleted Is Nothing) Then
                 Me.apiGet_user_info_for_companyOperationCompleted = AddressOf Me.OnapiGet_user_info_for_companyOperationCompleted
             End If
-            Me.InvokeAsync("apiGet_user_info_for_company", New Object() {id_user, id_userSpecified, id_company, id_companySpecified}, Me.apiGet_user_info_for_companyOperationCompleted, userState)
+            Me.InvokeAsync("apiGet_user_info_for_company", New Object() {id_user, id_userSpecified, login_name, id_company, id_companySpecified, cod_company, cod_companySpecified}, Me.apiGet_user_info_for_companyOperationCompleted, userState)
         End Sub
         
         Private Sub OnapiGet_user_info_for_companyOperationCompleted(ByVal arg As Object)
