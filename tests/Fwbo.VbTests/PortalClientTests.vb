@@ -65,19 +65,26 @@ Public Class PortalClientTests
 
     <Fact>
     Public Sub AsyncCallsSendEveryValueTheyTake()
-        Using admHost As New SoapHost()
+        Using admHost As New SoapHost(), pwHost As New SoapHost()
             Dim admin As New adminService.admin() With {.Url = admHost.Prefix & "admin.asmx"}
-            Dim done As New Threading.CountdownEvent(2)
+            Dim pw As New PwServiceWSME.pw() With {.Url = pwHost.Prefix & "pw.asmx"}
+            Dim done As New Threading.CountdownEvent(3)
             AddHandler admin.apiGet_user_infoCompleted, Sub(s, e) done.Signal()
             AddHandler admin.apiGet_user_info_for_companyCompleted, Sub(s, e) done.Signal()
+            AddHandler pw.registra_proceduraCompleted, Sub(s, e) done.Signal()
             admin.apiGet_user_infoAsync(0, False, "mario", "utente")
             admin.apiGet_user_info_for_companyAsync(0, False, "mario", 0, False, 12, True, "azienda")
+            pw.registra_proceduraAsync("PROD", "db", "SIG", "1", "proc", "10.0.0.1", "run.exe", "G", "gruppo", "<menu/>", "", "", "", "", "", "rdp", False, False, False, False, "admin", "segreta", True, True, "M01", "C:\lavoro")
             Assert.True(done.Wait(10000))
 
             Assert.Contains("<login_name>mario</login_name>", admHost.Requests.Single(Function(r) r.Item1 = "apiGet_user_info").Item2)
             Dim company As String = admHost.Requests.Single(Function(r) r.Item1 = "apiGet_user_info_for_company").Item2
             Assert.Contains("<login_name>mario</login_name>", company)
             Assert.Contains("<cod_company>12</cod_company>", company)
+            Dim registra As String = pwHost.Requests.Single().Item2
+            Assert.Contains("<user>admin</user>", registra)
+            Assert.Contains("<flg_seam>true</flg_seam>", registra)
+            Assert.Contains("<workdir>C:\lavoro</workdir>", registra)
         End Using
     End Sub
 
