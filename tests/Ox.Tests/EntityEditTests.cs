@@ -59,6 +59,21 @@ namespace Ox.Tests
         }
 
         [Fact]
+        public void EditedCloneOfAProductLeavesTheOriginalAsItWas()
+        {
+            ProductEntity product = (ProductEntity)EntityFactories.ProductFactory.NewProductEntity(true);
+            product.Name = "Mug";
+            product.ProductImagesListEntity.Add((ImagesListIdEntity)EntityFactories.ImagesListIdFactory.NewImagesListIdEntity());
+
+            ProductEntity copy = (ProductEntity)product.Clone();
+            copy.Name = "Cup";
+            copy.ProductImagesListEntity.Clear();
+
+            Assert.Equal("Mug", product.Name);
+            Assert.Single(product.ImagesList);
+        }
+
+        [Fact]
         public void SecondDisposeRaisesTheEventsOnce()
         {
             PRISATROObject item = new PRISATROObject();

@@ -1108,9 +1108,10 @@ namespace Ox.CommonApplicationServices
 
         public object Clone()
         {
-            ProductEntity newEntity = new ProductEntity();
-            
-            return this;
+            ProductEntity newEntity = (ProductEntity)this.MemberwiseClone();
+            if (this.imagesList != null)
+                newEntity.imagesList = new List<ImagesListIdEntity>(this.imagesList);
+            return newEntity;
         }
 
         #endregion
