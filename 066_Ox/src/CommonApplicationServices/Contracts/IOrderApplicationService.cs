@@ -36,7 +36,7 @@ namespace Ox.CommonApplicationServices.Contracts
         IDataResult<IOrderEntity> OrderGetDetails(IWSIdentity identity, IOrderIdEntity OrderEntity);
 
         // Recupera tutti i dettagli dell'ordine
-        [MelneLinMethodInfos(60170, OxOpType.Get, Name = "OrderGetMoreDetails")]
+        [MelneLinMethodInfos(60160, OxOpType.Get, Name = "OrderGetMoreDetails")]
         IDataResult<IOrderEntity> OrderGetMoreDetails(IWSIdentity identity, IOrderIdEntity OrderEntity);
 
         // Recupera la lista di ID ordini
