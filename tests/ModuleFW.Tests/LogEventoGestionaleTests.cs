@@ -1,4 +1,5 @@
 using System;
+using System.Collections.Generic;
 using System.Linq;
 using SolraDex.Alyante.FW_TabelleModulo;
 using SolraDex.AlyCE.Biz;
@@ -81,6 +82,20 @@ namespace ModuleFW.Tests
             Assert.Empty(FakeSql.CommandsOn("UPDATE FW8I_MONLOGATT"));
             // The final pass asks for the actions that name a final class.
             Assert.Contains(FakeSql.CommandsOn("FROM [FW8U_REGAZIONI]"), c => c.CommandText.Contains("[FW8U_CLSAZIONEFINALE] IS NOT NULL"));
+        }
+
+        [Fact]
+        public void ParametricRecipientsAreTheRowsThatMatchTheArgumentValue()
+        {
+            FakeSql.Answer("CONTATTI", new object[] { "CODICE", "EMAIL" },
+                new object[] { "D'Angelo", "dangelo@example.com" },
+                new object[] { "Rossi", "rossi@example.com" });
+            var recipient = new DestinatarioParametricoFW { Query = "SELECT EMAIL FROM CONTATTI WHERE CODICE = '@CLI'" };
+
+            var rows = recipient.ElaborateQuery("@CLI=String=<<CLI_DES>>", new Dictionary<string, object> { { "CLI_DES", "D'Angelo" } });
+
+            Assert.Equal("dangelo@example.com", Assert.Single(rows)["EMAIL"]);
+            Assert.DoesNotContain("Angelo", FakeSql.CommandsOn("CONTATTI").Single().CommandText);
         }
     }
 }

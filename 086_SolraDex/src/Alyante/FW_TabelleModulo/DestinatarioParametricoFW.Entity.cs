@@ -405,12 +405,13 @@ namespace SolraDex.Alyante.FW_TabelleModulo {
 						}
 						return toReturn;
 					}
-					arr[i][2] = Convert.ToString(paramsValues[paramKey]).Replace("'", "''");
+					arr[i][2] = Convert.ToString(paramsValues[paramKey]);
 				}
 			}
 
+			// Each placeholder, with the quotes around it if any, becomes a parameter of its value.
 			for (int i = 0; i < arr.GetLength(0); i++) {
-				query = query.Replace(arr[i][0], arr[i][2]);
+				query = query.Replace("'" + arr[i][0] + "'", "@p" + i).Replace(arr[i][0], "@p" + i);
 			}
 
 			var session = FrameworkServices.Session;
@@ -421,6 +422,12 @@ namespace SolraDex.Alyante.FW_TabelleModulo {
 				using (var command = connection.CreateCommand())
 				{
 					command.CommandText = query;
+					for (int i = 0; i < arr.GetLength(0); i++) {
+						var parameter = command.CreateParameter();
+						parameter.ParameterName = "@p" + i;
+						parameter.Value = (object)arr[i][2] ?? DBNull.Value;
+						command.Parameters.Add(parameter);
+					}
 					using (var reader = command.ExecuteReader())
 					while (reader.Read())
 					{
