@@ -97,5 +97,17 @@ namespace ModuleFW.Tests
             Assert.Equal("dangelo@example.com", Assert.Single(rows)["EMAIL"]);
             Assert.DoesNotContain("Angelo", FakeSql.CommandsOn("CONTATTI").Single().CommandText);
         }
+
+        [Fact]
+        public void ArgumentExpressionReadsTheRowOfTheOtherArgumentValue()
+        {
+            FakeSql.Answer("CLIENTI", new object[] { "DESCRIZIONE", "CODICE" },
+                new object[] { "Rossi srl", "C01" },
+                new object[] { "Bianchi spa", "C02" });
+            var argument = new ArgomentoEventoGestionaleFW { Comandosql = "SELECT DESCRIZIONE FROM CLIENTI WHERE CODICE = '<<CLI_COD>>'" };
+            string error;
+
+            Assert.Equal("Bianchi spa", argument.CalculateExpression(new Dictionary<string, object> { { "CLI_COD", "C02" } }, out error));
+        }
     }
 }

@@ -445,7 +445,8 @@ namespace SolraDex.Alyante.FW_TabelleModulo {
 				return null;
 			}
 
-			var sqlCommandParsed = ParseCommand(sqlCommand, paramsValues);
+			var values = new List<object>();
+			var sqlCommandParsed = ParseCommand(sqlCommand, paramsValues, values);
 			
 			try
 			{
@@ -457,6 +458,12 @@ namespace SolraDex.Alyante.FW_TabelleModulo {
 					using (var command = connection.CreateCommand())
 					{
 						command.CommandText = sqlCommandParsed;
+						for (int i = 0; i < values.Count; i++) {
+							var parameter = command.CreateParameter();
+							parameter.ParameterName = "@p" + i;
+							parameter.Value = values[i];
+							command.Parameters.Add(parameter);
+						}
 						return command.ExecuteScalar();
 					}
 				}
@@ -472,7 +479,7 @@ namespace SolraDex.Alyante.FW_TabelleModulo {
 		}
 		
 
-		private string ParseCommand(string sqlCommand, System.Collections.Generic.IDictionary<string, object> paramsValues)
+		private string ParseCommand(string sqlCommand, System.Collections.Generic.IDictionary<string, object> paramsValues, IList<object> values)
 		{
 			if (paramsValues == null) {
 				throw new ArgumentNullException("paramsValues");
@@ -498,7 +505,9 @@ namespace SolraDex.Alyante.FW_TabelleModulo {
 					}
 					continue;
 				}
-				toReturn = toReturn.Replace(item.Value, Convert.ToString(paramsValues[paramKey]).Replace("'", "''"));
+				// The placeholder, with the quotes around it if any, becomes a parameter of its value.
+				toReturn = toReturn.Replace("'" + item.Value + "'", "@p" + values.Count).Replace(item.Value, "@p" + values.Count);
+				values.Add(Convert.ToString(paramsValues[paramKey]));
 			}
 
 			return toReturn;
