@@ -92,7 +92,8 @@ namespace ModuleMGD.Tests
                 Assert.True(received.Wait(TimeSpan.FromSeconds(20)));
                 Assert.Equal(HttpStatusCode.OK, result.StatusCode);
                 Assert.Equal("POST", received.Result.Item1);
-                Assert.Equal("admin:password", received.Result.Item2);
+                // The account of the installation's settings.
+                Assert.Equal("rda-notify:rda-2026", received.Result.Item2);
                 var body = JObject.Parse(received.Result.Item3);
                 Assert.Equal("TS.AppRdA", (string)body["CodiceApplicazione"]);
                 Assert.Equal("INST-42", (string)body["CodiceInstallazione"]);

@@ -14,6 +14,7 @@ using SolraDex.AlyCE.Common.Authentication;
 using System.Text;
 using System.Data;
 using System.Collections.Generic;
+using System.Configuration;
 
 namespace SolraDex.FenriVia.MG_Documenti.Managers.Custom
 {
@@ -27,6 +28,8 @@ namespace SolraDex.FenriVia.MG_Documenti.Managers.Custom
 		#region Private costs
 
 		private const string WebApiUrl = "FW_WEBAPI_URL";
+		private const string NotifyUserName = "ApproveNotify_UserName";
+		private const string NotifyPassword = "ApproveNotify_Password";
 
 		#endregion
 
@@ -53,8 +56,8 @@ namespace SolraDex.FenriVia.MG_Documenti.Managers.Custom
 		#region Public methods
 
 		/// <summary>
-		/// Sets the fixed headers on every outgoing notify request. A null request is rejected
-		/// before anything is added.
+		/// Sets the headers on every outgoing notify request: the account of the notification
+		/// server comes from the host's settings. A null request is rejected before anything is added.
 		/// </summary>
 		public override void HandleRequestHeader(IRestRequest request, NotifyParams @params)
 		{
@@ -63,8 +66,8 @@ namespace SolraDex.FenriVia.MG_Documenti.Managers.Custom
 				throw new ArgumentNullException("request");
 			}
 
-			request.AddHeader("username", "admin");
-			request.AddHeader("password", "password");
+			request.AddHeader("username", ConfigurationManager.AppSettings[NotifyUserName]);
+			request.AddHeader("password", ConfigurationManager.AppSettings[NotifyPassword]);
 			request.AddHeader("Content-Type", "application/json");
 			
 		}
