@@ -364,7 +364,7 @@ namespace SolraDex.FenriVia.WFO.Managers
 
             // The state change reuses the update path by building a one-entry change set. For
             // example, idstato "X" gives {"ClienteFornitoreMG_StatoAttualeCO_Guid" : "X"}.
-            var jsonModifiedProperties = string.Format("{{\"{1}\" : \"{0}\"}}", idstato, AliasStatoCOGuid);
+            var jsonModifiedProperties = string.Format("{{\"{1}\" : \"{0}\"}}", HttpUtility.JavaScriptStringEncode(idstato), AliasStatoCOGuid);
             this.HandleAggiorna(entity, jsonModifiedProperties);
 
             var clienteCodice = Convert.ToInt32(entity.XPathSelectElement(XpathClienteCodice).Value);
@@ -383,7 +383,7 @@ namespace SolraDex.FenriVia.WFO.Managers
             SaveResponse(
                 entity: entity,
                 actionName: ServiceSetStato,
-                serializedData: string.Format("{{\"servicename\":\"{0}\", \"idstatoupdated\": \"{1}\", \"xmlEntita\":\"<![CDATA[{2}]]>\"}}", ServiceSetStato, newLocalStatus, HttpUtility.HtmlEncode(entity.ToStringWithDeclaration())));
+                serializedData: string.Format("{{\"servicename\":\"{0}\", \"idstatoupdated\": \"{1}\", \"xmlEntita\":\"<![CDATA[{2}]]>\"}}", ServiceSetStato, HttpUtility.JavaScriptStringEncode(newLocalStatus), HttpUtility.HtmlEncode(entity.ToStringWithDeclaration())));
         }
         #endregion
     }
