@@ -1,8 +1,11 @@
 using System;
+using System.Collections.Generic;
+using System.Collections.ObjectModel;
 using System.Globalization;
 using System.Linq;
 using Newtonsoft.Json;
 using Newtonsoft.Json.Linq;
+using Newtonsoft.Json.Serialization;
 using SolraDex.AlyCE.Shared.Diagnostics;
 using SolraDex.AlyCE.UI.Common.Helpers;
 using SolraDex.AlyCE.UI.Common.Messages;
@@ -32,6 +35,7 @@ namespace SolraDex.AlyCE.UI.Common.Serializers
                 ReferenceLoopHandling = ReferenceLoopHandling.Ignore,
                 TypeNameHandling = TypeNameHandling.All,
                 TypeNameAssemblyFormat = System.Runtime.Serialization.Formatters.FormatterAssemblyStyle.Simple,
+                SerializationBinder = new ProteoMessageBinder(),
             };
             if(partSerializer != null)
             {
@@ -150,6 +154,36 @@ namespace SolraDex.AlyCE.UI.Common.Serializers
                 };
             string rawMsg = JsonConvert.SerializeObject(msg, Formatting.None, settings);
             return string.Concat(rawMsg, System.Environment.NewLine);
+        }
+
+        /// <summary>
+        /// Risolve i nomi di tipo di un messaggio JSON ammettendo solo i tipi dei messaggi Proteo e
+        /// le collezioni che li contengono.
+        /// </summary>
+        private sealed class ProteoMessageBinder : DefaultSerializationBinder
+        {
+            public override Type BindToType(string assemblyName, string typeName)
+            {
+                Type type = base.BindToType(assemblyName, typeName);
+                if (!IsMessageType(type))
+                {
+                    throw new JsonSerializationException(string.Format("Tipo non ammesso nel messaggio: {0}", typeName));
+                }
+
+                return type;
+            }
+
+            private static bool IsMessageType(Type type)
+            {
+                if (type.IsGenericType)
+                {
+                    Type definition = type.GetGenericTypeDefinition();
+                    return (definition == typeof(Dictionary<,>) || definition == typeof(List<>) || definition == typeof(Collection<>))
+                        && type.GetGenericArguments().All(IsMessageType);
+                }
+
+                return type == typeof(string) || type == typeof(object) || type.Assembly == typeof(ProteoMessage).Assembly;
+            }
         }
     }
 }
