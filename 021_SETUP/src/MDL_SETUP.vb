@@ -91,7 +91,7 @@ Module MDL_SETUP
 
     Public SovrascriviTutti As Boolean
     Public NonSovrascrivereNulla As Boolean
-    Public ErroriInstallazione As Boolean  'Shared bloccante per segnalare errori nella installazione non bloccanti
+    Public ErroriInstallazione As Boolean  'Shared bloccante per segnalare errori nella installazione, bloccanti o no
     Public AvailableSpace As Double
     Public RequiredSpace As Double
     Public Unita As IO.DriveInfo
