@@ -64,6 +64,31 @@ Public Class PortalClientTests
     End Sub
 
     <Fact>
+    Public Sub AsyncCallsSendEveryValueTheyTake()
+        Using admHost As New SoapHost(), pwHost As New SoapHost()
+            Dim admin As New adminService.admin() With {.Url = admHost.Prefix & "admin.asmx"}
+            Dim pw As New PwServiceWSME.pw() With {.Url = pwHost.Prefix & "pw.asmx"}
+            Dim done As New Threading.CountdownEvent(3)
+            AddHandler admin.apiGet_user_infoCompleted, Sub(s, e) done.Signal()
+            AddHandler admin.apiGet_user_info_for_companyCompleted, Sub(s, e) done.Signal()
+            AddHandler pw.registra_proceduraCompleted, Sub(s, e) done.Signal()
+            admin.apiGet_user_infoAsync(0, False, "mario", "utente")
+            admin.apiGet_user_info_for_companyAsync(0, False, "mario", 0, False, 12, True, "azienda")
+            pw.registra_proceduraAsync("PROD", "db", "SIG", "1", "proc", "10.0.0.1", "run.exe", "G", "gruppo", "<menu/>", "", "", "", "", "", "rdp", False, False, False, False, "admin", "segreta", True, True, "M01", "C:\lavoro")
+            Assert.True(done.Wait(10000))
+
+            Assert.Contains("<login_name>mario</login_name>", admHost.Requests.Single(Function(r) r.Item1 = "apiGet_user_info").Item2)
+            Dim company As String = admHost.Requests.Single(Function(r) r.Item1 = "apiGet_user_info_for_company").Item2
+            Assert.Contains("<login_name>mario</login_name>", company)
+            Assert.Contains("<cod_company>12</cod_company>", company)
+            Dim registra As String = pwHost.Requests.Single().Item2
+            Assert.Contains("<user>admin</user>", registra)
+            Assert.Contains("<flg_seam>true</flg_seam>", registra)
+            Assert.Contains("<workdir>C:\lavoro</workdir>", registra)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub MenuManagerUpdatesTheProcedureDsn()
         Using host As New SoapHost()
             host.Answers("aggiorna_dsn_procedura") = "<aggiorna_dsn_proceduraResponse xmlns=""http://www.solradex.com/webservices/pw/types""><result><errcod>ok</errcod><retcod>0</retcod></result></aggiorna_dsn_proceduraResponse>"
@@ -74,6 +99,18 @@ Public Class PortalClientTests
             Assert.Equal(0, ret.RetCodeField)
             Assert.Contains("<id_proc>42</id_proc>", host.Requests.Single().Item2)
             Assert.Contains("<dsn>DSN=NUOVO</dsn>", host.Requests.Single().Item2)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RegistrySearchSendsTheAskedPage()
+        Using host As New SoapHost()
+            host.Answers("findAnag") = "<findAnagResponse xmlns=""http://www.solradex.com/webservices/au/types""><result><codice>0</codice><dati/></result></findAnagResponse>"
+            Dim anag As New CLSFW_ANAGUNI() With {.EndPointUrl = host.Prefix & "au.asmx"}
+            Dim ret As CLSFW_RET_PROCEDURA = anag.FindAnag("tok-9", denominazione:="Rossi", pagina:=3, lunghezzaPag:=25)
+            Assert.False(ret.IsError, ret.ExceptionData)
+            Assert.Contains("<pagina>3</pagina>", host.Requests.Single().Item2)
+            Assert.Contains("<lunghezza_pag>25</lunghezza_pag>", host.Requests.Single().Item2)
         End Using
     End Sub
 
