@@ -2,6 +2,7 @@ using System;
 using System.Linq;
 using System.Reflection;
 using ModuleCO.Tests;
+using SolraDex.AlyCE.Protocol;
 using SolraDex.AlyCE.Query;
 using SolraDex.AlyCE.Query.Helpers;
 using SolraDex.AlyCE.Query.Policies;
@@ -18,7 +19,7 @@ namespace ModuleMGD.Tests
     [Collection("Session")]
     public class LookupTests : IDisposable
     {
-        private readonly CoSession _session = MgdSession.Documenti();
+        private readonly CoSession _session = MgdSession.Documenti(statoAttuale: true);
 
         public void Dispose()
         {
@@ -73,6 +74,21 @@ namespace ModuleMGD.Tests
             Assert.Contains("FROM VDO11_APPROVO", sql);
             Assert.Contains("CO4R_IDUTENTE_FW07 = 12", sql);
             foreach (var column in descriptor.SelectList) Assert.Contains(column.Alias, sql);
+        }
+
+        [Fact]
+        public void ApprovedAndDeclinedDocuments_AreThoseOfTheLastTenDays()
+        {
+            foreach (var manager in new object[] { new DocumentoApprovatoLookupManager(), new DocumentApprovedDOLookupManager(), new DocumentNotApprovedDOLookupManager() })
+            {
+                Repository();
+
+                var clause = Descriptor(manager).ClauseRoot.Single();
+
+                Assert.Equal("Datavalidita", clause.LeftNode.Name);
+                Assert.Equal(CompareOperators.GreaterThanOrEqual, clause.CompareOperator);
+                Assert.Equal(DateTime.Today.AddDays(-10), ((QueryDescriptorWhereElementValue)clause.RigthElement).Value);
+            }
         }
 
         [Fact]

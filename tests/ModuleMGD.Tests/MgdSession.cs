@@ -35,15 +35,27 @@ namespace ModuleMGD.Tests
                 "*SezCg68:System.String:CG70_SEZ_CG68", "*Tipodocint:System.Decimal:CG70_TIPODOCINT" },
         };
 
-        /// <summary>A session that knows the document header, its lines, totals and publication, and the CO numbering.</summary>
-        public static CoSession Documenti()
+        private static readonly string[] StatoAttuale = { "StatoAttualeCO", "StatoAttualeCOBiz", "CO4H_STATIATTUALI",
+            "*Guid:System.Guid:CO4H_GUID", "Datavalidita:System.DateTime:CO4H_DATAVALIDITA" };
+
+        /// <summary>
+        /// A session that knows the document header, its lines, totals and publication, and the CO
+        /// numbering; with statoAttuale, also the document's current workflow state.
+        /// </summary>
+        public static CoSession Documenti(bool statoAttuale = false)
         {
+            var entities = statoAttuale ? Entities.Concat(new[] { StatoAttuale }).ToArray() : Entities;
             var session = new CoSession()
                 .Biz("DocumentoTestataMGBiz", "DocumentoTestataMG", "MG_Documenti")
                 .Biz("AnagraficaDocumentoDittaMGBiz", "AnagraficaDocumentoDittaMG", "MG_Documenti")
                 .Biz("PubblicazioneAttualeCOBiz", "PubblicazioneAttualeCO", "CO_Extendibility")
                 .Biz("NumerazioneCOBiz", "NumerazioneCO", "CO_TabelleModulo");
-            foreach (var e in Entities)
+            if (statoAttuale)
+            {
+                session.Biz("StatoAttualeCOBiz", "StatoAttualeCO", "CO_Extendibility")
+                    .Single("DocumentoTestataMG", "StatoAttualeCO", "StatoAttualeCO", "Do11Guid=Guid");
+            }
+            foreach (var e in entities)
             {
                 session.Entity(e[0], e[1], e[2], e.Skip(3).ToArray());
             }
@@ -54,7 +66,7 @@ namespace ModuleMGD.Tests
                 .Open();
             // The elements again, with their format type (the descriptors are read on first use).
             var elements = new List<object[]>();
-            foreach (var e in Entities)
+            foreach (var e in entities)
             {
                 var order = 0;
                 foreach (var property in e.Skip(3))

@@ -69,8 +69,8 @@ namespace SolraDex.FenriVia.MG_Documenti.Managers
 			descriptor.SqlSelect = new StringBuilder(statoSelect);
 
 			var node = descriptor.Root.Childs.Find("StatoAttualeCO").Childs.Find("Datavalidita");
-			// Excludes only rows whose validity date equals the date ten days ago.
-			descriptor.ClauseRoot.AddCompareToValue(node, CompareOperators.NotEqualsTo, DateTime.Today.AddDays(-10));
+			// Keeps documents whose current state became valid within the last ten days.
+			descriptor.ClauseRoot.AddCompareToValue(node, CompareOperators.GreaterThanOrEqual, DateTime.Today.AddDays(-10));
 
 			return descriptor;
 		}

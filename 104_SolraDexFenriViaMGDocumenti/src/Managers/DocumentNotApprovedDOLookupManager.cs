@@ -68,9 +68,8 @@ namespace SolraDex.FenriVia.MG_Documenti.Managers
 			descriptor.SqlSelect = new StringBuilder(statoSelect);
 
 			var node = descriptor.Root.Childs.Find("StatoAttualeCO").Childs.Find("Datavalidita");
-			// Excludes rows whose validity date equals exactly the date ten days ago. It is not a
-			// range filter.
-			descriptor.ClauseRoot.AddCompareToValue(node, CompareOperators.NotEqualsTo, DateTime.Today.AddDays(-10));
+			// Keeps documents whose current state became valid within the last ten days.
+			descriptor.ClauseRoot.AddCompareToValue(node, CompareOperators.GreaterThanOrEqual, DateTime.Today.AddDays(-10));
 
 			return descriptor;
 		}

@@ -88,9 +88,8 @@ inner join CO4C_STATI as statostorico on CO4I_IDSTATO_CO4C = statostorico.CO4C_I
 			descriptor.SqlSelect = new System.Text.StringBuilder(statoSelect);
             // aggiungo clausola su data di validità
             var node = descriptor.Root.Childs.Find("StatoAttualeCO").Childs.Find("Datavalidita");
-            // Removes only rows validated exactly ten days ago. Rows from any other date pass
-            // through.
-            descriptor.ClauseRoot.AddCompareToValue(node, CompareOperators.NotEqualsTo, DateTime.Today.AddDays(-10));
+            // Keeps documents whose current state became valid within the last ten days.
+            descriptor.ClauseRoot.AddCompareToValue(node, CompareOperators.GreaterThanOrEqual, DateTime.Today.AddDays(-10));
 
 			return descriptor;
 		}
