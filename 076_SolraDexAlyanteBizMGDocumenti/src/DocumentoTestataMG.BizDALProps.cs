@@ -567,13 +567,13 @@ and DATAINIZIOVALIDITA <= @data and DATAFINEVALIDITA >= @data";
         }
 
         /// <summary>
-        /// Reads the GUID that links the entity to its "StatoAttuale" relation. The result is
+        /// Reads the GUID that links the entity to its "StatoAttualeCO" relation. The result is
         /// Guid.Empty when there is no such relation or the key is null. More than one such
         /// relation, or a composite key, makes Single/SingleOrDefault throw.
         /// </summary>
         private Guid GetGuidFromEntity(BaseEntity entity)
         {
-            var relationDescriptor = entity.CurrentEntityDescriptor.InternalRelations.SingleOrDefault(r => r.DependentEntityDescriptor.EntityName.Equals("StatoAttuale"));
+            var relationDescriptor = entity.CurrentEntityDescriptor.InternalRelations.SingleOrDefault(r => r.DependentEntityDescriptor.EntityName.Equals("StatoAttualeCO"));
             
             if (relationDescriptor == null)
             {

@@ -15,7 +15,7 @@ namespace ModuleMGD.Tests
     [Collection("Session")]
     public class DocumentoBizTests : IDisposable
     {
-        private readonly CoSession _session = MgdSession.Documenti();
+        private readonly CoSession _session = MgdSession.Documenti(statoAttuale: true);
 
         public void Dispose()
         {
@@ -112,6 +112,35 @@ namespace ModuleMGD.Tests
             Assert.Equal("UPDATE DO11_DOCTESTATA SET DO11_NOTEDOCUM = @p0 WHERE DO11_DITTA_CG18 = @k1 AND DO11_NUMREG_CO99 = @k2", FakeSql.Sql(update));
             Assert.Equal("Consegna al piano", update.Parameter("p0"));
             Assert.Empty(FakeSql.CommandsOn("INSERT"));
+        }
+
+        [Fact]
+        public void Publish_ChangedWorkflowState_AsksTheStateOfThisDocument()
+        {
+            FakeSql.Answer("DO11_DOCTESTATA", new object[] { "DO11_DITTA_CG18:Decimal", "DO11_NUMREG_CO99", "DO11_SEZDOC", "DO11_NUMDOC:Decimal" },
+                new object[] { 1m, "1001", "A", 15m });
+            FakeSql.Procedure("SPCO_GETINFOSTATIFROMCODDOC", cmd => { });
+            FakeSql.Procedure("SPCO_GETSTATOATTUALEODEFAULT", cmd =>
+            {
+                cmd.Param("CODFLUSSO").Value = (short)4;
+                cmd.Param("CODSTATO").Value = (short)10;
+                cmd.Param("ISDEFAULT").Value = (short)0;
+            });
+            FakeSql.Procedure("SPCO_SETFLUSSOSTATO", cmd => { });
+            FakeSql.Procedure("SPCO_CONFERMAMODIFICHESTATI", cmd => { });
+            var biz = new BizFactory().CreateBiz<IDocumentoTestataMGBiz>();
+            var doc = biz.CreateEntity();
+            doc.Ditta = 1;
+            doc.NumReg = "1001";
+            doc.Do11Guid = Guid.NewGuid();
+            doc.AnagraficaDocumentoDittaMG = new AnagraficaDocumentoDittaMG { DittaCg18 = 1, CodDocumMg36 = "RDA" };
+            doc.SetGraphUnchanged();
+            doc.StatoRDA = 30;
+
+            Assert.True(biz.Publish(doc));
+
+            Assert.Equal(doc.Do11Guid, FakeSql.CommandsOn("SPCO_GETSTATOATTUALEODEFAULT").Single().Parameter("GUID"));
+            Assert.Equal((short)30, FakeSql.CommandsOn("SPCO_SETFLUSSOSTATO").Single().Parameter("CODSTATO"));
         }
 
         private static string Messages(Exception error)
