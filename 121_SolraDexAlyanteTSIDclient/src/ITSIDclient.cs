@@ -23,7 +23,7 @@ namespace SolraDex.Alyante.TSIDclient
         TSIDclient.RESULT OnlineAuth(string user, string password);
         
         [DispId(4)]
-        int GetErrorMessage(TSIDclient.RESULT result, string buffer);
+        int GetErrorMessage(TSIDclient.RESULT result, out string buffer);
 
         [DispId(5)]
         TSIDclient.RESULT GetUserData(string email, string password, TSIDclient.UserDataParam param, out string buffer);

@@ -390,7 +390,7 @@ namespace SolraDex.Alyante.TSIDclient
         }
 
         [ComVisible(true)]
-        public int GetErrorMessage(RESULT result, string buffer)
+        public int GetErrorMessage(RESULT result, out string buffer)
         {
 
             GetProxyConfig();
