@@ -105,6 +105,19 @@ namespace Kernel.Tests
         }
 
         [Fact]
+        public void SessionProvider_CreateSession_SavesTheSessionAsCurrentUnlessAskedNotTo()
+        {
+            var provider = new DefaultSessionProvider();
+
+            var saved = provider.CreateSession(new UserAccount { UserName = "mario" }, new UserConfiguration { CompanyCode = "1" });
+            Assert.Same(saved, ServerSession.Current);
+
+            var unsaved = provider.CreateSession(new UserAccount { UserName = "anna" }, new UserConfiguration { CompanyCode = "1" }, false);
+            Assert.NotSame(unsaved, ServerSession.Current);
+            Assert.Same(saved, ServerSession.Current);
+        }
+
+        [Fact]
         public void OpenSession_UnknownUser_IsRefused()
         {
             Assert.Throws<AuthenticationException>(() => OpenSession("nobody", "1"));

@@ -85,7 +85,9 @@ namespace SolraDex.AlyCE.Common.Authentication
 			string ctx = newSession.UserConfiguration.PermissionsContext;
 			newSession.RealPermissions = permissionsProvider.ReadPermissionsByContext(ctx);
 
-			// autoSave is not used anywhere in this method.
+			// Salvataggio: la sessione diventa quella corrente.
+			if (autoSave)
+				Session.SetCurrentSession(newSession);
 			return newSession;
 		}
 
