@@ -69,6 +69,30 @@ namespace Kernel.Tests
         }
 
         [Fact]
+        public void MessageComposer_SameVocabularyItem_OtherCodes_GetTheirOwnTexts()
+        {
+            IMessageComposerWithoutCache composer = new ThesaurusComposer();
+
+            Assert.Equal("testo 1", composer.GetDescriptionsFromCodes(new long?[] { 1 }, 9042)[1]);
+            var second = composer.GetDescriptionsFromCodes(new long?[] { 2, 3 }, 9042);
+
+            Assert.Equal(new[] { "testo 2", "testo 3" }, new[] { second[2], second[3] });
+        }
+
+        /// <summary>A thesaurus that has a text for every code asked.</summary>
+        private sealed class ThesaurusComposer : BaseMessageComposer
+        {
+            protected override System.Collections.Generic.IList<SolraDex.AlyCE.Shared.Messages.ThesaurusItem> FindMessages(System.Collections.Generic.IEnumerable<long?> keys, System.Globalization.CultureInfo ci)
+            {
+                return keys.Select(k => new SolraDex.AlyCE.Shared.Messages.ThesaurusItem { Key = k.Value, Value = "testo " + k }).ToList();
+            }
+
+            protected override long FindCode(string description, System.Globalization.CultureInfo ci) { return 0; }
+
+            public override System.Collections.Generic.IEnumerable<long> GetCodesFromIdVoceTS(long idVoceTS) { return new long[0]; }
+        }
+
+        [Fact]
         public void FrameworkLoggers_WriteThroughNLog()
         {
             var target = new MemoryTarget { Layout = "${logger}|${level}|${message}" };

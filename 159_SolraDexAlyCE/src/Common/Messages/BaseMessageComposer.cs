@@ -10,8 +10,8 @@ namespace SolraDex.AlyCE.Common.Messages
     public abstract class BaseMessageComposer : IMessageComposerWithoutCache
     {
         /// <summary>
-        /// Shared by all composers and threads. The key is the culture name and idVoceTS, e.g.
-        /// "it-IT_42". Only lookups that carry an idVoceTS are stored.
+        /// Shared by all composers and threads. The key is the culture name, idVoceTS and the
+        /// requested codes, e.g. "it-IT_42_7,8". Only lookups that carry an idVoceTS are stored.
         /// </summary>
         private static readonly IDictionary<String, IDictionary<Int64, String>> Cache = new ConcurrentDictionary<String, IDictionary<Int64, String>>();
 
@@ -54,9 +54,8 @@ namespace SolraDex.AlyCE.Common.Messages
 
             if (idVoceTS != null)
             {
-                String cacheKey = String.Format("{0}_{1}", ci.Name, idVoceTS.Value);
-                // A cached entry is returned whatever keys are asked for, so its content depends
-                // on the keys of the call that filled it.
+                String cacheKey = String.Format("{0}_{1}_{2}", ci.Name, idVoceTS.Value, keys == null ? "" : String.Join(",", keys));
+                // A cached entry serves only a call that asks for the same keys.
                 if (Cache.ContainsKey(cacheKey)) return Cache[cacheKey];
             }
 
@@ -85,7 +84,7 @@ namespace SolraDex.AlyCE.Common.Messages
 
             if (idVoceTS != null)
             {
-                String cacheKey = String.Format("{0}_{1}", ci.Name, idVoceTS.Value);
+                String cacheKey = String.Format("{0}_{1}_{2}", ci.Name, idVoceTS.Value, keys == null ? "" : String.Join(",", keys));
                 ((ConcurrentDictionary<String, IDictionary<Int64, String>>)Cache).TryAdd(cacheKey, result);
             }
 
