@@ -55,5 +55,24 @@ namespace Domain.Tests
             Assert.Same(ordine, FrameworkServices.DescriptorProvider.FindDescriptorsFromRootEntityName("Ordine"));
             Assert.Equal(queries, FakeDatabase.Executed.Count);
         }
+
+        [Fact]
+        public void DescriptorProvider_ExternalRelationLevel_IsTheOneTheExternalEntityDeclares()
+        {
+            // Both entities declare a level named DL_Base; the relation from Ordine to RigaOrdine uses it.
+            FakeDatabase.Answer("FW_ENTITY_EXTERNAL_RELATIONS",
+                new object[] { "PrincipalEntityName", "ExternalEntityName", "ExternalRelationName", "Multiplicity", "PrincipalNavigationPropertyName", "IsRemoved:Boolean", "IsTyped:Boolean", "IsFreeExtension:Boolean", "DeserializationName" },
+                new object[] { "Ordine", "RigaOrdine", "OrdineUltimaRiga", "0..1", "UltimaRiga", false, false, false, "DL_Base" });
+            FakeDatabase.Answer("FW_ENTITY_DLEVEL",
+                new object[] { "EntityName", "DeserializationName", "DeserializationLevel", "IsRemoved:Boolean" },
+                new object[] { "Ordine", "DL_Base", "[Righe]", false },
+                new object[] { "RigaOrdine", "DL_Base", "{Articolo}", false });
+
+            var ordine = FrameworkServices.DescriptorProvider.FindDescriptorsFromBizName("OrdineBiz").EntityRoot;
+
+            var relation = ordine.ExternalRelations.Single();
+            Assert.Equal("RigaOrdine", relation.DependentEntityDescriptor.EntityName);
+            Assert.Equal("{Articolo}", relation.RelatedDLevel.DeserializationLevel);
+        }
     }
 }

@@ -388,11 +388,11 @@ WHERE [DeserializationName] = @deserializationName AND [IsRemoved] = 0;";
                                 GET_ENTITY_D_LEVEL,
                                 new { deserializationName }))
                             {
-                                // Single throws if no non-removed FW_ENTITY_DLEVEL row has this
-                                // DeserializationName, or if more than one does, because the
-                                // lookup spans all entities. A relation therefore needs exactly
-                                // one matching level.
-                                var dLevel = gridReader2.Read<MetaEntityDeserializationLevel>().Single();
+                                // The query finds the name on every entity; the level is the one
+                                // the external entity declares. Single throws if that entity has
+                                // no non-removed level with this DeserializationName.
+                                var dLevel = gridReader2.Read<MetaEntityDeserializationLevel>().Single(
+                                    d => string.Equals(d.EntityName, item.ExternalEntityName));
 
                                 item.RelatedDLevel = dLevel;
                             }
@@ -411,7 +411,7 @@ WHERE [DeserializationName] = @deserializationName AND [IsRemoved] = 0;";
                     entity.ExternalRelationsWhenPrincipal = externalRelations;
                     entity.EntityElements = entityElements;
                     // These are the levels declared by this entity itself. RelatedDLevel on each
-                    // external relation is looked up by name and may belong to another entity.
+                    // external relation is the level its external entity declares under that name.
                     entity.AvailableDeserializationsLevels = deserializationNames;
                 }
                 finally
