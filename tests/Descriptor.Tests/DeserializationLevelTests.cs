@@ -89,5 +89,18 @@ namespace Descriptor.Tests
             Assert.Empty(back.Children);
             Assert.Equal("[Lines{Order}]", vm.DeserializationLevel);
         }
+
+        [Fact]
+        public void RelationLevelCommand_OpensTheSelectorOnTheRelatedEntity()
+        {
+            var relation = Order().ExternalRelations.Single<RelationDescriptor>(r => r.RelationName == "Customer_Order");
+            var vm = new RelationPropertyInfoViewModel(relation);
+
+            vm.DeserializationLevelCommandExecuted();
+
+            var selector = Assert.IsType<DeserializationLevelSelectorViewModel>(vm.DialogContentViewModel);
+            Assert.Equal("Customer", selector.EntityName);
+            Assert.Equal(string.Empty, selector.DeserializationLevel);
+        }
     }
 }

@@ -970,6 +970,7 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.ViewModels
     {
         this.MinHeight = 800d;
         this.MinWidth = 800d;
+        DialogContentViewModel = new DeserializationLevelSelectorViewModel((EntityDescriptor)_relationDescriptor.DependentEntityDescriptor, _relationDescriptor.DependentEntityDescriptor.EntityName, DeserializationLevel);
         (DialogContentViewModel as DeserializationLevelSelectorViewModel).OnSelectionDoneEvent += RelationPropertyInfoViewModel_OnCommandOkEvent;
         (DialogContentViewModel as DeserializationLevelSelectorViewModel).OnCommandOkEvent += RelationPropertyInfoViewModel_OnCommandOkEvent;
         (DialogContentViewModel as DeserializationLevelSelectorViewModel).OnCommandCancelEvent += RelationPropertyInfoViewModel_OnCommandCancelEvent;
