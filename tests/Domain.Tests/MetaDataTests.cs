@@ -57,6 +57,13 @@ namespace Domain.Tests
         }
 
         [Fact]
+        public void PropertyDescriptor_IsReadOnly_WhenItsSetterIsNotPublic()
+        {
+            Assert.False(new PropertyDescriptor { SetModifier = Modifier.Public }.IsReadOnly);
+            Assert.True(new PropertyDescriptor { SetModifier = Modifier.Private }.IsReadOnly);
+        }
+
+        [Fact]
         public void DescriptorProvider_ExternalRelationLevel_IsTheOneTheExternalEntityDeclares()
         {
             // Both entities declare a level named DL_Base; the relation from Ordine to RigaOrdine uses it.

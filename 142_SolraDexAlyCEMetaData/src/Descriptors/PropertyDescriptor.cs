@@ -83,9 +83,8 @@ namespace SolraDex.AlyCE.MetaData.Descriptors
         /// </summary>
         public bool IsReadOnly
         {
-            // True exactly when SetModifier is Public, which is the reverse of what the name
-            // suggests; callers rely on the value as computed here.
-            get { return SetModifier == Modifier.Public; }
+            // True when the setter is anything but Public (ReadWrite).
+            get { return SetModifier != Modifier.Public; }
         }
 
         /// <summary>
