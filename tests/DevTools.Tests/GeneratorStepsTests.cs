@@ -169,6 +169,33 @@ namespace DevTools.Tests
         }
 
         [Fact]
+        public void StepCommands_OfARunWithoutErrors_SkipTheOnesMeantOnlyForErrors()
+        {
+            var step = SolraDex.AlyCE.ProjectGenerator.Model.ExecutionContext.AfterIndicatorsGeneration;
+            var always = new ShellCommand { Program = "echo", Parameters = "always", Description = "always-command", ExecutionContext = step, RunCondition = CommandRunCondition.Always };
+            var onError = new ShellCommand { Program = "echo", Parameters = "error", Description = "error-command", ExecutionContext = step, RunCondition = CommandRunCondition.OnlyIfError };
+            var output = new RecordingOutputManager();
+            ApplicationOptions.CommandsSection.ShellCommands.Add(always);
+            ApplicationOptions.CommandsSection.ShellCommands.Add(onError);
+            try
+            {
+                using (GenerationContextScopeBuilder.CreateScope(new AggregateOptions { GenerateCode = true, DisableTfsIntegration = true }, output))
+                {
+                    var handler = (SolraDex.AlyCE.ProjectGenerator.Model.Context.IExecutionStepHandler)Generator.New("SolraDex.AlyCE.ProjectGenerator.Workflows.WorkflowBase+WorkflowStepHandler", CancellationToken.None);
+                    handler.HandleStep(step, SolraDex.AlyCE.ProjectGenerator.Model.ExecutionContext.None);
+                }
+            }
+            finally
+            {
+                ApplicationOptions.CommandsSection.ShellCommands.Remove(always);
+                ApplicationOptions.CommandsSection.ShellCommands.Remove(onError);
+            }
+
+            Assert.Contains(output.Messages, m => m.Item2.Contains("always-command"));
+            Assert.DoesNotContain(output.Messages, m => m.Item2.Contains("error-command"));
+        }
+
+        [Fact]
         public void BuildOrder_PutsDependenciesFirstAndReportsCycles()
         {
             var graph = new ProjectDependencyGraph<string>();

@@ -34,13 +34,13 @@ namespace SolraDex.AlyCE.ProjectGenerator.Services
         }
 
         /// <summary>
-        /// Unlike ExistCommandsForExecutionContext, this method does not filter by RunCondition.
+        /// Like ExistCommandsForExecutionContext, this method filters by RunCondition.
         /// Commands run lazily, one per enumeration step, so nothing runs unless the caller
         /// iterates.
         /// </summary>
-        public static IEnumerable<CommandExecutionResult> ExecuteCommandsForExecutionContext(this ExecutionContext current)
+        public static IEnumerable<CommandExecutionResult> ExecuteCommandsForExecutionContext(this ExecutionContext current, bool generationHasErrors)
         {
-            foreach (var cmd in ApplicationOptions.CommandsSection.ShellCommands.Where(c => c.ExecutionContext == current))
+            foreach (var cmd in ApplicationOptions.CommandsSection.ShellCommands.Where(c => c.ExecutionContext == current && ShouldRun(c, generationHasErrors)))
             {
                 var cmdRequest = new CommandExecutionRequest(cmd.Program, cmd.Parameters, cmd.WorkingDirectory, cmd.Description,
                     cmd.ValidExitCodes.Select(e => e.ExitCode), cmd.RequireAdministrator);

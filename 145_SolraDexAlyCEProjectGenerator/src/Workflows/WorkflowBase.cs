@@ -409,7 +409,7 @@ namespace SolraDex.AlyCE.ProjectGenerator.Workflows
                     {
                         foreach (
                             CommandExecutionResult result in
-                                current.ExecuteCommandsForExecutionContext())
+                                current.ExecuteCommandsForExecutionContext(GenerationContext.Current.Result.HasErrors))
                         {
                             // A failed command is logged as a warning only; it neither stops the
                             // loop nor adds an error to the result.
