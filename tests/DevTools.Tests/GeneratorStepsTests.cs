@@ -151,6 +151,25 @@ namespace DevTools.Tests
         }
 
         [Fact]
+        public void SourceControl_GeneratedFilesAddedInTheBackground_ArePendingForTheCheckIn()
+        {
+            var folder = Path.GetDirectoryName(WriteTemp("x", ""));
+            using (var listener = new TfsServerRecorder())
+            {
+                var request = new TfsConnectionRequest { ConnectionMode = TfsConnectionMode.None, Server = listener.Address, ProjectCollection = "Collection", ProjectName = "Vendite" };
+                var vcs = TfsService.GetVersionControlServer(TfsService.GetTeamProjectCollection(request), "Vendite");
+                var workspace = TfsService.CreateWorkspace(vcs, "k6-" + Guid.NewGuid().ToString("N"));
+                TfsService.MapWorkspace(workspace, folder, "Vendite", "Main");
+                var source = Path.Combine(folder, "Vendite", "Main", "Ordine.cs");
+                Directory.CreateDirectory(Path.GetDirectoryName(source));
+                File.WriteAllText(source, "class Ordine {}");
+
+                Assert.Equal(1, TfsService.AddPendingAsync(workspace, new[] { source }).Result);
+                Assert.True(TfsService.CheckIn(workspace, Path.Combine(folder, "Vendite", "Main")) > 0);
+            }
+        }
+
+        [Fact]
         public void SourceControl_UnreachableServer_Fails()
         {
             var request = new TfsConnectionRequest { ConnectionMode = TfsConnectionMode.None, Server = "http://127.0.0.1:" + FreePort(), ProjectCollection = "Collection" };

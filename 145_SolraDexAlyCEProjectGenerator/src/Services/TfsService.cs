@@ -288,12 +288,13 @@ namespace SolraDex.AlyCE.ProjectGenerator.Services
         /// <param name="workspace">Workspace where to pend the add</param>
         /// <param name="paths">array of file paths</param>
         /// <param name="recursive">flag with recursive traversal of paths</param>
-        public static void AddPendingAsync(Workspace workspace, string[] paths, bool recursive = false)
+        /// <returns>Number of processed files</returns>
+        public static Task<int> AddPendingAsync(Workspace workspace, string[] paths, bool recursive = false)
         {
-            // Fire and forget: the task is not returned, so the caller cannot wait for it or see
-            // its exceptions.
+            // The task is returned, so the caller can wait for it and see its exceptions.
             if (workspace != null)
-                Task.Run(() => workspace.PendAdd(paths, recursive, null, LockLevel.Checkin));
+                return Task.Run(() => workspace.PendAdd(paths, recursive, null, LockLevel.Checkin));
+            return Task.FromResult(0);
         }
 
         /// <summary>

@@ -295,12 +295,12 @@ namespace SolraDex.AlyCE.ProjectGenerator.Tasks
 
             // Every *.cs, *.sln and *.csproj file under the mapped paths is queued, including ones
             // that were already there. Distinct removes paths reached through more than one
-            // mapping. The call is asynchronous, so pending adds may still be in progress when
-            // generation moves on.
+            // mapping. Generation waits for the pending adds, so they are in place before it
+            // moves on.
             if (!Context.Options.SourceControlOptions.DisableTfsIntegration)
             {
                 IEnumerable<string> files = appStructure.GetPaths().SelectMany(p => FileUtils.GetFiles(p, false, "*.cs|*.sln|*.csproj"));
-                TfsService.AddPendingAsync(Context.Workspaces.ApplicationWorkspace, files.Distinct().ToArray(), false);
+                TfsService.AddPendingAsync(Context.Workspaces.ApplicationWorkspace, files.Distinct().ToArray(), false).Wait();
             }
         }
 

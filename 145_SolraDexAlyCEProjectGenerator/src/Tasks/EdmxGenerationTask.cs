@@ -153,7 +153,7 @@ namespace SolraDex.AlyCE.ProjectGenerator.Tasks {
 
 			if (!context.Options.SourceControlOptions.DisableTfsIntegration) {
 				// submit all generated files
-				TfsService.AddPendingAsync(context.Workspaces.ApplicationWorkspace, fileList, false);
+				TfsService.AddPendingAsync(context.Workspaces.ApplicationWorkspace, fileList, false).Wait();
 			}
 		}
 
