@@ -835,9 +835,9 @@ namespace SolraDex.AlyCE.UI.Components
         {
             _config = config;
 
-            // The placeholder and regex are adjusted only for numeric parts or parts with an
-            // integer size.
-            if (Type != MultiTextType.Numeric && Numint <= 0)
+            // The placeholder and regex are adjusted only for numeric parts with an integer
+            // size.
+            if (Type != MultiTextType.Numeric || Numint <= 0)
             {
                 return;
             }
