@@ -113,12 +113,14 @@ Partial Public Class InteropUserControl
                     widget_log_debug("Initialize", "initialization terminated")
                 Catch ex As Exception
                     widget_log_error("Initialize", ex)
+                    Exit Sub
                 End Try
             Else
                 BRIRENEXMsgBox("Parametri obbligatori non settati, non posso inizializzare la PGRID", MsgBoxStyle.Critical)
+                Exit Sub
             End If
-            ' This is set even when the parameter check fails or loading throws, so Initialize
-            ' does nothing more until Clear resets the flag.
+            ' When the parameter check fails or loading throws the method exits before the flag
+            ' is set, as above, so a later call tries again.
             _IsInitialized = True
             widget_log_info("Initialize", "initialize end => " & _IsInitialized)
             ' The schema is sent here only in web mode; LoadNewData always sends it.

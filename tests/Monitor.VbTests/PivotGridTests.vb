@@ -83,6 +83,23 @@ Public Class PivotGridTests
     End Sub
 
     <Fact>
+    Public Sub InitializeWithoutItsParametersLeavesTheControlToBeInitializedLater()
+        Dim messages As New List(Of String)
+        Using host As New Form()
+            Dim pivot As InteropUserControl = PivotOn(host)
+            ' The host calls Initialize before it sets the query, the connection and the user; then the
+            ' context menu's base layout.
+            Using Monitor.AnswerMessageBoxes(messages)
+                pivot.Initialize()
+            End Using
+            Monitor.Call(pivot, "CaricaLayoutBaseToolStripMenuItem_Click", Nothing, EventArgs.Empty)
+
+            Assert.Equal({"Parametri obbligatori non settati, non posso inizializzare la PGRID"}, messages)
+            Assert.False(pivot.IsInitialized)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub PdfExportWritesTheTableUnderItsTitle()
         Dim file As String = Path.Combine(Path.GetTempPath(), "pivot-" & Guid.NewGuid().ToString("N") & ".pdf")
         Using host As New Form()
