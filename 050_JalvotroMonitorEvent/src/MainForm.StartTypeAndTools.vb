@@ -98,6 +98,7 @@ Partial Public Class MainForm
                 ' The services database stays locked while the configuration changes and is
                 ' unlocked after the handles are closed.
                 If lockManager < 1 Then
+                    result = CloseServiceHandle(hSCManager)
                     Throw New Exception("Impossibile effettuere un lock sul Services Manager database.")
                 End If
                 ' The service is chosen by the App field set when a tab is clicked, not by
@@ -125,6 +126,9 @@ Partial Public Class MainForm
                     ' are written.
                     result = ChangeServiceConfig(hService, ServiceType.SERVICE_WIN32_OWN_PROCESS + ServiceType.SERVICE_INTERACTIVE_PROCESS, SType, ServiceErrorControl.SERVICEERRORCONTROL_NO_CHANGE, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
                     If Not result Then
+                        CloseServRes = CloseServiceHandle(hService)
+                        unlockRes = UnlockServiceDatabase(lockManager)
+                        result = CloseServiceHandle(hSCManager)
                         Throw New Exception("Impossibile modificare le impostazioni del servizio.")
                     Else
 
