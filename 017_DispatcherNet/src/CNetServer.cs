@@ -171,6 +171,7 @@ namespace Dispatcher.Net
             {
                 _server.StopSession();
                 _server.OnConnect -= ServerOnConnectSession;
+                _server.Dispose();
             }
         }
 

@@ -47,6 +47,19 @@ namespace Foundation.Tests
         }
 
         [Fact]
+        public void StoppedServerStartsAgainOnTheSamePort()
+        {
+            using (var server = new CNetServer { HostIp = "127.0.0.1", HostPort = FreePort() })
+            {
+                server.StartServer();
+                server.StopServer();
+                server.StartServer();
+                using (var raw = new TcpClient("127.0.0.1", server.HostPort))
+                    Assert.True(raw.Connected);
+            }
+        }
+
+        [Fact]
         public void JsonLinesAreDeliveredWholeAndPartialLineWaits()
         {
             var got = new System.Collections.Concurrent.BlockingCollection<string>();
