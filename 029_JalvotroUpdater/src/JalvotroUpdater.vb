@@ -94,6 +94,7 @@ Public Class JalvotroUpdater
                 Try
                     bytesRead = netStream.Read(buffer, 0, buffer.Length)  'read the data
                 Catch ex As Exception
+                    err = True
                 End Try
 
                 ' The loop ends only when Read returns 0, which happens when the service closes

@@ -52,6 +52,26 @@ Public Class UpdateServiceTests
     End Sub
 
     <Fact>
+    Public Sub ConnectionDroppedBeforeTheFirstAnswerIsNotShownAsFinished()
+        Dim listener As New TcpListener(System.Net.IPAddress.Loopback, 0)
+        listener.Start()
+        Dim port As Integer = CType(listener.LocalEndpoint, System.Net.IPEndPoint).Port
+        listener.BeginAcceptSocket(Sub(ar)
+                                       Dim s As Socket = listener.EndAcceptSocket(ar)
+                                       s.Receive(New Byte(0) {})
+                                       s.LingerState = New LingerOption(True, 0)
+                                       s.Close()
+                                   End Sub, Nothing)
+        Try
+            Using frm As Form = RunUpdaterForm(port)
+                Assert.Equal("Aggiornamento interrotto, il servizio potrebbe non essere avviato", UpdateTestbed.Find(Of Label)(frm, "Label1").Text)
+            End Using
+        Finally
+            listener.Stop()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub MissingModuleListIsReported()
         Using bed As New UpdateTestbed()
             bed.StartServer()
