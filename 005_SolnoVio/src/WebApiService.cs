@@ -58,17 +58,18 @@ namespace SolnoVio
                 return;
             }
    
-            // Kill errors are logged, not rethrown, so the stop still completes.
-            if (!proc.HasExited)
+            // Kill errors, and HasExited's when the program was never started, are logged, not
+            // rethrown, so the stop still completes.
+            try
             {
-                try
+                if (!proc.HasExited)
                 {
                     proc.Kill();
                 }
-                catch (Exception e)
-                {
-                    EventLog.WriteEntry(String.Format("SolnoVio OnStop kill process error: {0} {1}", e.HResult, e.Message));
-                }
+            }
+            catch (Exception e)
+            {
+                EventLog.WriteEntry(String.Format("SolnoVio OnStop kill process error: {0} {1}", e.HResult, e.Message));
             }
             EventLog.WriteEntry("SolnoVio done!");
             // Detached before disposing so no exit notification reaches the handler afterwards.

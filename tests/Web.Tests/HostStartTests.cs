@@ -23,6 +23,14 @@ namespace Web.Tests
         }
 
         [Fact]
+        public void Service_stopped_before_its_program_ran_stops_without_an_error()
+        {
+            var type = typeof(WebApiCommandParameters).Assembly.GetType("SolnoVio.WebApiService");
+            using (var service = (System.IDisposable)System.Activator.CreateInstance(type, true))
+                type.GetMethod("OnStop", System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.NonPublic).Invoke(service, null);
+        }
+
+        [Fact]
         public void Config_file_switch_saves_the_parameters_and_overwritecfg_replaces_them()
         {
             using (var host = new SolnoVioHost())
