@@ -85,7 +85,7 @@ namespace SolraDex.AlyCE.Common.Authentication
 			string ctx = newSession.UserConfiguration.PermissionsContext;
 			newSession.RealPermissions = permissionsProvider.ReadPermissionsByContext(ctx);
 
-			// Salvataggio: la sessione diventa quella corrente.
+			// With autoSave the new session is saved as the current one.
 			if (autoSave)
 				Session.SetCurrentSession(newSession);
 			return newSession;
