@@ -61,7 +61,7 @@ namespace SolraDex.Alyante.Biz.PD_TabelleModulo
                 if (dataValidita.HasValue)
                 {
                     p = cmd.CreateParameter();
-                    p.ParameterName = "@PD95_CODICE_DB";
+                    p.ParameterName = "@DATA_VALIDITA";
                     p.Value = dataValidita.Value;
                     cmd.Parameters.Add(p);
                 }

@@ -76,6 +76,21 @@ namespace ModulePD.Tests
         }
 
         [Fact]
+        public void LoadDisba_WithAValidityDate_SendsTheDateBesideTheCode()
+        {
+            FakeSql.Procedure("SPSE_LOADDISBA_104", cmd => cmd.CommandText = "SELECT * FROM SPSE_LOADDISBA_104");
+            FakeSql.Answer("SPSE_LOADDISBA_104", new object[] { "CODART" }, new object[] { "VITE-M6" });
+            var load = typeof(SolraDex.Alyante.Biz.PD_TabelleModulo.AnagraficaDistintaBasePDBizDal).GetMethod("LoadDisbaByStoredProcedure", System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.NonPublic);
+
+            load.Invoke(new SolraDex.Alyante.Biz.PD_TabelleModulo.AnagraficaDistintaBasePDBizDal(), new object[] { 1, "TELAIO", "V1", 2L, "DB01", new DateTime(2026, 3, 15) });
+
+            var parameters = FakeSql.CommandsOn("SPSE_LOADDISBA_104").Single().Parameters.Cast<SqlParameter>().ToList();
+            Assert.Equal(parameters.Count, parameters.Select(p => p.ParameterName).Distinct().Count());
+            Assert.Equal("DB01", parameters.Single(p => p.ParameterName == "@PD95_CODICE_DB").Value);
+            Assert.Contains(new DateTime(2026, 3, 15), parameters.Select(p => p.Value));
+        }
+
+        [Fact]
         public void DipendenteRead_AttachesTheFirstReferenceCostOfItsCode_AndStaysUnchanged()
         {
             FakeSql.Answer("PD06_DIPENDENTI", new object[] { "DittaCg18:Decimal", "CodDip", "Cognome", "CodCostPd05" },
