@@ -89,6 +89,18 @@ namespace ModuleCG.Tests
         }
 
         [Fact]
+        public void SearchListino_WithTheYearlyListFirst_GivesTheNarrowerList()
+        {
+            FakeSql.Answer("LI10_LISTARTIC", Columns,
+                new object[] { 3m, "ART1", new DateTime(2026, 1, 1), new DateTime(2026, 12, 31), 10m },
+                new object[] { 2m, "ART1", new DateTime(2026, 3, 1), new DateTime(2026, 4, 30), 12m });
+
+            var result = Manager(RequestContext.Additional).SearchListino(Listino("ART1", new DateTime(2026, 3, 15)));
+
+            Assert.Equal(2m, Assert.IsType<ListinoArticoloLIDTO>(result.DTO).Numlist);
+        }
+
+        [Fact]
         public void SearchListino_WithoutAListAroundTheDate_GivesNothing()
         {
             // Before every list of the article; after its last one; on the day before the only

@@ -110,10 +110,10 @@ namespace SolraDex.FenriVia.LI_TabelleModulo.Managers
             var maxDataIni = results.Where(l => l.Datainizioval <= searchDTO.DataRiferimento).Max(l => l.Datainizioval);
             var minDataFine = results.Where(l => l.Datafineval >= searchDTO.DataRiferimento).Min(l => l.Datafineval);
 
-            // Picks the first list whose range covers that window; with the example above both
-            // lists qualify and the first in search order wins. If none covers both bounds,
-            // listino is null.
-            var listino = results.FirstOrDefault(l => l.Datainizioval <= maxDataIni && l.Datafineval >= minDataFine);
+            // Picks the narrowest list whose range covers that window; with the example above both
+            // lists qualify and 01/03–30/04 wins (of two as narrow, the first in search order). If
+            // none covers both bounds, listino is null.
+            var listino = results.OrderBy(l => l.Datafineval - l.Datainizioval).FirstOrDefault(l => l.Datainizioval <= maxDataIni && l.Datafineval >= minDataFine);
 
             var listinoDto = MapDTO(listino);
             return new GetByIdResult(listinoDto);
