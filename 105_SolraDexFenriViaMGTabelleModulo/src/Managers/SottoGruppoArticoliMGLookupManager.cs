@@ -37,19 +37,19 @@ namespace SolraDex.FenriVia.MG_TabelleModulo.Managers
             var codSfam = query.Root.Childs.Find("CodSfamMg54");
             var codGruppo = query.Root.Childs.Find("CodGruppoMg55");
 
-            // Only 0 selects NoContains; every other value selects Contains, each compared against
-            // an empty string.
+            // With 0 only subgroups with empty family, subfamily and group are listed; with every
+            // other value, only those with all three filled in.
             if (SessionData.ParametriMagazzino.GestioneCodiceParlante == 0)
             {
-                query.ClauseRoot.AddCompareToValue(codFam, CompareOperators.NoContains, string.Empty);
-                query.ClauseRoot.AddCompareToValue(codSfam, CompareOperators.NoContains, string.Empty);
-                query.ClauseRoot.AddCompareToValue(codGruppo, CompareOperators.NoContains, string.Empty);
+                query.ClauseRoot.AddCompareToValue(codFam, CompareOperators.Equal, string.Empty);
+                query.ClauseRoot.AddCompareToValue(codSfam, CompareOperators.Equal, string.Empty);
+                query.ClauseRoot.AddCompareToValue(codGruppo, CompareOperators.Equal, string.Empty);
             }
             else
             {
-                query.ClauseRoot.AddCompareToValue(codFam, CompareOperators.Contains, string.Empty);
-                query.ClauseRoot.AddCompareToValue(codSfam, CompareOperators.Contains, string.Empty);
-                query.ClauseRoot.AddCompareToValue(codGruppo, CompareOperators.Contains, string.Empty);
+                query.ClauseRoot.AddCompareToValue(codFam, CompareOperators.Different, string.Empty);
+                query.ClauseRoot.AddCompareToValue(codSfam, CompareOperators.Different, string.Empty);
+                query.ClauseRoot.AddCompareToValue(codGruppo, CompareOperators.Different, string.Empty);
             }
 
             return query;

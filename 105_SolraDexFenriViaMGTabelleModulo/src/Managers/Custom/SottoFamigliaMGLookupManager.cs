@@ -32,12 +32,12 @@ namespace SolraDex.FenriVia.MG_TabelleModulo.Managers.Custom
         {
             var query = base.GetQueryDescriptor();
             var codiceparlante = query.Root.Childs.Find("CodFamMg53");
-            // Only 0 selects NoContains; any other value, not just 1, selects Contains. Both
-            // compare CodFamMg53 against an empty string.
+            // With 0 only subfamilies with an empty family code are listed; with any other value,
+            // not just 1, only those with a family code.
             if (SessionData.ParametriMagazzino.GestioneCodiceParlante == 0)
-                query.ClauseRoot.AddCompareToValue(codiceparlante, CompareOperators.NoContains, string.Empty);
+                query.ClauseRoot.AddCompareToValue(codiceparlante, CompareOperators.Equal, string.Empty);
             else
-                query.ClauseRoot.AddCompareToValue(codiceparlante, CompareOperators.Contains, string.Empty);
+                query.ClauseRoot.AddCompareToValue(codiceparlante, CompareOperators.Different, string.Empty);
             return query;
         }
 
