@@ -151,6 +151,25 @@ namespace DevTools.Tests
         }
 
         [Fact]
+        public void SourceControl_GeneratedFilesAddedInTheBackground_ArePendingForTheCheckIn()
+        {
+            var folder = Path.GetDirectoryName(WriteTemp("x", ""));
+            using (var listener = new TfsServerRecorder())
+            {
+                var request = new TfsConnectionRequest { ConnectionMode = TfsConnectionMode.None, Server = listener.Address, ProjectCollection = "Collection", ProjectName = "Vendite" };
+                var vcs = TfsService.GetVersionControlServer(TfsService.GetTeamProjectCollection(request), "Vendite");
+                var workspace = TfsService.CreateWorkspace(vcs, "k6-" + Guid.NewGuid().ToString("N"));
+                TfsService.MapWorkspace(workspace, folder, "Vendite", "Main");
+                var source = Path.Combine(folder, "Vendite", "Main", "Ordine.cs");
+                Directory.CreateDirectory(Path.GetDirectoryName(source));
+                File.WriteAllText(source, "class Ordine {}");
+
+                Assert.Equal(1, TfsService.AddPendingAsync(workspace, new[] { source }).Result);
+                Assert.True(TfsService.CheckIn(workspace, Path.Combine(folder, "Vendite", "Main")) > 0);
+            }
+        }
+
+        [Fact]
         public void SourceControl_UnreachableServer_Fails()
         {
             var request = new TfsConnectionRequest { ConnectionMode = TfsConnectionMode.None, Server = "http://127.0.0.1:" + FreePort(), ProjectCollection = "Collection" };
@@ -166,6 +185,33 @@ namespace DevTools.Tests
             {
                 Assert.Equal("Release", Generator.Call(Generator.Type("SolraDex.AlyCE.ProjectGenerator.Tasks.BuildTaskBase"), "GetBuildConfiguration"));
             }
+        }
+
+        [Fact]
+        public void StepCommands_OfARunWithoutErrors_SkipTheOnesMeantOnlyForErrors()
+        {
+            var step = SolraDex.AlyCE.ProjectGenerator.Model.ExecutionContext.AfterIndicatorsGeneration;
+            var always = new ShellCommand { Program = "echo", Parameters = "always", Description = "always-command", ExecutionContext = step, RunCondition = CommandRunCondition.Always };
+            var onError = new ShellCommand { Program = "echo", Parameters = "error", Description = "error-command", ExecutionContext = step, RunCondition = CommandRunCondition.OnlyIfError };
+            var output = new RecordingOutputManager();
+            ApplicationOptions.CommandsSection.ShellCommands.Add(always);
+            ApplicationOptions.CommandsSection.ShellCommands.Add(onError);
+            try
+            {
+                using (GenerationContextScopeBuilder.CreateScope(new AggregateOptions { GenerateCode = true, DisableTfsIntegration = true }, output))
+                {
+                    var handler = (SolraDex.AlyCE.ProjectGenerator.Model.Context.IExecutionStepHandler)Generator.New("SolraDex.AlyCE.ProjectGenerator.Workflows.WorkflowBase+WorkflowStepHandler", CancellationToken.None);
+                    handler.HandleStep(step, SolraDex.AlyCE.ProjectGenerator.Model.ExecutionContext.None);
+                }
+            }
+            finally
+            {
+                ApplicationOptions.CommandsSection.ShellCommands.Remove(always);
+                ApplicationOptions.CommandsSection.ShellCommands.Remove(onError);
+            }
+
+            Assert.Contains(output.Messages, m => m.Item2.Contains("always-command"));
+            Assert.DoesNotContain(output.Messages, m => m.Item2.Contains("error-command"));
         }
 
         [Fact]
