@@ -726,9 +726,10 @@ namespace WPF_Dispatch
                                             JObject js = JObject.Parse(_szSendToServerBuffer);
                                             if (js.Value<string>("action") == "system" && js.Value<string>("sub") == "execute")
                                             {
-                                                if (js.Value<string>("sessionID")?.IndexOfAny(new[] { '\\', '/' }) >= 0 || js.Value<string>("sessionID") == "..")
-                                                    throw new ArgumentException("sessionID: " + js.Value<string>("sessionID"));
-                                                SessionId = js.Value<string>("sessionID");
+                                                string sessionId = js.Value<string>("sessionID");
+                                                if (sessionId?.IndexOfAny(new[] { '\\', '/' }) >= 0 || sessionId == "..")
+                                                    throw new ArgumentException("sessionID: " + sessionId);
+                                                SessionId = sessionId;
                                                 WorkareaId = js.Value<string>("workareaID");
                                                 try
                                                 {
