@@ -148,12 +148,14 @@ Public Class Interceptor
         OnCreated(Me, eNew)
     End Sub
 
-    ' Mono raises the watcher's events on several threads at once: the files are handled one at a
-    ' time, as the handlers (and the log file they share) expect.
+    ' Mono raises the watcher's events on several threads at once, and the timer's rescan lists the
+    ' same files: the files are handled one at a time, as the handlers (and the log file and the
+    ' queue of items to insert that they share) expect, and a file already moved is not taken again.
     Private ReadOnly gestioneFile As New Object
 
     Private Sub OnCreated(ByVal source As Object, ByVal e As System.IO.FileSystemEventArgs)
         SyncLock gestioneFile
+        If Not System.IO.File.Exists(e.FullPath) Then Exit Sub
         For Each c As Controllore In Me._configurazione.ElencoControllori
             If Verifica(c, e.FullPath) Then
                 AlzaEventoFileIntercettato(New FileIntercettatoEventArgs(c, e.FullPath))
@@ -799,8 +801,10 @@ Public Class Interceptor
     End Sub
 
     Private Sub TimerVociDaInserire_Elapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs) Handles TimerVociDaInserire.Elapsed
+        SyncLock gestioneFile
         ElaboraVociDaInserireTemporanee()
         VerificaIniziale(_configurazione.PercorsoOrigine)
+        End SyncLock
     End Sub
 
     Private Sub ElaboraVociDaInserireTemporanee()

@@ -91,6 +91,63 @@ Public Class InterceptorTests
         Next
     End Sub
 
+    ' The engine's own rescan of the folder (its timer's tick, every 30 seconds), raised now.
+    Private Shared Sub Scatta(ByVal engine As Motore)
+        GetType(Motore).GetMethod("TimerVociDaInserire_Elapsed", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(engine, New Object() {Nothing, Nothing})
+    End Sub
+
+    <Fact>
+    Public Sub IlControlloPeriodicoRiprovaOgniVoceAccodataMentreNeArrivaUnAltra()
+        Configura(Regola(EnumStrutturaFile.SenzaIntestazione))
+        For Each n As String In {"a.txt", "b.txt"}
+            Using w As New StreamWriter(Path.Combine(Temporaneo, n & ".xml"))
+                Call New XmlSerializer(GetType(VoceDaGestire)).Serialize(w, New VoceDaGestire With {.NomeFile = Path.Combine(Destinazione, n), .Server = "np:127.0.0.1", .Trattamento = "0"})
+            End Using
+        Next
+        Dim engine As Motore = Avvia()
+        Dim rifiuti As Func(Of Integer) = Function() Informazioni.Where(Function(m) m.StartsWith("Errore in inserimento record nella base dati")).Count()
+        Dim nuovo As Boolean = False
+        ' A file arrives while the rescan is retrying the queued items.
+        AddHandler engine.NotificaInformazione,
+            Sub(s, e)
+                If nuovo Then Return
+                nuovo = True
+                File.WriteAllText(Path.Combine(Origine, "ordine.txt"), "riga 1")
+                Threading.Thread.Sleep(2000)
+            End Sub
+        Try
+            Assert.Equal(2, rifiuti())
+            Scatta(engine)
+            ' a, b and the new file: each is tried and refused once.
+            Assert.True(Attendi(Function() rifiuti() = 5, 5))
+        Finally
+            engine.Arresta()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub UnFileGiaGestitoDalControlloPeriodicoNonVieneRipresoDalWatcher()
+        Configura(Regola(EnumStrutturaFile.SenzaIntestazione))
+        Dim engine As Motore = Avvia()
+        Dim gestione As Object = GetType(Motore).GetField("gestioneFile", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(engine)
+        Try
+            ' The watcher's thread waits while the rescan handles the file.
+            Threading.Monitor.Enter(gestione)
+            Try
+                File.WriteAllText(Path.Combine(Origine, "ordine.txt"), "riga 1")
+                Threading.Thread.Sleep(1000)
+                Scatta(engine)
+            Finally
+                Threading.Monitor.Exit(gestione)
+            End Try
+            Assert.False(Attendi(Function() Intercettati.Count > 1, 3))
+        Finally
+            engine.Arresta()
+        End Try
+
+        Assert.Single(Directory.GetFiles(Destinazione, "ordine *.txt"))
+    End Sub
+
     <Fact>
     Public Sub FileConIntestazioneCedeLIntestazioneAllaVoceEConservaIlResto()
         Configura(Regola(EnumStrutturaFile.ConIntestazione))
