@@ -431,6 +431,7 @@ Public Class JalvotroUpdater
             Me.Label2.Text = "Si sono verificati problemi con l'interruzione del processo"
         End Try
         Me.Label1.Text = "Il processo d'installazione è stato interroto"
+        LoadLog()
         If File.Exists(clientPath + "FRAMEWORK\EXE\setupincorso") Then
             File.Delete(clientPath + "FRAMEWORK\EXE\setupincorso")
         End If

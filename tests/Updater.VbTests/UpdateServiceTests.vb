@@ -139,6 +139,22 @@ Public Class UpdateServiceTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub StopBeforeTheReportIsOpenedDeletesTheMarkerOfTheClient()
+        Using bed As New UpdateTestbed()
+            Dim marker As String = bed.ClientPath & "FRAMEWORK\EXE\setupincorso"
+            Directory.CreateDirectory(Path.Combine(bed.ClientPath, "FRAMEWORK", "EXE"))
+            File.WriteAllText(marker, "")
+            Using frm As New JalvotroUpdater.JalvotroUpdater("127.0.0.1", bed.Port)
+                ' The service's settings file beside the updater, as in its install folder.
+                GetType(JalvotroUpdater.JalvotroUpdater).GetField("basePath", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(frm, Path.GetDirectoryName(bed.SettingsFile) & Path.DirectorySeparatorChar)
+                GetType(JalvotroUpdater.JalvotroUpdater).GetMethod("lblStop_LinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, {frm, Nothing})
+            End Using
+            Assert.False(File.Exists(marker))
+            Assert.Contains("Eliminato file: " & marker, File.ReadAllText(Global.Updater.ConfigHelper.MaxFileName(bed.LogPath)))
+        End Using
+    End Sub
+
     ''' <summary>AutoUpdater (011) sends "B" and reads two answers; "OK" starts the new updater.</summary>
     <Fact>
     Public Sub AutoUpdaterRequestCopiesTheNewUpdater()
