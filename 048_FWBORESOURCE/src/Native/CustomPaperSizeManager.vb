@@ -189,9 +189,7 @@ Public Class CustomPaperSizeManager
 	''' </returns>
 	''' <remarks>
 	'''   L'imageable area coinciderà con l'interna pagina.
-	'''   Non ho trovato documentazione circa l'unità di misura delle dimensioni. In alcune pagine viene citata un'unità di misura pari ad un
-	'''   centesimo di pollice, mentre in altre pagine incontro alcuni credibili valori in 10 * mm.
-	'''   Dovrebbe esistere un modo per recuperare il fattore di conversione.
+	'''   Le dimensioni del formato sono in millesimi di millimetro: 1 cm vale 10000.
 	''' </remarks>
 	Public Function AddCustomFormat(ByVal paperName As String, ByVal size As Size) As Boolean
 		CheckSupported()
@@ -362,7 +360,7 @@ Public Class CustomPaperSizeManager
 				Throw New ArgumentOutOfRangeException("paperName", errMessage)
 			End If
 
-			' The sizes and imageable area are copied as given. Unlike the Size overload, no ×1000
+			' The sizes and imageable area are copied as given. Unlike the Size overload, no ×10000
 			' scaling is applied.
 			UpdateFormInfo(fm, formInfo)
 
@@ -481,18 +479,18 @@ Public Class CustomPaperSizeManager
 
 	''' <summary>
 	'''   Aggiorna il Form con le dimensioni ricevute.
-	'''   Set Size: size * 1000
-	'''   Set  imageableArea = {0, 0, size.height * 1000, size.width * 1000}]
+	'''   Set Size: size * 10000
+	'''   Set  imageableArea = {0, 0, size.height * 10000, size.width * 10000}]
 	''' </summary>
 	''' <param name = "formInfo"></param>
 	''' <param name = "size"></param>
 	Public Sub UpdateFormInfo(ByRef formInfo As Externals.FORM_INFO_1, ByVal size As Size)
 		' Resets Flags to 0, the value GetPaperSizes(True) treats as user-defined.
 		formInfo.Flags = 0
-		' Scales by 1000, e.g. Size(21, 29) becomes 21000 × 29000. Widths above 2147483 overflow
-		' Int32, and CInt then throws OverflowException.
-		formInfo.Size.Width = CInt(size.Width * 1000.0)
-		formInfo.Size.Height = CInt(size.Height * 1000.0)
+		' Scales cm to thousandths of a millimetre, e.g. Size(21, 29) becomes 210000 × 290000. Widths
+		' above 214748 overflow Int32, and CInt then throws OverflowException.
+		formInfo.Size.Width = CInt(size.Width * 10000.0)
+		formInfo.Size.Height = CInt(size.Height * 10000.0)
 
 		' The imageable area covers the whole page, from (0, 0) to (Width, Height).
 		formInfo.ImageableArea.Left = 0
