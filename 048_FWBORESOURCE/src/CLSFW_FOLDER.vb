@@ -392,7 +392,7 @@ Public Class CLSFW_FOLDER
     End Sub
     Public Overridable ReadOnly Property ServerAbsoluteShortPath As String
         Get
-            Dim sb = New StringBuilder()
+            Dim sb = New StringBuilder(255)
             ' The return value is ignored, so if the call fails (for example when the path does
             ' not exist) the result is an empty string.
             Try
