@@ -342,7 +342,8 @@ Partial Public Class MainForm
 
             ' Retention is written when a month count is given or deletion is off. With deletion
             ' off, 0 is stored whatever the text says. With deletion on, the value must be a whole
-            ' number of at least 1, so "0" or "abc" only shows a message and nothing is saved.
+            ' number of at least 1, so "0" or "abc" only shows a message: the retention is not saved
+            ' and the service is not restarted.
             ' Deletion on with empty text skips the block and saves nothing.
             If txtMesiToPreserveEventi.Text <> "" OrElse Not chkDelFilesEventi.Checked Then
                 Try
@@ -352,6 +353,7 @@ Partial Public Class MainForm
                         AndAlso (Not Integer.TryParse(txtMesiToPreserveEventi.Text, nMesi) OrElse nMesi < 1) Then
 
                         MessageBox.Show("Inserire un numero di mesi maggiore di 0")
+                        Exit Sub
 
                     Else
                         SetConfig.AddKeyValue("fileLogMonthsPreserve",

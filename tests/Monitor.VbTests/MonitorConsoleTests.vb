@@ -117,6 +117,25 @@ Public Class MonitorConsoleTests
     End Sub
 
     <Fact>
+    Public Sub SavingNoMonthsToKeepTheLogsReportsNoSuccess()
+        Dim logs As String = Monitor.TempFolder()
+        Dim messages As New List(Of String)
+        Using db As New FakeSqlServer()
+            Monitor.WriteServiceConfig(db, Settings(logs), "DITTA1")
+            Using frm As MainForm = OpenConsole()
+                Monitor.SetField(frm, "App", 1)
+                Monitor.Find(Of CheckBox)(frm, "chkDelFilesEventi").Checked = True
+                Monitor.Find(Of TextBox)(frm, "txtMesiToPreserveEventi").Text = "0"
+                Using Monitor.AnswerMessageBoxes(messages)
+                    Monitor.Call(frm, "RegistraMonitorEventiSettings")
+                End Using
+            End Using
+        End Using
+        Assert.Equal({"Inserire un numero di mesi maggiore di 0"}, messages.ToArray())
+        Directory.Delete(logs, True)
+    End Sub
+
+    <Fact>
     Public Sub DeleteAllNoticesOfADatabaseReportsItOnTheStatusBar()
         Dim logs As String = Monitor.TempFolder()
         Using db As New FakeSqlServer()
