@@ -1,10 +1,12 @@
 using System;
 using System.Linq;
+using System.Text;
 using Ox.CommonApplicationServices;
 using Ox.CommonApplicationServices.Contracts;
 using Ox.Framework.Sys;
 using Ox.Sys.JalsaLio.Contracts;
 using Ox.Sys.JalsaLio.Helpers;
+using Ox.Sys.JalsaLio.OxIO;
 using Xunit;
 
 namespace Ox.Tests
@@ -102,6 +104,20 @@ namespace Ox.Tests
             Assert.True(result.IsError);
             Assert.Contains("password is too long", result.ErrorDetails);
             Assert.DoesNotContain(user.Password, result.ErrorDetails);
+        }
+
+        [Fact]
+        public void AttachmentWithoutFileNameIsRefused()
+        {
+            IOrderProgressStateLogEntity entry = EntityFactories.OrderProgressStateLogFactory.NewOrderProgressStateLogEntity();
+            entry.OrderID = 42;
+            entry.ProgressStateID = 3;
+            entry.Attachment = new BinStreamObject(Encoding.ASCII.GetBytes("delivery note of order 42"));
+
+            IResult result = ServiceValidatorHelper.GetServiceValidator(entry).Validate(entry);
+
+            Assert.True(result.IsError);
+            Assert.Equal("The attachment file is required.", result.ErrorDetails);
         }
 
         [Fact]

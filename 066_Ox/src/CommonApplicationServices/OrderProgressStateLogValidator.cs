@@ -72,9 +72,8 @@ namespace Ox.CommonApplicationServices
 			string attachmentfilename = STRUtils.Trim(progressState.AttachmentFileName);
 			string invoicefilename = STRUtils.Trim(progressState.InvoiceFileName);
 
-			// The outer test requires a name and more than 10 bytes, so the inner test cannot be
-			// true with the current conditions.
-			if (progressState.Attachment != null && !STRUtils.IsNullOrEmpty(attachmentfilename) && progressState.Attachment.StrBytes != null && progressState.Attachment.StrBytes.Length > 10)
+			// Content of more than 10 encoded characters supplied without a name is refused.
+			if (progressState.Attachment != null && progressState.Attachment.StrBytes != null && progressState.Attachment.StrBytes.Length > 10)
 			{
 				if (STRUtils.IsNullOrEmpty(attachmentfilename) || progressState.Attachment.StrBytes.Length < 10)
 				{
@@ -84,7 +83,7 @@ namespace Ox.CommonApplicationServices
 				}
 			}
 
-            if (progressState.Invoice != null && !STRUtils.IsNullOrEmpty(invoicefilename) && progressState.Invoice.StrBytes != null && progressState.Invoice.StrBytes.Length > 10)
+            if (progressState.Invoice != null && progressState.Invoice.StrBytes != null && progressState.Invoice.StrBytes.Length > 10)
             {
                 if (STRUtils.IsNullOrEmpty(invoicefilename) || progressState.Invoice.StrBytes.Length < 10)
                 {
