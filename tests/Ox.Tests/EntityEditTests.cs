@@ -76,6 +76,18 @@ namespace Ox.Tests
         }
 
         [Fact]
+        public void InitialisedImageSlotsHoldTheirOwnFileNames()
+        {
+            ProductEntity product = (ProductEntity)EntityFactories.ProductFactory.NewProductEntity();
+            product.InitImagesList((ImagesListEntity)EntityFactories.ImagesListFactory.NewImagesListEntity());
+
+            product.ImagesList[1].ImgFileName = "side.jpg";
+
+            Assert.Equal(10, product.ImagesList.Length);
+            Assert.Equal(1, product.CountImages());
+        }
+
+        [Fact]
         public void SecondDisposeRaisesTheEventsOnce()
         {
             PRISATROObject item = new PRISATROObject();

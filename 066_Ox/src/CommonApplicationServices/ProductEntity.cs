@@ -611,11 +611,10 @@ namespace Ox.CommonApplicationServices
 		/// </summary>
 		public void InitImagesList(ImagesListEntity imagesListitem)
 		{
-			// The same item instance is added ten times, so every slot shares one object. A file
-			// name set through one slot shows up in all ten, and Merge will fill all of them from
-			// the source's first non-empty slot values.
+			// The first slot holds the item itself and the other nine hold copies of it, so each
+			// slot keeps its own file names.
 			for (int i = 0; i < 10; i++)
-				this.imagesList.Add(imagesListitem);
+				this.imagesList.Add(i == 0 ? imagesListitem : SerializationUtils.LoadObjectBinnary<ImagesListEntity>(SerializationUtils.SaveObjectBinnary(imagesListitem)));
             // Zoom position goes to 4 while every size and the change mode go to 0. These are real
             // values rather than null, so Merge will no longer fill them from a source.
             additionalImagesZoomPosition = 4;
