@@ -6,6 +6,8 @@ using System.Net.Sockets;
 using System.Runtime.Serialization.Formatters.Binary;
 using System.Text;
 using System.Threading;
+using System.Xml;
+using System.Xml.Serialization;
 using Ox.Sys;
 using Ox.Sys.Helper;
 using Ox.Sys.JalsaLio;
@@ -13,6 +15,7 @@ using Ox.Sys.JalsaLio.Contracts;
 using Ox.Sys.JalsaLio.Contracts.Rules;
 using Ox.Sys.JalsaLio.Entity;
 using Ox.Sys.JalsaLio.Helpers;
+using Ox.Sys.JalsaLio.OxIO;
 using Ox.Sys.JalsaLio.WSDictionnay;
 using Ox.Sys.ModelException;
 using Ox.Sys.Network;
@@ -236,6 +239,55 @@ namespace Ox.Tests
             }
             Assert.Equal(EnumImageHeader.NotSupported, ImageHelper.GetImageHeader("RIFF"));
             Assert.Equal("image/png", ImageHelper.GetMediaTypeName(EnumImageHeader.Png));
+        }
+    }
+
+    /// <summary>Content that carries a note of its own beside the bytes.</summary>
+    public class NotedStreamObject : BinStreamObject
+    {
+        public string Note;
+
+        public NotedStreamObject()
+        {
+        }
+
+        public NotedStreamObject(byte[] bytes, string note)
+            : base(bytes)
+        {
+            Note = note;
+        }
+
+        protected override void OnWriteXml(XmlWriter writer)
+        {
+            writer.WriteElementString("Note", Note);
+        }
+
+        protected override void OnReadXml(XmlReader reader)
+        {
+            if (reader.LocalName == "Note")
+                Note = reader.ReadString();
+        }
+
+        protected override StreamObject NewStreamObject()
+        {
+            return new NotedStreamObject();
+        }
+    }
+
+    public class StreamObjectXmlTests
+    {
+        [Fact]
+        public void ElementsOfASubclassAreReadBack()
+        {
+            XmlSerializer serializer = new XmlSerializer(typeof(NotedStreamObject));
+            NotedStreamObject written = new NotedStreamObject(new byte[] { 1, 2, 3 }, "second copy");
+            StringWriter xml = new StringWriter();
+            serializer.Serialize(xml, written);
+
+            NotedStreamObject read = (NotedStreamObject)serializer.Deserialize(new StringReader(xml.ToString()));
+
+            Assert.Equal("second copy", read.Note);
+            Assert.Equal(written.StrBytes, read.StrBytes);
         }
     }
 

@@ -702,6 +702,11 @@ namespace Ox.Sys.JalsaLio.OxIO
                                     StrBytes = reader2.ReadString();
                                 }
                                 break;
+
+                            // Any other node goes to the subclass, which reads its own elements.
+                            default:
+                                OnReadXml(reader2);
+                                break;
                         }
                     }                   
                 }
@@ -721,10 +726,6 @@ namespace Ox.Sys.JalsaLio.OxIO
 
                 CheckInstance();
                 EndInitInstance();
-
-                // Gets the subtree reader after it has been closed, so overrides cannot read more
-                // content from it.
-                OnReadXml(reader2);
 
                 OnValidate();
             }
