@@ -16,8 +16,7 @@ namespace SolraDex.Alyante.Biz.MG_Elaborazioni
     public class Query
     {
         /// <summary>
-        /// The reader is returned open; the caller reads it to the end and does not dispose it
-        /// here.
+        /// The reader is returned open; the caller reads it and disposes it.
         /// </summary>
         private DbDataReader ExecuteReader(DbConnection Conn, string querySql)
         {
@@ -41,9 +40,11 @@ namespace SolraDex.Alyante.Biz.MG_Elaborazioni
 
         public List<Dictionary<string, object>> ExecuteResult(DbConnection conn, string sqlQuery)
         {
-            DbDataReader reader = ExecuteReader(conn, sqlQuery);
-            var result = Columns(reader);
-            return GetDatiByColumnName(reader, result);
+            using (DbDataReader reader = ExecuteReader(conn, sqlQuery))
+            {
+                var result = Columns(reader);
+                return GetDatiByColumnName(reader, result);
+            }
         }
 
         /// <summary>
@@ -170,8 +171,8 @@ namespace SolraDex.Alyante.Biz.MG_Elaborazioni
 
         public List<string> GetColumnsByQuery(DbConnection Conn, string sql)
         {
-            DbDataReader reader = ExecuteReader(Conn, sql);
-            return Columns(reader);
+            using (DbDataReader reader = ExecuteReader(Conn, sql))
+                return Columns(reader);
         }
     }
 }

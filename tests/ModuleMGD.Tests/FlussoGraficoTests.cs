@@ -1,10 +1,13 @@
 using System;
 using System.Collections.Generic;
 using System.Data;
+using System.Data.SqlClient;
 using System.Linq;
 using ModuleCO.Tests;
+using SolraDex.Alyante.Biz.MG_Elaborazioni;
 using SolraDex.Alyante.MG_Elaborazioni;
 using SolraDex.AlyCE.Biz;
+using Wfo.Tests;
 using Xunit;
 
 namespace ModuleMGD.Tests
@@ -84,6 +87,26 @@ namespace ModuleMGD.Tests
             Assert.Equal("22", testate.First().ALIVA);
             // A column without a property of the entity is kept under its name.
             Assert.Equal("DDT", testate.Last().GetColumnValue("STIPODOC_DESCR"));
+        }
+
+        /// <summary>
+        /// The headers are read, then their columns, on one connection of SQL Server's own client,
+        /// which runs no command while a reader of the connection is open.
+        /// </summary>
+        [Fact]
+        public void HeadersThenTheirColumns_AreReadOnOneConnection()
+        {
+            using (var db = new FakeSqlServer())
+            using (var conn = new SqlConnection(db.ConnectionString))
+            {
+                db.Answer("TMP_FLUSSO_TESTATE_1", new object[] { "ID:Int64", "ALIVA" }, new object[] { 5L, "22" });
+                conn.Open();
+                var query = new Query();
+
+                Assert.Equal("22", Assert.Single(query.ExecuteResult(conn, "SELECT * FROM TMP_FLUSSO_TESTATE_1"))["ALIVA"]);
+                Assert.Equal(new[] { "ID", "ALIVA" }, query.GetColumnsByTableName(conn, "TMP_FLUSSO_TESTATE_1"));
+                Assert.Equal(new[] { "ID", "ALIVA" }, query.GetColumnsByQuery(conn, "SELECT * FROM TMP_FLUSSO_TESTATE_1"));
+            }
         }
 
         [Fact]
