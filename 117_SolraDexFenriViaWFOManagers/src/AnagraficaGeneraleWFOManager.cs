@@ -85,10 +85,12 @@ namespace SolraDex.FenriVia.WFO.Managers
             // salvo
             if (!anagraficaGeneraleBiz.Publish(anagraficaGenerale))
             {
-                // A failed publish is logged with the validation result and does not throw, so the
-                // caller sees success.
+                // A failed publish is logged with the validation result and then thrown, so the
+                // caller can tell that the update was not saved.
                 if (Logger.IsWarnEnabled())
                     Logger.Warn("Pubblicazione entità AnagraficaGenerale con chiave {0} non riuscita! AnagraficaGenerale valido: {1}", anagraficaGenerale.CurrentKey.ToString(), anagraficaGenerale.Validate().ToString());
+
+                throw new InvalidOperationException(string.Format("Pubblicazione entità AnagraficaGenerale con chiave {0} non riuscita!", anagraficaGenerale.CurrentKey.ToString()));
             }
         }
     }

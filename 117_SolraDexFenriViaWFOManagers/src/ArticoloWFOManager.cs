@@ -170,14 +170,16 @@ namespace SolraDex.FenriVia.WFO.Managers
                 }
             }
 
-            // A failed publish only logs a warning with the validation result, and no error
-            // reaches the caller.
+            // A failed publish logs a warning with the validation result and then throws, so the
+            // caller can tell that the update was not saved.
             if (!biz.Publish(entityToUpdate))
             {
                 if (Logger.IsWarnEnabled())
                 {
                     Logger.Warn("Pubblicazione entità ArticoloMG con chiave {0} non riuscita! ArticoloMG valido: {1}", entityToUpdate.CurrentKey, entityToUpdate.Validate());
                 }
+
+                throw new InvalidOperationException(string.Format("Pubblicazione entità ArticoloMG con chiave {0} non riuscita!", entityToUpdate.CurrentKey));
             }
         }
     }
