@@ -128,6 +128,20 @@ namespace Descriptor.Tests
         }
 
         [Fact]
+        public void StandardDescriptionEditIsKeptOnTheEntityAndTheRelation()
+        {
+            var biz = Builders.Biz();
+            biz.EntityRoot.AddInternalEntity(Builders.Entity("OrderLine", biz), "Lines", "Order");
+            var relation = biz.EntityRoot.InternalRelations[0];
+
+            new EntityRootViewModel(biz.EntityRoot, new ObservableCollection<IEntityDescriptor>()).StandardDescription = "Sales order";
+            new RelationPropertyInfoViewModel(relation).StandardDescription = "Order lines";
+
+            Assert.Equal("Sales order", biz.EntityRoot.Descriptions.Description);
+            Assert.Equal("Order lines", relation.Descriptions.Description);
+        }
+
+        [Fact]
         public void SectionStaysWhenTheShownRecordCannotClose()
         {
             var main = new MainViewModel();

@@ -146,6 +146,7 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.ViewModels
             }
             set
             {
+                _entityRoot.Descriptions.Description = value;
                 OnPropertyChanged("StandardDescription");
                 OnPropertyChanged("State");
             }

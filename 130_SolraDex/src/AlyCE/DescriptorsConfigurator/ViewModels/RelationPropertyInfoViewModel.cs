@@ -271,6 +271,7 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.ViewModels
             {
               RelationDescriptor.Descriptions = new Descriptions();
             }
+            RelationDescriptor.Descriptions.Description = value;
             OnPropertyChanged("StandardDescription");
             OnPropertyChanged("State");
         }
