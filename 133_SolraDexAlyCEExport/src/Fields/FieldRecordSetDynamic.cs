@@ -40,6 +40,8 @@ namespace SolraDex.AlyCE.Export.Fields
                     case DataTypeEnum.adWChar:
                     case DataTypeEnum.adVarChar:
                     case DataTypeEnum.adVarWChar:
+                    case DataTypeEnum.adLongVarChar:
+                    case DataTypeEnum.adLongVarWChar:
                         return SpreadCellType.String;
                     case DataTypeEnum.adDate:
                     case DataTypeEnum.adDBDate:
@@ -61,8 +63,6 @@ namespace SolraDex.AlyCE.Export.Fields
                     case DataTypeEnum.adUnsignedBigInt:
                     case DataTypeEnum.adNumeric:
                     case DataTypeEnum.adVarNumeric:
-                    case DataTypeEnum.adLongVarChar:
-                    case DataTypeEnum.adLongVarWChar:
                     case DataTypeEnum.adLongVarBinary:
                         return SpreadCellType.Number;
                     case DataTypeEnum.adBoolean:
