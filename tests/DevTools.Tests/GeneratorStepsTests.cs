@@ -104,6 +104,17 @@ namespace DevTools.Tests
         }
 
         [Fact]
+        public void BuiltProjectsRules_PlotTheShareOfTheSuitesProjects()
+        {
+            var built = new TestProject { BuildStatus = new ProjectBuildResult { HasBuilt = true } };
+            for (var i = 0; i < 10; i++) built.TestCases.Add(new TestCase());
+            var suite = new TestSuite { Projects = { built, new TestProject() } };
+
+            Assert.Equal(50, new SolraDex.AlyCE.ProjectGenerator.Statistics.StatisticsRules.BuiltProjectsStatisticsRule().YaxisSelector(suite));
+            Assert.Equal(50, new SolraDex.AlyCE.ProjectGenerator.Statistics.StatisticsRules.NotBuiltProjectsStatisticsRule().YaxisSelector(suite));
+        }
+
+        [Fact]
         public void ReportMail_IsComposedAndSentToTheSmtpServerOfTheSettings()
         {
             using (var server = new SmtpRecorder())

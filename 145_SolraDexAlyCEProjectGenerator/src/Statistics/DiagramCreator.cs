@@ -11,8 +11,8 @@ namespace SolraDex.AlyCE.ProjectGenerator.Statistics
 	public static class DiagramCreator
 	{
 		/// <summary>
-		/// The build rules divide project counts by test-case counts, so their values are not
-		/// shares of projects, even though they share this percentage axis.
+		/// Every series is a percentage: the test rules of the suite's cases, the build rules of
+		/// its projects.
 		/// </summary>
 		public static DiagramInformation<int, double> GetTestTrendDiagramInfos()
 		{

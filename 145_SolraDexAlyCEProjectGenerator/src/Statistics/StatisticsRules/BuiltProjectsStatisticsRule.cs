@@ -6,8 +6,8 @@ using SolraDex.AlyCE.ProjectGenerator.UnitTesting.Data;
 namespace SolraDex.AlyCE.ProjectGenerator.Statistics.StatisticsRules
 {
     /// <summary>
-    /// Plots successfully built projects against the suite's total test cases, as a percentage. For
-    /// example, 3 built projects and 60 cases give 5.
+    /// Plots successfully built projects against the suite's total projects, as a percentage. For
+    /// example, 3 built projects of 4 give 75.
     /// </summary>
     public class BuiltProjectsStatisticsRule : IStatisticsRule<DateTime,Double>
     {
@@ -24,12 +24,11 @@ namespace SolraDex.AlyCE.ProjectGenerator.Statistics.StatisticsRules
 			{
 				return s =>
 					{
-						int totalCases = s.Projects.SelectMany( p => p.TestCases ).Count();
+						int totalProjects = s.Projects.Count();
 						int totalCount = s.Projects.Select( p => p.BuildStatus ).Count( d => d.HasBuilt );
-						// Returns 0 when there are no cases or nothing built, which avoids
-						// dividing by zero. The value can exceed 100 when projects outnumber
-						// cases.
-						return totalCount != 0 && totalCases != 0 ? totalCount / Convert.ToDouble( totalCases ) * 100 : 0;
+						// Returns 0 when there are no projects or nothing built, which avoids
+						// dividing by zero.
+						return totalCount != 0 && totalProjects != 0 ? totalCount / Convert.ToDouble( totalProjects ) * 100 : 0;
 					};
 			}
 		}

@@ -6,8 +6,8 @@ using SolraDex.AlyCE.ProjectGenerator.UnitTesting.Data;
 namespace SolraDex.AlyCE.ProjectGenerator.Statistics.StatisticsRules
 {
 	/// <summary>
-	/// Plots projects that failed to build against the suite's total test cases, as a percentage.
-	/// For example, 2 unbuilt projects and 50 cases give 4.
+	/// Plots projects that failed to build against the suite's total projects, as a percentage.
+	/// For example, 2 unbuilt projects of 8 give 25.
 	/// </summary>
 	public class NotBuiltProjectsStatisticsRule : IStatisticsRule<DateTime, Double>
 	{
@@ -24,11 +24,10 @@ namespace SolraDex.AlyCE.ProjectGenerator.Statistics.StatisticsRules
 			{
 				return s =>
 				{
-					int totalCases = s.Projects.SelectMany(p => p.TestCases).Count();
+					int totalProjects = s.Projects.Count();
 					int totalCount = s.Projects.Select(p => p.BuildStatus).Count(d => d.HasBuilt == false);
-					// Returns 0 when there are no cases, so a suite whose projects all failed
-					// before producing cases shows 0 rather than a high value.
-					return totalCount != 0 && totalCases != 0 ? totalCount / Convert.ToDouble(totalCases) * 100 : 0;
+					// Returns 0 when there are no projects, which avoids dividing by zero.
+					return totalCount != 0 && totalProjects != 0 ? totalCount / Convert.ToDouble(totalProjects) * 100 : 0;
 				};
 			}
 		}
