@@ -251,10 +251,11 @@ namespace SolraDex.AlyCE.LongOperationEngine
 
             var statusManager = StatusManager.Current;
             // Can fail when another process or thread claimed the same operation; the reserved
-            // slot is then left reserved here.
+            // slot is then released here.
             if (!statusManager.TryReserveOperation(ref nextWork))
             {
                 if (Logger.IsWarnEnabled()) Logger.Warn("TryReserveOperation failed: Work not executed");
+                usedSlot.ReleaseWorker();
                 return;
             }
 
@@ -264,9 +265,10 @@ namespace SolraDex.AlyCE.LongOperationEngine
             }
             catch
             {
-                // On a start failure the operation reservation is released so it can be picked up
-                // again, and the original exception still propagates.
+                // On a start failure the operation reservation and the slot are released so they
+                // can be picked up again, and the original exception still propagates.
                 if (Logger.IsWarnEnabled()) Logger.Warn("Error thrown when starting reserved operation '{0}': operation will be released", nextWork.Id);
+                usedSlot.ReleaseWorker();
                 if (!statusManager.TryReleaseOperation(ref nextWork))
                 {
                     if (Logger.IsWarnEnabled()) Logger.Warn("TryReleaseOperation failed: ignored");

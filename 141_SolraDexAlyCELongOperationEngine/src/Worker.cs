@@ -509,7 +509,7 @@ namespace SolraDex.AlyCE.LongOperationEngine
 			_reserved = true;
 		}
 
-		private void ReleaseWorker()
+		internal void ReleaseWorker()
 		{
 			_reserved = false;
 		}

@@ -3,6 +3,7 @@ using System.Collections.Generic;
 using System.Diagnostics;
 using System.IO;
 using System.Linq;
+using System.Reflection;
 using System.Threading;
 using Domain.Tests;
 using SolraDex.AlyCE.LongOperationEngine;
@@ -96,6 +97,38 @@ namespace Query.Tests
             Assert.Equal(OperationResult.Failure, operation.OperationResult);
             Assert.Equal(new[] { "Biz.Execute 2024" }, ElaboraBiz.Stages);
             Assert.Equal(new[] { "CUSTOM_EXECUTE_EXCEPTION" }, Traces(operation, true));
+        }
+
+        private sealed class UnstartableWorker : Worker
+        {
+            public override void RunWorkerAsync(LongOperation operation) { throw new InvalidOperationException("no thread"); }
+            public override bool IsBusy { get { return false; } }
+        }
+
+        private sealed class OneWorkerPool : WorkingPool
+        {
+            public OneWorkerPool() : base(1) { }
+            protected override Worker CreateWorker() { return new UnstartableWorker(); }
+        }
+
+        [Fact]
+        public void WorkerThatFailsToStart_GivesItsSlotBack()
+        {
+            var operation = Queue(false);
+            var insert = FakeDatabase.CommandsOn("@ExecutorUserAccount").First();
+            FakeDatabase.Answer("FW_LongOperations", new object[] { "Id:Guid", "BizName", "ExecutorUserAccount", "ExecutorUserConfig" },
+                new object[] { operation.Id.OperationId, "ElaboraBiz", insert.Parameter("ExecutorUserAccount"), insert.Parameter("ExecutorUserConfig") });
+            var pool = new OneWorkerPool();
+            typeof(WorkingPool).GetMethod("Initialize", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(pool, null);
+            var executorType = typeof(Manager).Assembly.GetType("SolraDex.AlyCE.LongOperationEngine.ExecutorManager");
+            var executor = executorType.GetProperty("Current", BindingFlags.NonPublic | BindingFlags.Static).GetValue(null);
+            foreach (var name in new[] { "_highPriorityWorkerPool", "_lowPriorityWorkerPool" })
+                executorType.GetField(name, BindingFlags.NonPublic | BindingFlags.Instance).SetValue(executor, pool);
+
+            var error = Assert.Throws<TargetInvocationException>(() => executorType.GetMethod("InternalTryDequeWork", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(executor, null));
+
+            Assert.Equal("no thread", error.InnerException.Message);
+            Assert.True(pool.HasFreeSlot());
         }
 
         [Fact]
