@@ -130,6 +130,24 @@ namespace Dispatcher.Tests
         }
 
         [Fact]
+        public void ServersOfTheVbrPath_StayInTheSnapshotAfterTheCleanUp()
+        {
+            var master = _vbr.Master;
+            var file = Path.Combine(_vbr.Root, "config", "snapshots.json");
+
+            // The clean-up runs 5 s after the start and then every 10 s; the snapshot every 4 s.
+            Thread.Sleep(TimeSpan.FromSeconds(16));
+            JObject snapshot = null;
+            for (var i = 0; snapshot == null && i < 50; i++)
+            {
+                try { snapshot = JObject.Parse(File.ReadAllText(file)); }
+                catch (Exception) { Thread.Sleep(100); }
+            }
+
+            Assert.NotNull(snapshot["Applications"]["autorun-1"]);
+        }
+
+        [Fact]
         public void RebalanceTimer_MovesTheExcessToAConnectedServerWithNoClients()
         {
             var master = _vbr.Master;

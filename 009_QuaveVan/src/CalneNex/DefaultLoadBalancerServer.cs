@@ -312,9 +312,9 @@ namespace QuaveVan.CalneNex
             // ConcurrentDictionary allows removal during enumeration without throwing.
             foreach (var session in Global.GlobalSessionDataDictionary)
             {
-                // Sessions with no clients are removed, including the server entries created with
-                // ClientCount 0 at startup.
-                if (session.Value.ClientCount <= 0)
+                // Sessions with no clients are removed, but not the server entries registered at
+                // startup, which begin with ClientCount 0.
+                if (session.Value.ClientCount <= 0 && _serverIdentificationDataOut.Servers.All(server => server.Guidkey != session.Key))
                 {
                     SessionData s;
                     Global.GlobalSessionDataDictionary.TryRemove(session.Key, out s);
