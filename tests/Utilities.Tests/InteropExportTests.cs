@@ -109,15 +109,17 @@ namespace Utilities.Tests
         }
 
         [Fact]
-        public void MemoColumn_IsExportedAsText()
+        public void MemoAndDateColumns_AreExportedWithTheirValues()
         {
             var wrapper = OpenComSession();
             var raw = wrapper.CreateComObject(ProgIdConstants.AdoDBRecordsetValue, "NOTE");
             var fields = NewLateBinding.LateGet(raw, null, "Fields", new object[0], null, null, null);
             // adLongVarWChar (203), a memo column.
             NewLateBinding.LateCall(fields, null, "Append", new object[] { "Note", (ADODB.DataTypeEnum)203 }, null, null, null, true);
+            NewLateBinding.LateCall(fields, null, "Append", new object[] { "Consegna", ADODB.DataTypeEnum.adDate }, null, null, null, true);
             NewLateBinding.LateCall(raw, null, "AddNew", new object[0], null, null, null, true);
             NewLateBinding.LateSet(NewLateBinding.LateIndexGet(fields, new object[] { 0 }, null), null, "Value", new object[] { "consegna al mattino" }, null, null);
+            NewLateBinding.LateSet(NewLateBinding.LateIndexGet(fields, new object[] { 1 }, null), null, "Value", new object[] { new DateTime(2026, 3, 1) }, null, null);
             NewLateBinding.LateCall(raw, null, "Update", new object[0], null, null, null, true);
             NewLateBinding.LateCall(raw, null, "MoveFirst", new object[0], null, null, null, true);
             var content = new RecordSetStatic(COMWrapper.Wrap<IRecordset>(raw));
@@ -126,9 +128,9 @@ namespace Utilities.Tests
             new SpreadSheet().Export(xlsx, content);
             using (var document = SpreadsheetDocument.Open(xlsx, false))
             {
-                var cell = document.WorkbookPart.WorksheetParts.Single().Worksheet.Descendants<Row>().ElementAt(1).Elements<Cell>().Single();
-                Assert.Equal(CellValues.String, cell.DataType.Value);
-                Assert.Equal("consegna al mattino", cell.CellValue?.Text);
+                var cells = document.WorkbookPart.WorksheetParts.Single().Worksheet.Descendants<Row>().ElementAt(1).Elements<Cell>().ToList();
+                Assert.Equal(CellValues.String, cells[0].DataType.Value);
+                Assert.Equal(new[] { "consegna al mattino", new DateTime(2026, 3, 1).ToString() }, cells.Select(c => c.CellValue?.Text));
             }
         }
 

@@ -47,8 +47,8 @@ namespace SolraDex.AlyCE.Export.Fields
                     case DataTypeEnum.adDBDate:
                     case DataTypeEnum.adDBTime:
                     case DataTypeEnum.adDBTimeStamp:
-                        // Date and time types are mapped to Number, not DateTime.
-                        return SpreadCellType.Number;
+                        // Date and time types are written as text, not DateTime.
+                        return SpreadCellType.String;
                     case DataTypeEnum.adSmallInt:
                     case DataTypeEnum.adInteger:
                     case DataTypeEnum.adSingle:
