@@ -40,13 +40,15 @@ namespace SolraDex.AlyCE.Export.Fields
                     case DataTypeEnum.adWChar:
                     case DataTypeEnum.adVarChar:
                     case DataTypeEnum.adVarWChar:
+                    case DataTypeEnum.adLongVarChar:
+                    case DataTypeEnum.adLongVarWChar:
                         return SpreadCellType.String;
                     case DataTypeEnum.adDate:
                     case DataTypeEnum.adDBDate:
                     case DataTypeEnum.adDBTime:
                     case DataTypeEnum.adDBTimeStamp:
-                        // Date and time types are mapped to Number, not DateTime.
-                        return SpreadCellType.Number;
+                        // Date and time types are written as text, not DateTime.
+                        return SpreadCellType.String;
                     case DataTypeEnum.adSmallInt:
                     case DataTypeEnum.adInteger:
                     case DataTypeEnum.adSingle:
@@ -61,8 +63,6 @@ namespace SolraDex.AlyCE.Export.Fields
                     case DataTypeEnum.adUnsignedBigInt:
                     case DataTypeEnum.adNumeric:
                     case DataTypeEnum.adVarNumeric:
-                    case DataTypeEnum.adLongVarChar:
-                    case DataTypeEnum.adLongVarWChar:
                     case DataTypeEnum.adLongVarBinary:
                         return SpreadCellType.Number;
                     case DataTypeEnum.adBoolean:
