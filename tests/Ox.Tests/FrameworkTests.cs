@@ -2,6 +2,7 @@ using System;
 using System.Collections.Generic;
 using Ox.Framework.Sys;
 using Ox.Framework.Sys.Interfaces;
+using Ox.Framework.Sys.Module;
 using Ox.Framework.Sys.PRISATROFactoryServices;
 using Ox.Framework.Sys.PRISATROFactoryServices.Classes;
 using Ox.Framework.Sys.PRISATROFactoryServices.Interfaces;
@@ -114,6 +115,18 @@ namespace Ox.Tests
             Assert.Equal("Echo", echo.Name);
             Assert.NotNull(echo.Owner);
             Assert.Throws<ServiceNoFoundException>(() => PRISATROProviderFactoryServices.Service("Unknown"));
+        }
+    }
+
+    public class InfosAssemblyTests
+    {
+        [Fact]
+        public void AnInstanceDiffersFromNull()
+        {
+            PRISATROInfosAssembly infos = new PRISATROInfosAssembly(typeof(PRISATROInfosAssembly).Assembly);
+
+            Assert.True(infos != null);
+            Assert.False(null == infos);
         }
     }
 }

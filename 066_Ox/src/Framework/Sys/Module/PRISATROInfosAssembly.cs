@@ -290,9 +290,9 @@ namespace Ox.Framework.Sys.Module
 		#region Opérateurs Publiques
 
 	    /// <summary>
-	    /// All comparison operators first require both instances to be equal by identity; for
-	    /// different assemblies every operator, including != and ==, returns false, and a null left
-	    /// operand throws. Versions are compared with the left operand's rule only.
+	    /// The ordering operators first require both instances to be equal by identity; for
+	    /// different assemblies they return false, and a null left operand throws. Versions are
+	    /// compared with the left operand's rule only.
 	    /// </summary>
 	    public static Boolean operator < (PRISATROInfosAssembly v1, PRISATROInfosAssembly v2)
 		{
@@ -307,18 +307,18 @@ namespace Ox.Framework.Sys.Module
 		}
 
 	    /// <summary>
-	    /// Because identity equality is checked first, != is true only for the same assembly with a
-	    /// different significant version.
+	    /// != is true for different assemblies or for null and an instance, and for the same
+	    /// assembly only with a different significant version.
 	    /// </summary>
 	    public static Boolean operator != (PRISATROInfosAssembly v1, PRISATROInfosAssembly v2)
 		{
-			if (!v1.Equals(v2)) return false;
+			if (ReferenceEquals(v1, null) || !v1.Equals(v2)) return !ReferenceEquals(v1, v2);
 			return _ClassUtils.CompareVersion(v1.SignificantVersionRule, v1.significantVersion, v2.significantVersion) != 0;
 		}
 
 	    public static Boolean operator == (PRISATROInfosAssembly v1, PRISATROInfosAssembly v2)
 		{
-			if (!v1.Equals(v2)) return false;
+			if (ReferenceEquals(v1, null) || !v1.Equals(v2)) return ReferenceEquals(v1, v2);
 			return _ClassUtils.CompareVersion(v1.SignificantVersionRule, v1.significantVersion, v2.significantVersion) == 0;
 		}
 
