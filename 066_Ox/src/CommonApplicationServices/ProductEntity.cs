@@ -595,11 +595,10 @@ namespace Ox.CommonApplicationServices
 		{
 			int ret = 0;
 			
-			// This reads imagesList directly, so it needs the list built by the bool constructor
-			// or by the ProductEntityImagesList getter. It counts a slot when any one of its three
-			// file names is set. For example, slots with (img, -, -), (-, -, -) and (-, thumb,
-			// zoom) give 2.
-			for (int pos = 0; pos < this.imagesList.Count; ++pos)
+			// The ProductImagesListEntity getter builds the list when no constructor did. It counts
+			// a slot when any one of its three file names is set. For example, slots with
+			// (img, -, -), (-, -, -) and (-, thumb, zoom) give 2.
+			for (int pos = 0; pos < this.ProductImagesListEntity.Count; ++pos)
 				if (!this.imagesList[pos].ImgFileName.IsNullOrEmpty() || !this.imagesList[pos].ThumbnailImgFileName.IsNullOrEmpty() || !this.imagesList[pos].ZoomImgFileName.IsNullOrEmpty())
 					ret ++;
 			
@@ -614,7 +613,7 @@ namespace Ox.CommonApplicationServices
 			// The first slot holds the item itself and the other nine hold copies of it, so each
 			// slot keeps its own file names.
 			for (int i = 0; i < 10; i++)
-				this.imagesList.Add(i == 0 ? imagesListitem : SerializationUtils.LoadObjectBinnary<ImagesListEntity>(SerializationUtils.SaveObjectBinnary(imagesListitem)));
+				this.ProductImagesListEntity.Add(i == 0 ? imagesListitem : SerializationUtils.LoadObjectBinnary<ImagesListEntity>(SerializationUtils.SaveObjectBinnary(imagesListitem)));
             // Zoom position goes to 4 while every size and the change mode go to 0. These are real
             // values rather than null, so Merge will no longer fill them from a source.
             additionalImagesZoomPosition = 4;
@@ -965,9 +964,8 @@ namespace Ox.CommonApplicationServices
             set
             {
                 // Existing items not in the new array are disposed before the new ones are added,
-                // so the caller must not keep using those elements. Only the bool constructor and
-                // the ProductEntityImagesList getter create the list this relies on.
-                this.imagesList.ClearAndDispose(value);
+                // so the caller must not keep using those elements.
+                this.ProductImagesListEntity.ClearAndDispose(value);
                 this.imagesList.AddRange(value);
             }
         }
