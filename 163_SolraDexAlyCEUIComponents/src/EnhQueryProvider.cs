@@ -227,7 +227,7 @@ namespace SolraDex.AlyCE.UI.Components
             {
                 // Clears the runtime-value subscribers so that the provider no longer invokes
                 // them.
-                Common.Helpers.UI.ClearEventHandlers(_handler);
+                Common.Helpers.UI.ClearEventHandlers(ref _handler);
             }
         }
 

@@ -263,8 +263,8 @@ namespace SolraDex.AlyCE.UI.Components
         protected override void DisposeManagedResources()
         {
             base.DisposeManagedResources();
-            UIHelper.ClearEventHandlers(_getHandler);
-            UIHelper.ClearEventHandlers(_setHandler);
+            UIHelper.ClearEventHandlers(ref _getHandler);
+            UIHelper.ClearEventHandlers(ref _setHandler);
             BindingOperations.ClearBinding(this, ModalitaAperturaConfCommProperty);
         }
 

@@ -796,8 +796,8 @@ namespace SolraDex.AlyCE.UI.Components
 
             // The event delegates are cleared before the base dispose so that linked lookups stop
             // calling back into a disposed control.
-            SolraDex.AlyCE.UI.Common.Helpers.UI.ClearEventHandlers(_getHandler);
-            SolraDex.AlyCE.UI.Common.Helpers.UI.ClearEventHandlers(_setHandler);
+            SolraDex.AlyCE.UI.Common.Helpers.UI.ClearEventHandlers(ref _getHandler);
+            SolraDex.AlyCE.UI.Common.Helpers.UI.ClearEventHandlers(ref _setHandler);
 
             BindingOperations.ClearBinding(this, CodiceDocumentoProperty);
             base.DisposeManagedResources();

@@ -114,6 +114,17 @@ namespace UI.Tests
             Assert.Contains(Elements(_vm.SearchFilter), e => e.PropertyName == numero && e.Comparer == SearchComparer.Equal && e.Value == null);
         }
 
+        [Fact]
+        public void ADisposedProviderNoLongerAsksItsSubscribers()
+        {
+            var provider = EnhQueryProvider.Create("Documenti", _query);
+            int calls = 0;
+            ((ICanHandleGetRuntimeValueRequest)provider).GetRuntimeValueRequest += (s, e) => calls++;
+            provider.Dispose();
+            provider.GetRuntimeValue(provider.QueryNodes[0]);
+            Assert.Equal(0, calls);
+        }
+
         private sealed class FakeButton : ICommandParameter
         {
             public FakeButton(object parameter) { CommandParameter = parameter; }

@@ -420,10 +420,9 @@ namespace SolraDex.AlyCE.UI.Common.Helpers
 		}
 
 		/// <summary>
-		/// The handler is passed by value, so removing subscribers alters only the local copy, not
-		/// the caller's field or event.
+		/// The handler is passed by reference, so removing subscribers clears the caller's field.
 		/// </summary>
-		public static void ClearEventHandlers<TEventArgs>(EventHandler<TEventArgs> handler)
+		public static void ClearEventHandlers<TEventArgs>(ref EventHandler<TEventArgs> handler)
 		{
 			if (handler == null)
 				return;

@@ -199,8 +199,8 @@ namespace SolraDex.AlyCE.UI.Common.Components.Controls
         protected override void DisposeManagedResources()
         {
             // Subscribers are released before the base disposal runs.
-            UI.ClearEventHandlers(this._getHandler);
-            UI.ClearEventHandlers(this._setHandler);
+            UI.ClearEventHandlers(ref this._getHandler);
+            UI.ClearEventHandlers(ref this._setHandler);
             base.DisposeManagedResources();
         }
     }
