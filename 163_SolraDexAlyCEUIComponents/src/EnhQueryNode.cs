@@ -69,8 +69,8 @@ namespace SolraDex.AlyCE.UI.Components
 		}
 
 		/// <summary>
-		/// Equality looks only at Alias, Description and Hidden. GetHashCode hashes the same three,
-		/// so change both together.
+		/// Equality looks only at Alias, Description and Hidden. GetHashCode hashes Alias and
+		/// Description alone, so a node keeps its hash when its selection is toggled.
 		/// </summary>
 		protected bool Equals(EnhQueryNode other)
 		{
@@ -101,7 +101,6 @@ namespace SolraDex.AlyCE.UI.Components
 			{
 				int hashCode = Alias.GetHashCode();
 				hashCode = (hashCode * 397) ^ (Description != null ? Description.GetHashCode() : 0);
-				hashCode = (hashCode * 397) ^ Hidden.GetHashCode();
 				return hashCode;
 			}
 		}

@@ -9,6 +9,7 @@ using SolraDex.AlyCE.Query;
 using SolraDex.AlyCE.Query.Helpers;
 using SolraDex.AlyCE.UI.Common.Binders;
 using SolraDex.AlyCE.UI.Common.Components.Controls;
+using SolraDex.AlyCE.UI.Common.Models;
 using SolraDex.AlyCE.UI.Common.Services;
 using SolraDex.AlyCE.UI.Components;
 using SolraDex.AlyCE.UI.Shared.Messages;
@@ -123,6 +124,17 @@ namespace UI.Tests
             provider.Dispose();
             provider.GetRuntimeValue(provider.QueryNodes[0]);
             Assert.Equal(0, calls);
+        }
+
+        [Fact]
+        public void ALookupFilterIsFoundAfterItsNodeIsToggled()
+        {
+            var provider = EnhQueryProvider.Create("Documenti", _query);
+            var node = provider.QueryNodes[0];
+            var info = new FilterInfo();
+            provider.AddLookupInfo(node, info);
+            node.SetPropertyValue("EnhQEditLayoutNotGenCO_Selezionato", node.Hidden); // toggles the selection
+            Assert.Same(info, provider.GetLookupInfo(node));
         }
 
         private sealed class FakeButton : ICommandParameter
