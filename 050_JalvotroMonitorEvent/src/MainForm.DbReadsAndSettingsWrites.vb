@@ -410,9 +410,10 @@ Partial Public Class MainForm
                 Try
 
                     ' A running service is stopped and waited for, so the second check sees
-                    ' Stopped and starts it again. WaitForStatus has no timeout here and blocks
-                    ' until the state is reached. Any other state, such as a pending or paused
-                    ' one, leaves the service untouched.
+                    ' Stopped and starts it again. The stop waits until the state is reached; the
+                    ' start waits at most 30 seconds, so a service that stops again at once is
+                    ' reported as an error. Any other state, such as a pending or paused one,
+                    ' leaves the service untouched.
                     If service.Status = ServiceProcess.ServiceControllerStatus.Running Then
                         service.Stop()
                         service.WaitForStatus(ServiceControllerStatus.Stopped)
@@ -421,7 +422,7 @@ Partial Public Class MainForm
 
                     If service.Status = ServiceProcess.ServiceControllerStatus.Stopped Then
                         service.Start()
-                        service.WaitForStatus(ServiceControllerStatus.Running)
+                        service.WaitForStatus(ServiceControllerStatus.Running, TimeSpan.FromSeconds(30))
                         refreshServiceControl()
                     End If
 
@@ -495,7 +496,7 @@ Partial Public Class MainForm
 
                 If serviceDramelia.Status = ServiceProcess.ServiceControllerStatus.Stopped Then
                     serviceDramelia.Start()
-                    serviceDramelia.WaitForStatus(ServiceControllerStatus.Running)
+                    serviceDramelia.WaitForStatus(ServiceControllerStatus.Running, TimeSpan.FromSeconds(30))
                     refreshServiceControl()
                 End If
 

@@ -336,7 +336,7 @@ Partial Public Class MainForm
             serviceInt.Refresh()
             If serviceInt.Status = ServiceControllerStatus.Stopped Then
                 serviceInt.Start()
-                serviceInt.WaitForStatus(ServiceControllerStatus.Running)
+                serviceInt.WaitForStatus(ServiceControllerStatus.Running, TimeSpan.FromSeconds(30))
             End If
             writeLogInterceptor("Servizio avviato")
         Catch ex As Exception
@@ -388,7 +388,7 @@ Partial Public Class MainForm
             svc.Refresh()
             If svc.Status = ServiceControllerStatus.Stopped Then
                 svc.Start()
-                svc.WaitForStatus(ServiceControllerStatus.Running)
+                svc.WaitForStatus(ServiceControllerStatus.Running, TimeSpan.FromSeconds(30))
             End If
             refreshServiceControl()
         Catch ex As Exception
