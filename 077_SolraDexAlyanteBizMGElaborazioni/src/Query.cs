@@ -56,34 +56,35 @@ namespace SolraDex.Alyante.Biz.MG_Elaborazioni
 
             cmd.CommandType = CommandType.Text;
             cmd.CommandText = sqlQuery;
-            DbDataReader reader = cmd.ExecuteReader();
-
-            List<string> columns = Columns(reader);
-
-            FlussoGraficoTestateMGSet listaTmp = new FlussoGraficoTestateMGSet();
-
-            while (reader.Read())
+            using (DbDataReader reader = cmd.ExecuteReader())
             {
-                // vs is filled but never read; values are fetched by ordinal below.
-                object[] vs = new object[reader.FieldCount];
-                reader.GetValues(vs);
-                var temp = new FlussoGraficoTestateMG();
+                List<string> columns = Columns(reader);
 
-                foreach (var columnName in columns)
+                FlussoGraficoTestateMGSet listaTmp = new FlussoGraficoTestateMGSet();
+
+                while (reader.Read())
                 {
-                    try
+                    // vs is filled but never read; values are fetched by ordinal below.
+                    object[] vs = new object[reader.FieldCount];
+                    reader.GetValues(vs);
+                    var temp = new FlussoGraficoTestateMG();
+
+                    foreach (var columnName in columns)
                     {
-                        var columnValue = reader.GetValue(reader.GetOrdinal(columnName));
-                        temp.SetColumnValue(columnName, columnValue);
+                        try
+                        {
+                            var columnValue = reader.GetValue(reader.GetOrdinal(columnName));
+                            temp.SetColumnValue(columnName, columnValue);
+                        }
+                        catch (Exception ex)
+                        {
+                            throw ex;
+                        }
                     }
-                    catch (Exception ex)
-                    {
-                        throw ex;
-                    }
+                    listaTmp.Add(temp);
                 }
-                listaTmp.Add(temp);
+                return listaTmp;
             }
-            return listaTmp;
         }
 
         public FlussoGraficoTestateMGSet ExecuteResultFlussoPrimaDbPoiAssegnazione(DbConnection Conn, string sqlQuery)
