@@ -92,27 +92,29 @@ namespace SolraDex.Alyante.Biz.MG_Elaborazioni
             DbCommand cmd = Conn.CreateCommand();
             cmd.CommandType = CommandType.Text;
             cmd.CommandText = sqlQuery;
-            var reader = cmd.ExecuteReader();
-            var rs = new List<Dictionary<string, object>>();
-            while (reader.Read())
+            using (var reader = cmd.ExecuteReader())
             {
-                // ToDictionary throws if two result columns share a name.
-                var rowDictionary = Enumerable.Range(0, reader.FieldCount).ToDictionary(i => reader.GetName(i), i => reader.GetValue(i));
-                rs.Add(rowDictionary);
-            }
-
-            var lista = new FlussoGraficoTestateMGSet();
-            foreach (var res in rs)
-            {
-                var dic = res;
-                var flusso = new FlussoGraficoTestateMG();
-                foreach (var row in dic)
+                var rs = new List<Dictionary<string, object>>();
+                while (reader.Read())
                 {
-                    flusso.SetColumnValue(row.Key, row.Value);
+                    // ToDictionary throws if two result columns share a name.
+                    var rowDictionary = Enumerable.Range(0, reader.FieldCount).ToDictionary(i => reader.GetName(i), i => reader.GetValue(i));
+                    rs.Add(rowDictionary);
                 }
-                lista.Add(flusso);
+
+                var lista = new FlussoGraficoTestateMGSet();
+                foreach (var res in rs)
+                {
+                    var dic = res;
+                    var flusso = new FlussoGraficoTestateMG();
+                    foreach (var row in dic)
+                    {
+                        flusso.SetColumnValue(row.Key, row.Value);
+                    }
+                    lista.Add(flusso);
+                }
+                return lista;
             }
-            return lista;
         }
 
         public int ExecuteNoResult(string sqlQuery)

@@ -125,6 +125,21 @@ namespace ModuleMGD.Tests
         }
 
         [Fact]
+        public void HeadersReadFirstThenAssigned_LeaveTheConnectionFree()
+        {
+            using (var db = new FakeSqlServer())
+            using (var conn = new SqlConnection(db.ConnectionString))
+            {
+                db.Answer("TMP_FLUSSO_TESTATE_1", new object[] { "ID:Int64", "ALIVA" }, new object[] { 5L, "22" });
+                conn.Open();
+                var query = new Query();
+
+                Assert.Equal("22", Assert.Single(query.ExecuteResultFlussoPrimaDbPoiAssegnazione(conn, "SELECT * FROM TMP_FLUSSO_TESTATE_1")).ALIVA);
+                Assert.Equal(new[] { "ID", "ALIVA" }, query.GetColumnsByTableName(conn, "TMP_FLUSSO_TESTATE_1"));
+            }
+        }
+
+        [Fact]
         public void ProcedureThatReportsRows_IsAFailedRun()
         {
             FakeSql.Procedure("SPMG_FLUSDOCBR", cmd => cmd.RowsAffected = 3);
