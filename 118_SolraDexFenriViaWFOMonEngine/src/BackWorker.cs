@@ -647,7 +647,7 @@ namespace SolraDex.FenriVia.WFO.MonEngine
 
                     // A missing argument or failed parse throws. The catch logs it and skips the
                     // row, but the row still counts in condCount and leaves the previous operator
-                    // in place.
+                    // in place; a first row that fails makes the result false.
                     dbArg = gdicArgValues[r.FW8T_ARGOMENTO.ToUpper().TrimEnd()];
                     if (r.FW8T_INDTIPOCONFR == 0)
                         dbCondValue = r.FW8T_VALCONFR;
@@ -721,6 +721,8 @@ namespace SolraDex.FenriVia.WFO.MonEngine
                 catch (Exception ex)
                 {
                     logger.Error("CondizioneValida id_evento: {2} errore: {0} - condizioneParziale: {1}", ex.Message, condPartialResult, monLogAtt.FW8I_ID);
+                    if (condCount == 1)
+                        condPartialResult = false;
                 }
             }
 

@@ -146,6 +146,33 @@ namespace Wfo.Tests
         }
 
         [Fact]
+        public void ElaboraEventi_EventWithoutTheAmountItsOnlyConditionCompares_IsMarkedInvalidWithoutNotify()
+        {
+            using (var db = new FakeSqlServer())
+            using (var wfo = new FakeWfo { Handler = Wfo })
+            {
+                Services(db, wfo);
+                Events(db, Event(1, "<CLI_COD=C001/>", 9));
+                // IMPORTO > 100, while the event carries no IMPORTO.
+                db.Answer("FW8T_MONREGCOND",
+                    new object[] { "FW8T_ARGOMENTO", "FW8J_DATATYPE:Byte", "FW8T_INDOPERATORE:Byte", "FW8T_INDTIPOCONFR:Byte", "FW8T_VALCONFR", "FW8T_ARGCONFR", "FW8T_INDANDOR:Byte" },
+                    new object[] { "IMPORTO", (byte)1, (byte)1, (byte)0, "100", null, (byte)0 });
+                db.Answer("FW8Z_KEYARGSWFO",
+                    new object[] { "FW8J_ARG_FW8M", "FW8J_COMANDOSQL", "FW8J_ORDER:Int16", "FW8Z_PROPERTYNAME", "FW8Z_DEFAULT" },
+                    new object[] { "CLI_COD", null, (short)0, "Codice", null },
+                    new object[] { "IMPORTO", null, (short)0, null, null });
+                var worker = new BackWorker(db.ConnectionString);
+
+                Assert.Equal(0, worker.Initialize());
+                Assert.Equal(0, worker.ElaboraEventi());
+
+                Assert.Empty(wfo.Requests);
+                var mark = Assert.Single(db.Executed("UPDATE FW8I_MONLOGATT"));
+                Assert.Equal(new object[] { 1, 0, 1 }, new[] { mark["id"], mark["flgElab"], mark["indValida"] });
+            }
+        }
+
+        [Fact]
         public void Initialize_InactiveServiceOrUnreachableDatabase_ReportsItsCode()
         {
             using (var db = new FakeSqlServer())
