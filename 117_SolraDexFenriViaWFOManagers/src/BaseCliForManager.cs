@@ -181,14 +181,16 @@ namespace SolraDex.FenriVia.WFO.Managers
                 }
             }
 
-            // A failed publish is only logged with the validation result and no exception is
-            // raised, so the caller cannot tell it failed.
+            // A failed publish logs a warning with the validation result and then throws, so the
+            // caller can tell that the update was not saved.
             if (!biz.Publish(entityToUpdate))
             {
                 if (Logger.IsWarnEnabled())
                 {
                     Logger.Warn("Pubblicazione entità Cliente/Fornitore con chiave {0} non riuscita! Cliente/Fornitore valido: {1}", entityToUpdate.CurrentKey, entityToUpdate.Validate());
                 }
+
+                throw new InvalidOperationException(string.Format("Pubblicazione entità Cliente/Fornitore con chiave {0} non riuscita!", entityToUpdate.CurrentKey));
             }
         }
 
