@@ -74,6 +74,7 @@ Public Class JalvotroUpdater
             ' VB array bounds are inclusive, so this allocates 1025 bytes.
             Dim buffer(1024) As Byte   'a 1024 byte data buffer.
             Dim answer As String = ""
+            Dim rest As String = ""
 
             ' Finally closes the client and sets it to Nothing, so every Connect call opens a
             ' fresh connection.
@@ -102,16 +103,18 @@ Public Class JalvotroUpdater
                 ' loop is skipped.
                 Do While (bytesRead <> 0)
 
-                    ' Each read is decoded and split on its own, independently of the previous
-                    ' read.
-                    answer = System.Text.Encoding.ASCII.GetString(buffer, 0, bytesRead)
+                    ' Each read is decoded after the unfinished message that the previous read
+                    ' left.
+                    answer = rest & System.Text.Encoding.ASCII.GetString(buffer, 0, bytesRead)
                     ' ASCII decoding turns every byte above 127 into "?"; all "?" characters,
                     ' literal ones included, become "à" here.
                     answer = answer.Replace("?", "à")
                     ' Message format is a type digit, a name, then ":" and a value; "2MOD1:40"
                     ' gives type 2, module "MOD1", value 40.
                     command = answer.Split("-")
-                    For Each commandText In command
+                    ' Every message ends with "-": the last fragment waits for the next read.
+                    rest = command(command.Length - 1)
+                    For Each commandText In command.Take(command.Length - 1)
 
                         ' The stop flag is checked once per message, so a stop takes effect only
                         ' when the service sends more data. After "X" is sent, Finally closes the
@@ -120,8 +123,8 @@ Public Class JalvotroUpdater
                             netStream.Write(Encoding.ASCII.GetBytes("X"), 0, sendBytes.Length)
                             Exit Do
                         End If
-                        ' Empty or one-character fragments, such as those from leading, trailing
-                        ' or doubled "-", are skipped.
+                        ' Empty or one-character fragments, such as those from leading or doubled
+                        ' "-", are skipped.
                         If commandText.Length > 1 Then
                             ' The handler reads only UserState; the percentage argument is
                             ' ignored.

@@ -45,6 +45,19 @@ Public Class UpdateServiceTests
     End Sub
 
     <Fact>
+    Public Sub UpdaterFormListsAModuleListLongerThanOneRead()
+        Using bed As New UpdateTestbed()
+            Dim names = Enumerable.Range(1, 150).Select(Function(i) "MODULO" & i).ToArray()
+            bed.ServerFile("FRAMEWORK/EXE/Moduli.csv", String.Join(vbCrLf, names.Select(Function(n) n & ";" & n)) & vbCrLf)
+            bed.StartServer()
+            Using frm As Form = RunUpdaterForm(bed.Port)
+                Dim list = UpdateTestbed.Find(Of ListView)(frm, "ListView1")
+                Assert.Equal(names, list.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToArray())
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub RefusedConnectionGivesTheUpdaterMessage()
         Using frm As Form = RunUpdaterForm(UpdateTestbed.FreePort())
             Assert.Equal("Aggiornamento interrotto, il servizio potrebbe non essere avviato", UpdateTestbed.Find(Of Label)(frm, "Label1").Text)
