@@ -184,8 +184,8 @@ Public Class JalvotroUpdater
             item = commmanderText.Split(":")(0).ToUpper.Substring(1)
 
             Dim valore As Decimal
-            ' A non-numeric value becomes 0. A message without ":" throws here and is dropped.
-            If (Decimal.TryParse(commmanderText.Split(":")(1), valore)) Then
+            ' A non-numeric or missing value, as in a message without ":", becomes 0.
+            If (Decimal.TryParse(commmanderText.Split(":").ElementAtOrDefault(1), valore)) Then
                 valore = CType(commmanderText.Split(":")(1), Decimal)
             Else
                 valore = 0

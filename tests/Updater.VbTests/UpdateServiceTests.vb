@@ -58,6 +58,18 @@ Public Class UpdateServiceTests
     End Sub
 
     <Fact>
+    Public Sub UpdaterFormListsASingleModule()
+        Using bed As New UpdateTestbed()
+            bed.ServerFile("FRAMEWORK/EXE/Moduli.csv", "Framework;FRAMEWORK" & vbCrLf)
+            bed.StartServer()
+            Using frm As Form = RunUpdaterForm(bed.Port)
+                Dim list = UpdateTestbed.Find(Of ListView)(frm, "ListView1")
+                Assert.Equal({"FRAMEWORK"}, list.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToArray())
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub RefusedConnectionGivesTheUpdaterMessage()
         Using frm As Form = RunUpdaterForm(UpdateTestbed.FreePort())
             Assert.Equal("Aggiornamento interrotto, il servizio potrebbe non essere avviato", UpdateTestbed.Find(Of Label)(frm, "Label1").Text)
