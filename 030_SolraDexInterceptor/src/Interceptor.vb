@@ -335,13 +335,19 @@ Public Class Interceptor
             Me.AlzaEventoInformazione(New InformazioneEventArgs("Intestazione non presente. File: " & nomefile))
             Return Nothing
         End If
+        'legge il contenuto dell'intestazione recuperato nla risultato dell'input
+        Dim risultato As VoceDaGestire
+        Try
+            risultato = CaricaVdgDaXml(sbi.ToString)
+        Catch ex As Exception
+            Me.AlzaEventoInformazione(New InformazioneEventArgs("Intestazione non valida: " & ex.Message & ". File: " & nomefile))
+            Return Nothing
+        End Try
         Using sSW As New System.IO.StreamWriter(nomefile)
             sSW.Write(sbr.ToString)
             sSW.Close()
             sSW.Dispose()
         End Using
-        'legge il contenuto dell'intestazione recuperato nla risultato dell'input
-        Dim risultato As VoceDaGestire = CaricaVdgDaXml(sbi.ToString)
         'recupera le info della connessione e le sposta in risultato
         If Not (Regola.Connessione = "") Then
             If (risultato.Server = "") Then risultato.Server = _connessioni.Item(Regola.Connessione).Server

@@ -166,6 +166,18 @@ Public Class InterceptorTests
     End Sub
 
     <Fact>
+    Public Sub FileConIntestazioneNonValidaRestaIntero()
+        Configura(Regola(EnumStrutturaFile.ConIntestazione))
+        Dim testo As String = "<VoceDaGestire><Utente>mario</VoceDaGestire>" & vbLf & "dati 1"
+        File.WriteAllText(Path.Combine(Origine, "import.txt"), testo)
+
+        Avvia().Arresta()
+
+        Assert.Equal(testo, File.ReadAllText(Directory.GetFiles(Destinazione, "import *.txt").Single()))
+        Assert.Contains(Informazioni, Function(m) m.StartsWith("Intestazione non valida"))
+    End Sub
+
+    <Fact>
     Public Sub VoceAccodataDaUnIntestazioneVieneInseritaAllAvvio()
         Configura(Regola(EnumStrutturaFile.ConIntestazione))
         Using db As New Wfo.Tests.FakeSqlServer()
