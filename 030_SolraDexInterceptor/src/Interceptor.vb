@@ -967,7 +967,10 @@ Public Class Interceptor
 
     'Declare a FileStream object
     Dim myFileStream As FileStream
+    ' The watchers' threads, the timers' and the host's log at once: one writes at a time.
+    Private ReadOnly scritturaLog As New Object
     Private Sub writeTxtFile(ByVal strMessage As String, ByVal strLogFile As String)
+        SyncLock scritturaLog
         'Open a filestream
         myFileStream = New FileStream(strLogFile, FileMode.Append, FileAccess.Write, FileShare.None)
 
@@ -983,6 +986,7 @@ Public Class Interceptor
 
         'Close the FileStream part of FileStream
         myFileStream.Close()
+        End SyncLock
     End Sub
 
 #Region " Utenti "

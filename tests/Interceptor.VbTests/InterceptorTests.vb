@@ -199,6 +199,18 @@ Public Class InterceptorTests
     End Sub
 
     <Fact>
+    Public Sub ThreadCheScrivonoNelLogInsiemeVengonoScrittiTutti()
+        Configura(Regola(EnumStrutturaFile.SenzaIntestazione))
+        Dim engine As Motore = Avvia()
+        engine.Arresta()
+        Dim scrivi As Reflection.MethodInfo = GetType(Motore).GetMethod("writeLogInterceptor", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+
+        Threading.Tasks.Parallel.For(0, 100, Sub(i) scrivi.Invoke(engine, New Object() {"riga " & i}))
+
+        Assert.Equal(100, File.ReadAllLines(Directory.GetFiles(Cartella("log")).Single()).Count(Function(l) l.Contains(" - riga ")))
+    End Sub
+
+    <Fact>
     Public Sub VerificaConfrontaCartellaEFiltroSenzaMaiuscole()
         Dim engine As New Motore
         Dim c As New Controllore With {.Percorso = Origine.ToUpper(), .Filtro = "ORD*.TXT"}
