@@ -112,6 +112,7 @@ Public Class Interceptor
     Private Sub CancellaFile(ByVal percorso As String, ByVal FromData As Integer)
         Dim dat As Date = Today
         Dim dirinfo As New System.IO.DirectoryInfo(percorso)
+        If Not dirinfo.Exists Then Exit Sub
         Dim files() As System.IO.FileInfo = dirinfo.GetFiles
         Dim filein As System.IO.FileInfo
         Dim CanFiles As Integer = 0

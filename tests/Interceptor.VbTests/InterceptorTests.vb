@@ -242,6 +242,21 @@ Public Class InterceptorTests
     End Sub
 
     <Fact>
+    Public Sub PrimoAvvioConEliminazioneFileObsoletiSenzaCartellaDiLogAvvia()
+        Dim conf As Configurazione = Configura(Regola(EnumStrutturaFile.SenzaIntestazione))
+        conf.EliminaFileObsoleti = True
+        conf.PercorsoFileLog = Path.Combine(Radice, "log nuovo")
+        ScriviConfigurazione(conf)
+
+        Dim engine As Motore = Avvia()
+        Try
+            Assert.Equal(EnumInterceptorState.Avviato, engine.Stato)
+        Finally
+            engine.Arresta()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ConnessioneConPasswordInChiaroBloccaLAvvio()
         Configura(Regola(EnumStrutturaFile.SenzaIntestazione))
         Dim elenco As New Connessioni
