@@ -142,6 +142,19 @@ namespace Descriptor.Tests
         }
 
         [Fact]
+        public void DeletingADependantKeyDeletesItsPrincipalPartner()
+        {
+            var biz = Builders.Biz();
+            var relation = biz.EntityRoot.AddInternalEntity(Builders.Entity("OrderLine", biz), "Lines", "Order");
+            var vm = new RelationPropertyInfoViewModel(relation) { SelectedDependantProperty = relation.DependentAssociationProperties[0] };
+
+            vm.DelDependantPropertyCommandExecuted();
+
+            Assert.Empty(relation.DependentAssociationProperties);
+            Assert.Empty(relation.PrincipalAssociationProperties);
+        }
+
+        [Fact]
         public void SectionStaysWhenTheShownRecordCannotClose()
         {
             var main = new MainViewModel();

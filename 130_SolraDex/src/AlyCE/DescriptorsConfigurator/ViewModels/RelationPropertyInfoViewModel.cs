@@ -927,7 +927,7 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.ViewModels
     public void DelDependantPropertyCommandExecuted()
     {
         if (_selectedDependantProperty != null)
-            _relationDescriptor.DependentAssociationProperties.Remove(_selectedDependantProperty);
+            RemovePropertyFromCollection(_relationDescriptor.DependentAssociationProperties, _relationDescriptor.PrincipalAssociationProperties, _selectedDependantProperty);
     }
     #endregion
 
