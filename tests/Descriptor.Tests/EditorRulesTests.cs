@@ -56,6 +56,16 @@ namespace Descriptor.Tests
         }
 
         [Fact]
+        public void RelationWithoutNameIsReported()
+        {
+            var biz = Builders.Biz();
+            biz.EntityRoot.AddInternalEntity(Builders.Entity("OrderLine", biz), "Lines", "Order").RelationName = null;
+            biz.EntityRoot.AddInternalEntity(Builders.Entity("OrderNote", biz), "Notes", "Order");
+
+            Assert.Contains("'Lines'", BizDescriptorValidator.Check(biz));
+        }
+
+        [Fact]
         public void EntityDialogUnderTphNeedsTheDiscriminator()
         {
             var dialog = new NewBizViewModel(new ObservableCollection<IEntityDescriptor>()) { EntityName = "Order" };

@@ -173,9 +173,12 @@ namespace EvreRia.AlyCE.DescriptorsConfigurator.Validators
       // Controllo relazioni interne
       for (int i = 0; i < entity.InternalRelations.Count; i++)
       {
-        // A null RelationName throws on Equals, which is why names must be set before this runs.
         // Comparison is ordinal and case-sensitive.
         string name = entity.InternalRelations[i].RelationName;
+        if (name == null)
+        {
+          return string.Format("Il nome della relazione interna '{0}' dell'entità '{1}' non è stato definito.", entity.InternalRelations[i].PrincipalNavigationPropertyName, entity.EntityName);
+        }
 
         // Starting j at i + 1 compares each pair once within the same list.
         for (int j = i + 1; j < entity.InternalRelations.Count; j++)
@@ -202,6 +205,10 @@ namespace EvreRia.AlyCE.DescriptorsConfigurator.Validators
       for (int i = 0; i < entity.ExternalRelations.Count; i++)
       {
         string name = entity.ExternalRelations[i].RelationName;
+        if (name == null)
+        {
+          return string.Format("Il nome della relazione esterna '{0}' dell'entità '{1}' non è stato definito.", entity.ExternalRelations[i].PrincipalNavigationPropertyName, entity.EntityName);
+        }
 
         for (int j = i + 1; j < entity.ExternalRelations.Count; j++)
         {
@@ -284,7 +291,7 @@ namespace EvreRia.AlyCE.DescriptorsConfigurator.Validators
     }
 
     /// <summary>
-    /// Uses the strict UniqueRelationName, so a null relation name throws here. It assumes
+    /// Uses the strict UniqueRelationName, so a null relation name is reported here. It assumes
     /// EntityRoot and its relation lists are non-null, which Check has already ensured for the
     /// root. It also assumes each dependent's relation lists are non-null, which Check does not
     /// ensure.
