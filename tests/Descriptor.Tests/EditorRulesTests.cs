@@ -165,6 +165,16 @@ namespace Descriptor.Tests
         }
 
         [Fact]
+        public void RelationWithoutDependentEntityCanBeShown()
+        {
+            var vm = new RelationPropertyInfoViewModel(null);
+
+            vm.RelationDescriptor = new RelationDescriptor();
+
+            Assert.True(vm.IsVisible);
+        }
+
+        [Fact]
         public void SectionStaysWhenTheShownRecordCannotClose()
         {
             var main = new MainViewModel();

@@ -1006,13 +1006,13 @@ namespace SolraDex.AlyCE.DescriptorsConfigurator.ViewModels
     }
 
     /// <summary>
-    /// No await occurs in the body, so it completes synchronously. It needs a dependent entity on
-    /// the descriptor. AvailableDLevels is left unchanged when the provider returns null or an
-    /// empty list.
+    /// No await occurs in the body, so it completes synchronously. AvailableDLevels is left
+    /// unchanged when the descriptor has no dependent entity yet, or when the provider returns
+    /// null or an empty list.
     /// </summary>
     private async Task LoadRelatedDLevels()
     {
-      if (_relationDescriptor != null)
+      if (_relationDescriptor != null && _relationDescriptor.DependentEntityDescriptor != null)
       {
           var dLevels = DescriptorProvider.Instance.GetRelatedDeserializationLevels(_relationDescriptor.DependentEntityDescriptor.EntityName);
           if (dLevels != null && dLevels.Count > 0)
