@@ -234,9 +234,8 @@ namespace QUAVEREL
         }
 
         /// <summary>
-        /// The login runs in the background and its exceptions are never observed, so errori stays
-        /// empty even when the login fails. Callers have to poll Running to know when the token is
-        /// ready.
+        /// The login runs on a pool thread and is awaited, so a failed login reaches errori as in
+        /// Inizializza, and Running is set when it returns.
         /// </summary>
         public void InizializzaAsync(CInitParameters _initParameters, ref string errori)
         {
@@ -245,7 +244,7 @@ namespace QUAVEREL
 
             try
             {
-                Task.Run(() => LoginAsync());
+                Task.Run(() => LoginAsync()).GetAwaiter().GetResult();
             }
             catch (Exception xException)
             {
@@ -700,8 +699,7 @@ namespace QUAVEREL
         }
 
         /// <summary>
-        /// Same as Login, but it runs on a pool thread through InizializzaAsync, where any
-        /// exception is lost.
+        /// Same as Login, but it runs on a pool thread through InizializzaAsync.
         /// </summary>
         private void LoginAsync()
         {

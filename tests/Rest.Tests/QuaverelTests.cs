@@ -87,6 +87,23 @@ namespace Rest.Tests
         }
 
         [Fact]
+        public void InizializzaAsync_WithWrongCredentials_ReportsTheError()
+        {
+            using (var srv = HubServer())
+            {
+                var parameters = Parameters(srv.BaseUrl);
+                parameters.Password = "wrong";
+                var q = new QUAVEREL.QUAVEREL();
+                string errori = "";
+
+                q.InizializzaAsync(parameters, ref errori);
+
+                Assert.Contains("Unauthorized", errori);
+                Assert.False(q.Running);
+            }
+        }
+
+        [Fact]
         public void GetXML_DownloadsTheInvoiceByHubId()
         {
             using (var srv = HubServer())
