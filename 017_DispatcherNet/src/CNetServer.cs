@@ -154,17 +154,19 @@ namespace Dispatcher.Net
 
         public void StopServer()
         {
-            // Handlers are detached before StopEngine so that any close an endpoint raises while
-            // stopping cannot reach OnEndPointClose and remove items from Clients while ForEach is
-            // still iterating over it.
-            Clients.ForEach(s =>
+            // Handlers are detached before StopEngine so that a close an endpoint raises while
+            // stopping does not reach OnEndPointClose. ForEach runs on a copy taken under the lock,
+            // as a client that leaves meanwhile still removes itself from Clients.
+            List<SKEndPoint> clients;
+            lock (Clients) clients = new List<SKEndPoint>(Clients);
+            clients.ForEach(s =>
                                 {
                                     s.OnClose -= OnEndPointClose;
                                     s.OnReceive -= OnEndPointReceive;
                                     s.OnError -= OnEndPointError;
                                     s.StopEngine(); 
                 });
-            Clients.Clear();
+            lock (Clients) Clients.Clear();
             // _server is null until StartServer runs. Calling StopServer earlier only clears the
             // client list.
             if (_server != null)
@@ -214,7 +216,7 @@ namespace Dispatcher.Net
             bool ret = false;
             try
             {
-                Clients.ForEach(s => s.Send(messaggio));
+                lock (Clients) Clients.ForEach(s => s.Send(messaggio));
             }
             catch (Exception)
             {
@@ -240,7 +242,7 @@ namespace Dispatcher.Net
                 _esocket.TypeOfProtocol = this.TypeOfProtocol;
                 // The endpoint is added to Clients and announced before StartEngine, so a SendAll
                 // made from the OnConnect handler already includes it.
-                Clients.Add(_esocket);
+                lock (Clients) Clients.Add(_esocket);
                 OnConnect(_esocket);
                 _esocket.StartEngine();
             }
@@ -255,7 +257,7 @@ namespace Dispatcher.Net
         {
             // If the sender is not an SKEndPoint, the cast yields null. Remove then changes
             // nothing, and OnClose receives null.
-            Clients.Remove(endpoint as SKEndPoint);
+            lock (Clients) Clients.Remove(endpoint as SKEndPoint);
             OnClose(endpoint as SKEndPoint);
         }
 

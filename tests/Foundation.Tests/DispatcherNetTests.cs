@@ -109,5 +109,20 @@ namespace Foundation.Tests
                 }
             }
         }
+
+        [Fact]
+        public void StopServerWhileClientsLeaveStopsThemAll()
+        {
+            using (var server = new CNetServer { HostIp = "127.0.0.1", HostPort = FreePort() })
+            {
+                server.StartServer();
+                var clients = new TcpClient[10];
+                for (var i = 0; i < clients.Length; i++) clients[i] = new TcpClient("127.0.0.1", server.HostPort);
+                while (server.Clients.Count < clients.Length) Thread.Sleep(10);
+                foreach (var client in clients) client.Close();
+                server.StopServer();
+                Assert.Empty(server.Clients);
+            }
+        }
     }
 }
