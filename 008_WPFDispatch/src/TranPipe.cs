@@ -1080,6 +1080,7 @@ namespace WPF_Dispatch
                                         if (errpipe < 100)
                                         {
                                             errpipe++;
+                                            _stato = 5;
                                             break;
                                         }
                                 }

@@ -73,6 +73,7 @@ namespace Dispatcher.Tests
             // The program reads the dispatcher's application settings (TraceRouteHost).
             if (program != "WPFDispatch.exe")
                 File.Copy(Path.Combine(Folder, "WPFDispatch.exe.config"), Path.Combine(Folder, program + ".config"), true);
+            Prepare();
             var start = new ProcessStartInfo("mono", program)
             {
                 WorkingDirectory = Folder,
@@ -87,6 +88,11 @@ namespace Dispatcher.Tests
             _output = Net.Drain(_process.StandardOutput);
             _errors = Net.Drain(_process.StandardError);
             WaitForWebServer();
+        }
+
+        /// <summary>What a fixture puts in the dispatcher's folder before it starts.</summary>
+        protected virtual void Prepare()
+        {
         }
 
         public string Folder { get; private set; }
@@ -364,6 +370,81 @@ namespace Dispatcher.Tests
                 Assert.Single(Rdp(session));
                 return session;
             }
+        }
+    }
+
+    /// <summary>
+    /// 008 whose demo session starts a stand-in for its RDP controller program: a script that writes its
+    /// arguments, so that the test connects to the session's --port in the controller's place.
+    /// </summary>
+    public sealed class DispatcherControllerProcess : DispatcherProcess
+    {
+        public DispatcherControllerProcess() : base("WPFDispatch.exe")
+        {
+        }
+
+        protected override void Prepare()
+        {
+            var script = Path.Combine(Folder, "RdpController", "RdpController.exe");
+            Directory.CreateDirectory(Path.GetDirectoryName(script));
+            File.WriteAllText(script, "#!/bin/sh\necho \"$@\" > \"" + script + ".args\"\n");
+            Process.Start("chmod", "+x " + script).WaitForExit();
+        }
+
+        public int ControllerPort()
+        {
+            var args = Path.Combine(Folder, "RdpController", "RdpController.exe.args");
+            var deadline = DateTime.Now.AddSeconds(20);
+            while (!File.Exists(args) && DateTime.Now < deadline) Thread.Sleep(200);
+            var words = File.ReadAllText(args).Split(' ');
+            return int.Parse(words[Array.IndexOf(words, "--port") + 1]);
+        }
+    }
+
+    /// <summary>008: a pipe whose client leaves while a system notice of its RDP session waits for an answer.</summary>
+    public class DispatcherPipeCloseTests : IClassFixture<DispatcherControllerProcess>
+    {
+        private readonly DispatcherControllerProcess _dispatcher;
+
+        public DispatcherPipeCloseTests(DispatcherControllerProcess dispatcher)
+        {
+            _dispatcher = dispatcher;
+        }
+
+        [Fact]
+        public void ClientLeavingWithANoticeOpen_FreesItsSession()
+        {
+            var session = "S" + Guid.NewGuid().ToString("N").Substring(0, 8);
+            using (var controller = new System.Net.Sockets.TcpClient("127.0.0.1", _dispatcher.ControllerPort()) { ReceiveTimeout = 20000 })
+            {
+                var received = new System.Collections.Concurrent.BlockingCollection<string>();
+                using (var client = new ApdDeflateSocket(CancellationToken.None))
+                {
+                    Assert.False(client.Connect("127.0.0.1", _dispatcher.SocketPort));
+                    client.EventReceive = (s, m) => received.Add(m);
+                    string message;
+                    Assert.True(received.TryTake(out message, 20000));
+                    client.Send($"{{\"action\":\"system\",\"sub\":\"execute\",\"sessionID\":\"{session}\",\"workareaID\":\"W1\",\"procID\":\"1\",\"value\":\"program\"}}\n");
+
+                    // The session asks its controller to start the program on the pipe's desk; the controller
+                    // reports it started, then a notice for that desk, which the client is shown.
+                    var desk = (string)JObject.Parse(new StreamReader(controller.GetStream()).ReadLine())["desk"];
+                    var answer = System.Text.Encoding.ASCII.GetBytes($"{{\"action\":\"start\",\"idp\":\"{desk}\"}}\n{{\"action\":\"message\",\"idp\":\"{desk}\",\"value\":\"notice\"}}\n");
+                    controller.GetStream().Write(answer, 0, answer.Length);
+                    while (received.TryTake(out message, 20000) && !message.Contains("HBECCA1")) { }
+                    Assert.Contains("HBECCA1", message);
+                }
+
+                // The pipe waits a while for the notice's answer, then closes and frees the session.
+                var deadline = DateTime.Now.AddSeconds(40);
+                while (Rdp(session).Count > 0 && DateTime.Now < deadline) Thread.Sleep(500);
+                Assert.Empty(Rdp(session));
+            }
+        }
+
+        private JArray Rdp(string session)
+        {
+            return (JArray)JObject.Parse(_dispatcher.Admin("getrdp=" + session))["rdp"];
         }
     }
 
