@@ -112,6 +112,7 @@ Public Class Interceptor
     Private Sub CancellaFile(ByVal percorso As String, ByVal FromData As Integer)
         Dim dat As Date = Today
         Dim dirinfo As New System.IO.DirectoryInfo(percorso)
+        If Not dirinfo.Exists Then Exit Sub
         Dim files() As System.IO.FileInfo = dirinfo.GetFiles
         Dim filein As System.IO.FileInfo
         Dim CanFiles As Integer = 0
@@ -335,13 +336,19 @@ Public Class Interceptor
             Me.AlzaEventoInformazione(New InformazioneEventArgs("Intestazione non presente. File: " & nomefile))
             Return Nothing
         End If
+        'legge il contenuto dell'intestazione recuperato nla risultato dell'input
+        Dim risultato As VoceDaGestire
+        Try
+            risultato = CaricaVdgDaXml(sbi.ToString)
+        Catch ex As Exception
+            Me.AlzaEventoInformazione(New InformazioneEventArgs("Intestazione non valida: " & ex.Message & ". File: " & nomefile))
+            Return Nothing
+        End Try
         Using sSW As New System.IO.StreamWriter(nomefile)
             sSW.Write(sbr.ToString)
             sSW.Close()
             sSW.Dispose()
         End Using
-        'legge il contenuto dell'intestazione recuperato nla risultato dell'input
-        Dim risultato As VoceDaGestire = CaricaVdgDaXml(sbi.ToString)
         'recupera le info della connessione e le sposta in risultato
         If Not (Regola.Connessione = "") Then
             If (risultato.Server = "") Then risultato.Server = _connessioni.Item(Regola.Connessione).Server
@@ -961,7 +968,10 @@ Public Class Interceptor
 
     'Declare a FileStream object
     Dim myFileStream As FileStream
+    ' The watchers' threads, the timers' and the host's log at once: one writes at a time.
+    Private ReadOnly scritturaLog As New Object
     Private Sub writeTxtFile(ByVal strMessage As String, ByVal strLogFile As String)
+        SyncLock scritturaLog
         'Open a filestream
         myFileStream = New FileStream(strLogFile, FileMode.Append, FileAccess.Write, FileShare.None)
 
@@ -977,6 +987,7 @@ Public Class Interceptor
 
         'Close the FileStream part of FileStream
         myFileStream.Close()
+        End SyncLock
     End Sub
 
 #Region " Utenti "

@@ -56,34 +56,35 @@ namespace SolraDex.Alyante.Biz.MG_Elaborazioni
 
             cmd.CommandType = CommandType.Text;
             cmd.CommandText = sqlQuery;
-            DbDataReader reader = cmd.ExecuteReader();
-
-            List<string> columns = Columns(reader);
-
-            FlussoGraficoTestateMGSet listaTmp = new FlussoGraficoTestateMGSet();
-
-            while (reader.Read())
+            using (DbDataReader reader = cmd.ExecuteReader())
             {
-                // vs is filled but never read; values are fetched by ordinal below.
-                object[] vs = new object[reader.FieldCount];
-                reader.GetValues(vs);
-                var temp = new FlussoGraficoTestateMG();
+                List<string> columns = Columns(reader);
 
-                foreach (var columnName in columns)
+                FlussoGraficoTestateMGSet listaTmp = new FlussoGraficoTestateMGSet();
+
+                while (reader.Read())
                 {
-                    try
+                    // vs is filled but never read; values are fetched by ordinal below.
+                    object[] vs = new object[reader.FieldCount];
+                    reader.GetValues(vs);
+                    var temp = new FlussoGraficoTestateMG();
+
+                    foreach (var columnName in columns)
                     {
-                        var columnValue = reader.GetValue(reader.GetOrdinal(columnName));
-                        temp.SetColumnValue(columnName, columnValue);
+                        try
+                        {
+                            var columnValue = reader.GetValue(reader.GetOrdinal(columnName));
+                            temp.SetColumnValue(columnName, columnValue);
+                        }
+                        catch (Exception ex)
+                        {
+                            throw ex;
+                        }
                     }
-                    catch (Exception ex)
-                    {
-                        throw ex;
-                    }
+                    listaTmp.Add(temp);
                 }
-                listaTmp.Add(temp);
+                return listaTmp;
             }
-            return listaTmp;
         }
 
         public FlussoGraficoTestateMGSet ExecuteResultFlussoPrimaDbPoiAssegnazione(DbConnection Conn, string sqlQuery)
@@ -91,27 +92,29 @@ namespace SolraDex.Alyante.Biz.MG_Elaborazioni
             DbCommand cmd = Conn.CreateCommand();
             cmd.CommandType = CommandType.Text;
             cmd.CommandText = sqlQuery;
-            var reader = cmd.ExecuteReader();
-            var rs = new List<Dictionary<string, object>>();
-            while (reader.Read())
+            using (var reader = cmd.ExecuteReader())
             {
-                // ToDictionary throws if two result columns share a name.
-                var rowDictionary = Enumerable.Range(0, reader.FieldCount).ToDictionary(i => reader.GetName(i), i => reader.GetValue(i));
-                rs.Add(rowDictionary);
-            }
-
-            var lista = new FlussoGraficoTestateMGSet();
-            foreach (var res in rs)
-            {
-                var dic = res;
-                var flusso = new FlussoGraficoTestateMG();
-                foreach (var row in dic)
+                var rs = new List<Dictionary<string, object>>();
+                while (reader.Read())
                 {
-                    flusso.SetColumnValue(row.Key, row.Value);
+                    // ToDictionary throws if two result columns share a name.
+                    var rowDictionary = Enumerable.Range(0, reader.FieldCount).ToDictionary(i => reader.GetName(i), i => reader.GetValue(i));
+                    rs.Add(rowDictionary);
                 }
-                lista.Add(flusso);
+
+                var lista = new FlussoGraficoTestateMGSet();
+                foreach (var res in rs)
+                {
+                    var dic = res;
+                    var flusso = new FlussoGraficoTestateMG();
+                    foreach (var row in dic)
+                    {
+                        flusso.SetColumnValue(row.Key, row.Value);
+                    }
+                    lista.Add(flusso);
+                }
+                return lista;
             }
-            return lista;
         }
 
         public int ExecuteNoResult(string sqlQuery)

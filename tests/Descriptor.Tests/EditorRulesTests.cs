@@ -56,6 +56,16 @@ namespace Descriptor.Tests
         }
 
         [Fact]
+        public void RelationWithoutNameIsReported()
+        {
+            var biz = Builders.Biz();
+            biz.EntityRoot.AddInternalEntity(Builders.Entity("OrderLine", biz), "Lines", "Order").RelationName = null;
+            biz.EntityRoot.AddInternalEntity(Builders.Entity("OrderNote", biz), "Notes", "Order");
+
+            Assert.Contains("'Lines'", BizDescriptorValidator.Check(biz));
+        }
+
+        [Fact]
         public void EntityDialogUnderTphNeedsTheDiscriminator()
         {
             var dialog = new NewBizViewModel(new ObservableCollection<IEntityDescriptor>()) { EntityName = "Order" };
@@ -139,6 +149,29 @@ namespace Descriptor.Tests
 
             Assert.Equal("Sales order", biz.EntityRoot.Descriptions.Description);
             Assert.Equal("Order lines", relation.Descriptions.Description);
+        }
+
+        [Fact]
+        public void DeletingADependantKeyDeletesItsPrincipalPartner()
+        {
+            var biz = Builders.Biz();
+            var relation = biz.EntityRoot.AddInternalEntity(Builders.Entity("OrderLine", biz), "Lines", "Order");
+            var vm = new RelationPropertyInfoViewModel(relation) { SelectedDependantProperty = relation.DependentAssociationProperties[0] };
+
+            vm.DelDependantPropertyCommandExecuted();
+
+            Assert.Empty(relation.DependentAssociationProperties);
+            Assert.Empty(relation.PrincipalAssociationProperties);
+        }
+
+        [Fact]
+        public void RelationWithoutDependentEntityCanBeShown()
+        {
+            var vm = new RelationPropertyInfoViewModel(null);
+
+            vm.RelationDescriptor = new RelationDescriptor();
+
+            Assert.True(vm.IsVisible);
         }
 
         [Fact]

@@ -166,6 +166,18 @@ Public Class InterceptorTests
     End Sub
 
     <Fact>
+    Public Sub FileConIntestazioneNonValidaRestaIntero()
+        Configura(Regola(EnumStrutturaFile.ConIntestazione))
+        Dim testo As String = "<VoceDaGestire><Utente>mario</VoceDaGestire>" & vbLf & "dati 1"
+        File.WriteAllText(Path.Combine(Origine, "import.txt"), testo)
+
+        Avvia().Arresta()
+
+        Assert.Equal(testo, File.ReadAllText(Directory.GetFiles(Destinazione, "import *.txt").Single()))
+        Assert.Contains(Informazioni, Function(m) m.StartsWith("Intestazione non valida"))
+    End Sub
+
+    <Fact>
     Public Sub VoceAccodataDaUnIntestazioneVieneInseritaAllAvvio()
         Configura(Regola(EnumStrutturaFile.ConIntestazione))
         Using db As New Wfo.Tests.FakeSqlServer()
@@ -184,6 +196,18 @@ Public Class InterceptorTests
             Assert.Equal(3D, CDec(inserita("@DITTA")))
         End Using
         Assert.Empty(Directory.GetFiles(Temporaneo, "*.xml"))
+    End Sub
+
+    <Fact>
+    Public Sub ThreadCheScrivonoNelLogInsiemeVengonoScrittiTutti()
+        Configura(Regola(EnumStrutturaFile.SenzaIntestazione))
+        Dim engine As Motore = Avvia()
+        engine.Arresta()
+        Dim scrivi As Reflection.MethodInfo = GetType(Motore).GetMethod("writeLogInterceptor", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+
+        Threading.Tasks.Parallel.For(0, 100, Sub(i) scrivi.Invoke(engine, New Object() {"riga " & i}))
+
+        Assert.Equal(100, File.ReadAllLines(Directory.GetFiles(Cartella("log")).Single()).Count(Function(l) l.Contains(" - riga ")))
     End Sub
 
     <Fact>
@@ -215,6 +239,21 @@ Public Class InterceptorTests
 
         Assert.Equal(EnumInterceptorState.Fermo, engine.Stato)
         Assert.Contains(messaggio, Informazioni)
+    End Sub
+
+    <Fact>
+    Public Sub PrimoAvvioConEliminazioneFileObsoletiSenzaCartellaDiLogAvvia()
+        Dim conf As Configurazione = Configura(Regola(EnumStrutturaFile.SenzaIntestazione))
+        conf.EliminaFileObsoleti = True
+        conf.PercorsoFileLog = Path.Combine(Radice, "log nuovo")
+        ScriviConfigurazione(conf)
+
+        Dim engine As Motore = Avvia()
+        Try
+            Assert.Equal(EnumInterceptorState.Avviato, engine.Stato)
+        Finally
+            engine.Arresta()
+        End Try
     End Sub
 
     <Fact>
